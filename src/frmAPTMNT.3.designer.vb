@@ -1,0 +1,50 @@
+Partial Class frmAPTMNT
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents TeltanorLabel1 As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents qtbDescription As TELTANORSystem.GUI.Controls.TELTANORTextBox
+    Friend WithEvents TeltanorLabel3 As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents TeltanorLabel4 As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents qgPV As TELTANORSystem.GUI.Controls.TELTANORGridNET
+    Friend WithEvents _PVDetailBindingSource As System.Windows.Forms.BindingSource
+    Friend WithEvents ToolStripMenuItem2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuOptions_SetHoldFlag As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuOptions_ResetHoldFlag As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuOptions_MoveToBatch As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsbSetHoldFlag As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsbMoveToBatch As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsbResetHoldFlag As System.Windows.Forms.ToolStripButton
+    Friend WithEvents mnuUserSec As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuUS_AccessFlag As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuUS_CleanupMode As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuUS_AllowHoldPaid As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuUS_AllowMove9xxxToRegular As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuUS_AllowMoveRegularToRegular As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuUS_AllowMoveHeldTransaction As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuUS_AllowHeldTransaction As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuUS_AllowUnholdTransaction As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents qtbMileage As TELTANORSystem.GUI.Controls.TELTANORTextBox
+    Friend WithEvents lblMileage As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents qcbSeparateCheck As TELTANORSystem.GUI.Controls.TELTANORCheckBox
+    Friend WithEvents ToolTip1 As System.Windows.Forms.ToolTip
+    Friend WithEvents TeltanorLabel5 As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents mnuOptions_WrapRecords As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents qtbTXReqNo As TELTANORSystem.GUI.Controls.TELTANORTextBox
+    Friend WithEvents qlTXReqNo As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents qgPOPaymentDetail As TELTANORSystem.GUI.Controls.TELTANORGridNET
+    Friend WithEvents _POPaymentsDetailBindingSource As System.Windows.Forms.BindingSource
+    Friend WithEvents SplitContainer2 As System.Windows.Forms.SplitContainer
+    Friend WithEvents qgCLPaymentDetail As TELTANORSystem.GUI.Controls.TELTANORGridNET
+    Friend WithEvents mnuOptions_GridOutput As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuOptions_Instaprint As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents qlWarrantNo As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents UcVendorDisplay1 As CybeLia.ucVendorDisplay
+    Friend WithEvents qlHoldFlag As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents ContextMenuStrip1 As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents mnuDefaultColumnOrder As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuDefaultColumnWidths As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator4 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuAutoSizeColumns As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuAutoSizeRows As System.Windows.Forms.ToolStripMenuItem
+End Class

@@ -1,0 +1,53 @@
+Partial Class frmChangePOPaymentX
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents qlPONumber As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents qlVendorID As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents TeltanorLabel16 As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents qlAccountClass As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents TeltanorLabel20 As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents lblWithhold As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents TeltanorLabel14 As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents qlLineNum As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents TeltanorLabel15 As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents qlUseTaxAmount As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents qlBudgetBalance As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents qlVendorDeleted As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents qlAccountClosed As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents Timer1 As System.Windows.Forms.Timer
+    Friend WithEvents qlMaxLiq As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents TeltanorLabel19 As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents tsbSaveAllAndReturn As System.Windows.Forms.ToolStripButton
+    Friend WithEvents SaveAllAndReturnMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsbExit As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator7 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tslNextPO As System.Windows.Forms.ToolStripLabel
+    Friend WithEvents tstNextPO As System.Windows.Forms.ToolStripTextBox
+    Friend WithEvents tstNextPOLine As System.Windows.Forms.ToolStripTextBox
+    Friend WithEvents tsbNextPOGet As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsbNextPOQuickView As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsbPOQuickViewCurrent As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsmNextPOQuickView As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmNextPOGet As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmPOQuickViewCurrent As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolTip1 As System.Windows.Forms.ToolTip
+    Friend WithEvents qlFieldsReversed As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents tmrFlashNote As System.Windows.Forms.Timer
+    Friend WithEvents LinkLabel1 As System.Windows.Forms.LinkLabel
+    Friend WithEvents btnVALookup As System.Windows.Forms.Button
+    Friend WithEvents qlAddressCount As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents picGreen As System.Windows.Forms.PictureBox
+    Friend WithEvents picBlue As System.Windows.Forms.PictureBox
+    Friend WithEvents tmrMove As System.Windows.Forms.Timer
+    Friend WithEvents qlPicBackground As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents qlOriginalDetails As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents qlDiscountAmount As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents qlNetAmount As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents TeltanorLabel17 As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents ContextMenuStrip_MessagePanel As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents cmsMessagePanel_Copy As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cmsMessagePanel_Clear As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsbSamePOLineAfterSave As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsmSamePOLineAfterSave As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuDeveloper As System.Windows.Forms.ToolStripMenuItem
+End Class

@@ -1,0 +1,49 @@
+Partial Class frmEDD542ED
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents MenuStrip1 As System.Windows.Forms.MenuStrip
+    Friend WithEvents mnuFile As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmExit As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuOptions As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmSave As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmSaveAndReturn As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsmDelete As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsmPrintScreen As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmInstaprint As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ccPVLines As TELTANORSystem.GUI.Controls.TELTANORControlContainer
+    Friend WithEvents inpMain As TELTANORSystem.TELTANORInstaPrint
+    Friend WithEvents ToolStrip1 As System.Windows.Forms.ToolStrip
+    Friend WithEvents tsbSave As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsbSaveAndReturn As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsbExit As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator4 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsbDelete As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsbPrintScreen As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsbInstaprint As System.Windows.Forms.ToolStripButton
+    Friend WithEvents qlDiNo As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents tsmClearForm As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsbClearForm As System.Windows.Forms.ToolStripButton
+    Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
+    Friend WithEvents qtbFirstName As TELTANORSystem.GUI.Controls.TELTANORTextBox
+    Friend WithEvents TeltanorLabel1 As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents qdpReportedDate As TELTANORSystem.GUI.Controls.TELTANORDateTimePicker2
+    Friend WithEvents TeltanorLabel2 As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents qlPayments As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents qtbMI As TELTANORSystem.GUI.Controls.TELTANORTextBox
+    Friend WithEvents qtbLastName As TELTANORSystem.GUI.Controls.TELTANORTextBox
+    Friend WithEvents TeltanorLabel5 As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents TeltanorLabel7 As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents TeltanorLabel6 As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents TeltanorLabel4 As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents qmtbSSN As TELTANORSystem.GUI.Controls.TELTANORMaskedTextBoxEditingControl
+    Friend WithEvents qchkOngoing As TELTANORSystem.GUI.Controls.TELTANORCheckBox
+    Friend WithEvents qdpEndDate As TELTANORSystem.GUI.Controls.TELTANORDateTimePicker2
+    Friend WithEvents qdpStartDate As TELTANORSystem.GUI.Controls.TELTANORDateTimePicker2
+    Friend WithEvents qmbAmount As TELTANORSystem.GUI.Controls.TELTANORMoneyTextBoxControl
+    Friend WithEvents qmtbZip As TELTANORSystem.GUI.Controls.TELTANORMaskedTextBoxEditingControl
+    Friend WithEvents qtbState As TELTANORSystem.GUI.Controls.TELTANORTextBox
+    Friend WithEvents qtbAddress3 As TELTANORSystem.GUI.Controls.TELTANORTextBox
+End Class

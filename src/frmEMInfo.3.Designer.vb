@@ -1,0 +1,53 @@
+Partial Class frmEMInfo
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents csmShowLockedColumns As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents csmLockColumns As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents csmLockUnlockColumns As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cmsMain As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents csmPOQuickView As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents csmNotepad As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents csmPONotes As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents csmRQNotes As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents csmPMNotes As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents csmAttachments As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents csmPaymentHistory As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents lnkAttachments As System.Windows.Forms.LinkLabel
+    Friend WithEvents grpFilters As System.Windows.Forms.GroupBox
+    Friend WithEvents grpInvoiceDateDesc As System.Windows.Forms.GroupBox
+    Friend WithEvents TeltanorLabel9 As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents dtpInvoiceDateR As TELTANORSystem.GUI.Controls.TELTANORDateTimePicker2
+    Friend WithEvents cmbInvoiceDateGridSettingsR As TELTANORSystem.GUI.Controls.TELTANORComboBox
+    Friend WithEvents TeltanorLabel10 As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents txtInvoiceDescriptionR As TELTANORSystem.GUI.Controls.TELTANORTextBox
+    Friend WithEvents TeltanorLabel12 As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents cmbInvoiceDescGridSettingsR As TELTANORSystem.GUI.Controls.TELTANORComboBox
+    Friend WithEvents TeltanorLabel11 As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents tcInvoiceInfo As System.Windows.Forms.TabControl
+    Friend WithEvents tpL As System.Windows.Forms.TabPage
+    Friend WithEvents tpR As System.Windows.Forms.TabPage
+    Friend WithEvents TeltanorLabel13 As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents TeltanorLabel14 As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents cmbInvoiceDescGridSettingsL As TELTANORSystem.GUI.Controls.TELTANORComboBox
+    Friend WithEvents dtpInvoiceDateL As TELTANORSystem.GUI.Controls.TELTANORDateTimePicker2
+    Friend WithEvents TeltanorLabel15 As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents cmbInvoiceDateGridSettingsL As TELTANORSystem.GUI.Controls.TELTANORComboBox
+    Friend WithEvents TeltanorLabel16 As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents txtInvoiceDescriptionL As TELTANORSystem.GUI.Controls.TELTANORTextBox
+    Friend WithEvents chkHideColumnL As System.Windows.Forms.CheckBox
+    Friend WithEvents chkEnableL As System.Windows.Forms.CheckBox
+    Friend WithEvents chkHideColumnR As System.Windows.Forms.CheckBox
+    Friend WithEvents chkEnableR As System.Windows.Forms.CheckBox
+    Friend WithEvents csmHideThisColumn As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents csmHideThisAndAllToTheRight As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents csmUnhideAllColumns As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PONo As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents colLineNo As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents colDescription As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents colPODate As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents colReqNo As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents colVendorNo As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents colVendorName As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents colAcctClass As TELTANORSystem.GUI.Controls.TELTANORAccountClassColumn
+    Friend WithEvents colAmount As System.Windows.Forms.DataGridViewTextBoxColumn
+End Class

@@ -1,0 +1,52 @@
+Partial Class frmImportPV
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents MenuStrip1 As System.Windows.Forms.MenuStrip
+    Friend WithEvents FileToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents OverridePWMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ExitMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents OptionsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SaveAndReturnMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SaveAndStayMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsmImport As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator6 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsmGridOutput As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PrintScreenMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents HelpToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsPVInfo As System.Windows.Forms.ToolStrip
+    Friend WithEvents tsbSaveandReturn As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsbSaveandStay As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsbExit As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsSeparator As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsbImport As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator7 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsbGridOutput As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsbPrintScreen As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents qgPV As TELTANORSystem.GUI.Controls.TELTANORGridNET
+    Friend WithEvents cmsMessagePanel As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents cmsMessagePanel_Copy As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cmsMessagePanel_Clear As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents qcbBatchRefresh As TELTANORSystem.GUI.Controls.TELTANORCommandButton
+    Friend WithEvents lblBatchEnvironment As System.Windows.Forms.Label
+    Friend WithEvents TeltanorLabel2 As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents qcbBatchNumber As TELTANORSystem.GUI.Controls.TELTANORComboBox
+    Friend WithEvents qtbBatchNumber As TELTANORSystem.GUI.Controls.TELTANORTextBox
+    Friend WithEvents UcBatchInfoLabel1 As CybeLia.ucBatchInfoLabel
+    Friend WithEvents TeltanorLabel4 As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents qcbDiNo As TELTANORSystem.GUI.Controls.TELTANORComboBox
+    Friend WithEvents qlDiName As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents TeltanorLabel1 As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents qcbFY As TELTANORSystem.GUI.Controls.TELTANORComboBox
+    Friend WithEvents ToolTip1 As System.Windows.Forms.ToolTip
+    Friend WithEvents qlXBatchInfo As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents ToolStripSeparator3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsmSortRecords As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator4 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsbSortRecords As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsmVerifyData As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsbVerifyData As System.Windows.Forms.ToolStripButton
+    Friend WithEvents qlHeaderDesc As TELTANORSystem.GUI.Controls.TELTANORLabel
+End Class

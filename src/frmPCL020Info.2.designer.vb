@@ -1,0 +1,51 @@
+Partial Class frmPCL020Info
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents tsPVInfo As System.Windows.Forms.ToolStrip
+    Friend WithEvents tsbSaveandReturn As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsbSaveandStay As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsbDelete As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsbChange As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsbInspect As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsSeparator As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsbPrintScreen As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsbGridOutput As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsbInstaprint As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsbFirst As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsbPrevious As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsbNext As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsbLast As System.Windows.Forms.ToolStripButton
+    Friend WithEvents MenuStrip1 As System.Windows.Forms.MenuStrip
+    Friend WithEvents FileToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents OverridePWMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ExitMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents OptionsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SaveAndReturnMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SaveAndStayMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DeleteRecordMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ChangeMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents InspectMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsmGridOutput As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PrintScreenMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents FirstRecordMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PreviousRecordMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents NextRecordMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents LastRecordMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents HelpToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SplitContainer1 As System.Windows.Forms.SplitContainer
+    Friend WithEvents lblAuditInfo As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents txtPONumber As TELTANORSystem.GUI.Controls.TELTANORTextBox
+    Friend WithEvents TeltanorLabel2 As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents inpMain As TELTANORSystem.TELTANORInstaPrint
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents qacAccount As TELTANORSystem.GUI.Controls.TELTANORAccountClass
+    Friend WithEvents qdpInvoiceDate As TELTANORSystem.GUI.Controls.TELTANORDateTimePicker2
+    Friend WithEvents qtbDescription As TELTANORSystem.GUI.Controls.TELTANORTextBox
+    Friend WithEvents qtbPayablesNumber As TELTANORSystem.GUI.Controls.TELTANORTextBox
+    Friend WithEvents TeltanorLabel1 As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents TeltanorLabel4 As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents TeltanorLabel3 As TELTANORSystem.GUI.Controls.TELTANORLabel
+End Class

@@ -1,0 +1,52 @@
+Partial Class frmPCL020Info
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents qgPV As TELTANORSystem.GUI.Controls.TELTANORGridNET
+    Friend WithEvents ccPVLines As TELTANORSystem.GUI.Controls.TELTANORControlContainer
+    Friend WithEvents TeltanorLabel8 As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents lblEstablished As System.Windows.Forms.Label
+    Friend WithEvents TeltanorLabel5 As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents lblStatus As System.Windows.Forms.Label
+    Friend WithEvents TeltanorLabel11 As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents tsbAdd As System.Windows.Forms.ToolStripButton
+    Friend WithEvents AddRecordMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmInstaprint As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents UcVendorDisplay1 As ucVendorDisplay
+    Friend WithEvents ContextMenuStrip1 As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents mnuDefaultColumnOrder As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuDefaultColumnWidths As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator4 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuAutoSizeColumns As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuAutoSizeRows As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuAutoSizeColumn As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuAutoSizeSelectedRow As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents qlAccountClosed As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents tsbRemoveUnsavedAddedLine As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tssRemove As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tslNextCL As System.Windows.Forms.ToolStripLabel
+    Friend WithEvents tstNextCL As System.Windows.Forms.ToolStripTextBox
+    Friend WithEvents tsbNextCLGet As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsmNextCLGet As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator5 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tmrReenableSave As Timer
+    Friend WithEvents mnuChangeLine As ToolStripMenuItem
+    Friend WithEvents mnuDeleteLine As ToolStripMenuItem
+    Friend WithEvents mnuAddLine As ToolStripMenuItem
+    Friend WithEvents mnuInspect As ToolStripMenuItem
+    Friend WithEvents mnuGridOutput As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator6 As ToolStripSeparator
+    Friend WithEvents ContextMenuStrip_MessagePanel As ContextMenuStrip
+    Friend WithEvents cmsMessagePanel_Copy As ToolStripMenuItem
+    Friend WithEvents cmsMessagePanel_Clear As ToolStripMenuItem
+    Friend WithEvents colStatus As DataGridViewTextBoxColumn
+    Friend WithEvents colDate As DataGridViewTextBoxColumn
+    Friend WithEvents colInvoiceDesc As DataGridViewTextBoxColumn
+    Friend WithEvents colPayment As DataGridViewTextBoxColumn
+    Friend WithEvents colLiq As DataGridViewTextBoxColumn
+    Friend WithEvents colBalance As DataGridViewTextBoxColumn
+    Friend WithEvents colPaid As DataGridViewTextBoxColumn
+    Friend WithEvents colWar As DataGridViewTextBoxColumn
+    Friend WithEvents colBatch As DataGridViewTextBoxColumn
+    Friend WithEvents colHold As DataGridViewTextBoxColumn
+End Class

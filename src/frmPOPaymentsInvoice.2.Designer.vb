@@ -1,0 +1,54 @@
+Partial Class frmPOPaymentsInvoice
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents tsbAttachments As System.Windows.Forms.ToolStripButton
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents qcbStatus As TELTANORSystem.GUI.Controls.TELTANORComboBox
+    Friend WithEvents TeltanorLabel1 As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents TeltanorLabel3 As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents qdpInvoiceDate As TELTANORSystem.GUI.Controls.TELTANORDateTimePicker2
+    Friend WithEvents qtbDescription As TELTANORSystem.GUI.Controls.TELTANORTextBox
+    Friend WithEvents TeltanorLabel4 As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents lblBatchEnvironment As System.Windows.Forms.Label
+    Friend WithEvents qcbBatchNumber As TELTANORSystem.GUI.Controls.TELTANORComboBox
+    Friend WithEvents qcbBatchRefresh As TELTANORSystem.GUI.Controls.TELTANORCommandButton
+    Friend WithEvents TeltanorLabel2 As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents TeltanorLabel12 As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents qdpPaymentDue As TELTANORSystem.GUI.Controls.TELTANORDateTimePicker2
+    Friend WithEvents TeltanorLabel19 As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents qlMaxLiq As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents TeltanorLabel6 As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents TeltanorLabel15 As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents qlUseTaxAmount As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents qcbUseTax As TELTANORSystem.GUI.Controls.TELTANORComboBox
+    Friend WithEvents TeltanorLabel7 As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents qcb1099 As TELTANORSystem.GUI.Controls.TELTANORComboBox
+    Friend WithEvents qlDiscountAmount As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents TeltanorLabel17 As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents qlNetAmount As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents qtbDiscount As TELTANORSystem.GUI.Controls.TELTANORTextBox
+    Friend WithEvents qcbDiscountFlag As TELTANORSystem.GUI.Controls.TELTANORCheckBox
+    Friend WithEvents btnVALookup As System.Windows.Forms.Button
+    Friend WithEvents TeltanorLabel9 As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents qcbVendorAddress As TELTANORSystem.GUI.Controls.TELTANORComboBox
+    Friend WithEvents qlRemit As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents qlAddressCount As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents qtbRemitName As TELTANORSystem.GUI.Controls.TELTANORTextBox
+    Friend WithEvents qgPOPayments As TELTANORSystem.GUI.Controls.TELTANORGridNET
+    Friend WithEvents TeltanorLabel5 As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents cmbSplitType As TELTANORSystem.GUI.Controls.TELTANORComboBox
+    Friend WithEvents qtbPayment As TELTANORSystem.GUI.Controls.TELTANORTextBox
+    Friend WithEvents TeltanorLabel8 As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents UcBatchInfoLabel1 As ucBatchInfoLabel
+    Friend WithEvents TeltanorLabel10 As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents tsbVerifyData As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsmVerifyData As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmOverrideValues As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsbOverrideValue As System.Windows.Forms.ToolStripButton
+    Friend WithEvents colLineNo As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents colAcctNumber As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents colOrigAmount As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents colCurrent As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents colStatus As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents colBalance As System.Windows.Forms.DataGridViewTextBoxColumn
+End Class

@@ -1,0 +1,53 @@
+Partial Class frmPreferences
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents MenuStrip1 As System.Windows.Forms.MenuStrip
+    Friend WithEvents ToolStrip1 As System.Windows.Forms.ToolStrip
+    Friend WithEvents FileToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmClose As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents OptionsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmSaveAndReturn As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsbSaveAndReturn As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsbClose As System.Windows.Forms.ToolStripButton
+    Friend WithEvents chkAppendLB As System.Windows.Forms.CheckBox
+    Friend WithEvents chkAppendCL As System.Windows.Forms.CheckBox
+    Friend WithEvents chkAppendEP As System.Windows.Forms.CheckBox
+    Friend WithEvents chkAppendRC As System.Windows.Forms.CheckBox
+    Friend WithEvents chkAppendCM As System.Windows.Forms.CheckBox
+    Friend WithEvents chkAppendTC As System.Windows.Forms.CheckBox
+    Friend WithEvents chkAppendPV As System.Windows.Forms.CheckBox
+    Friend WithEvents chkSaveSearchSettingsLB As System.Windows.Forms.CheckBox
+    Friend WithEvents chkSaveSearchSettingsCL As System.Windows.Forms.CheckBox
+    Friend WithEvents chkSaveSearchSettingsEP As System.Windows.Forms.CheckBox
+    Friend WithEvents chkSaveSearchSettingsRC As System.Windows.Forms.CheckBox
+    Friend WithEvents chkSaveSearchSettingsCM As System.Windows.Forms.CheckBox
+    Friend WithEvents chkSaveSearchSettingsTC As System.Windows.Forms.CheckBox
+    Friend WithEvents chkSaveSearchSettingsPO As System.Windows.Forms.CheckBox
+    Friend WithEvents chkSaveSearchSettingsPV As System.Windows.Forms.CheckBox
+    Friend WithEvents tsmSelectAll As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmClearAll As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsbSelectAll As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsbClearAll As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsmPrintScreen As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsbPrintScreen As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents qlPV As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents qlTC As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents qlCM As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents qlRC As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents qlEP As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents qlCL As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents qlLB As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents qlHP As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents qlPO As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents grpAppend As System.Windows.Forms.GroupBox
+    Friend WithEvents grpSettings As System.Windows.Forms.GroupBox
+    Friend WithEvents GroupBox6 As System.Windows.Forms.GroupBox
+    Friend WithEvents qlBar1 As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents GroupBox7 As System.Windows.Forms.GroupBox
+    Friend WithEvents TeltanorLabel16 As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents TeltanorLabel15 As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents chkSaveSearchSettingsHP As System.Windows.Forms.CheckBox
+    Friend WithEvents qlAP As TELTANORSystem.GUI.Controls.TELTANORLabel
+End Class

@@ -1,0 +1,53 @@
+Partial Class frmPreferences
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents chkSaveSearchSettingsAP As System.Windows.Forms.CheckBox
+    Friend WithEvents chkReuseBatch As System.Windows.Forms.CheckBox
+    Friend WithEvents chkReuseInvoice As System.Windows.Forms.CheckBox
+    Friend WithEvents qlReuseBatch As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents qlReuseInvoice As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents chkReuseInvoiceDate As System.Windows.Forms.CheckBox
+    Friend WithEvents qlReuseInvoiceDate As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents grpRetainValues As System.Windows.Forms.GroupBox
+    Friend WithEvents grpMisc As System.Windows.Forms.GroupBox
+    Friend WithEvents qlReuseInvoiceDateCurrent As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents qlReuseInvoiceCurrent As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents qlReuseBatchCurrent As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents qlBatchDescription As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents TeltanorLabel2 As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents TeltanorLabel3 As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents ToolTip1 As System.Windows.Forms.ToolTip
+    Friend WithEvents qlBatchInfo As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents qchkBatchInfo As TELTANORSystem.GUI.Controls.TELTANORCheckBox
+    Friend WithEvents HScrollBar1 As System.Windows.Forms.HScrollBar
+    Friend WithEvents chkPin As System.Windows.Forms.CheckBox
+    Friend WithEvents tsbSaveAndStay As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsmSaveAndStay As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents chkAutoLoadEDD542CFIfUserCannotChangeDistrict As CheckBox
+    Friend WithEvents qlAutoLoadEDD542CFIfUserCannotChangeDistrict As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents picGridColor As PictureBox
+    Friend WithEvents btnGridColor As Button
+    Friend WithEvents chkGridColor As CheckBox
+    Friend WithEvents qlGridColor As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents ColorDialog1 As ColorDialog
+    Friend WithEvents picInvoiceDateTip As System.Windows.Forms.PictureBox
+    Friend WithEvents GroupBox4 As GroupBox
+    Friend WithEvents btnDefault As Button
+    Friend WithEvents chkMainTreeBold As CheckBox
+    Friend WithEvents treeMain As TreeView
+    Friend WithEvents Label4 As Label
+    Friend WithEvents Label5 As Label
+    Friend WithEvents btnMainTreeForeColor As Button
+    Friend WithEvents btnMainTreeBackColor As Button
+    Friend WithEvents qlPVImportSort As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents chkPVImportSort As CheckBox
+    Friend WithEvents chkSaveSearchSettingsAA As CheckBox
+    Friend WithEvents qlAA As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents chkPVImportVerbose As CheckBox
+    Friend WithEvents qlPVImportVerbose As TELTANORSystem.GUI.Controls.TELTANORLabel
+    Friend WithEvents grpTabbing As GroupBox
+    Friend WithEvents chkLocalSetting_AutoTabAtTheEndOfEntryFields As CheckBox
+    Friend WithEvents chkLocalSetting_UseAsteriskToAddNewRow As CheckBox
+    Friend WithEvents chkLocalSetting_UseSlashToTabBackward As CheckBox
+End Class

@@ -1,0 +1,54 @@
+Partial Class frmTCInfo
+  Inherits System.Windows.Forms.Form
+
+  Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+  Friend WithEvents PrintScreenMenuItem As System.Windows.Forms.ToolStripMenuItem
+  Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
+  Friend WithEvents FirstRecordMenuItem As System.Windows.Forms.ToolStripMenuItem
+  Friend WithEvents PreviousRecordMenuItem As System.Windows.Forms.ToolStripMenuItem
+  Friend WithEvents NextRecordMenuItem As System.Windows.Forms.ToolStripMenuItem
+  Friend WithEvents LastRecordMenuItem As System.Windows.Forms.ToolStripMenuItem
+  Friend WithEvents HelpToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+  Friend WithEvents MenuStrip1 As System.Windows.Forms.MenuStrip
+  Friend WithEvents DeleteRecordMenuItem As System.Windows.Forms.ToolStripMenuItem
+  Friend WithEvents tsbDelete As System.Windows.Forms.ToolStripButton
+  Friend WithEvents OverridePWMenuItem As System.Windows.Forms.ToolStripMenuItem
+  Friend WithEvents ccPVLines As TELTANORSystem.GUI.Controls.TELTANORControlContainer
+  Friend WithEvents qtbpymTotal As TELTANORSystem.GUI.Controls.TELTANORTextBox
+  Friend WithEvents qlpymTotal As TELTANORSystem.GUI.Controls.TELTANORLabel
+  Friend WithEvents qlpymNet As TELTANORSystem.GUI.Controls.TELTANORLabel
+  Friend WithEvents qtbpymNet As TELTANORSystem.GUI.Controls.TELTANORTextBox
+  Friend WithEvents qlUseTax As TELTANORSystem.GUI.Controls.TELTANORLabel
+  Friend WithEvents qtbUseTax As TELTANORSystem.GUI.Controls.TELTANORTextBox
+  Friend WithEvents lblAuditInfo As TELTANORSystem.GUI.Controls.TELTANORLabel
+  Friend WithEvents tsGrid As System.Windows.Forms.ToolStrip
+  Friend WithEvents tsbDeleteRow As System.Windows.Forms.ToolStripButton
+  Friend WithEvents ToolTip1 As System.Windows.Forms.ToolTip
+  Friend WithEvents tsmGridOutput As System.Windows.Forms.ToolStripMenuItem
+  Friend WithEvents tsmInstaprint As System.Windows.Forms.ToolStripMenuItem
+  Friend WithEvents qcbMileage As TELTANORSystem.GUI.Controls.TELTANORCheckBox
+  Friend WithEvents tmrGridAcctFocus As System.Windows.Forms.Timer
+  Friend WithEvents UcVendorDisplay1 As CybeLia.ucVendorDisplay
+  Friend WithEvents tsbStopVendorLookup As System.Windows.Forms.ToolStripButton
+  Friend WithEvents qlPaymentDue As TELTANORSystem.GUI.Controls.TELTANORLabel
+  Friend WithEvents qdpPaymentDue As TELTANORSystem.GUI.Controls.TELTANORDateTimePicker2
+  Friend WithEvents ContextMenuStrip1 As System.Windows.Forms.ContextMenuStrip
+  Friend WithEvents mnuDefaultColumnOrder As System.Windows.Forms.ToolStripMenuItem
+  Friend WithEvents mnuDefaultColumnWidths As System.Windows.Forms.ToolStripMenuItem
+  Friend WithEvents ToolStripSeparator4 As System.Windows.Forms.ToolStripSeparator
+  Friend WithEvents mnuAutoSizeColumns As System.Windows.Forms.ToolStripMenuItem
+  Friend WithEvents mnuAutoSizeRows As System.Windows.Forms.ToolStripMenuItem
+  Friend WithEvents mnuAutoSizeColumn As System.Windows.Forms.ToolStripMenuItem
+  Friend WithEvents mnuAutoSizeSelectedRow As System.Windows.Forms.ToolStripMenuItem
+  Friend WithEvents ToolStripSeparator3 As System.Windows.Forms.ToolStripSeparator
+  Friend WithEvents tsbExit As System.Windows.Forms.ToolStripButton
+  Friend WithEvents StatusStrip1 As System.Windows.Forms.StatusStrip
+  Friend WithEvents tsslTaxIDTitle As System.Windows.Forms.ToolStripStatusLabel
+  Friend WithEvents tsslTaxID As System.Windows.Forms.ToolStripStatusLabel
+  Friend WithEvents tsslDatePaidTitle As System.Windows.Forms.ToolStripStatusLabel
+  Friend WithEvents tsslDatePaid As System.Windows.Forms.ToolStripStatusLabel
+  Friend WithEvents tsslHoldFlag As System.Windows.Forms.ToolStripStatusLabel
+  Friend WithEvents tsslWarrantNoTitle As System.Windows.Forms.ToolStripStatusLabel
+  Friend WithEvents tsslWarrantNo As System.Windows.Forms.ToolStripStatusLabel
+  Friend WithEvents ContextMenuStrip_MessagePanel As System.Windows.Forms.ContextMenuStrip
+End Class
