@@ -1,7 +1,7 @@
 Imports TELTANORSystem.Databases.GLDSYS
 Imports TELTANORSystem.GUI.Libraries.POReqLookup
 Imports System.Windows.Forms
-Imports PCL010Manager
+Imports CybeLia.PCL010Manager
 Imports TELTANORSystem
 Imports TELTANORSystem.TELTANORNetBase
 Imports TELTANORSystem.GUI
@@ -9,6 +9,7 @@ Imports TELTANORSystem.ConstantsAndStructures
 Imports TELTANORSystem.ConstantsAndStructures.TELTANORDataStructures
 Imports TELTANORSystem.GUI.Libraries
 Imports TELTANORSystem.GUI.Controls
+Imports CybeLia.GlobalServerCalls
 
 ''' <summary>
 ''' Client side of the AP payment transaction search and status update. One search runs at a time,
@@ -83,6 +84,33 @@ Public Class APPTCDInfo
 
     Public Sub ApplySettings()
     End Sub
+    ''' <summary>
+    ''' The due-date status (XDueDateStatus) of one transaction of a batch of the user's district
+    ''' and year, found by an APPTCD search of that batch and transaction type; statusDesc
+    ''' receives its description. "" when the transaction is not found.
+    ''' </summary>
+    Public Shared Function GetStatusOfTransaction(ByVal batchNo As String, ByVal tnxType As String, ByVal tnxNo As String, ByRef statusDesc As String) As String
+        statusDesc = ""
+        Dim parms As New APPTCDSearchParms
+        With parms
+            .DiNo = TELTANORClass.UserDiNo
+            .Year = TELTANORClass.UserYear
+            .BatchNo = batchNo
+            .Status = ""
+            .TnxTypes = tnxType
+        End With
+        Dim found() As APTransaction = New APPTCDInfo().Search(EntryPoint._MySocketProxy, parms)
+        If found Is Nothing Then Return ""
+        For Each t As APTransaction In found
+            If t IsNot Nothing AndAlso Trim(t.TnxType) = Trim(tnxType) AndAlso Val(t.TnxNo) = Val(tnxNo) Then
+                Dim status As String = Trim(t.XDueDateStatus)
+                statusDesc = DueDateStatusDesc(status)
+                Return status
+            End If
+        Next
+        Return ""
+    End Function
+
     Public Shared Function DueDateStatusDesc(ByVal statuscode As String) As String
         ' Trimmed and upper-cased, so lower-case codes match. Trim turns Nothing into "", so a
         ' Nothing code reads as Entered.
@@ -511,6 +539,15 @@ Public Class APPTCDInfo
     End Function
 
     ''' <summary>
+    ''' The pieces of an APPTCDUpdateItem, as the callstatus of its AsString and Length: 1 the
+    ''' APPTCD header piece (district, year, new status), 2 the APPTTRAN record piece.
+    ''' </summary>
+    Public Enum APPTCDUpdateSections As Integer
+        APPTCD = 1
+        APPTTRAN = 2
+    End Enum
+
+    ''' <summary>
     ''' One status change, serialized as two fixed-width pieces chosen by callstatus.
     ''' </summary>
     Public Class APPTCDUpdateItem
@@ -638,6 +675,14 @@ Public Class APPTCDInfo
         End Function
 
     End Class
+
+    ''' <summary>
+    ''' True while the user's stop of a search is pending: no new search is started until a reply
+    ''' or a new search command clears __StopSearching.
+    ''' </summary>
+    Private Function __stopBeingCalled() As Boolean
+        Return __StopSearching
+    End Function
 
     Public Function Search(ByRef SearchSocket As TELTANORSocketProxy, ByVal parms As APPTCDSearchParms) As APTransaction()
         Search = Nothing

@@ -1,5 +1,6 @@
 Imports TELTANORSystem.TELTANORNetBase
 Imports TELTANORSystem.TeltanorNetShared
+Imports CybeLia.GlobalServerCalls
 
 Public Class AccountsBulkValidation
 

@@ -314,6 +314,44 @@ Public Class EndOfYearMassTransactionsManager
         Public Property InvoiceDateR As Date = New Date() 'char(10), mm/dd/yyyy
         Public Property InvoiceDescriptionR As String 'char(30)
 
+        Public Sub New()
+        End Sub
+
+        ''' <summary>
+        ''' Builds a record from its 14 values in the order of Fields. The POHeaderRecord is not
+        ''' part of them and stays Nothing.
+        ''' </summary>
+        Public Sub New(dist As DISTRICT, values As String())
+            Integer.TryParse(values(0), RecordLength)
+            RecordType = values(1)
+            UnFormattedAccountClass = values(2)
+            AccountBalance = values(3)
+            AccountLiabilityPostedAmount = values(4)
+            AccountLiabilityUnPostedAmount = values(5)
+            AccountToRollAmount = values(6)
+            LiabilityAmount = values(7)
+            RollAmount = values(8)
+            LineNo = values(9)
+            InvoiceDateStrL = values(10)
+            InvoiceDescriptionL = values(11)
+            InvoiceDateStrR = values(12)
+            InvoiceDescriptionR = values(13)
+        End Sub
+
+        ''' <summary>
+        ''' The record's 14 values as text: length, type, account class, balance, posted and
+        ''' unposted liability, amount to roll, liability amount, roll amount, line number, then
+        ''' the left and right invoice date (MM/DD/YYYY or blank) and description. Nothing is "".
+        ''' </summary>
+        Public ReadOnly Property Fields As String()
+            Get
+                Return {RecordLength.ToString, RecordType & "", UnFormattedAccountClass & "", AccountBalance & "",
+                        AccountLiabilityPostedAmount & "", AccountLiabilityUnPostedAmount & "", AccountToRollAmount & "",
+                        LiabilityAmount & "", RollAmount & "", LineNo & "", InvoiceDateStrL & "", InvoiceDescriptionL & "",
+                        InvoiceDateStrR & "", InvoiceDescriptionR & ""}
+            End Get
+        End Property
+
         Public Shared Function Parse(str As String, headerRecord As POHeaderRecord) As POAccountRecord
             Dim record = New POAccountRecord()
             ' Any failure leaves the remaining fields unset, but the record is still returned and

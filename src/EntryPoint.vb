@@ -3,6 +3,8 @@ Imports System.Text
 Imports TELTANORSystem.ConstantsAndStructures.TELTANORDataStructures
 Imports TELTANORSystem.TELTANORNetBase
 Imports _QCC = TELTANORSystem.TELTANORNetBase
+Imports Forms = CybeLia
+Imports QSSNETAppPayments = CybeLia
 
 Module EntryPoint
     Friend _TELTANORStartup As New TELTANORStartup()
@@ -20,6 +22,10 @@ Module EntryPoint
 
     Friend _GLDSYSDistrictsDictionary As Dictionary(Of String, GlobalServerCalls.GLDSYSDistrict)
     Friend _SecuritySettings As New Dictionary(Of String, String)
+    Friend _FieldMasterDictionary As New Dictionary(Of String, IMasterfileRetriever)
+    Friend _dtM_Field_Master As New DataTable("M_FIELD_MASTER")
+    Friend _PERPAYDistrictsDictionary As Dictionary(Of String, IMasterfileRetriever)
+    Friend _CSSFDictionary As Dictionary(Of String, IMasterfileRetriever)
 
 #End Region
 
@@ -217,6 +223,13 @@ Module EntryPoint
 
 
     Private Sub SetupImageLists()
+    End Sub
+
+    ''' <summary>
+    ''' Applies the control center's settings read first (QQCC.QCC.GENERAL): server-call logging.
+    ''' </summary>
+    Private Sub ApplyQCCGlobalSettings()
+        __ServerCallLoggingEnabled = HPYesNoToBoolean(QSSXDSProxy.SettingValue("GENERAL", "SERVERCALLLOGGING", "N"))
     End Sub
 
     <STAThread()> _
@@ -510,6 +523,28 @@ skipMFE:
             End If
         Next
         Return LR
+    End Function
+
+    ''' <summary>
+    ''' Cuts every non-empty string into consecutive pieces of L characters, a shorter last piece
+    ''' included, and returns all pieces in one array. With PadLast that shorter piece is filled
+    ''' with spaces to L characters. Returns Nothing when A is Nothing, L is below 1 or every
+    ''' entry is empty.
+    ''' </summary>
+    Friend Function SplitRecords(ByVal A() As String, ByVal L As Integer, ByVal PadLast As Boolean) As String()
+        Dim LR As New List(Of String)
+        If A Is Nothing OrElse L < 1 Then Return Nothing
+        For n = 0 To UBound(A)
+            If Not String.IsNullOrEmpty(A(n)) Then
+                For x = 0 To A(n).Length - 1 Step L
+                    Dim piece As String = A(n).Substring(x, Math.Min(L, A(n).Length - x))
+                    If PadLast Then piece = piece.PadRight(L)
+                    LR.Add(piece)
+                Next
+            End If
+        Next
+        If LR.Count = 0 Then Return Nothing
+        Return LR.ToArray
     End Function
 
     Private Sub LoadMasterFiles()

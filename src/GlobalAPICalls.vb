@@ -31,6 +31,16 @@ Public Class GlobalAPICalls
 
     End Function
 
+    ''' <summary>
+    ''' The web API base address from the GENERAL setting WEBAPIURL; "not set" when the setting
+    ''' is missing.
+    ''' </summary>
+    Private Shared ReadOnly Property WEBAPIURL As String
+        Get
+            Return TELTANORSystem.TELTANORNetBase.QSSXDSProxy.SettingValue("GENERAL", "WEBAPIURL", "not set")
+        End Get
+    End Property
+
     'INC0032880 - add alternative rest client url
     Public Shared Sub InitializeRestClientBaseUrl()
 

@@ -364,25 +364,25 @@ Partial Public NotInheritable Class GlobalServerCalls
         ''' </summary>
         Public _DiNo As String
 
-        Private Const _C_OT_E542ED_VEN_NAME_LEN As Integer = 30
-        Private Const _C_OT_E542ED_VEN_ID_LEN As Integer = 9
-        Private Const _C_OT_E542ED_EMPLOYEE_FLAG_LEN As Integer = 1
-        Private Const _C_OT_E542ED_VE_542_FLAG_LEN As Integer = 1
-        Private Const _C_OT_E542ED_VE_542_REPORT_DATE_LEN As Integer = 10
-        Private Const _C_OT_E542ED_VE_AMOUNT_PAID_LEN As Integer = 12
-        Private Const _C_OT_E542ED_VE_NAME_MI_LEN As Integer = 1
-        Private Const _C_OT_E542ED_VE_NAME_LAST_LEN As Integer = 30
-        Private Const _C_OT_E542ED_VE_TIN_LEN As Integer = 9
-        Private Const _C_OT_E542ED_VE_ADDR1_LEN As Integer = 30
+        Friend Const _C_OT_E542ED_VEN_NAME_LEN As Integer = 30
+        Friend Const _C_OT_E542ED_VEN_ID_LEN As Integer = 9
+        Friend Const _C_OT_E542ED_EMPLOYEE_FLAG_LEN As Integer = 1
+        Friend Const _C_OT_E542ED_VE_542_FLAG_LEN As Integer = 1
+        Friend Const _C_OT_E542ED_VE_542_REPORT_DATE_LEN As Integer = 10
+        Friend Const _C_OT_E542ED_VE_AMOUNT_PAID_LEN As Integer = 12
+        Friend Const _C_OT_E542ED_VE_NAME_MI_LEN As Integer = 1
+        Friend Const _C_OT_E542ED_VE_NAME_LAST_LEN As Integer = 30
+        Friend Const _C_OT_E542ED_VE_TIN_LEN As Integer = 9
+        Friend Const _C_OT_E542ED_VE_ADDR1_LEN As Integer = 30
         Private Const _C_OT_E542ED_VE_ADDR2_LEN As Integer = 30
         Private Const _C_OT_E542ED_VE_ADDR3_LEN As Integer = 30
-        Private Const _C_OT_E542ED_VE_STATE_LEN As Integer = 2
-        Private Const _C_OT_E542ED_VE_ZIP_LEN As Integer = 10
-        Private Const _C_OT_E542ED_CONTRACT_START_DATE_LEN As Integer = 10
-        Private Const _C_OT_E542ED_CONTRACT_AMOUNT_LEN As Integer = 12
-        Private Const _C_OT_E542ED_CONTRACT_END_DATE_LEN As Integer = 10
-        Private Const _C_OT_E542ED_CONTINUING_FLAG_LEN As Integer = 1
-        Private Const _C_OT_E542ED_AUDIT_ID_LEN As Integer = 4
+        Friend Const _C_OT_E542ED_VE_STATE_LEN As Integer = 2
+        Friend Const _C_OT_E542ED_VE_ZIP_LEN As Integer = 10
+        Friend Const _C_OT_E542ED_CONTRACT_START_DATE_LEN As Integer = 10
+        Friend Const _C_OT_E542ED_CONTRACT_AMOUNT_LEN As Integer = 12
+        Friend Const _C_OT_E542ED_CONTRACT_END_DATE_LEN As Integer = 10
+        Friend Const _C_OT_E542ED_CONTINUING_FLAG_LEN As Integer = 1
+        Friend Const _C_OT_E542ED_AUDIT_ID_LEN As Integer = 4
         Private Const _C_OT_E542ED_AUDIT_DATE_LEN As Integer = 14
         Private Const _C_OT_E542ED_MESSAGE_LEN As Integer = 60
         Private _OT_E542ED_VEN_NAME As String = ""      ' - X(30)
@@ -583,7 +583,7 @@ Partial Public NotInheritable Class GlobalServerCalls
         ''' IncludeHyphen affects only reading. The setter stores the raw value and ignores the
         ''' argument.
         ''' </summary>
-        Public Property OT_E542ED_VE_ZIP(Optional IncludeHyphen As Boolean = True) As String
+        Default Public Property OT_E542ED_VE_ZIP(ByVal IncludeHyphen As Boolean) As String
             Get
                 ' Hyphens are removed before sizing, so "12345-6789" and "123456789" both become
                 ' "123456789" plus the fill up to 10 characters.
@@ -677,6 +677,40 @@ Partial Public NotInheritable Class GlobalServerCalls
             End Get
             Set(ByVal Value As String)
                 _OT_E542ED_AUDIT_ID = Value
+            End Set
+        End Property
+
+        ''' <summary>
+        ''' Audit date and time as CCYYMMDDHHMMSS, 14 characters.
+        ''' </summary>
+        Public Property OT_E542ED_AUDIT_DATE() As String
+            Get
+                Return CoreRoutines.GetFixedLengthString(Trim(_OT_E542ED_AUDIT_DATE), _C_OT_E542ED_AUDIT_DATE_LEN, " "c, True)
+            End Get
+            Set(ByVal Value As String)
+                _OT_E542ED_AUDIT_DATE = Value
+            End Set
+        End Property
+
+        Public Property OT_E542ED_MESSAGE() As String
+            Get
+                Return CoreRoutines.GetFixedLengthString(Trim(_OT_E542ED_MESSAGE), _C_OT_E542ED_MESSAGE_LEN, " "c, True)
+            End Get
+            Set(ByVal Value As String)
+                _OT_E542ED_MESSAGE = Value
+            End Set
+        End Property
+
+        ''' <summary>
+        ''' The 10-character field after the state, as FromString and AsString name it: the same
+        ''' value as the ZIP, read with its hyphen ("12345-6789").
+        ''' </summary>
+        Public Property OT_E542ED_VE_TELEPHONE() As String
+            Get
+                Return OT_E542ED_VE_ZIP(True)
+            End Get
+            Set(ByVal Value As String)
+                _OT_E542ED_VE_ZIP = Value
             End Set
         End Property
 

@@ -3,6 +3,28 @@ Imports TELTANORSystem.TELTANORNetBase
 Partial Public NotInheritable Class GlobalServerCalls
 
 #Region "1099 Update"
+    ''' <summary>
+    ''' Field widths of the E542ED output buffer, read by FromString. They are the buffer's own
+    ''' widths; the one named VE_TELEPHONE is the 10-character field that follows the state.
+    ''' </summary>
+    Friend Const Index_3L_VEN_NAME_LEN As Integer = WS_E542ED_OUTPUT_BUFFER._C_OT_E542ED_VEN_NAME_LEN
+    Friend Const Index_3L_VEN_ID_LEN As Integer = WS_E542ED_OUTPUT_BUFFER._C_OT_E542ED_VEN_ID_LEN
+    Friend Const Index_3L_EMPLOYEE_FLAG_LEN As Integer = WS_E542ED_OUTPUT_BUFFER._C_OT_E542ED_EMPLOYEE_FLAG_LEN
+    Friend Const Index_3L_VE_542_FLAG_LEN As Integer = WS_E542ED_OUTPUT_BUFFER._C_OT_E542ED_VE_542_FLAG_LEN
+    Friend Const Index_3L_VE_542_REPORT_DATE_LEN As Integer = WS_E542ED_OUTPUT_BUFFER._C_OT_E542ED_VE_542_REPORT_DATE_LEN
+    Friend Const Index_3L_VE_AMOUNT_PAID_LEN As Integer = WS_E542ED_OUTPUT_BUFFER._C_OT_E542ED_VE_AMOUNT_PAID_LEN
+    Friend Const Index_3L_VE_NAME_MI_LEN As Integer = WS_E542ED_OUTPUT_BUFFER._C_OT_E542ED_VE_NAME_MI_LEN
+    Friend Const Index_3L_VE_NAME_LAST_LEN As Integer = WS_E542ED_OUTPUT_BUFFER._C_OT_E542ED_VE_NAME_LAST_LEN
+    Friend Const Index_3L_VE_TIN_LEN As Integer = WS_E542ED_OUTPUT_BUFFER._C_OT_E542ED_VE_TIN_LEN
+    Friend Const Index_3L_VE_ADDR_LEN As Integer = WS_E542ED_OUTPUT_BUFFER._C_OT_E542ED_VE_ADDR1_LEN
+    Friend Const Index_3L_VE_STATE_LEN As Integer = WS_E542ED_OUTPUT_BUFFER._C_OT_E542ED_VE_STATE_LEN
+    Friend Const Index_3L_VE_TELEPHONE_LEN As Integer = WS_E542ED_OUTPUT_BUFFER._C_OT_E542ED_VE_ZIP_LEN
+    Friend Const Index_3L_CONTRACT_START_DATE_LEN As Integer = WS_E542ED_OUTPUT_BUFFER._C_OT_E542ED_CONTRACT_START_DATE_LEN
+    Friend Const Index_3L_CONTRACT_AMOUNT_LEN As Integer = WS_E542ED_OUTPUT_BUFFER._C_OT_E542ED_CONTRACT_AMOUNT_LEN
+    Friend Const Index_3L_CONTRACT_END_DATE_LEN As Integer = WS_E542ED_OUTPUT_BUFFER._C_OT_E542ED_CONTRACT_END_DATE_LEN
+    Friend Const Index_3L_CONTINUING_FLAG_LEN As Integer = WS_E542ED_OUTPUT_BUFFER._C_OT_E542ED_CONTINUING_FLAG_LEN
+    Friend Const Index_3L_AUDIT_ID_LEN As Integer = WS_E542ED_OUTPUT_BUFFER._C_OT_E542ED_AUDIT_ID_LEN
+
     Partial Public Class WS_E542ED_OUTPUT_BUFFER
 
         '******************************************************************************

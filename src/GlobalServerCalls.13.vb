@@ -703,6 +703,23 @@ Partial Public NotInheritable Class GlobalServerCalls
         End Sub
 
         ''' <summary>
+        ''' Looks up field number FieldIndex (0-based) of the district's account-class layout: its
+        ''' id goes to FieldName and its text within AcctClassValue (an unformatted class, the
+        ''' layout's starts being 1-based) to FieldValue. ElementOut receives the index and Found
+        ''' the field's start. Returns False, changing nothing, when the index is outside the layout.
+        ''' </summary>
+        Private Function GetAccountFieldSpecs(ByVal Districtin As TELTANORSystem.Databases.GLDSYS.DISTRICT, ByRef ElementOut As Integer, ByRef Found As Integer, ByRef FieldValue As String, ByVal FieldIndex As Integer, ByRef FieldName As String, ByVal AcctClassValue As String) As Boolean
+            If Districtin Is Nothing OrElse FieldIndex < 0 OrElse FieldIndex >= Districtin.AcNoFields Then
+                Return False
+            End If
+            ElementOut = FieldIndex
+            Found = Districtin.AcFieldStart(FieldIndex)
+            FieldName = Trim(Districtin.AcFieldId(FieldIndex))
+            FieldValue = If(Found > 0, Trim(Mid(AcctClassValue & "", Found, Districtin.AcFieldLen(FieldIndex))), "")
+            Return True
+        End Function
+
+        ''' <summary>
         ''' Get Budget Check string, and flags (warning/error) based on response code.
         ''' </summary>
         ''' <param name="StatusMessage">String passed by reference. This will contain message describing status of this linentiem after call.</param>

@@ -360,6 +360,11 @@ Partial Public NotInheritable Class GlobalServerCalls
     ''' </summary>
     Public Shared ReadOnly SIZE As Integer = TELTANORSystem.Databases.GLDSYS.BATCH.GetSize(_MySocketProxy.ServerDataType)
 
+    ''' <summary>
+    ''' Kind code of an "X" (revolving year, due-date controlled) batch.
+    ''' </summary>
+    Public Const XBAT_KIND As String = "X"
+
 
     Public Enum BatchStatus As Integer
       UNKNOWN
@@ -470,6 +475,16 @@ Partial Public NotInheritable Class GlobalServerCalls
   ' BatchEnvironment Class
   ' A class to hold the current batching status of the given APP installation
   '--------------------------------------------------------------------------------------------------
+  ''' <summary>
+  ''' The batch kinds by the names the import and PO payment forms use; values match
+  ''' BatchEnvironment.BatchTypes (an offline or unbatched environment needs no batch).
+  ''' </summary>
+  Public Enum BatchTypeEnum
+    None = BatchEnvironment.BatchTypes.NoBatching
+    UnBatched = BatchEnvironment.BatchTypes.NoBatching
+    OffLineBatch = BatchEnvironment.BatchTypes.NoBatching
+  End Enum
+
   Public NotInheritable Class BatchEnvironment
 
     Public Shared ReadOnly SIZE As Integer = 47  '2+2+1+30+8+4
@@ -482,6 +497,24 @@ Partial Public NotInheritable Class GlobalServerCalls
       NoBatching
       Standard
       StandardRevolving
+      ' Names the forms use for the same kinds: an environment or batch without batch rules,
+      ' and a batch whose status is not checked.
+      None = NoBatching
+      NotBatched = NoBatching
+      BatchType_Manual = NoBatching
+      SpecialMaster = NoBatching
+      Expense = StandardRevolving
+    End Enum
+
+    ''' <summary>
+    ''' The batch kinds by the names frmAPTMNT and frmIncreaseRCBalance use; values match BatchTypes.
+    ''' </summary>
+    Public Enum BatchTypeMode
+      NoTracking = BatchTypes.NoBatching
+    End Enum
+
+    Public Enum BatchEnvironmentType
+      None = BatchTypes.NoBatching
     End Enum
 
     Public Sub New()
@@ -912,6 +945,15 @@ Partial Public NotInheritable Class GlobalServerCalls
     End Property
 
     ''' <summary>
+    ''' True when the record holds a vendor.
+    ''' </summary>
+    Public ReadOnly Property HasValue() As Boolean
+      Get
+        Return _value IsNot Nothing
+      End Get
+    End Property
+
+    ''' <summary>
     ''' Evaluated on each access, so it follows the current server data type.
     ''' </summary>
     Public Shared ReadOnly Property SIZE() As Integer
@@ -929,6 +971,33 @@ Partial Public NotInheritable Class GlobalServerCalls
 
   End Class
 
+
+  '--------------------------------------------------------------------------------------------------
+  ' DistrictRecord Class - Represents a single DISTRICT DB Record
+  '--------------------------------------------------------------------------------------------------
+
+  Public Class DistrictRecord
+    Private _value As DISTRICT
+
+    Public Sub New(ByVal theValue As DISTRICT)
+      _value = theValue
+    End Sub
+
+    Public ReadOnly Property Value() As DISTRICT
+      Get
+        Return _value
+      End Get
+    End Property
+
+    ''' <summary>
+    ''' A district record, such as the account control's CurrGLDSYSDistrict, converts to a
+    ''' DistrictRecord around it.
+    ''' </summary>
+    Public Shared Widening Operator CType(ByVal theValue As DISTRICT) As DistrictRecord
+      Return New DistrictRecord(theValue)
+    End Operator
+
+  End Class
 
   '
   ' One section of the request buffer to get the vendor record

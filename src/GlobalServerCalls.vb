@@ -520,6 +520,19 @@ Partial Public NotInheritable Class GlobalServerCalls
 
     Friend Shared _POQuickViewErrorMsg As String
 
+    ''' <summary>
+    ''' "P" asks for one PO/requisition by district, year, requisition and PO number; any other
+    ''' value sends a blank request. The program only ever uses "P".
+    ''' </summary>
+    Private Shared _POQuickViewMode As String = "P"
+
+    ''' <summary>
+    ''' The PO and requisition numbers of the last quick view request.
+    ''' </summary>
+    Private Shared _LastPOQuickViewPONum As String
+
+    Private Shared _LastPOQuickViewReqNum As String
+
 #End Region
 
 #Region "Program Option E542CF"

@@ -25,7 +25,6 @@ Public Class LiabilitesInfo
         ''' gives this structure a constructor that creates the inner header.
         ''' </summary>
         Sub New(ByVal dummy As String)
-            Me = New PVHeaderRecord
             PVHeader = New GLDSYS.D_AP_HEADER("New")
         End Sub
     End Structure
@@ -159,7 +158,6 @@ Public Class LiabilitesInfo
         ''' record.
         ''' </summary>
         Sub New(ByVal dummy As String)
-            Me = New PVDetailRecord
             PVDetail = New GLDSYS.D_AP_DETAIL("New")
         End Sub
     End Structure
@@ -210,7 +208,7 @@ Public Class LiabilitesInfo
 
     Public _SearchData() As PVSearchResults
 
-    Public _PVHeaderData As PVHeaderRecord
+    Public _PVHeaderData As New PVHeaderRecord("New")
 
     Public _PVDetailData() As PVDetailRecord
 

@@ -738,6 +738,18 @@ Public Class PCL010Manager
 #Region "PayablesSearchResult"
     Public Class PayablesSearchResult
         Public Shared ReadOnly SIZE As Integer = 196
+
+        ''' <summary>
+        ''' An amount field as written by the server ("  1234.56", a sign before or after); blank
+        ''' or unreadable text gives 0.
+        ''' </summary>
+        Private Shared Function StringToDouble(ByVal s As String) As Double
+            Dim d As Double
+            If Double.TryParse(Trim(s), Globalization.NumberStyles.Any, Globalization.CultureInfo.InvariantCulture, d) Then
+                Return d
+            End If
+            Return 0
+        End Function
         ''' <summary>
         ''' Returns Nothing when the input is Nothing or shorter than 196 characters. A parse
         ''' failure partway through is swallowed, and the object comes back with only the fields

@@ -3,7 +3,7 @@ Imports TELTANORSystem
 Imports TELTANORSystem.ConstantsAndStructures.TELTANORDataStructures
 Imports TELTANORSystem.Databases.GLDSYS
 Imports TELTANORSystem.TELTANORNetBase
-Imports GlobalServerCalls
+Imports CybeLia.GlobalServerCalls
 ''' <summary>
 ''' All state is shared, so only one request can be pending at a time. The reply handlers fill the
 ''' shared result fields, and the calling method returns them.
@@ -73,6 +73,15 @@ Public Class POManager
 
     Public Shared ReadOnly PORECSIZE As Integer
     Public Shared ReadOnly SIZE As Integer
+
+    ''' <summary>
+    ''' Payment statuses that skip the batch checks (liquidated, downpayment), and the "X" batch
+    ''' due-date statuses that still allow a change (to be scheduled, released).
+    ''' </summary>
+    Public Const POP_STATUS_LIQUIDATED As String = "L"
+    Public Const POP_STATUS_DOWNPAYMENT As String = "R"
+    Public Const XDD_TO_BE_SCHEDULED As String = "T"
+    Public Const XDD_RELEASED As String = "R"
 
 
     ''' <summary>
@@ -390,7 +399,7 @@ Public Class POManager
         If _IsAddedWithWarning Then
           aString.Append(" with warning" & ControlChars.NewLine)
           Try
-            For Each err In Me.Errors
+            For Each err As POManager.CommitErrorDef In Me.Errors
               aString.AppendLine(err.ToString)
             Next
           Catch ex As Exception
@@ -399,7 +408,7 @@ Public Class POManager
       Else
         ' A failure with no parsed errors gets a fixed message instead.
         If Me.Errors Is Nothing Then Return "Unexplained failure"
-        For Each err In Me.Errors
+        For Each err As POManager.CommitErrorDef In Me.Errors
           aString.AppendLine(err.ToString)
         Next
       End If
@@ -475,6 +484,7 @@ Public Class POManager
   End Class
 
   Public Class ChangePORecordResult
+    Implements TELTANORSystem.ConstantsAndStructures.TELTANORDataStructures.TransactionStatus
     Private _IsSuccessful As Boolean = False
     Private _errors As POManager.CommitErrorDef() = Nothing
     Private _IsAddedWithWarning As Boolean = False
@@ -491,7 +501,7 @@ Public Class POManager
         If _IsAddedWithWarning Then
           aString.Append(" with warning" & ControlChars.NewLine)
           Try
-            For Each err In Me.Errors
+            For Each err As POManager.CommitErrorDef In Me.Errors
               aString.AppendLine(err.ToString)
             Next
           Catch ex As Exception
@@ -499,7 +509,7 @@ Public Class POManager
         End If
       Else
         If Me.Errors Is Nothing Then Return "Unexpected failure"
-        For Each err In Me.Errors
+        For Each err As POManager.CommitErrorDef In Me.Errors
           aString.AppendLine(err.ToString)
         Next
       End If
@@ -558,7 +568,7 @@ Public Class POManager
       End Get
     End Property
 
-    Public ReadOnly Property IsSuccessful() As Boolean
+    Public ReadOnly Property IsSuccessful() As Boolean Implements TELTANORSystem.ConstantsAndStructures.TELTANORDataStructures.TransactionStatus.IsSuccessful
       Get
         Return _IsSuccessful
       End Get
@@ -583,7 +593,7 @@ Public Class POManager
         If _IsAddedWithWarning Then
           aString.Append(" with warning" & ControlChars.NewLine)
           Try
-            For Each err In Me.Errors
+            For Each err As POManager.CommitErrorDef In Me.Errors
               aString.AppendLine(err.ToString)
             Next
           Catch ex As Exception
@@ -591,7 +601,7 @@ Public Class POManager
         End If
       Else
         If Me.Errors Is Nothing Then Return "Unexpected failure"
-        For Each err In Me.Errors
+        For Each err As POManager.CommitErrorDef In Me.Errors
           aString.AppendLine(err.ToString)
         Next
       End If
@@ -1434,6 +1444,10 @@ Public Class POManager
 
   Public NotInheritable Class POReqHeaderRecord
     Public Shared ReadOnly SIZE As Integer
+    ''' <summary>
+    ''' Status of a cancelled purchase order, which takes no payments.
+    ''' </summary>
+    Public Const POR_STATUS_CANCELLED As String = "C"
     ''' <summary>
     ''' Same rule as POPaymentRecord: _MySocketProxy must be set up before first use, and SIZE is
     ''' fixed from then on.

@@ -127,6 +127,28 @@ Partial Public NotInheritable Class GlobalServerCalls
             End Set
         End Property
 
+        ''' <summary>
+        ''' Ve_addr_no as the record's default property: pv(False) reads or writes the vendor
+        ''' address number.
+        ''' </summary>
+        Default Public Property VendorAddress(ByVal ZeroTheVendorAddress As Boolean) As String
+            Get
+                Return Ve_addr_no(ZeroTheVendorAddress)
+            End Get
+            Set(ByVal value As String)
+                Ve_addr_no(ZeroTheVendorAddress) = value
+            End Set
+        End Property
+
+        ''' <summary>
+        ''' The vendor address number as stored (spaces when blank).
+        ''' </summary>
+        Public ReadOnly Property Address() As String
+            Get
+                Return Ve_addr_no(False)
+            End Get
+        End Property
+
         Public Property Description() As String
             Get
                 Return GetFixedLengthString(Trim(_Description), _C_DESCRIPTION_LEN)
@@ -196,6 +218,18 @@ Partial Public NotInheritable Class GlobalServerCalls
                 _Date_posted = value
             End Set
         End Property
+
+        ''' <summary>
+        ''' Reads a YYMMDD string as a date, the century taken from the calendar's two-digit-year
+        ''' window. Text that is not such a date gives Date.MinValue.
+        ''' </summary>
+        Private Shared Function getDateFromYYMMDDString(ByVal s As String) As Date
+            Dim d As Date
+            If Date.TryParseExact(Trim(s), "yyMMdd", Globalization.CultureInfo.InvariantCulture, Globalization.DateTimeStyles.None, d) Then
+                Return d
+            End If
+            Return Date.MinValue
+        End Function
 
         Public Property Amount() As String
             Get
@@ -307,6 +341,19 @@ Partial Public NotInheritable Class GlobalServerCalls
             End Get
             Set(ByVal value As String())
                 _Pv_error_flags = value
+            End Set
+        End Property
+
+        ''' <summary>
+        ''' Error flag number index (0 to 19), read through GetPv_error_flag and written through
+        ''' SetPv_error_flag.
+        ''' </summary>
+        Public Property Pv_error_flag(ByVal index As Integer) As String
+            Get
+                Return GetPv_error_flag(index)
+            End Get
+            Set(ByVal value As String)
+                SetPv_error_flag(index, value)
             End Set
         End Property
 

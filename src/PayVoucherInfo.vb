@@ -79,7 +79,7 @@ Public Class PayVoucherInfo
     ''' The form is created only when none exists or the last one was disposed. The arguments matter
     ''' only at that point.
     ''' </summary>
-    Default ReadOnly Property PVForm(Optional ByVal NewFormDataMode As TELTANOREnumerations.DATA_FORM_MODE = TELTANOREnumerations.DATA_FORM_MODE.dfmSelect, Optional ByVal NewFormPVRecord As PVManager.PVRecord = Nothing) As frmPVInfoX
+    Default ReadOnly Property PVForm(ByVal NewFormDataMode As TELTANOREnumerations.DATA_FORM_MODE, Optional ByVal NewFormPVRecord As PVManager.PVRecord = Nothing) As frmPVInfoX
         Get
             If _frmPVInfoX Is Nothing OrElse _frmPVInfoX.IsDisposed Then
                 If NewFormPVRecord Is Nothing Then

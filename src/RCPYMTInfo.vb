@@ -1,6 +1,7 @@
 Imports TELTANORSystem.TELTANORNetBase
 Imports TELTANORSystem.ConstantsAndStructures
 Imports TELTANORSystem.ConstantsAndStructures.TELTANORDataStructures
+Imports CybeLia.GlobalServerCalls
 
 Public Class RCPYMTInfo
     Const C_CMD_RC As String = "11"

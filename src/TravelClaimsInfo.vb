@@ -134,7 +134,6 @@ Public Class TravelClaimsInfo
       Public PVHeader As D_AP_HEADER
 
       Public Sub New(ByVal dummy As String)
-         MyBase.New()
          PVHeader = New D_AP_HEADER("New")
       End Sub
    End Structure
@@ -143,7 +142,6 @@ Public Class TravelClaimsInfo
       Public PVDetail As D_AP_DETAIL
 
       Public Sub New(ByVal dummy As String)
-         MyBase.New()
          PVDetail = New D_AP_DETAIL("New")
       End Sub
    End Structure

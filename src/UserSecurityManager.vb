@@ -196,6 +196,15 @@ Public NotInheritable Class UserSecurityManager
                 End Try
             End Get
         End Property
+
+        ''' <summary>
+        ''' The default property AttachmentsEnabled called by name.
+        ''' </summary>
+        Friend ReadOnly Property Item(thetype As String) As Boolean
+            Get
+                Return AttachmentsEnabled(thetype)
+            End Get
+        End Property
     End Structure
 
     Public Class USERSEC_ATCHNEW

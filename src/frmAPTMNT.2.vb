@@ -5,7 +5,7 @@ Imports TELTANORSystem.DataBase.ADODB
 Imports TELTANORSystem.Utilities
 Imports QSSNETControlsAPI
 Imports TELTANORSystem.GUI
-Imports GlobalServerCalls
+Imports CybeLia.GlobalServerCalls
 Imports clientServices.APPayments
 
 Partial Public Class frmAPTMNT
@@ -30,6 +30,12 @@ Partial Public Class frmAPTMNT
     Private _KeepCol As Boolean = False
     Private LostColor As Color = SystemColors.Control
     Private GotColor As Color = Color.Bisque
+    ''' <summary>
+    ''' Column display order of the PV, PO and CL grids, kept for the next opening of the form.
+    ''' </summary>
+    Private Shared frmAPTMNTColumnIndicesPV() As Integer
+    Private Shared frmAPTMNTColumnIndicesPO() As Integer
+    Private Shared frmAPTMNTColumnIndicesCL() As Integer
 #End Region
 
     Public Sub New()
@@ -186,22 +192,28 @@ Partial Public Class frmAPTMNT
     Public Function ValidateData(ByVal data As Object) As Boolean Implements IDataForm.ValidateData
         Return ValidateData()
     End Function
-
-    ''' <summary>
-    ''' Gets or sets the tnx type for codes related to these screens
-    ''' </summary>
-    Public Property TnxType As String
-        Get
-            Return _TnxType
-        End Get
-        Set(value As String)
-            ' The setter goes through SetTnxType rather than writing _TnxType directly.
-            SetTnxType(value)
-        End Set
-    End Property
 #End Region
 
 #Region "Private Methods"
+    ''' <summary>
+    ''' Stores the DisplayIndex of every column of grid in indices, and of grid2 in indices2 when
+    ''' grid2 is given.
+    ''' </summary>
+    Private Sub SaveColumnDisplayIndices(ByVal grid As DataGridView, ByRef indices() As Integer, ByVal grid2 As DataGridView, ByRef indices2() As Integer)
+        If grid IsNot Nothing Then
+            ReDim indices(grid.Columns.Count - 1)
+            For i As Integer = 0 To grid.Columns.Count - 1
+                indices(i) = grid.Columns(i).DisplayIndex
+            Next
+        End If
+        If grid2 IsNot Nothing Then
+            ReDim indices2(grid2.Columns.Count - 1)
+            For i As Integer = 0 To grid2.Columns.Count - 1
+                indices2(i) = grid2.Columns(i).DisplayIndex
+            Next
+        End If
+    End Sub
+
     Private Sub frmAPTMNT_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated
         ' _DidSplit ensures the payment detail for the current row is shown only on the first
         ' activation, not on every return to the form.

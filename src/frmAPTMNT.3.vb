@@ -10,6 +10,7 @@ Imports TELTANORSystem.QSSNETBase.ApplicationConstants
 Imports TELTANORSystem.QSSNETBase.CoreRoutines
 Imports TELTANORSystem.QSSNETBase.GlobalManagers
 Imports TELTANORSystem.QSSNETBase.TELTANORClass
+Imports TELTANORSystem.TELTANORNetBase
 
 Partial Public Class frmAPTMNT
     Inherits System.Windows.Forms.Form
@@ -373,7 +374,7 @@ Partial Public Class frmAPTMNT
                         ' The default tax rate uses its first two characters as whole digits and
                         ' its last three as decimals. For example "07250" becomes 07.250 and shows
                         ' as "Y - 7.250".
-                        currentRow.Item("colUseTax") = "Y" & " - " & CDec(Left(gDefaultTaxRate, 2) & "." & Right(gDefaultTaxRate, 3))
+                        currentRow.Item("colUseTax") = "Y" & " - " & CDec(Microsoft.VisualBasic.Left(gDefaultTaxRate, 2) & "." & Microsoft.VisualBasic.Right(gDefaultTaxRate, 3))
                     Case "1"
                         currentRow.Item("colUseTax") = "1" & " - " & Format(_UseTax1, "0.000")
                     Case "2"

@@ -430,6 +430,29 @@ Partial Public Class frmAPTMNT
     End Property
 
 
+    ''' <summary>
+    ''' District records of the user's district by district and 2-digit fiscal year
+    ''' (UserDiNo &amp; "24"), from the districts dictionary, fetched once from the server.
+    ''' </summary>
+    Private ReadOnly Property dctDistrict() As Dictionary(Of String, TELTANORSystem.Databases.GLDSYS.DISTRICT)
+        Get
+            Dim result As New Dictionary(Of String, TELTANORSystem.Databases.GLDSYS.DISTRICT)
+            If EntryPoint._GLDSYSDistrictsDictionary Is Nothing OrElse EntryPoint._GLDSYSDistrictsDictionary.Count = 0 Then
+                EntryPoint._GLDSYSDistrictsDictionary = GlobalServerCalls.GetGLDSYSDistrictsDictionary(EntryPoint._MySocketProxy)
+            End If
+            If EntryPoint._GLDSYSDistrictsDictionary Is Nothing OrElse Not IsNumeric(TELTANORClass.UserDiNo) Then
+                Return result
+            End If
+            For Each d As GlobalServerCalls.GLDSYSDistrict In EntryPoint._GLDSYSDistrictsDictionary.Values
+                If IsNumeric(d.DistNo) AndAlso d.FY IsNot Nothing AndAlso d.FY.Length = 4 AndAlso CInt(d.DistNo) = CInt(TELTANORClass.UserDiNo) Then
+                    Dim key As String = TELTANORClass.UserDiNo & d.FY.Substring(2, 2)
+                    If Not result.ContainsKey(key) Then result.Add(key, d.Value)
+                End If
+            Next
+            Return result
+        End Get
+    End Property
+
     Friend Property CurrPayablesRecord() As PCL010Manager.PayablesDetail
         Get
             Return _currPayablesRecord

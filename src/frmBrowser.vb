@@ -53,6 +53,16 @@ Public Class frmBrowser
 
     End Sub
 
+    ''' <summary>
+    ''' Shows the session's client-server status (server and port, user, district and year) in the
+    ''' status strip, after title.
+    ''' </summary>
+    Private Sub ShowStatus(ByVal title As String)
+        DisplayStatus(title & ": server " & TELTANORSystem.TELTANORNetBase.TELTANORClass.Server & ":" & TELTANORSystem.TELTANORNetBase.TELTANORClass.Port &
+                      ", user " & TELTANORSystem.TELTANORNetBase.TELTANORClass.UserName & ", district " & TELTANORSystem.TELTANORNetBase.TELTANORClass.UserDiNo &
+                      ", year " & TELTANORSystem.TELTANORNetBase.TELTANORClass.UserYear)
+    End Sub
+
     Public Sub LoadHTML(obj As Object, html As String)
 
         Dim newPage = New HTMLPage() With {.Html = html}

@@ -1,6 +1,8 @@
 Imports System.ComponentModel
 Imports TELTANORSystem.AttachmentsManager
 Imports TELTANORSystem.WCFServices.Wrappers.MarshallerObjects
+Imports CybeLia.AttachmentsManager
+Imports TELTANORSystem.TELTANORNetBase
 
 Partial Public Class frmCMInfo
     Inherits System.Windows.Forms.Form
@@ -208,8 +210,6 @@ Partial Public Class frmCMInfo
         Return retval
     End Function
     Private Delegate Sub UpdateVendorText(ByVal VendorNumber As String)
-
-    Private Delegate Sub UpdateAcctClassClipText(ByVal clipText As String)
 
     Private Sub qgCM_Enter(sender As Object, e As System.EventArgs) Handles qgCM.Enter
         TELTANORGridEnter(sender, e)

@@ -158,7 +158,7 @@ Partial Public Class frmCMInfo
                 ElseIf IsNumeric(Strings.Left(EntryPoint._Records(0), 4)) = True Then
                     Dim RecordArry As String()
                     ' it is the line number and error message
-                    RecordArry = modGlobal.SplitRecords(EntryPoint._Records, 86, False)
+                    RecordArry = EntryPoint.SplitRecords(EntryPoint._Records, 86, False)
                     Dim desc As String = ""
                     EntryPoint.strRetMsg = ""
                     Dim bprint As Boolean

@@ -10,6 +10,11 @@ Imports TELTANORSystem.GUI.Controls
 Partial Public Class frmCMInfo
     Inherits System.Windows.Forms.Form
 #Region "Methods"
+    ''' <summary>
+    ''' True while cmdCentral runs a command.
+    ''' </summary>
+    Private cg As Boolean
+
     Private Sub cmdCentral(ByVal strCommand As String)
         ' The cg flag blocks re-entry while a command runs, for example when a mode change raises
         ' events that call back here. Exit Select still reaches the reset below, so the flag is

@@ -9,6 +9,7 @@ Imports TELTANORSystem.GUI.Controls
 Imports TELTANORSystem.ConstantsAndStructures.TELTANOREnumerations
 Imports TELTANORSystem.ModuleLevelProcedures
 Imports TELTANORSystem.ConstantsAndStructures
+Imports CybeLia.SystemSecurityManager
 
 Partial Public Class frmCMInfo
     Inherits Form
@@ -117,8 +118,8 @@ Partial Public Class frmCMInfo
                         ' Any failure while reading the batch is swallowed, which leaves the due
                         ' date locked.
                         Try
-                            Dim bmd As TELTANORSystem.GlobalServerCalls.BatchMetaData
-                            bmd = TryCast(qcbBatchNumber.ListItemTag(qcbBatchNumber.SelectedIndex), TELTANORSystem.GlobalServerCalls.BatchMetaData)
+                            Dim bmd As GlobalServerCalls.BatchMetaData
+                            bmd = TryCast(qcbBatchNumber.ListItemTag(qcbBatchNumber.SelectedIndex), GlobalServerCalls.BatchMetaData)
                             If bmd IsNot Nothing Then
                                 ' The due date unlocks only for a batch of type "X", and only when
                                 ' the user may make a non-zero batch the revolving batch.

@@ -5,6 +5,7 @@ Imports System.ComponentModel
 Imports TELTANORSystem.GUI.Controls
 Imports TELTANORNetDatabases.GlobalServerCalls
 Imports TELTANORSystem.GUI.EventHandling
+Imports CybeLia.GlobalServerCalls
 
 
 Partial Public Class frmCMInfo

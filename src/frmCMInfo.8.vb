@@ -7,6 +7,7 @@ Imports System.Threading
 Imports TELTANORSystem.Databases
 Imports TELTANORSystem.TELTANORNetControlsAPI
 Imports TELTANORSystem.PASUtils
+Imports CybeLia.GlobalServerCalls
 
 Partial Public Class frmCMInfo
 	Inherits System.Windows.Forms.Form

@@ -31,12 +31,20 @@ Partial Public Class frmChangePCL020
     Private _currBalance As Double = 0.0F
     Private _FormattedAcctClass As String = ""
     Private _VendorMessage As String = ""
+
+    ''' <summary>
+    ''' Set once the user dismisses the note; the note then stays hidden.
+    ''' </summary>
+    Private _SettingDontShowMsg2 As Boolean
+
+    ''' <summary>
+    ''' The Inherit Address From Setup choice, kept for the session.
+    ''' </summary>
+    Friend Shared frmChangePCL020InheritAddressFromSetup As Boolean
     ''' <summary>
     ''' A form built with the parameterless constructor stays in Delete mode until a mode is given.
     ''' </summary>
     Private _mode As TELTANOREnumerations.DATA_FORM_MODE = TELTANOREnumerations.DATA_FORM_MODE.Delete_Mode
-
-    Private _hatchColor As Color = Color.White
     ''' <summary>
     ''' Change and delete permission are both true only when the application and the "CL" node are
     ''' both writable.
@@ -387,6 +395,17 @@ Partial Public Class frmChangePCL020
             End If
         End With
     End Sub
+
+    ''' <summary>
+    ''' The object field of an unformatted account class, located by the district's ObjectLoc
+    ''' (1-based field number) and its field layout. "" when the district has no such field.
+    ''' </summary>
+    Private Function GetObjectPartOfAccountClass(ByVal acctClass As String, ByVal district As TELTANORSystem.Databases.GLDSYS.DISTRICT) As String
+        If district Is Nothing OrElse acctClass Is Nothing Then Return ""
+        Dim i As Integer = district.ObjectLoc - 1
+        If i < 0 OrElse i >= district.AcNoFields OrElse district.AcFieldStart(i) < 1 Then Return ""
+        Return Trim(Mid(acctClass, district.AcFieldStart(i), district.AcFieldLen(i)))
+    End Function
 
     Private Sub ComputeUTax(ByRef EMPaymentRec As PCL020Manager.EMPaymentRecord)
         Dim theEMPayment As GLDSYS.EP_PAYMENT

@@ -327,7 +327,7 @@ Partial Public Class frmChangePCL020
     Public Sub DisplayData(ByVal refreshData As Boolean)
         ' The refresh must finish before display so the screen shows the stored values.
         If refreshData Then
-            RefreshData()
+            Me.RefreshData()
         End If
 
         DisplayData()
@@ -558,7 +558,7 @@ ShowTheRecord:
 
     End Sub
 
-    Private Sub IDataForm_DisplayMode(theMode As DATA_FORM_MODE, Optional extraMessage As String = "") Implements IDataForm.DisplayMode
+    Private Sub DisplayMode(theMode As DATA_FORM_MODE, Optional extraMessage As String = "") Implements IDataForm.DisplayMode
         ' The status strips are built here on first use, so a mode can be shown before
         ' SetUpStatusStrips has run.
         If _SSManager Is Nothing Then

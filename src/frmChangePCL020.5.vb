@@ -291,7 +291,7 @@ Partial Public Class frmChangePCL020
         End Set
     End Property
 
-    Public Property HatchColor As System.Drawing.Color
+    Public Property HatchColor As System.Drawing.Color = Color.White
 
     Public ReadOnly Property ID As String
         Get

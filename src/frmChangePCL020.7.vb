@@ -7,6 +7,7 @@ Imports TELTANORSystem.GUI
 Imports TELTANORSystem.ConstantsAndStructures.TELTANOREnumerations
 Imports System.ComponentModel
 Imports TELTANORSystem.TELTANORNetBase.TELTANORStatusStripManager
+Imports CybeLia.GlobalServerCalls.BatchEnvironment
 
 Partial Public Class frmChangePCL020
 	Inherits System.Windows.Forms.Form

@@ -7,6 +7,7 @@ Imports POQS.Lookups
 Imports TELTANORSystem.ConstantsAndStructures
 Imports TELTANORSystem
 Imports TELTANORSystem.QDBI
+Imports CybeLia.UserSecurityManager
 
 #End Region
 

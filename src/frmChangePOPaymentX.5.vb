@@ -34,6 +34,198 @@ Partial Public Class frmChangePOPaymentX
         End Set
     End Property
 
+    ''' <summary>
+    ''' The form that opened this one (set by ShowForm); its payment list is refreshed after a
+    ''' save.
+    ''' </summary>
+    Public Property CallingForm As Form
+        Get
+            Return _callingForm
+        End Get
+        Set(value As Form)
+            _callingForm = value
+        End Set
+    End Property
+
+    Public Property CurrTransactionLineIdx As Integer
+        Get
+            Return _currTransactionLineIdx
+        End Get
+        Set(value As Integer)
+            _currTransactionLineIdx = value
+        End Set
+    End Property
+
+    Public Property CurrAccountLineNumber As Integer
+        Get
+            Return _currAccountLineNumber
+        End Get
+        Set(value As Integer)
+            _currAccountLineNumber = value
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' Setting the purchase order also sets CurrFY from its header year, or the user's year when
+    ''' that is missing or not numeric.
+    ''' </summary>
+    Public Property CurrPurchaseOrderRecord As PurchaseOrderInfo
+        Get
+            Return _currPurchaseOrderRecord
+        End Get
+        Set(value As PurchaseOrderInfo)
+            _currPurchaseOrderRecord = value
+            If _currPurchaseOrderRecord IsNot Nothing AndAlso IsNumeric(_currPurchaseOrderRecord._PurchaseOrder.POHeaderRec.PohxYear) Then
+                CurrFY = _currPurchaseOrderRecord._PurchaseOrder.POHeaderRec.PohxYear
+            Else
+                CurrFY = TELTANORClass.UserYear
+            End If
+        End Set
+    End Property
+
+    Public Property CurrFY As String
+        Get
+            Return _currFY
+        End Get
+        Set(value As String)
+            _currFY = value
+        End Set
+    End Property
+
+    Public Property CurrPOPaymentRecords As POManager.POPaymentRecords
+        Get
+            Return _currPOPaymentRecords
+        End Get
+        Set(value As POManager.POPaymentRecords)
+            _currPOPaymentRecords = value
+        End Set
+    End Property
+
+    Public Property CurrPOPaymentRecord As POManager.POPaymentRecord
+        Get
+            Return _currPOPaymentRecord
+        End Get
+        Set(value As POManager.POPaymentRecord)
+            _currPOPaymentRecord = value
+        End Set
+    End Property
+
+    Public Property CurrVendorRecord As GlobalServerCalls.VendorRecord
+        Get
+            Return _currVendorRecord
+        End Get
+        Set(value As GlobalServerCalls.VendorRecord)
+            _currVendorRecord = value
+        End Set
+    End Property
+
+    Public Property CurrVendorAddtlAddresses As SortedDictionary(Of String, GlobalServerCalls.VendorAddtlAddressRecord)
+        Get
+            Return _currVendorAddtlAddresses
+        End Get
+        Set(value As SortedDictionary(Of String, GlobalServerCalls.VendorAddtlAddressRecord))
+            _currVendorAddtlAddresses = value
+        End Set
+    End Property
+
+    Public Property CurrAccountRecord As GlobalServerCalls.AccountRecord
+        Get
+            Return _currAccountRecord
+        End Get
+        Set(value As GlobalServerCalls.AccountRecord)
+            _currAccountRecord = value
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' The balance of the account line being paid from.
+    ''' </summary>
+    Public Property CurrBalance As Double
+        Get
+            Return _currBalance
+        End Get
+        Set(value As Double)
+            _currBalance = value
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' Shared by every instance; Nothing when the environment could not be read.
+    ''' </summary>
+    Public Shared Property CurrBatchEnvironment As GlobalServerCalls.BatchEnvironment
+        Get
+            Return _currBatchEnvironment
+        End Get
+        Set(value As GlobalServerCalls.BatchEnvironment)
+            _currBatchEnvironment = value
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' Set by the owner form; does not raise OverrideModeChanged, so the owner is not notified
+    ''' back.
+    ''' </summary>
+    Public Property OverrideMode As Boolean
+        Get
+            Return _IsOverrideMode
+        End Get
+        Set(value As Boolean)
+            _IsOverrideMode = value
+            OverridePWMenuItem.Enabled = Not _IsOverrideMode
+            If _IsOverrideMode AndAlso Not Mode = TELTANORSystem.ConstantsAndStructures.TELTANOREnumerations.DATA_FORM_MODE.ROW_NOT_SELECTED Then
+                DisplayMode(Mode, " - Override Mode")
+            Else
+                DisplayMode(Mode, "")
+            End If
+        End Set
+    End Property
+
+    Public Function ValidateData(ByVal data As Object) As Boolean Implements IDataForm.ValidateData
+        Return ValidateData()
+    End Function
+
+    ''' <summary>
+    ''' The payment line being built from the screen for the save.
+    ''' </summary>
+    Public Property NewPOPaymentRecord As POManager.POPaymentRecord
+        Get
+            Return _newPOPaymentRecord
+        End Get
+        Set(value As POManager.POPaymentRecord)
+            _newPOPaymentRecord = value
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' In change mode, blank the editable amounts so they must be entered again.
+    ''' </summary>
+    Public Property ResetAmountsInChangeMode As Boolean
+        Get
+            Return _resetAmountsInChangeMode
+        End Get
+        Set(value As Boolean)
+            _resetAmountsInChangeMode = value
+        End Set
+    End Property
+
+    Public Property IsLastPaymentLine As Boolean
+        Get
+            Return _IsLastPaymentLine
+        End Get
+        Set(value As Boolean)
+            _IsLastPaymentLine = value
+        End Set
+    End Property
+
+    Public Property IsPaymentLinePriorToCFX As Boolean
+        Get
+            Return _IsPaymentLinePriorToCFX
+        End Get
+        Set(value As Boolean)
+            _IsPaymentLinePriorToCFX = value
+        End Set
+    End Property
+
     Public Property AlwaysDisablePaymentFields As Boolean
         Get
             AlwaysDisablePaymentFields = _alwaysDisablePaymentFields
@@ -416,7 +608,7 @@ Partial Public Class frmChangePOPaymentX
                             Dim ce As New CancelEventArgs
                             qcbBatchNumber_Validating(Nothing, ce)
                         End If
-                        If CurrBatchEnvironment.BatchType <> eBatchTypes.BT_NO_BATCH Then
+                        If CurrBatchEnvironment.BatchType <> GlobalServerCalls.BatchEnvironment.BatchTypes.NoBatching Then
 
                             Dim theBatch As GlobalServerCalls.BatchMetaData = TryCast(GetSelectedListItemTag(qcbBatchNumber), GlobalServerCalls.BatchMetaData)
 

@@ -9,6 +9,7 @@ Imports System.Windows.Forms
 Imports System.Threading
 
 Imports TELTANORSystem
+Imports TELTANORSystem.TELTANORNetBase
 
 Partial Public Class frmChangePOPaymentX
     Inherits System.Windows.Forms.Form
@@ -306,6 +307,93 @@ Partial Public Class frmChangePOPaymentX
     End Sub
 
 
+    ''' <summary>
+    ''' A batch typed but not picked: the digits of its first four characters, padded to four, are
+    ''' looked up in the list; an unknown number clears the text and is reported.
+    ''' </summary>
+    Private Sub qcbBatchNumber_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles qcbBatchNumber.Validating
+        If _FormClosing Then Exit Sub
+        DisplayStatus("")
+        If qcbBatchNumber.SelectedIndex < 0 Then
+            Dim vTest = Mid(qcbBatchNumber.Text, 1, 4).Trim
+            If vTest = "" Then Exit Sub
+            Dim newTest As String = ""
+            For lPos As Integer = 1 To vTest.Length
+                If IsNumeric(Mid(vTest, lPos, 1)) Then newTest &= Mid(vTest, lPos, 1)
+            Next
+            If IsNumeric(newTest) Then
+                newTest = newTest.PadLeft(4, "0"c)
+                qcbBatchNumber.SelectItemByString(newTest, True, True, -1)
+                qcbBatchNumber_SelectedIndexChanged(Nothing, New EventArgs)
+                If qcbBatchNumber.SelectedIndex = -1 Then
+                    qcbBatchNumber.Text = String.Empty
+                    DisplayStatus("Batch " & newTest & " not found")
+                End If
+            End If
+        End If
+        EnableDueDateByBatch()
+    End Sub
+
+    ''' <summary>
+    ''' Shows the use tax of the payment for the chosen status and use-tax flag; $0.00 when no
+    ''' flag is chosen or the computation fails.
+    ''' </summary>
+    Private Sub DisplayUseTaxAmount()
+        Dim uamount As Double
+        Try
+            Dim ostatus As Object = GetSelectedListItemTag(qcbStatus)
+            Dim oflag As Object = GetSelectedListItemTag(qcbUseTax)
+            If oflag Is Nothing Then Exit Try
+            Dim paymt = New POManager.POPaymentRecord
+            Dim paymtValue As TELTANORSystem.Databases.GLDSYS.PO_PAYMENT = paymt.Value
+            paymtValue.Amount = ExtractNumericAmountFromDollarAmount(qtbPayment.Text)
+            paymtValue.Flag = oflag.ToString
+            paymtValue.Status = If(ostatus Is Nothing, "", ostatus.ToString)
+            paymt.Value = paymtValue
+            ComputeUTax(paymt)
+            uamount = paymt.Value.UAmount
+        Catch
+        End Try
+        qlUseTaxAmount.Text = uamount.ToString("C")
+    End Sub
+
+    ''' <summary>
+    ''' Formats the liquidation, payment or discount box as dollars when it is left. With status P
+    ''' and no liquidation, leaving the payment fills the liquidation from it, capped at
+    ''' CurrBalance. An empty liquidation or payment stays blank unless its fill-out flag is set.
+    ''' </summary>
+    Private Sub ValidateNumericFields(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles qtbPayment.Validating, qtbLiquidate.Validating, qtbDiscount.Validating
+        Dim qtbCurr As TELTANORTextBox = TryCast(sender, TELTANORTextBox)
+        If qtbCurr Is Nothing Then Exit Sub
+        Dim s As String
+        Dim num As Double = 0
+        Dim statusTag As Object = GetSelectedListItemTag(qcbStatus)
+        If (qtbCurr.Name = qtbLiquidate.Name Or qtbCurr.Name = qtbPayment.Name) AndAlso String.IsNullOrEmpty(qtbLiquidate.Text) Then
+            If Not String.IsNullOrEmpty(qtbPayment.Text) AndAlso statusTag IsNot Nothing AndAlso statusTag.ToString = "P" Then
+                num = ExtractNumericAmountFromDollarAmount(qtbPayment.Text)
+                If num > 0 Then
+                    qtbLiquidate.Text = "$" & FormatNumericString(Math.Min(num, CurrBalance), "#,##0.00")
+                    _fillOutLiq = False
+                End If
+            End If
+        End If
+        If qtbCurr.Name = qtbLiquidate.Name AndAlso Not _fillOutLiq Then
+            If String.IsNullOrEmpty(qtbCurr.Text) Then Exit Sub
+        Else
+            _fillOutLiq = False
+        End If
+        If qtbCurr.Name = qtbPayment.Name AndAlso Not _fillOutAmt Then
+            If String.IsNullOrEmpty(qtbCurr.Text) Then Exit Sub
+        Else
+            _fillOutAmt = False
+        End If
+        s = qtbCurr.Text
+        num = 0
+        If Not String.IsNullOrEmpty(s) Then num = ExtractNumericAmountFromDollarAmount(s)
+        If num = 0 Then Double.TryParse(s, num)
+        qtbCurr.Text = "$" & FormatNumericString(num, "#,##0.00")
+    End Sub
+
     Private Sub qcbBatchNumber_SelectionChangeCommitted(sender As Object, e As EventArgs) Handles qcbBatchNumber.SelectionChangeCommitted
         EnableDueDateByBatch()
         SetDirtyFlag()
@@ -556,6 +644,222 @@ Partial Public Class frmChangePOPaymentX
             End If
         End If
 
+    End Sub
+
+    ''' <summary>
+    ''' The line goes into the payments form's list (SaveData) and this form closes; the payments form
+    ''' shows it as not yet saved until its own Save.
+    ''' </summary>
+    Private Sub tsbSaveandReturn_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsbSaveandReturn.Click, SaveAndReturnMenuItem.Click
+        If _mode <> TELTANORSystem.ConstantsAndStructures.TELTANOREnumerations.DATA_FORM_MODE.dfmInspect AndAlso qcbStatus.SelectedIndex < 0 Then
+            DisplayStatus("Please select a payment type")
+            Exit Sub
+        End If
+        _SaveEnabled = False
+        If SaveData() Then
+            ClearDirtyFlag()
+            DisplayStatus("")
+            _FormClosing = True
+            Me.Close()
+        Else
+            _SaveEnabled = True
+            Timer1.Enabled = True
+        End If
+    End Sub
+
+    Private Sub SaveAndReturnMenuItem_DoubleClick(ByVal sender As Object, ByVal e As EventArgs) Handles SaveAndReturnMenuItem.DoubleClick
+    End Sub
+
+    ''' <summary>
+    ''' The line goes into the payments form's list and the payments form saves it to the server at once; in add
+    ''' mode this form then stays open, cleared for the next payment of the same line.
+    ''' </summary>
+    Private Sub tsbSaveandStay_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsbSaveandStay.Click, SaveAndStayMenuItem.Click
+        If Not (_F9 OrElse _SaveEnabled) Then
+            If qcbStatus.SelectedIndex < 0 Then DisplayStatus("Please select a payment type")
+            Exit Sub
+        End If
+        _SaveEnabled = False
+        If SaveData() Then
+            Dim f As frmPOPaymentsX = TryCast(CallingForm, frmPOPaymentsX)
+            If f IsNot Nothing Then
+                f._StayInAddMode = (Mode = DATA_FORM_MODE.ADD_MODE)
+                Try
+                    If f.SaveData() Then
+                        DisplayStatus("Payment Saved")
+                        ' The payments form re-reads its payments after a save; this form follows its list.
+                        CurrPOPaymentRecords = f.CurrPOPaymentRecords
+                        CurrBalance = f.CurrBalance
+                        DisplayCurrentBalance()
+                    Else
+                        DisplayStatus("Save failed")
+                    End If
+                Catch ex As Exception
+                End Try
+                f._StayInAddMode = False
+            End If
+            ClearDirtyFlag()
+            _CtlToSelect = Nothing
+            If Mode = DATA_FORM_MODE.ADD_MODE Then
+                NewPOPaymentRecord = New POManager.POPaymentRecord
+                _currTransactionLineIdx = -1
+                qtbLiquidate.Clear()
+                qtbPayment.Clear()
+                PopulatePaymentActions()
+            End If
+            ClearDirtyFlag()
+            _SaveEnabled = qcbStatus.SelectedIndex >= 0
+        Else
+            _SaveEnabled = True
+        End If
+        Timer1.Enabled = True
+    End Sub
+
+    ''' <summary>Saves as Save All and Return does, then the payments form opens the add screen of its next account line.</summary>
+    Private Sub tsbSaveAndNext_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsbSaveAndNext.Click, tsmSaveAndNext.Click
+        Dim f As frmPOPaymentsX = TryCast(CallingForm, frmPOPaymentsX)
+        SaveAllAndReturn()
+        If _FormClosing AndAlso f IsNot Nothing AndAlso Not f.LastAccountLine Then
+            f.CurrAccountLineNumber += 1
+            f.SelectNextLine()
+        End If
+    End Sub
+
+    Private Sub ExitMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ExitMenuItem.Click, tsbExit.Click
+        Me.Close()
+    End Sub
+
+    Private Sub OverridePWMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OverridePWMenuItem.Click
+        ValidateOverride(True)
+    End Sub
+
+    Private Sub tsbPrintScreen_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsbPrintScreen.Click, PrintScreenMenuItem.Click
+        PrintForm(Me)
+    End Sub
+
+    Private Sub qcbBatchRefresh_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles qcbBatchRefresh.Click
+        GetAllOpenBatches()
+        PopulateBatchesDropDown()
+    End Sub
+
+    Private Sub qtbPayment_Validated(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles qtbPayment.Validated
+        DisplayUseTaxAmount()
+        DisplayDiscNet()
+    End Sub
+
+    ''' <summary>
+    ''' The payment type decides the amounts: C liquidates the most it may with no payment, F liquidates the most
+    ''' it may against the payment, any other type leaves both to the user. Choosing a type allows the save.
+    ''' </summary>
+    Private Sub qcbStatus_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles qcbStatus.SelectedIndexChanged
+        DisplayUseTaxAmount()
+        If Mode = DATA_FORM_MODE.VIEW_RECORD_MODE OrElse qcbStatus.SelectedIndex < 0 Then Exit Sub
+        Dim s As String = CStr(qcbStatus.ListItemTag(qcbStatus.SelectedIndex))
+        SetDirtyFlag()
+        _SaveEnabled = True
+        qtbPayment.Enabled = True
+        qtbLiquidate.Enabled = True
+        Try
+            If _displayingData Then Exit Try
+            qtbLiquidate.Text = ""
+            _maxliq = MaxLiquidatable()
+            qlMaxLiq.Text = "Max Liquidatable = " & Format(_maxliq, "$#,##0.00")
+            If s = "C" Then
+                qtbLiquidate.Editable = False
+                qtbLiquidate.Text = Format(_maxliq, "$#,##0.00")
+                qtbPayment.Editable = False
+                qtbPayment.Text = "0"
+                _fillOutAmt = True
+                ValidateNumericFields(qtbPayment, New System.ComponentModel.CancelEventArgs)
+                _fillOutAmt = False
+            ElseIf s = "F" Then
+                qtbLiquidate.Editable = False
+                qtbLiquidate.Text = Format(_maxliq, "$#,##0.00")
+                qtbPayment.Editable = True
+            Else
+                qtbLiquidate.Editable = Not _cannotChangeLiq
+                qtbPayment.Editable = True
+            End If
+            ' A reversal (R) is never batched.
+            If CurrBatchEnvironment IsNot Nothing AndAlso CurrBatchEnvironment.BatchType <> GlobalServerCalls.BatchTypeEnum.None Then
+                If s = "R" Then
+                    qcbBatchNumber.SelectedIndex = -1
+                    qcbBatchNumber.Editable = False
+                Else
+                    qcbBatchNumber.Editable = True
+                End If
+            End If
+        Catch ex As Exception
+        End Try
+    End Sub
+
+    Private Sub qcbDiscountFlag_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles qcbDiscountFlag.CheckedChanged
+        If qcbDiscountFlag.Checked Then
+            qtbDiscount.Editable = True
+        Else
+            qtbDiscount.Editable = False
+            qtbDiscount.Text = "0"
+            ValidateNumericFields(qtbDiscount, New System.ComponentModel.CancelEventArgs)
+        End If
+        DisplayDiscNet()
+        SetDirtyFlag()
+    End Sub
+
+    Private Sub qcbVendorAddress_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles qcbVendorAddress.SelectedIndexChanged
+        If CurrVendorRecord Is Nothing Then
+            qtbRemitName.Clear()
+            Return
+        End If
+        If _ignoreVendorAddressNoComboChange Then Return
+        If qcbVendorAddress.SelectedIndex < 0 Then
+            qtbRemitName.Clear()
+            Return
+        End If
+        ' The address key is the combo text up to the first space.
+        qtbRemitName.Text = modGlobal.ResolvedRemitNameAndAddress(CurrVendorRecord.Value, CurrVendorAddtlAddresses, Split(qcbVendorAddress.Text, " ")(0), False, True)
+        SetDirtyFlag()
+    End Sub
+
+    Private Sub frmChangePOPaymentX_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles Me.KeyDown
+        Select Case e.KeyCode
+            Case Keys.F2
+                ' F2 is Save All and Return, F9 is Save and Stay; a second press during the save is ignored.
+                If Not _F2 Then
+                    _F2 = True
+                    SaveAllAndReturn()
+                    _F2 = False
+                End If
+            Case Keys.F9
+                If Not _F9 Then
+                    _F9 = True
+                    tsbSaveandStay_Click(sender, e)
+                    _F9 = False
+                End If
+            Case Keys.Add
+                HandleFormKeyDown(sender, e)
+        End Select
+    End Sub
+
+    Private Sub frmChangePOPaymentX_FormClosing(ByVal sender As Object, ByVal e As FormClosingEventArgs) Handles Me.FormClosing
+        ' Unsaved entries are confirmed unless a save is closing the form.
+        If IsDirty AndAlso Not _FormClosing AndAlso Mode <> DATA_FORM_MODE.VIEW_RECORD_MODE AndAlso Not ConfirmClose("PO Payment (PO)") Then
+            e.Cancel = True
+            Exit Sub
+        End If
+        _FormIsClosing = True
+        RaiseEvent DataFormClosing(sender, e)
+        If Me.WindowState = FormWindowState.Normal Then
+            frmChangePOPaymentsXLocSize = Me.Left.ToString & "," & Me.Top.ToString & "," & Me.Width.ToString & "," & Me.Height.ToString
+        End If
+    End Sub
+
+    Private Sub frmChangePOPaymentX_FormClosed(ByVal sender As Object, ByVal e As FormClosedEventArgs) Handles Me.FormClosed
+        Try
+            frmWait.Close()
+        Catch ex As Exception
+        End Try
+        RaiseEvent DataFormClosed(sender, e)
+        WindowMenu_Add(Me, "")
     End Sub
 
     Private Sub POQuickViewCurrent_Click(sender As Object, e As EventArgs) Handles tsbPOQuickViewCurrent.Click, tsmPOQuickViewCurrent.Click

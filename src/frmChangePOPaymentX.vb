@@ -75,18 +75,17 @@ Partial Public Class frmChangePOPaymentX
     ''' The interface events are Private here but still reachable through IDataForm. Subscribers
     ''' must hold the form as IDataForm to attach handlers.
     ''' </summary>
-    Private Event DataFormClosed As IDataForm.DataFormClosedEventHandler Implements IDataForm.DataFormClosed
+    Friend Event DataFormClosed As IDataForm.DataFormClosedEventHandler Implements IDataForm.DataFormClosed
     Private Event DataFormClosing As IDataForm.DataFormClosingEventHandler Implements IDataForm.DataFormClosing
     Private Event DataFormShown As IDataForm.DataFormShownEventHandler Implements IDataForm.DataFormShown
     Private Event DataObjectChanged As IDataForm.DataObjectChangedEventHandler Implements IDataForm.DataObjectChanged
 #End Region
 
     ''' <summary>
-    ''' These two events are private and not part of IDataForm, so only code inside this class can
-    ''' raise or handle them.
+    ''' These two events are not part of IDataForm. The calling frmPOPaymentsX handles them.
     ''' </summary>
-    Private Event OverrideModeChanged As OverrideModeChangedEventHandler
-    Private Event NotesWereViewed As NotesWereViewedEventHandler
+    Friend Event OverrideModeChanged As frmPOPaymentsInvoice.OverrideModeChangedEventHandler
+    Friend Event NotesWereViewed As frmPOPaymentsInvoice.NotesWereViewedEventHandler
 
 #Region "Private Properties"
     Private Shared _currBatchEnvironment As GlobalServerCalls.BatchEnvironment
@@ -128,6 +127,16 @@ Partial Public Class frmChangePOPaymentX
 
 
     Private _newPOPaymentRecord As POManager.POPaymentRecord
+
+    ''' <summary>
+    ''' Set once the user dismisses the reversed-fields note; the note then stays hidden.
+    ''' </summary>
+    Private _SettingDontShowMsg1 As Boolean
+
+    ''' <summary>
+    ''' Ticks counted by tmrFlashNote while the note flashes.
+    ''' </summary>
+    Private cb As Integer
 
     Private _AIIndex As Integer
 

@@ -547,6 +547,17 @@ Public Class frmEDD542CF
 
     End Function
 
+    ''' <summary>
+    ''' The digits of a masked phone number, e.g. "(123) 456-7890" gives "1234567890".
+    ''' </summary>
+    Private Function StripPhone(ByVal phone As String) As String
+        Dim sb As New System.Text.StringBuilder
+        For Each ch As Char In If(phone, "")
+            If Char.IsDigit(ch) Then sb.Append(ch)
+        Next
+        Return sb.ToString
+    End Function
+
     Private Sub SetUpStatusStrips()
 
         'setup the comand strips on this form

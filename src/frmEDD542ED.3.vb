@@ -2,7 +2,7 @@ Imports TELTANOR.qsNET.Vendor.Classes
 Imports NetServerBase
 Imports TELTANORSystem.ConstantsAndStructures
 Imports GlobalSharedCode.GlobalRoutines
-Imports GlobalServerCalls
+Imports CybeLia.GlobalServerCalls
 Imports TELTANORSystem.GUI.Controls
 Imports TELTANORSystem.GUI.Forms
 

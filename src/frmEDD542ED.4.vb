@@ -289,6 +289,101 @@ Partial Public Class frmEDD542ED
         End Try
     End Sub
 
+    ''' <summary>
+    ''' The vendor record and its validity come from the vendor control.
+    ''' </summary>
+    Friend ReadOnly Property CurrVendorRecord() As GlobalServerCalls.VendorRecord
+        Get
+            Return UcVendorDisplayLite1.CurrVendorRecord
+        End Get
+    End Property
+
+    Private ReadOnly Property VendorValid() As Boolean
+        Get
+            Return UcVendorDisplayLite1.IsVendorValid
+        End Get
+    End Property
+
+    Private Sub SetUpStatusStrips()
+        If _SSManager Is Nothing Then _SSManager = New TELTANORSystem.TELTANORNetBase.TELTANORStatusStripManager(Me)
+        _SSManager.SetUpStatusStrips(True, True, True, True, True, True, True, True, True, TELTANOREnumerations.TELTANORStatusStripMode.FORMWIDE, _Mode)
+        ' IsDirty finds this label by the name tsiDirty to show or clear the "*" marker.
+        Dim tsi As ToolStripItem = _SSManager.UpperStatusStrip.Items.Add("")
+        tsi.Name = "tsiDirty"
+        tsi.AutoSize = False
+        tsi.Width = 20
+        tsi.ToolTipText = "Shows whether a change has been made on the form"
+    End Sub
+
+    Private Sub SetupIcons()
+        SetupMenuAndButton(Me.tsmSave, Me.tsbSave, "icoFLOPPY24", "", Nothing)
+        SetupMenuAndButton(Me.tsmSaveAndReturn, Me.tsbSaveAndReturn, "icoFLOPPY_RETURN24", "", Nothing)
+        SetupMenuAndButton(Me.tsmSearch, Me.tsbSearch, "icoBINOCULR24", "", Nothing)
+        SetupMenuAndButton(Me.tsmExit, Me.tsbExit, "icoEXITS24", "", Nothing)
+        SetupMenuAndButton(Me.tsmDelete, Me.tsbDelete, "icoDELETE24", "", Nothing)
+        SetupMenuAndButton(Me.tsmClearForm, Me.tsbClearForm, "icoERASE24", "", Nothing)
+        SetupMenuAndButton(Me.tsmPrintScreen, Me.tsbPrintScreen, "icoPRINTSCREEN24", "", Nothing)
+        SetupMenuAndButton(Me.tsmInstaprint, Me.tsbInstaprint, "icoWRITE24", "", Nothing)
+    End Sub
+
+    ''' <summary>
+    ''' Reads the 542 record of the selected district and vendor (15.02.01) and shows it. A record
+    ''' with an audit stamp is edited and may be deleted; otherwise it is added. Inspect-only users
+    ''' always get InspectMode.
+    ''' </summary>
+    Private Sub RetrieveData()
+        Try
+            DisplayStatus("Retrieving data ...")
+            IsDirty = False
+            Dim searchParms As New GlobalServerCalls.E542EDRecordSearchParms(_MySocketProxy.ServerDataType)
+            searchParms.DiNo = GetSelectedTELTANORListItemTag(Me.qcbDiNo).ToString
+            searchParms.VendorNo = UcVendorDisplayLite1.VendorNumber
+            _WS_E542ED_OUTPUT_BUFFER = GlobalServerCalls.GetWS_E542ED_OUTPUT_BUFFER(_MySocketProxy, searchParms)
+            If _WS_E542ED_OUTPUT_BUFFER Is Nothing Then _WS_E542ED_OUTPUT_BUFFER = New GlobalServerCalls.WS_E542ED_OUTPUT_BUFFER(_MySocketProxy.ServerDataType)
+            ' NeedRefresh compares the selected district against this.
+            _WS_E542ED_OUTPUT_BUFFER._DiNo = GetSelectedTELTANORListItemTag(Me.qcbDiNo).ToString
+            DisplayData()
+            ClearDirtyFlag()
+            DisplayStatus(Trim(GlobalServerCalls._GetE542EDRecordResultErrorMsg))
+            _CanDelete = IsNumeric(_WS_E542ED_OUTPUT_BUFFER.OT_E542ED_AUDIT_DATE) AndAlso CLng(_WS_E542ED_OUTPUT_BUFFER.OT_E542ED_AUDIT_DATE) > 0
+            _InspectOnly = _EDD542EDUserSec.InspectOnly
+            If _InspectOnly Then
+                Mode = InspectMode
+            ElseIf _CanDelete Then
+                Mode = EditMode
+            Else
+                Mode = AddMode
+            End If
+            SetFormMode()
+        Catch ex As Exception
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Editable follows the mode: every entry control is read-only in InspectMode.
+    ''' </summary>
+    Private Sub EnableControls()
+        Try
+            Dim isEditable As Boolean = (_Mode <> InspectMode)
+            ' Masked boxes are enabled or disabled; every other entry control has Editable.
+            For Each ctrl As Object In _EditableControls
+                If TypeOf ctrl Is TELTANORSystem.GUI.Controls.TELTANORMaskedTextBoxEditingControl Then
+                    ctrl.Enabled = isEditable
+                Else
+                    ctrl.Editable = isEditable
+                End If
+            Next
+        Catch ex As Exception
+        End Try
+    End Sub
+
+    Private Sub PopulateEditableControls()
+        'populate the editable controls array, for enabling disabling
+        Dim ctrls() As Control = {qdpReportedDate, qchkEDD542Flag, qtbFirstName, qtbMI, qtbLastName, qmtbSSN, qtbAddress1, qtbAddress2,
+                                  qtbAddress3, qtbCity, qtbState, qmtbZip, qdpStartDate, qdpEndDate, qmbAmount, qchkOngoing}
+        ctrls.CopyTo(_EditableControls, 0)
+    End Sub
+
     Private Sub UcVendorDisplayLite1__ShouldISkipValidation(ByRef SkipValidation As Boolean) Handles UcVendorDisplayLite1._ShouldISkipValidation
         ' The vendor control asks the form whether to skip its validation, and the answer comes
         ' from _SkipValidation.

@@ -210,6 +210,18 @@ Partial Public Class frmEMInfo
         Return result
     End Function
 
+    ''' <summary>
+    ''' One menu entry for a document type, counting its attachments. Requisitions are looked up by
+    ''' the requisition number and every other type by the PO number. Choosing the entry shows the
+    ''' attachment at colIndex.
+    ''' </summary>
+    Private Shared Function GetAttchmentItemForDoc(docType As AttachmentDocType, dist As String, po As String, req As String, fy As String, colIndex As Integer) As EndOfYearMassTransactionsManager.AttachmentItemInfo
+        Dim docRef As String = If(docType = AttachmentDocType.Requisition, req, po)
+        Dim count As Integer = AttachmentsManager.GetAttachmentsCount(docType, dist, fy, docRef)
+        Return New EndOfYearMassTransactionsManager.AttachmentItemInfo(dist, fy, docRef, colIndex, docType, GetMenuName(docType, colIndex),
+                                                                       GetDocTypeName(docType) & " - " & count.ToString & " attachment(s)")
+    End Function
+
     Private Sub LaunchNotepad(docType As AttachmentDocType)
         Try
             Dim mp = CType(CType(qgRecords, DataGridView).CurrentRow.DataBoundItem, EndOfYearMassTransactionsManager.POAccountRecord)

@@ -7,6 +7,7 @@ Imports TELTANORSystem.WCFServices.Wrappers.MarshallerObjects
 Imports System.ComponentModel
 Imports System.Linq.Expressions
 Imports TELTANORSystem.WCFServices.Serialization
+Imports CybeLia.EndOfYearMassTransactionsManager
 
 Partial Public Class frmEMInfo
     Inherits System.Windows.Forms.Form
@@ -647,6 +648,16 @@ REQ:
 #End Region ' Header Hide/Unhide Columns
 
 #Region " Invoice Date Manager "
+    ''' <summary>
+    ''' The item indexes of the invoice date and description setting combos: "Allow Edits",
+    ''' "Allow Edits - No Tabstop", "Use Invoice Date/Description".
+    ''' </summary>
+    Private Enum InvoiceDateManageVariants
+        AllowDifferentDates = 0
+        AllowDifferentDatesNoTabstop = 1
+        SetToDefaultDate = 2
+    End Enum
+
     Private Sub cmbInvoiceDateGridSettingsL_SelectedIndexChanged(sender As System.Object, e As System.EventArgs) _
         Handles cmbInvoiceDateGridSettingsL.SelectedIndexChanged
         On Error Resume Next

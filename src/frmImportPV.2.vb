@@ -23,8 +23,8 @@ Partial Public Class frmImportPV
     ''' These security checks run once, when the form is built. Rights changed later are not seen by
     ''' an open form.
     ''' </summary>
-    Private _ApplicationWritable As Boolean = TELTANORSystem.Common.SystemSecurityManager.IsApplicationWritable
-    Private _NodeWritable As Boolean = TELTANORSystem.Common.SystemSecurityManager.IsNodeWritable("PV")
+    Private _ApplicationWritable As Boolean = SystemSecurityManager.IsApplicationWritable
+    Private _NodeWritable As Boolean = SystemSecurityManager.IsNodeWritable("PV")
     Private _AutonumberOn As Boolean = False
     Private _Description As String = "Import Pay Vaoucher (PV)"
     Private _CurrDiNo As String = ""
@@ -72,9 +72,9 @@ Partial Public Class frmImportPV
         Try
             ' Position 49 of the payment security string (index 48) picks the budget check level.
             ' The length test keeps Substring from throwing when the string is shorter.
-            If TELTANORSystem.Common.UserSecurityManager.USERSEC_APYPMT.Value IsNot Nothing AndAlso _
-                TELTANORSystem.Common.UserSecurityManager.USERSEC_APYPMT.Value.Length >= 49 Then
-                Dim NewBudgetTypeFlagPV As String = TELTANORSystem.Common.UserSecurityManager.USERSEC_APYPMT.Value.Substring(48, 1)
+            If UserSecurityManager.USERSEC_APYPMT.Value IsNot Nothing AndAlso _
+                UserSecurityManager.USERSEC_APYPMT.Value.Length >= 49 Then
+                Dim NewBudgetTypeFlagPV As String = UserSecurityManager.USERSEC_APYPMT.Value.Substring(48, 1)
                 ' Only W, R or A is taken. A blank or any other character leaves the default "W".
                 If Not String.IsNullOrEmpty(Trim(NewBudgetTypeFlagPV)) AndAlso "WRA".Contains(NewBudgetTypeFlagPV) Then
                     _BudgetTypeFlagPV = NewBudgetTypeFlagPV

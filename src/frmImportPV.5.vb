@@ -2,6 +2,7 @@
 Imports TELTANOR.Data
 Imports TELTANORSystem.GUI.Controls
 Imports TELTANORSystem.TELTANORNetBase
+Imports CybeLia.GlobalServerCalls
 #End Region
 
 Partial Public Class frmImportPV

@@ -4,8 +4,8 @@ Imports TELTANORSystem.GUI
 Imports TELTANORSystem.GUI.ControlExtenders
 Imports TELTANORSystem.GUI.Controls
 Imports TELTANORSystem.TELTANORNetBase
-Imports GlobalServerCalls.PVImportVerifyParms
-Imports GlobalServerCalls
+Imports CybeLia.GlobalServerCalls.PVImportVerifyParms
+Imports CybeLia.GlobalServerCalls
 
 Partial Public Class frmImportPV
     Inherits Form
@@ -524,13 +524,6 @@ Partial Public Class frmImportPV
 
 
 #End Region
-
-
-    Private Enum AccountStatus
-        NoAccount
-        PartialAccount
-        FullAccount
-    End Enum
 
 #End Region
 

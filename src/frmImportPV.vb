@@ -84,7 +84,7 @@ Partial Public Class frmImportPV
 
     Private _ValidationTagChanged As Boolean
 
-    Private _SSManager As TELTANORSystem.QSSNETBase.TELTANORStatusStripManager
+    Private _SSManager As TELTANORSystem.TELTANORNetBase.TELTANORStatusStripManager
 
     Private _Masterfile As LinkNode  '''Whatever is being dealt with  in a particular form
 

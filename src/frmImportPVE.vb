@@ -7,6 +7,8 @@ Imports TELTANORSystem.TELTANORNetBase.TELTANORClass
 Imports TELTANORSystem.TELTANORNetBase.ErrorHandling
 Imports TELTANORSystem.GUI.Controls
 Imports QSSNETControlsAPI
+Imports CybeLia.UserSecurityManager
+Imports CybeLia.GlobalServerCalls
 
 Partial Public Class frmImportPV
     Inherits System.Windows.Forms.Form
@@ -34,6 +36,19 @@ Partial Public Class frmImportPV
 
 #End Region
 
+    ''' <summary>
+    ''' The district's name for a district and year (a blank year means the user's year). Replaces the shared
+    ''' CurrentDistRecord as a side effect; "" when the record found does not match the district and year.
+    ''' </summary>
+    Private Function GetDistrictName(ByVal District As String, ByVal Year As String) As String
+        Dim vTR As String = ""
+        If Trim(Year) = "" Then Year = TELTANORClass.UserYear
+        CurrentDistRecord = GetDistrict(District, Year)
+        If CurrentDistRecord.No = District AndAlso CurrentDistRecord.YrNo = Year Then
+            vTR = CurrentDistRecord.Name
+        End If
+        Return vTR
+    End Function
 
     Private Sub DiFyChanged()
         Dim DiNo As String, YrNo As String

@@ -8,69 +8,6 @@ Imports TELTANORSystem.WCFServices.Wrappers.MarshallerObjects
 Partial Public Class frmLBInfo
     Inherits System.Windows.Forms.Form
 
-    Friend WithEvents tsPVInfo As System.Windows.Forms.ToolStrip
-    Friend WithEvents tsbChange As System.Windows.Forms.ToolStripButton
-    Friend WithEvents qdpInvoiceDate As TELTANORSystem.GUI.Controls.TELTANORDateTimePicker2
-    Friend WithEvents qcbBatchNumber As TELTANORSystem.GUI.Controls.TELTANORComboBox
-    Friend WithEvents qtbPayvoucher As TELTANORSystem.GUI.Controls.TELTANORTextBox
-    Friend WithEvents qtbDescription As TELTANORSystem.GUI.Controls.TELTANORTextBox
-    Friend WithEvents BackgroundWorker2 As System.ComponentModel.BackgroundWorker
-    Friend WithEvents qgLB As TELTANORSystem.GUI.Controls.TELTANORGridNET
-    Friend WithEvents qlPaymentDue As TELTANORSystem.GUI.Controls.TELTANORLabel
-    Friend WithEvents qdpPaymentDue As TELTANORSystem.GUI.Controls.TELTANORDateTimePicker2
-    Friend WithEvents UcBatchInfoLabel1 As ucBatchInfoLabel
-    Friend WithEvents qtbFY As TELTANORSystem.GUI.Controls.TELTANORTextBox
-    Friend WithEvents colAcctLookup As System.Windows.Forms.DataGridViewButtonColumn
-    Friend WithEvents colAcctNumber As TELTANORSystem.GUI.Controls.TELTANORAccountClassColumn
-    Friend WithEvents colPayment As System.Windows.Forms.DataGridViewTextBoxColumn
-    Friend WithEvents colDescription As System.Windows.Forms.DataGridViewTextBoxColumn
-    Friend WithEvents colUseTax As System.Windows.Forms.DataGridViewComboBoxColumn
-    Friend WithEvents colUseTaxAmt As System.Windows.Forms.DataGridViewTextBoxColumn
-    Friend WithEvents col1099 As System.Windows.Forms.DataGridViewComboBoxColumn
-    Friend WithEvents colDiscount As System.Windows.Forms.DataGridViewCheckBoxColumn
-    Friend WithEvents colNetPayment As System.Windows.Forms.DataGridViewTextBoxColumn
-    Friend WithEvents colOverdrawnAmt As System.Windows.Forms.DataGridViewTextBoxColumn
-    Friend WithEvents colRemainBal As System.Windows.Forms.DataGridViewTextBoxColumn
-    Friend WithEvents colFundStatus As System.Windows.Forms.DataGridViewTextBoxColumn
-    Friend WithEvents tsbStopAccountLookup As System.Windows.Forms.ToolStripButton
-
-    'used when pv is being populated programmatically
-    Private _SkipValidation As Boolean
-
-    'this holds the form's mode: new, change, etc
-    Private _mode As DATA_FORM_MODE
-    Private _SSManager As TELTANORSystem.TELTANORNetBase.TELTANORStatusStripManager
-
-    'used by error handler, when the form is closing, to prevent extraneous error messages
-    Private _FormIsClosing As Boolean
-
-    ' This holds the collection of the disbursements detail
-    Private _originalLBData As LiabilitesInfo
-    'determine if the form has been changed or not
-    Private _isDirty As Boolean
-
-    'this is the fiscal year of the LB based on the dates entered or the default for the FY if LB is a new entry
-    Private _currFY As String
-
-    ' Set to True when the form has been initialized, i.e. all the controls have been set up, the label text has been changed.
-    Private _FormLoaded As Boolean
-
-    Private STR_CHANGE As String
-    Private STR_DELETE As String
-
-#Region "Form Properties"
-
-    Public Property Mode() As DATA_FORM_MODE
-        Get
-            Return Me._mode
-        End Get
-
-        Set(ByVal value As DATA_FORM_MODE)
-            Me._mode = value
-        End Set
-    End Property
-
-#End Region
 
     Private Sub mnuDefaultColumnWidths_Click(sender As Object, e As System.EventArgs) _
         Handles mnuDefaultColumnWidths.Click
@@ -530,8 +467,6 @@ Partial Public Class frmLBInfo
         ' is running.
         tsPVInfo.Cursor = Me.Cursor
     End Sub
-
-    Private Delegate Sub UpdateAcctClassClipText(clipText As String)
 
     Private Delegate Sub UpdateVendorText(VendorNumber As String)
 

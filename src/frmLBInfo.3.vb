@@ -344,6 +344,11 @@ Partial Public Class frmLBInfo
         End Get
     End Property
 
+    ''' <summary>
+    ''' True while cmdCentral runs a command.
+    ''' </summary>
+    Private de As Boolean
+
     Private Sub cmdCentral(ByVal strCommand As String)
         ' de guards against re-entry. Any command arriving while another is still running is
         ' ignored.

@@ -313,11 +313,11 @@ Partial Public Class frmLBInfo
                 If qcbBatchNumber.Visible = False Then
                     ' The first four characters are the batch number and the last 30 the
                     ' description, so "0012 Office" gives batch 12.
-                    objD_AP_Header.AphdBatch = CInt(Left(qtbBatchNumber.Text, 4))
-                    objD_AP_Header.AphdAddtlDesc = Right(qtbBatchNumber.Text, 30)
+                    objD_AP_Header.AphdBatch = CInt(Microsoft.VisualBasic.Left(qtbBatchNumber.Text, 4))
+                    objD_AP_Header.AphdAddtlDesc = Microsoft.VisualBasic.Right(qtbBatchNumber.Text, 30)
                 Else
-                    objD_AP_Header.AphdBatch = CInt(Left(qcbBatchNumber.Text, 4))
-                    objD_AP_Header.AphdAddtlDesc = Right(qcbBatchNumber.Text, 30)
+                    objD_AP_Header.AphdBatch = CInt(Microsoft.VisualBasic.Left(qcbBatchNumber.Text, 4))
+                    objD_AP_Header.AphdAddtlDesc = Microsoft.VisualBasic.Right(qcbBatchNumber.Text, 30)
                 End If
             Else
 
@@ -367,6 +367,7 @@ Partial Public Class frmLBInfo
                 If lngProcessCounter <= 27 Then        ' determined by trial and error
 
                     ReDim Preserve objD_AP_Detail(lngProcessCounter)
+                    objD_AP_Detail(lngProcessCounter) = New D_AP_DETAIL(Nothing)
                     objD_AP_Detail(lngProcessCounter).ApdtRefDist = UserDiNo
                     objD_AP_Detail(lngProcessCounter).ApdtRefYear = UserYear
 
@@ -421,7 +422,7 @@ Partial Public Class frmLBInfo
                     ' Flag and rate are cut from the same combo text. The flag is the first
                     ' character and the rate starts at the fifth, so a value such as "Y - 8.25"
                     ' gives "Y" and 8.25.
-                    objD_AP_Detail(lngProcessCounter).ApdtUFlag = Left(CStr(qgLB.GetCellValue(qgLB.Columns("colUseTax").Index, intRowCount)), 1)
+                    objD_AP_Detail(lngProcessCounter).ApdtUFlag = Microsoft.VisualBasic.Left(CStr(qgLB.GetCellValue(qgLB.Columns("colUseTax").Index, intRowCount)), 1)
 
                     If qgLB.GetCellValue(qgLB.Columns("colUseTaxAmt").Index, intRowCount).Equals(DBNull.Value) Then
                         ' A missing use tax amount with flag Y stops the save here. By then the

@@ -26,7 +26,7 @@ Partial Public Class frmLBInfo
             Try
                 ' Only the first returned environment is used. On failure it stays Nothing and
                 ' the batch drop-down below is filled without an environment.
-                _currBatchEnvironment = QSSNETWCFServicesWrapper.GlobalServerCalls.GetBatchEnvironments(EntryPoint._MySocketProxy, New ServiceLayer.GlobalServerCalls.GetBatchEnvironmentParms(TELTANORClass.UserDiNo, TELTANORClass.UserYear, False))(0)
+                _currBatchEnvironment = GlobalServerCalls.GetBatchEnvironments(EntryPoint._MySocketProxy, New GlobalServerCalls.GetBatchEnvironmentParms(TELTANORClass.UserDiNo, TELTANORClass.UserYear, False))(0)
             Catch ex As Exception
                 ' this should be harmless as this the most common case is that bce table does not exist or other issues doing nightly processing
                 _currBatchEnvironment = Nothing
@@ -292,7 +292,7 @@ Partial Public Class frmLBInfo
     Private _ApplicationWritable As Boolean = SystemSecurityManager.IsApplicationWritable()
     Private _NodeWritable As Boolean = SystemSecurityManager.IsNodeWritable("LB")
 
-    Private _ReadyToProcessData As Boolean = False
+    Friend _ReadyToProcessData As Boolean = False
 
     Private _NeedASearch As Boolean = False
 
@@ -347,7 +347,7 @@ Partial Public Class frmLBInfo
 
     Private OpenDeleteReason As String = ""
 
-    Private _AutonumberOn As Boolean = False
+    Friend _AutonumberOn As Boolean = False
 
     Private COLACCTLOOKUPINDEX As Integer = 0
 #End Region
@@ -396,7 +396,7 @@ Partial Public Class frmLBInfo
             Exit Sub
         End If
 
-        With CType(CurrVendorRecord, TELTANORSystem.Databases.GLDSYS.VENDOR)
+        With CurrVendorRecord.Value
 
             ' The vendor's discount is applied only to new records; existing records keep
             ' their stored discount.
@@ -454,7 +454,7 @@ Partial Public Class frmLBInfo
 
 
             If CurrVendorRecord IsNot Nothing Then
-                Dim ti As ServiceLayer.GlobalServerCalls.TaxIDDisplayInfo = QSSNETWCFServicesWrapper.GlobalServerCalls.GetTaxIDDisplayInfo(EntryPoint._MySocketProxy, New ServiceLayer.GlobalServerCalls.TaxIDDisplayInfoRequestBuffer(UserDiNo, CurrVendorRecord))
+                Dim ti As GlobalServerCalls.TaxIDDisplayInfo = GlobalServerCalls.GetTaxIDDisplayInfo(EntryPoint._MySocketProxy, New GlobalServerCalls.TaxIDDisplayInfoRequestBuffer(UserDiNo, CurrVendorRecord))
                 If ti IsNot Nothing AndAlso ti.ShowTaxID = True Then
                     DisplayExtraInfo(ti.TaxID, "not supplied", "not supplied", "not supplied")
                 End If

@@ -6,6 +6,7 @@ Imports TELTANORSystem.GUI.Controls
 Imports TELTANORSystem.frmAttachments
 Imports TELTANORTypes.SecuritySentinel
 Imports TELTANORSystem
+Imports CybeLia.UserSecurityManager
 
 Partial Public Class frmPCL020Info
     Inherits System.Windows.Forms.Form

@@ -1,5 +1,5 @@
 Imports QSSNETBase.UserControls
-Imports GlobalServerCalls
+Imports CybeLia.GlobalServerCalls
 Imports System.Data.SqlClient
 Imports TELTANORSystem
 Imports TELTANORSystem.ConstantsAndStructures
@@ -1567,6 +1567,27 @@ Public Class frmPOPaymentsImport
 
     Private Sub DisplayStatus(ByVal msg As String)
         TELTANORStatusStripManager.setStatusMessage(Me, msg)
+    End Sub
+
+    ''' <summary>
+    ''' Shows msg in the status strip of frm at once, before the long call that follows.
+    ''' </summary>
+    Private Sub SetFormDisplayStatus(ByVal frm As Form, ByVal msg As String)
+        TELTANORStatusStripManager.setStatusMessage(frm, msg)
+        Application.DoEvents()
+    End Sub
+
+    ''' <summary>
+    ''' Ends the edit of every row that still holds a proposed value, so that the grid's last
+    ''' changes are in the dataset's rows before they are read.
+    ''' </summary>
+    Private Sub DataSetForceChangedRowsToUpdate(ByVal ds As DataSet)
+        If ds Is Nothing Then Exit Sub
+        For Each t As DataTable In ds.Tables
+            For Each r As DataRow In t.Rows
+                If r.HasVersion(DataRowVersion.Proposed) Then r.EndEdit()
+            Next
+        Next
     End Sub
 
     Private Sub EnableDisableFields()

@@ -148,6 +148,27 @@ Partial Public Class frmPOPaymentsInvoice
     Private _ignoreVendorAddressNoComboChange As Boolean
     Private _SSManager As TELTANORNetBase.TELTANORStatusStripManager
 
+    ''' <summary>
+    ''' Amounts per PO account line, indexed by line number: the line's PO amount, its
+    ''' encumbrance, the payment, the offset payment, and whether the line's overdraft was
+    ''' overridden.
+    ''' </summary>
+    Private _POAmounts() As Decimal
+    Private _EncPaymentAmounts() As Decimal
+    Private _PaymentAmounts() As Decimal
+    Private _OffsetPaymentAmounts() As Decimal
+    Private _OverridePaymentAmounts() As Boolean
+
+    ''' <summary>
+    ''' Account control used only to format and unformat account classes; never shown.
+    ''' </summary>
+    Private internalAcctControl As TELTANORSystem.GUI.Controls.TELTANORAccountClass
+
+    ''' <summary>
+    ''' Index in the PO's AccountInfo of the account line being paid.
+    ''' </summary>
+    Private _AIIndex As Integer
+
 #End Region
 
 #Region " ***Routines***"

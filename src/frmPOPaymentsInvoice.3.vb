@@ -12,10 +12,7 @@ Partial Public Class frmPOPaymentsInvoice
 
     Private _apyauditexists As Boolean    'add 1/20/2023
 
-    Public Property CurrFY As String
-    Private Property _VFQ_PO As frmViewFilesQuick        'local Instance of the View Files Form - By Attach #
-    Private Property _VFQ_PM As frmViewFilesQuick        'local Instance of the View Files Form - By Attach #
-    Private Property _VFQ_REQ As frmViewFilesQuick        'local Instance of the View Files Form - By Attach #
+    Private _CurrFY As String
     Private _ATTCHPO As Boolean
     Private _ATTCHPM As Boolean
     Private _ATTCHRQ As Boolean
@@ -23,8 +20,6 @@ Partial Public Class frmPOPaymentsInvoice
 #End Region
 
 #Region "Form Properties"
-
-    Public Property CurrPurchaseOrderRecord As PurchaseOrderInfo
 
 #End Region
 

@@ -4,6 +4,9 @@ Imports TELTANORSystem.ConstantsAndStructures
 Imports TELTANORSystem.Databases
 Imports System.ComponentModel
 Imports WcfServiceWrapper
+Imports CybeLia.GlobalServerCalls
+Imports TELTANORSystem.TELTANORNetBase
+Imports TELTANORSystem.GUI.Controls
 #End Region
 
 Partial Public Class frmPOPaymentsInvoice

@@ -365,17 +365,15 @@ Partial Public Class frmPOPaymentsInvoice
                             ' is off. The ceiling applies only on a "QDBI" server, and then it is
                             ' pOAmount plus MaxOverPay.
                             For securityCapIndex As Integer = 0 To (UserSecurityManager.USERSEC_POCAPS.ValsCount - 1)
-                                With UserSecurityManager.USERSEC_POCAPS
-                                    If (Convert.ToDouble(pOAmount) <= .HighVals(securityCapIndex)) Then
-                                        If (EntryPoint._MySocketProxy.ServerDataType = "QDBI") AndAlso .MaxOverPayFlag(securityCapIndex) Then
-                                            currentMaxOver += New Decimal(.MaxOverPay(securityCapIndex))
+                                    If (Convert.ToDouble(pOAmount) <= UserSecurityManager.USERSEC_POCAPS.HighVals(securityCapIndex)) Then
+                                        If (EntryPoint._MySocketProxy.ServerDataType = "QDBI") AndAlso UserSecurityManager.USERSEC_POCAPS.MaxOverPayFlag(securityCapIndex) Then
+                                            currentMaxOver += New Decimal(UserSecurityManager.USERSEC_POCAPS.MaxOverPay(securityCapIndex))
                                             overExpenditureOverrideMaxOver = True
                                             Exit For
                                         Else
                                             Exit For
                                         End If
                                     End If
-                                End With
                             Next
                         End If
                         'If over expenditure percent is set and the payment is greater than the maximum allowance, reject payment

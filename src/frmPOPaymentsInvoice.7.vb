@@ -7,6 +7,8 @@ Imports TELTANORSystem.TELTANORNetBase
 Imports TELTANORSystem.Common.GlobalStringConstants
 Imports TELTANORSystem.ConstantsAndStructures.TELTANOREnumerations
 Imports TELTANORSystem.Utility
+Imports CybeLia.GlobalServerCalls
+Imports CybeLia.UserSecurityManager
 
 Partial Public Class frmPOPaymentsInvoice
     Inherits System.Windows.Forms.Form
@@ -481,21 +483,15 @@ Partial Public Class frmPOPaymentsInvoice
     End Sub
 
 #Region "Properties & Delegates"
-    Public Overloads Function ValidateData(data As Object) As Boolean Implements IDataForm.ValidateData
+    Public Function ValidateData(data As Object) As Boolean Implements IDataForm.ValidateData
         ' This form always reports its data as not valid.
         Return False
     End Function
 
-    Public Property CurrVendorRecord As VendorRecord
-
-    Public Property CallingForm As Form
-
-    Public Property CurrVendorAddtlAddresses As SortedDictionary(Of String, VendorAddtlAddressRecord)
-
     ''' <summary>
     ''' This is shared, so one flag covers every open instance of this form.
     ''' </summary>
-    Public Shared Property FormShown As Boolean
+    Private Shared _FormShown As Boolean
 
 #End Region
 

@@ -5,6 +5,8 @@ Imports TELTANORSystem.TELTANORNetBase.WebServiceManager
 Imports TELTANORSystem.TELTANORNetBase.TELTANORClass
 Imports TELTANORSystem.Databases.GLDSYS
 Imports TELTANORSystem.Databases.UserDefinedDefaults
+Imports CybeLia.GlobalServerCalls
+Imports CybeLia.UserSecurityManager
 Partial Public Class frmPOPaymentsInvoice
     Inherits System.Windows.Forms.Form
 
@@ -209,7 +211,7 @@ Partial Public Class frmPOPaymentsInvoice
                                 Dim newcancel As New System.ComponentModel.CancelEventArgs
                                 qcbBatchNumber_Validating(Nothing, newcancel)
                             End If
-                            If CurrBatchEnvironment.BatchType <> DefaultBatchInfo.NO_BATCH_NUMBER Then
+                            If CurrBatchEnvironment.BatchType <> GlobalServerCalls.BatchEnvironment.BatchTypes.NoBatching Then
                                 Dim md As BatchMetaData = TryCast(GetSelectedListItemTag(qcbBatchNumber), BatchMetaData)
                                 If md IsNot Nothing Then Int32.TryParse(md.BatchNumber, batchNum)
                             End If
@@ -481,7 +483,7 @@ Partial Public Class frmPOPaymentsInvoice
                                     RemoveHandler _VFQ_REQ.RecordsChanged, AddressOf QuickViewRecordsChangedREQ
                                     AddHandler _VFQ_REQ.RecordsChanged, AddressOf QuickViewRecordsChangedREQ
                                 End If
-                                _VFQ_REQ.GetAttachmentData(TELTANORSystem.ModViewFilesSupport.DocumentTypeAsValue(TELTANORSystem.ModViewFilesSupport.DocumentType.Requisition, False), _
+                                _VFQ_REQ.GetAttachmentData(modViewFilesSupport.DocumentTypeAsValue(modViewFilesSupport.DocumentType.Requisition, False), _
                                                            Me.CurrPurchaseOrderRecord._PurchaseOrder.POHeaderRec.PohxReqNo, _
                                                            UserDiNo, CurrFY)
                                 _VFQ_REQ.ShowDialog()
@@ -496,7 +498,7 @@ Partial Public Class frmPOPaymentsInvoice
                                 RemoveHandler _VFQ_PO.RecordsChanged, AddressOf QuickViewRecordsChangedPO
                                 AddHandler _VFQ_PO.RecordsChanged, AddressOf QuickViewRecordsChangedPO
                             End If
-                            _VFQ_PO.GetAttachmentData(TELTANORSystem.ModViewFilesSupport.DocumentTypeAsValue(TELTANORSystem.ModViewFilesSupport.DocumentType.PurchaseOrder, False), _
+                            _VFQ_PO.GetAttachmentData(modViewFilesSupport.DocumentTypeAsValue(modViewFilesSupport.DocumentType.PurchaseOrder, False), _
                                                       CurrPurchaseOrderRecord._PurchaseOrder.POHeaderRec.PohxNo, _
                                                       UserDiNo, CurrFY)
                             _VFQ_PO.ShowDialog()
@@ -510,7 +512,7 @@ Partial Public Class frmPOPaymentsInvoice
                                 RemoveHandler _VFQ_PM.RecordsChanged, AddressOf QuickViewRecordsChangedPM
                                 AddHandler _VFQ_PM.RecordsChanged, AddressOf QuickViewRecordsChangedPM
                             End If
-                            _VFQ_PM.GetAttachmentData(TELTANORSystem.ModViewFilesSupport.DocumentTypeAsValue(TELTANORSystem.ModViewFilesSupport.DocumentType.POPayments, False), _
+                            _VFQ_PM.GetAttachmentData(modViewFilesSupport.DocumentTypeAsValue(modViewFilesSupport.DocumentType.POPayments, False), _
                                                       CurrPurchaseOrderRecord._PurchaseOrder.POHeaderRec.PohxNo, _
                                                       UserDiNo, CurrFY)
                             _VFQ_PM.ShowDialog()

@@ -33,11 +33,7 @@ Partial Public Class frmPOPaymentsInvoice
 
 #End Region
 
-    Public Property CurrPurchaseOrderRecord As PurchaseOrderInfo
-
 #Region "Attachment Handling"
-
-    Public Property CurrFY As String
 
     Private Sub lnkAttachments_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles lnkAttachments.LinkClicked
 

@@ -138,8 +138,8 @@ Partial Public Class frmPOPaymentsInvoice
     Public _POInfo_Dataset As New DataSet
     Public _PODetail_Dataset As New DataSet
     Public _RecordCount As Integer = 0
-    Public _currBatch As BatchSessionRec = Nothing
-    Public Shared ReadOnly _currSoftwareDate As Date = GetSoftwareDateForLogonFY()
+    Public _currBatch As GlobalServerCalls.BatchRecord = Nothing
+    Public Shared _currSoftwareDate As Date = GetSoftwareDateForLogonFY()
     Public Shared _IsOverrideMode As Boolean = False
     Private _currBalance As Double = 0
     Private _currDefaultDiscountPct As Double = 0
@@ -194,7 +194,7 @@ Partial Public Class frmPOPaymentsInvoice
         ClearForm()     'must intialize Getdata proc or you get a nothing reference error (illegal state)
 
         ' The PO header year is used only when it is numeric. Otherwise the user's year applies.
-        If Not _POData Is Nothing AndAlso IsNumeric(_POData._PurchaseOrder.POHeaderRec.PohxYear) Then
+        If Not _POData Is Nothing AndAlso _POData._PurchaseOrder.POHeaderRec IsNot Nothing AndAlso IsNumeric(_POData._PurchaseOrder.POHeaderRec.PohxYear) Then
             CurrFY = _POData._PurchaseOrder.POHeaderRec.PohxYear
         Else
             CurrFY = UserYear
@@ -280,7 +280,7 @@ Partial Public Class frmPOPaymentsInvoice
                 Dim paymentPostedExists As Boolean = False
                 If CurrPurchaseOrderRecord._PurchaseOrder.AccountInfo.Length > _AIIndex Then Double.TryParse(CurrPurchaseOrderRecord._PurchaseOrder.AccountInfo(_AIIndex).Amount, POBal)
                 If CurrPOPaymentRecords IsNot Nothing AndAlso CurrPOPaymentRecords.POPayments IsNot Nothing Then
-                    For Each pmt In CurrPOPaymentRecords.POPayments
+                    For Each pmt As POManager.POPaymentRecord In CurrPOPaymentRecords.POPayments
                         Dim pmtStatus As String = pmt.Value.Status
                         If pmtStatus IsNot Nothing Then
                             ' pohBal keeps the status of the last payment whose status is in

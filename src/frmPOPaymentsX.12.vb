@@ -52,6 +52,22 @@ Partial Public Class frmPOPaymentsX
         colRecnum
         colPaymentIndex
     End Enum
+
+    ''' <summary>
+    ''' Columns of the payment detail grid read by index when a payment is picked; the same
+    ''' columns as Paycols.
+    ''' </summary>
+    Private Enum PODetailGridCol
+        Balance = Paycols.PayBalance
+        HiddenPaymentTag = Paycols.colPaymentIndex
+    End Enum
+
+    ''' <summary>
+    ''' Columns of the account grid (qgPOPayments) written by index.
+    ''' </summary>
+    Private Enum e_POColumns
+        colPoaStatus = AcctCols.Status
+    End Enum
     Private _currPurchaseOrderRecord As PurchaseOrderInfo
     Private _currPOPaymentRecords As POManager.POPaymentRecords
 #End Region

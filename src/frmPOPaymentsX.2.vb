@@ -17,6 +17,7 @@ Imports TELTANORSystem.TELTANORNetBase.TELTANORClass
 Imports TELTANORSystem.Databases
 Imports TELTANORSystem.GUI.Controls
 Imports QSSNETControls
+Imports CybeLia.POManager
 
 
 Partial Public Class frmPOPaymentsX

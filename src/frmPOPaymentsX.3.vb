@@ -5,10 +5,10 @@ Imports TELTANORSystem.ConstantsAndStructures.TELTANOREnumerations
 Imports System.Text
 Imports System.ComponentModel
 
-Imports POManager
-Imports GlobalServerCalls
-Imports GlobalServerCalls.BatchRecord
-Imports GlobalServerCalls.BatchEnvironment
+Imports CybeLia.POManager
+Imports CybeLia.GlobalServerCalls
+Imports CybeLia.GlobalServerCalls.BatchRecord
+Imports CybeLia.GlobalServerCalls.BatchEnvironment
 Imports Log4NetLib
 Imports TELTANORSystem
 
@@ -24,37 +24,11 @@ Partial Public Class frmPOPaymentsX
 
 #Region "Public Properties"
 
-    Public Property CallingForm() As Form
-
-
-    Public Property CurrAccountLineNumber() As Integer
-
-
-    Public Property CurrBalance() As Double
-
-
-    Public Property CurrBalanceAtChangePoint() As Double
-
-
-    Public Shared Property CurrBatchEnvironment() As BatchEnvironment
-
-
-    Public Property CurrDefaultDiscountPct() As Double
-
-
     'Make this variable accessible by other classes and forms
-    Public Property CurrPOPaymentRecord() As POPaymentRecord
-
-
-    Public Property CurrPOPaymentRecords() As POPaymentRecords
-
-
-    'Current PO Header record to edit
-    Public Property CurrPurchaseOrderRecord() As PurchaseOrderInfo
-
+    Private _currPOPaymentRecord As POPaymentRecord
 
     'Note: CurrTransactionLineIdx appears to be base 1 for frmPODistribution but base 0 for other PO info/edit forms
-    Public Property CurrTransactionLineIdx() As Integer
+    Private _currTransactionLineIdx As Integer
 
 
 #End Region

@@ -4,6 +4,8 @@ Imports QSSNET.QSSNETPOReqLookup
 Imports qssnetwcfserviceswrapper
 Imports qssnetwcfserviceswrapper.VGCWCFIntegrationServices
 Imports TELTANORSystem.TELTANORNetDatabases
+Imports CybeLia.GlobalServerCalls
+Imports CybeLia.POManager
 
 Partial Public Class frmPOPaymentsX
     Inherits System.Windows.Forms.Form

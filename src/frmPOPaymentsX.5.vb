@@ -236,7 +236,7 @@ Partial Public Class frmPOPaymentsX
             End Try
         End If
     End Sub
-    Public Sub DisplayData() Implements TELTANORSystem.TELTANORNetBase.IDataForm.DisplayData
+    Public Sub DisplayData() Implements IDataForm.DisplayData
 
         ' Cleared on every call, and shown on the main form at the end if anything set it.
         _sBADStatus = ""
@@ -541,12 +541,12 @@ Partial Public Class frmPOPaymentsX
 
     End Sub
 
-    Public Sub DisplayData(ByVal data As Object) Implements TELTANORSystem.TELTANORNetBase.IDataForm.DisplayData
+    Public Sub DisplayData(ByVal data As Object) Implements IDataForm.DisplayData
         Me.DisplayData()
     End Sub
 
 
-    Public Sub DisplayData(ByVal data As Object, ByVal mode As TELTANORSystem.ConstantsAndStructures.TELTANOREnumerations.DATA_FORM_MODE) Implements TELTANORSystem.TELTANORNetBase.IDataForm.DisplayData
+    Public Sub DisplayData(ByVal data As Object, ByVal mode As TELTANORSystem.ConstantsAndStructures.TELTANOREnumerations.DATA_FORM_MODE) Implements IDataForm.DisplayData
         ' The mode is set before display so that DisplayData sees it.
         Me.Mode = mode
         Me.DisplayData()
@@ -567,7 +567,7 @@ Partial Public Class frmPOPaymentsX
         End If
     End Sub
 
-    Public Sub DisplayStatus(ByVal msg As String) Implements TELTANORSystem.TELTANORNetBase.IDataForm.DisplayStatus
+    Public Sub DisplayStatus(ByVal msg As String) Implements IDataForm.DisplayStatus
         ' Blank or Nothing messages are not added to the message history, but they still clear the
         ' status bar.
         If Trim(msg) <> "" Then

@@ -17,7 +17,7 @@ Imports TELTANORSystem.Common
 Imports TELTANORSystem.Common.QueryResults
 Imports TELTANORSystem.Databases
 Imports TELTANORSystem.Utilities
-Imports POManager
+Imports CybeLia.POManager
 Imports TELTANORSystem.TELTANORNetBase
 
 #End Region
@@ -506,10 +506,10 @@ Partial Public Class frmPOPaymentsX
         ' Change needs: a numeric PO number in the user's year, null mode, change and access
         ' rights, writable application and node, and an approved PO. Add below uses the same rule
         ' with add rights.
-        Me.tsbChange.Enabled = (Not (CurrPurchaseOrderRecord Is Nothing OrElse Not IsNumeric(CurrPurchaseOrderRecord._PurchaseOrder.POHeaderRec.PohxNo) OrElse CurrPurchaseOrderRecord._PurchaseOrder.POHeaderRec.PohxYear <> UserYear OrElse inspectMode OrElse Not Me.UserSecurityManager.USERSEC_POPYMT.ChangeAllowed OrElse Not Me.UserSecurityManager.USERSEC_POPYMT.Accessible OrElse Not Me.ApplicationWritable OrElse Not Me.NodeWritable OrElse addDataMode) AndAlso POApproved)
+        Me.tsbChange.Enabled = (Not (CurrPurchaseOrderRecord Is Nothing OrElse Not IsNumeric(CurrPurchaseOrderRecord._PurchaseOrder.POHeaderRec.PohxNo) OrElse CurrPurchaseOrderRecord._PurchaseOrder.POHeaderRec.PohxYear <> UserYear OrElse inspectMode OrElse Not UserSecurityManager.USERSEC_POPYMT.ChangeAllowed OrElse Not UserSecurityManager.USERSEC_POPYMT.Accessible OrElse Not Me.ApplicationWritable OrElse Not Me.NodeWritable OrElse addDataMode) AndAlso POApproved)
 
         Me.ChangeMenuItem.Enabled = Me.tsbChange.Enabled
-        Me.tsbAdd.Enabled = (Not (CurrPurchaseOrderRecord Is Nothing OrElse Not IsNumeric(CurrPurchaseOrderRecord._PurchaseOrder.POHeaderRec.PohxNo) OrElse CurrPurchaseOrderRecord._PurchaseOrder.POHeaderRec.PohxYear <> UserYear OrElse inspectMode OrElse Not Me.UserSecurityManager.USERSEC_POPYMT.AddAllowed OrElse Not Me.UserSecurityManager.USERSEC_POPYMT.Accessible OrElse Not Me.ApplicationWritable OrElse Not Me.NodeWritable OrElse changeDataMode) AndAlso POApproved)
+        Me.tsbAdd.Enabled = (Not (CurrPurchaseOrderRecord Is Nothing OrElse Not IsNumeric(CurrPurchaseOrderRecord._PurchaseOrder.POHeaderRec.PohxNo) OrElse CurrPurchaseOrderRecord._PurchaseOrder.POHeaderRec.PohxYear <> UserYear OrElse inspectMode OrElse Not UserSecurityManager.USERSEC_POPYMT.AddAllowed OrElse Not UserSecurityManager.USERSEC_POPYMT.Accessible OrElse Not Me.ApplicationWritable OrElse Not Me.NodeWritable OrElse changeDataMode) AndAlso POApproved)
 
         Me.AddRecordMenuItem.Enabled = Me.tsbAdd.Enabled
         Me.tsbAddInvoice.Enabled = Me.tsbAdd.Enabled
@@ -518,7 +518,7 @@ Partial Public Class frmPOPaymentsX
 
         ' Unlike Add and Change, Delete does not require PO approval and stays enabled in change
         ' mode. It uses the payment action key D rather than a general delete right.
-        Me.tsbDelete.Enabled = (Not CurrPurchaseOrderRecord Is Nothing AndAlso IsNumeric(CurrPurchaseOrderRecord._PurchaseOrder.POHeaderRec.PohxNo) AndAlso CurrPurchaseOrderRecord._PurchaseOrder.POHeaderRec.PohxYear = UserYear AndAlso Not addDataMode AndAlso Me.UserSecurityManager.USERSEC_POPYMT.IsPaymentActionAllowed(UserSecurityManager.USERSEC_POPYMT.PaymentActionKeys.D) AndAlso Me.UserSecurityManager.USERSEC_POPYMT.Accessible AndAlso Me.ApplicationWritable AndAlso Me.NodeWritable)
+        Me.tsbDelete.Enabled = (Not CurrPurchaseOrderRecord Is Nothing AndAlso IsNumeric(CurrPurchaseOrderRecord._PurchaseOrder.POHeaderRec.PohxNo) AndAlso CurrPurchaseOrderRecord._PurchaseOrder.POHeaderRec.PohxYear = UserYear AndAlso Not addDataMode AndAlso UserSecurityManager.USERSEC_POPYMT.IsPaymentActionAllowed(UserSecurityManager.USERSEC_POPYMT.PaymentActionKeys.D) AndAlso UserSecurityManager.USERSEC_POPYMT.Accessible AndAlso Me.ApplicationWritable AndAlso Me.NodeWritable)
         Me.DeleteRecordMenuItem.Enabled = Me.tsbDelete.Enabled
 
         If _IsOverrideMode AndAlso Me.Mode <> DATA_FORM_MODE.nullDataMode Then

@@ -1,7 +1,7 @@
 Option Strict On
 Imports TELTANORSystem.GUI.Controls
 Imports TELTANORSystem.ConstantsAndStructures.TELTANOREnumerations
-Imports POManager
+Imports CybeLia.POManager
 Imports TELTANORSystem.TELTANORNetBase
 Imports TELTANORSystem.ConstantsAndStructures
 Imports TELTANORNetRestClients

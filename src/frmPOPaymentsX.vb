@@ -24,13 +24,7 @@ Partial Public Class frmPOPaymentsX
     Friend WithEvents lblAudit As TELTANORSystem.GUI.Controls.TELTANORLabel
 
 #Region "InstanceProperties"
-    Public Property CurrAccountLineNumber As Integer
-
-    Public Shared Property CurrBatchEnvironment As GlobalServerCalls.BatchEnvironment
-
-    Public Property CurrFY As String
-    Public Property CurrPOPaymentRecords As POManager.POPaymentRecords
-    Public Property CurrPurchaseOrderRecord As PurchaseOrderInfo
+    Private _currFY As String
     ''' <summary>
     ''' Shared by every open instance of this form. A successful or failed override check in one
     ''' window changes the mode for all of them.
@@ -82,7 +76,7 @@ Partial Public Class frmPOPaymentsX
 
         ' the business of setting the FY should be ok since the Purchase Order for which this window collects data can't be edited
         '   if it is not in the current FY. I am copying this to the note, too
-        If _POData IsNot Nothing AndAlso IsNumeric(_POData._PurchaseOrder.POHeaderRec.PohxYear) Then
+        If _POData IsNot Nothing AndAlso _POData._PurchaseOrder.POHeaderRec IsNot Nothing AndAlso IsNumeric(_POData._PurchaseOrder.POHeaderRec.PohxYear) Then
             CurrFY = _POData._PurchaseOrder.POHeaderRec.PohxYear
         Else
             CurrFY = TELTANORNetBase.TELTANORClass.UserYear
@@ -183,6 +177,63 @@ Partial Public Class frmPOPaymentsX
     Private _hatchColor As Color = Color.White
 
     Private _callingForm As Form = Nothing
+
+    Private _currPOReqHeaderRecord As POManager.POReqHeaderRecord
+
+    ''' <summary>
+    ''' False: the payments grid is filled row by row; True: through MakeDataSet/FillDataSet.
+    ''' </summary>
+    Private _UsePOPaymentsDataset As Boolean = False
+
+    ''' <summary>
+    ''' True only while a save-and-close is in progress.
+    ''' </summary>
+    Private _ClosingAfterSave As Boolean
+
+    ''' <summary>
+    ''' Set when a change needs the AP audit call at the next save.
+    ''' </summary>
+    Private _ApyAuditCallNeeded As Boolean
+
+    ''' <summary>
+    ''' Splitter position to restore after a maximize or restore, and whether the last resize
+    ''' maximized the window.
+    ''' </summary>
+    Private _currSplitterDistance1 As Integer
+    Private _Maxed As Boolean
+
+    ''' <summary>
+    ''' The payments splitter position saved at closing, used by the next opening of the form.
+    ''' </summary>
+    Private Shared frmPOPaymentsXPaymentsSplitters() As Integer = {0}
+
+    ''' <summary>
+    ''' Re-entry guard of DeleteData.
+    ''' </summary>
+    Private dm As Boolean
+
+    Private Const STR_CHANGE As String = "Change PO Payment [Ctrl+F9]"
+
+    Private _isDirty As Boolean
+    Private _displayingData As Boolean
+    Private _currVendorAddtlAddresses As SortedDictionary(Of String, GlobalServerCalls.VendorAddtlAddressRecord)
+
+    ''' <summary>
+    ''' Numbers of the payment lines with a bad status, joined by ", ", built while the payments
+    ''' are checked.
+    ''' </summary>
+    Private _sBADStatus As String = ""
+
+    ''' <summary>
+    ''' The grid whose context menu is open.
+    ''' </summary>
+    Private _contextgrid As TELTANORSystem.GUI.Controls.TELTANORGridNET
+
+    ''' <summary>
+    ''' Set by the change form: keep add mode after a save, and the mode was set from there.
+    ''' </summary>
+    Public _StayInAddMode As Boolean
+    Public _ModeSetFromChangeForm As Boolean
 
     Private WithEvents _frmChangePOPaymentsX As frmChangePOPaymentX
 

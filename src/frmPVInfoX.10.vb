@@ -16,7 +16,7 @@ Partial Public Class frmPVInfoX
     ''' hard-error text. Returns True when there are no errors or the user accepts the warnings.
     ''' Returns False when a hard error remains or an override is refused.
     ''' </summary>
-    Public Function ValidateData() As Boolean Implements ConstantsAndStructures.IDataForm.ValidateData
+    Public Function ValidateData() As Boolean Implements IDataForm.ValidateData
         '*****************************************************************************************************
         ' This function validates the data on the screen.
         

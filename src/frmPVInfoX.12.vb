@@ -41,7 +41,7 @@ Partial Public Class frmPVInfoX
                 Select Case e.ColumnIndex
                     Case qgPV.Columns(COLN_AcctNumber).Index
 
-                        If _mode = TELTANOREnumerations.DATA_FORM_MODE.QSSDF_LOOKUP Then Exit Sub
+                        If _mode = TELTANOREnumerations.DATA_FORM_MODE.READONLY_MODE Then Exit Sub
                         With qgPV
                             .EndEdit()
                             ' The last grid row is skipped here, and the row-delete handler blanks
@@ -307,12 +307,12 @@ UpdateTotals:
 
     Private Sub qtbPayVoucher_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles qtbPayvoucher.Validating
         'This is a command button and does not carry data
-        If Mode = TELTANOREnumerations.DATA_FORM_MODE.QSSDF_LOOKUP Then Return
+        If Mode = TELTANOREnumerations.DATA_FORM_MODE.READONLY_MODE Then Return
 
         ConsoleWriteLine("qtbPayVoucher_Validating")
 
         If Not (_FormLoaded) Then Return
-        If _mode = TELTANOREnumerations.DATA_FORM_MODE.QSSDF_LOOKUP Then Return
+        If _mode = TELTANOREnumerations.DATA_FORM_MODE.READONLY_MODE Then Return
         If _formClosing Then Return
 
         If _SkipValidation = True Then Return
@@ -408,7 +408,7 @@ UpdateTotals:
                     End If
                 End If
 
-                _mode = TELTANOREnumerations.DATA_FORM_MODE.QSSDF_LOOKUP
+                _mode = TELTANOREnumerations.DATA_FORM_MODE.READONLY_MODE
                 SetFormMode()
 
                 ' Falls back to the header number if neither branch produced one.
@@ -574,7 +574,7 @@ UpdateTotals:
     End Sub
 
     Private Sub tsbInspect_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsbInspect.Click, InspectMenuItem.Click
-        Mode = TELTANOREnumerations.DATA_FORM_MODE.QSSDF_LOOKUP
+        Mode = TELTANOREnumerations.DATA_FORM_MODE.READONLY_MODE
     End Sub
 
     Private Sub ExitMenuItem_Click(sender As Object, e As EventArgs) Handles ExitMenuItem.Click, tsbExit.Click
@@ -625,7 +625,7 @@ UpdateTotals:
     ''' <param name="e">The reference to the event arguments.</param>
     Private Sub tsbDeleteRow_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsbDeleteRow.Click
 
-        If _mode = TELTANOREnumerations.DATA_FORM_MODE.QSSDF_LOOKUP Then Exit Sub
+        If _mode = TELTANOREnumerations.DATA_FORM_MODE.READONLY_MODE Then Exit Sub
 
         If qgPV.SelectedRows Is Nothing Then
             Exit Sub
@@ -721,7 +721,7 @@ UpdateTotals:
 
         ' A new discount percentage changes every line's net payment. Lookup mode leaves the
         ' figures as they are.
-        If _mode <> TELTANOREnumerations.DATA_FORM_MODE.QSSDF_LOOKUP Then
+        If _mode <> TELTANOREnumerations.DATA_FORM_MODE.READONLY_MODE Then
             FormatDiscountPct()
             UpdateNetPayments()
         End If

@@ -10,6 +10,7 @@ Imports TELTANORSystem.Session
 Imports TELTANORSystem.Utils
 Imports WCF_IXSARIXService_Client.COAService
 Imports WCF_IXSARIXService_Client.GlobalServerCalls
+Imports CybeLia.GlobalServerCalls
 
 
 Partial Public Class frmPVInfoX

@@ -1,13 +1,12 @@
 Imports TELTANORSystem.ConstantsAndStructures.TELTANOREnumerations
 Imports TELTANORSystem.GUI.Controls
+Imports TELTANORSystem.TELTANORNetBase
 
 Partial Public Class frmPVInfoX
     Inherits System.Windows.Forms.Form
 
 #Region "Attributes / Properties"
 
-    Public Property CurrVendorRecord As GlobalServerCalls.VendorRecord
-    Public Property VendorNumber As String
 #End Region
 
 #Region "Methods"
@@ -374,6 +373,23 @@ Partial Public Class frmPVInfoX
             Case COLI_1099FLAG
                 UpdateVendorFlag(c)
         End Select
+    End Sub
+
+    ''' <summary>
+    ''' A 1099 flag chosen in the grid: warns when a non-blank flag other than "N" is chosen for a
+    ''' vendor whose Ve1099Flag is not "Y". Any exception leaves the status as it was.
+    ''' </summary>
+    Private Sub UpdateVendorFlag(ByVal c As DataGridViewComboBoxEditingControl)
+        Try
+            If Not CoreRoutines.BlankStringValue(c.EditingControlFormattedValue.ToString) And
+               Mid(c.EditingControlFormattedValue.ToString, 1, 1) <> "N" And
+               UcVendorDisplay1.CurrVendorRecord.Value.Ve1099Flag <> "Y" Then
+                DisplayStatus("Vendor NOT set up for 1099s")
+            Else
+                DisplayStatus("")
+            End If
+        Catch ex As Exception
+        End Try
     End Sub
 
     Private Sub ComputeUTax(ByRef DetailRec As PVManager.PVDetailRecord)

@@ -7,6 +7,7 @@ Imports TELTANORSystem.Databases.GLDSYS
 Imports System.Windows.Forms
 Imports TELTANORSystem.GUI.Controls
 Imports TELTANORSystem.ConstantsAndStructures
+Imports CybeLia.GlobalServerCalls
 
 #End Region ' Imports
 

@@ -23,9 +23,9 @@ Partial Public Class frmPVInfoX
 	''' when the record allows them.
 	''' </summary>
 	Private Sub EnableDisableChangeButton()
-		Dim ChangeEnabled As Boolean = (Mode = 0 AndAlso IsChangeModeAllowed(CurrPVRecord) AndAlso ApplicationWritable)
-		Dim DeleteEnabled As Boolean = (Mode = 0 AndAlso IsDeleteModeAllowed(CurrPVRecord) AndAlso ApplicationWritable)
-		Dim AddEnabled As Boolean = (Mode = 0 AndAlso IsAddModeAllowed(CurrPVRecord) AndAlso ApplicationWritable)
+		Dim ChangeEnabled As Boolean = (Mode = DATA_FORM_MODE.READONLY_MODE AndAlso IsChangeModeAllowed(CurrPVRecord) AndAlso ApplicationWritable)
+		Dim DeleteEnabled As Boolean = (Mode = DATA_FORM_MODE.READONLY_MODE AndAlso IsDeleteModeAllowed(CurrPVRecord) AndAlso ApplicationWritable)
+		Dim AddEnabled As Boolean = (Mode = DATA_FORM_MODE.READONLY_MODE AndAlso IsAddModeAllowed(CurrPVRecord) AndAlso ApplicationWritable)
 		tsbChange.Enabled = ChangeEnabled
 		ChangeMenuItem.Enabled = ChangeEnabled
 		tsbDelete.Enabled = DeleteEnabled
@@ -243,7 +243,7 @@ Partial Public Class frmPVInfoX
 
 			' Rows whose account cannot be set are skipped above. The totals are refreshed after
 			' each discounted row.
-			Dim isDiscountable As Boolean = HPYesNoToBoolean(qgPV.GetCellValue(qgPV.Columns(COLN_DiscountFlag).Index, rowIndex).ToString)
+			Dim isDiscountable As Boolean = HPYesNoToBoolean(CStr(qgPV.GetCellValue(qgPV.Columns(COLN_DiscountFlag).Index, rowIndex)))
 			If isDiscountable = True Then
 				Dim DiscountPct As Double = 0.0
 				Double.TryParse(qtbDiscount.Text, DiscountPct)
@@ -286,6 +286,25 @@ Partial Public Class frmPVInfoX
 		_ignoreVendorNumberChanged = False
 
 	End Sub
+	''' <summary>
+	''' Puts the district's preset account, formatted by acctCtl, into the account column of each
+	''' row whose account is blank; only into the last row when LastRowOnly.
+	''' </summary>
+	Private Sub PresetAccount(ByVal grid As TELTANORSystem.GUI.Controls.TELTANORGridNET, ByVal acctCtl As TELTANORSystem.GUI.Controls.TELTANORAccountClass, ByVal columnName As String, Optional ByVal LastRowOnly As Boolean = False)
+		If grid Is Nothing OrElse acctCtl Is Nothing OrElse grid.Rows.Count = 0 OrElse Not grid.Columns.Contains(columnName) Then Exit Sub
+		Dim col As Integer = grid.Columns(columnName).Index
+		Dim firstRow As Integer = If(LastRowOnly, grid.Rows.Count - 1, 0)
+		For iRow As Integer = firstRow To grid.Rows.Count - 1
+			Dim cellValue As Object = grid.GetCellValue(col, iRow)
+			Dim blank As Boolean = cellValue Is Nothing OrElse cellValue Is DBNull.Value
+			If Not blank Then
+				acctCtl.Text = cellValue.ToString
+				blank = String.IsNullOrEmpty(Trim(acctCtl.ClipText))
+			End If
+			If blank Then grid.SetCellValue(col, iRow, acctCtl.FormatAcct(acctCtl.FldPresetAllFields))
+		Next
+	End Sub
+
 	Private Sub Preset1099Flags(Optional ByRef LastRowOnly As Boolean = False)
 		If Not qgPV.Rows Is Nothing AndAlso qgPV.Rows.Count > 0 Then
 			Dim LastGridRow As Integer = qgPV.Rows.Count - 1

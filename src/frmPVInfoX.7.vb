@@ -24,7 +24,7 @@ Imports TELTANORSystem.TransactionRegister
 Imports TELTANORSystem.CashPayments
 Imports TELTANORSystem.BatchCodes
 Imports GlobalServerCalls.BatchControl
-Imports GlobalServerCalls.BatchRecord
+Imports CybeLia.GlobalServerCalls.BatchRecord
 Imports TELTANORSystem.ReceiptRegister
 Imports System.Text
 Imports TELTANORSystem.GLSerialization

@@ -16,6 +16,7 @@ Imports TELTANORNetRestClients.Helpers
 Imports TELTANORSystem.StringUtilities
 Imports TELTANORSystem.Databases
 Imports TELTANORSystem.Databases.GLDSYS
+Imports CybeLia.GlobalServerCalls
 
 
 Partial Public Class frmPVInfoX

@@ -22,14 +22,6 @@ Partial Public Class frmPVInfoX
 #End Region
 
 #Region "Properties"
-    Public Property ApplicationWritable As Boolean
-    Public Property AutonumberOn As Boolean
-
-    Public Property NodeWritable As Boolean
-
-
-    Public Property CurrPVRecord() As PVRecord
-
 #End Region
 
 #Region " Form Processing "
@@ -38,7 +30,7 @@ Partial Public Class frmPVInfoX
         ' Any exception stops the remaining steps and leaves the controls set so far as they are.
         Try
 
-            Dim bEditable As Boolean = theMode <> TELTANOREnumerations.DATA_FORM_MODE.ADD_MODE AndAlso ApplicationWritable
+            Dim bEditable As Boolean = theMode <> TELTANOREnumerations.DATA_FORM_MODE.READONLY_MODE AndAlso ApplicationWritable
             Dim bAbleToChange As Boolean = True
 
             ' SetFY must run before the fiscal-year comparison below. The autonumber lookup and
@@ -47,7 +39,7 @@ Partial Public Class frmPVInfoX
 
             ' A loaded voucher whose fiscal year differs from UserYear is locked. Editing, Change
             ' and Delete are all blocked, whatever the user's rights.
-            If theMode <> TELTANOREnumerations.DATA_FORM_MODE.OPEN_MODE Then
+            If theMode <> TELTANOREnumerations.DATA_FORM_MODE.ADD_MODE Then
                 If Not CurrPVRecord Is Nothing Then
                     If Not CurrPVRecord.HeaderRecord Is Nothing Then
                         If _currFY <> UserYear Then
@@ -67,9 +59,9 @@ Partial Public Class frmPVInfoX
 
             EnableDisableNavigation(True)
 
-            ' The voucher number is editable only in OPEN_MODE. The autonumber step below can lock
+            ' The voucher number is editable only in ADD_MODE. The autonumber step below can lock
             ' it again.
-            qtbPayvoucher.Editable = theMode = TELTANOREnumerations.DATA_FORM_MODE.OPEN_MODE
+            qtbPayvoucher.Editable = theMode = TELTANOREnumerations.DATA_FORM_MODE.ADD_MODE
             qtbPayvoucher.TabStop = True
 
             qtbDescription.Editable = bEditable
@@ -131,7 +123,7 @@ Partial Public Class frmPVInfoX
                 If qgPV.Editable Then PresetAccount(qgPV, qacAccount, COLN_AcctNumber, True)
                 tsmImport.Enabled = qgPV.Editable
                 tsbImport.Enabled = qgPV.Editable
-            ElseIf Me.Mode = TELTANOREnumerations.DATA_FORM_MODE.OPEN_MODE Then
+            ElseIf Me.Mode = TELTANOREnumerations.DATA_FORM_MODE.ADD_MODE Then
                 qgPV.Editable = bEditable
                 If qgPV.Columns.Count > 0 Then
                     qgPV.Columns(0).Visible = True
@@ -139,7 +131,7 @@ Partial Public Class frmPVInfoX
                 End If
                 If qgPV.Editable Then PresetAccount(qgPV, qacAccount, COLN_AcctNumber, True)
 
-                If Me.Mode = TELTANOREnumerations.DATA_FORM_MODE.OPEN_MODE Then
+                If Me.Mode = TELTANOREnumerations.DATA_FORM_MODE.ADD_MODE Then
                     Dim bAddNewRow As Boolean
                     If _PrefReuseBatch Then
                         SelectItemByString(qcbBatchNumber, ReuseBatch, True, True, -1)
@@ -204,7 +196,7 @@ Partial Public Class frmPVInfoX
             InspectMenuItem.Enabled = bEditable
 
             ' Add is offered only in ADD_MODE, and only with add rights and write access.
-            tsbAdd.Enabled = theMode = TELTANOREnumerations.DATA_FORM_MODE.ADD_MODE And UserSecurityManager.USERSEC_PVPYMT.CanAdd And ApplicationWritable And NodeWritable
+            tsbAdd.Enabled = theMode = TELTANOREnumerations.DATA_FORM_MODE.READONLY_MODE And UserSecurityManager.USERSEC_PVPYMT.CanAdd And ApplicationWritable And NodeWritable
             tsmAdd.Enabled = tsbAdd.Enabled
 
             ' Change is offered only while the voucher is shown read-only and its fiscal year
@@ -214,8 +206,8 @@ Partial Public Class frmPVInfoX
             If tsbChange.Enabled Then tsbChange.ToolTipText = STR_CHANGE
             ChangeMenuItem.Enabled = tsbChange.Enabled
 
-            ' Delete is never offered in OPEN_MODE.
-            tsbDelete.Enabled = bAbleToChange AndAlso UserSecurityManager.USERSEC_PVPYMT.CanDelete AndAlso Me.Mode <> TELTANOREnumerations.DATA_FORM_MODE.OPEN_MODE AndAlso ApplicationWritable AndAlso NodeWritable
+            ' Delete is never offered in ADD_MODE.
+            tsbDelete.Enabled = bAbleToChange AndAlso UserSecurityManager.USERSEC_PVPYMT.CanDelete AndAlso Me.Mode <> TELTANOREnumerations.DATA_FORM_MODE.ADD_MODE AndAlso ApplicationWritable AndAlso NodeWritable
             DeleteRecordMenuItem.Enabled = tsbDelete.Enabled
 
             EnableOverrideMenu()
@@ -226,9 +218,9 @@ Partial Public Class frmPVInfoX
                 DisplayMode(theMode, "")
             End If
 
-            ' This block runs last so that, in OPEN_MODE, its settings override the button and
+            ' This block runs last so that, in ADD_MODE, its settings override the button and
             ' menu states set above. Add, Change and Inspect always end up disabled here.
-            If _mode = TELTANOREnumerations.DATA_FORM_MODE.OPEN_MODE Then
+            If _mode = TELTANOREnumerations.DATA_FORM_MODE.ADD_MODE Then
                 AutonumberOn = GlobalServerCalls.IsAutonumberOn(UserDiNo, _currFY, "PV", "PVPYMT")
                 lblAuditInfo.Visible = False
                 qtbPayvoucher.Editable = Not AutonumberOn

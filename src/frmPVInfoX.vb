@@ -97,6 +97,12 @@ Partial Public Class frmPVInfoX
 
     Private _SkipValidation As Boolean
 
+    ''' <summary>
+    ''' Re-entry guard of GoToRecord, and the running number of ConsoleWriteLine's lines.
+    ''' </summary>
+    Private du As Boolean
+    Private dw As Integer
+
     'This window message shows up in the queue while the application
     'is minimized and a user is trying to shut down windows.
     'This is the message that is needed to overcome this problem

@@ -175,6 +175,21 @@ Partial Public Class frmPreferences
 
 
     ''' <summary>
+    ''' The description of a batch of the user's district and year: "" for no batch number, the
+    ''' loaded batch's description when it is that batch and no search is forced, otherwise the
+    ''' description read from the server, or "Batch not found".
+    ''' </summary>
+    Private Function GetBatchDescription(ByVal batchNo As String, ByVal forceSearch As Boolean) As String
+        If String.IsNullOrEmpty(Trim(batchNo)) Then Return ""
+        If Not forceSearch AndAlso _BatchData IsNot Nothing AndAlso Trim(_BatchData._batchNo) = Trim(batchNo) Then
+            Return Trim(_BatchData.strBatchDesc)
+        End If
+        Dim br As GlobalServerCalls.BatchRecord = GlobalServerCalls.GetBatchRecord(EntryPoint._MySocketProxy, New GlobalServerCalls.GetBatchRecordParms(TELTANORSystem.TELTANORNetBase.TELTANORClass.UserDiNo, TELTANORSystem.TELTANORNetBase.TELTANORClass.UserYear, Trim(batchNo)))
+        If br Is Nothing OrElse br.Value Is Nothing Then Return "Batch not found"
+        Return Trim(br.Value.Desc)
+    End Function
+
+    ''' <summary>
     ''' Writes every control back to the preference globals, then persists them. There is no Try
     ''' here, so an exception reaches the caller and SavePreferences is not called.
     ''' </summary>

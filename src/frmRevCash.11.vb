@@ -700,7 +700,7 @@ ShowErrors:
 
         Dim intErrorCount As Integer
         Dim intWarningCount As Integer
-        For Each err In colErrors
+        For Each err As Object In colErrors
             Dim err1 As ValidationError
             If err Is Nothing Then
                 ' A Nothing entry is replaced by a blank ValidationError, which the test below

@@ -75,9 +75,6 @@ Partial Public Class frmRevCash
         FullAccount = 2
     End Enum
 
-    Private Delegate Sub UpdateVendorTextDelegate(ByVal VendorNumber As String)
-    Private Delegate Sub UpdateAcctClassClipText(ByVal clipText As String)
-
     Private Sub tsbAttachments_Click(sender As Object, e As EventArgs) Handles tsbAttachments.Click, tsmAttachments.Click
 
         Dim rtc As String = String.Empty

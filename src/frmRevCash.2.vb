@@ -7,11 +7,11 @@ Imports TELTANORSystem.TELTANORNetBase.CoreRoutines
 Imports Documents.TELTANORDocuments
 Imports TELTANORSystem.ConstantsAndStructures
 Imports TELTANORSystem.QueryBuilders
-Imports GlobalServerCalls
+Imports CybeLia.GlobalServerCalls
 
 Partial Public Class frmRevCash
     Inherits System.Windows.Forms.Form
-    Implements TELTANORSystem.GUI.IDataForm
+    Implements IDataForm
 
     Private _NeedASearch As Boolean = False
     Dim booAcctError As Boolean = False

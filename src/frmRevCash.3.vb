@@ -17,9 +17,6 @@ Partial Public Class frmRevCash
 
     Private WithEvents _MessageForm As frmMessage
 
-    Public Property BatchNumber() As String
-    Public Property TransType() As String
-
 
     Public Function SaveData() As Boolean Implements IDataForm.SaveData
         Dim _msg As String = ""

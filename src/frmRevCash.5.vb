@@ -2,6 +2,7 @@ Imports System.ComponentModel
 Imports TELTANORSystem.ConstantsAndStructures
 Imports TELTANORSystem.TELTANORNetBase
 Imports TELTANORSystem.NET.WCFServicesWrapper
+Imports CybeLia.GlobalServerCalls
 
 Partial Public Class frmRevCash
     Inherits System.Windows.Forms.Form

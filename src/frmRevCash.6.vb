@@ -201,7 +201,7 @@ Partial Public Class frmRevCash
     End Sub
 
     Private Sub mnuOptions_SaveAndStay_Click(sender As Object, e As EventArgs) Handles mnuOptions_SaveAndStay.Click
-        Dim colActive As DataGridViewColumn
+        Dim colActive As Integer
         If _SaveEnabled Then
             _SaveEnabled = False
             EnableSaveButtons(False)

@@ -481,7 +481,7 @@ Partial Public Class frmRevCash
             ' Change is offered only when all four conditions hold: the application is writable,
             ' the user has the right, the transaction is unpaid, and it is in the logon fiscal
             ' year.
-            Me.tsbChange.Enabled = TELTANORSystem.SystemSecurityManager.IsApplicationWritable() AndAlso _RCPYMTUserSec.allowChangeUnpaidRC AndAlso IsRCUnpaid() AndAlso IsRCInTheLogonFY()
+            Me.tsbChange.Enabled = SystemSecurityManager.IsApplicationWritable() AndAlso _RCPYMTUserSec.allowChangeUnpaidRC AndAlso IsRCUnpaid() AndAlso IsRCInTheLogonFY()
             Me.tsbInspect.Enabled = False
             enableOthers = False
             enableTnxNo = False

@@ -1,7 +1,7 @@
 Imports TELTANORSystem
 Imports TELTANORSystem.GUI.Controls.TELTANORGridNET
 Imports qssnetbase
-Imports AccountsBulkValidation
+Imports CybeLia.AccountsBulkValidation
 Imports System.ComponentModel
 Imports System.Threading
 

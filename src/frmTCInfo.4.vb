@@ -8,6 +8,8 @@ Imports TELTANORSystem.DataAccess.Server.Global_Router
 
 Imports TELTANORSystem.Databases.GLDSYS
 Imports TELTANORSystem.Databases.Shared
+Imports CybeLia.GlobalServerCalls
+Imports TELTANORSystem.TELTANORNetBase
 
 #End Region
 

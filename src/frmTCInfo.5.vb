@@ -7,7 +7,7 @@ Imports TELTANORSystem.GUI.Controls.TELTANORAccountClass
 Imports TELTANORSystem.Databases.GLDSYS.Tables
 Imports TELTANORSystem.GUI.Controls.TELTANORDateTimePicker2
 Imports TELTANORSystem.ConstantsAndStructures.TELTANOREnumerations
-Imports GlobalServerCalls
+Imports CybeLia.GlobalServerCalls
 Imports TELTANORSystem.GUI.Reporting
 #End Region
 
@@ -823,7 +823,7 @@ Partial Public Class frmTCInfo
                 AP_DETAIL(APDetailCount).ApdtOverrideTrans = "N"
                 ' Only lines tagged W during the budget check in override mode are marked as
                 ' override transactions.
-                If _IsOverrideMode AndAlso Format(qgTC.Rows(Line).Tag, "") = "W" Then
+                If _IsOverrideMode AndAlso Microsoft.VisualBasic.Format(qgTC.Rows(Line).Tag, "") = "W" Then
                     AP_DETAIL(APDetailCount).ApdtOverrideTrans = "Y"
                 End If
 

@@ -47,28 +47,28 @@ Partial Public Class frmTCInfo
                             ' Each range string holds the minimum in its first 8 characters and
                             ' the maximum in its last 8, both trimmed. With exactly 16 characters,
                             ' the two halves are the two bounds.
-                            minRange11 = Trim(Left(_PVLURangeUserSec.range_one.ToString, 8))
-                            maxRange11 = Trim(Right(_PVLURangeUserSec.range_one.ToString, 8))
-                            minRange12 = Trim(Left(_PVLURangeUserSec.range_two.ToString, 8))
-                            maxRange12 = Trim(Right(_PVLURangeUserSec.range_two.ToString, 8))
-                            minRange13 = Trim(Left(_PVLURangeUserSec.range_three.ToString, 8))
-                            maxRange13 = Trim(Right(_PVLURangeUserSec.range_three.ToString, 8))
+                            minRange11 = Trim(Microsoft.VisualBasic.Left(_PVLURangeUserSec.range_one.ToString, 8))
+                            maxRange11 = Trim(Microsoft.VisualBasic.Right(_PVLURangeUserSec.range_one.ToString, 8))
+                            minRange12 = Trim(Microsoft.VisualBasic.Left(_PVLURangeUserSec.range_two.ToString, 8))
+                            maxRange12 = Trim(Microsoft.VisualBasic.Right(_PVLURangeUserSec.range_two.ToString, 8))
+                            minRange13 = Trim(Microsoft.VisualBasic.Left(_PVLURangeUserSec.range_three.ToString, 8))
+                            maxRange13 = Trim(Microsoft.VisualBasic.Right(_PVLURangeUserSec.range_three.ToString, 8))
                         Case 2
                             booRange2 = True
-                            minRange21 = Trim(Left(_PVLURangeUserSec.range_one.ToString, 8))
-                            maxRange21 = Trim(Right(_PVLURangeUserSec.range_one.ToString, 8))
-                            minRange22 = Trim(Left(_PVLURangeUserSec.range_two.ToString, 8))
-                            maxRange22 = Trim(Right(_PVLURangeUserSec.range_two.ToString, 8))
-                            minRange23 = Trim(Left(_PVLURangeUserSec.range_three.ToString, 8))
-                            maxRange23 = Trim(Right(_PVLURangeUserSec.range_three.ToString, 8))
+                            minRange21 = Trim(Microsoft.VisualBasic.Left(_PVLURangeUserSec.range_one.ToString, 8))
+                            maxRange21 = Trim(Microsoft.VisualBasic.Right(_PVLURangeUserSec.range_one.ToString, 8))
+                            minRange22 = Trim(Microsoft.VisualBasic.Left(_PVLURangeUserSec.range_two.ToString, 8))
+                            maxRange22 = Trim(Microsoft.VisualBasic.Right(_PVLURangeUserSec.range_two.ToString, 8))
+                            minRange23 = Trim(Microsoft.VisualBasic.Left(_PVLURangeUserSec.range_three.ToString, 8))
+                            maxRange23 = Trim(Microsoft.VisualBasic.Right(_PVLURangeUserSec.range_three.ToString, 8))
                         Case 3
                             booRange3 = True
-                            minRange31 = Trim(Left(_PVLURangeUserSec.range_one.ToString, 8))
-                            maxRange31 = Trim(Right(_PVLURangeUserSec.range_one.ToString, 8))
-                            minRange32 = Trim(Left(_PVLURangeUserSec.range_two.ToString, 8))
-                            maxRange32 = Trim(Right(_PVLURangeUserSec.range_two.ToString, 8))
-                            minRange33 = Trim(Left(_PVLURangeUserSec.range_three.ToString, 8))
-                            maxRange33 = Trim(Right(_PVLURangeUserSec.range_three.ToString, 8))
+                            minRange31 = Trim(Microsoft.VisualBasic.Left(_PVLURangeUserSec.range_one.ToString, 8))
+                            maxRange31 = Trim(Microsoft.VisualBasic.Right(_PVLURangeUserSec.range_one.ToString, 8))
+                            minRange32 = Trim(Microsoft.VisualBasic.Left(_PVLURangeUserSec.range_two.ToString, 8))
+                            maxRange32 = Trim(Microsoft.VisualBasic.Right(_PVLURangeUserSec.range_two.ToString, 8))
+                            minRange33 = Trim(Microsoft.VisualBasic.Left(_PVLURangeUserSec.range_three.ToString, 8))
+                            maxRange33 = Trim(Microsoft.VisualBasic.Right(_PVLURangeUserSec.range_three.ToString, 8))
                     End Select
                 End If
             Next x
@@ -339,7 +339,7 @@ Partial Public Class frmTCInfo
             ' gDefaultTaxRate is read as five digits: the first two are whole units and the last
             ' three are decimals. For example, "07250" becomes 07.250, a rate of 7.25. Only the
             ' first two and last three characters are used.
-            comFlag.Items.Add("Y - " & CDec(Left(gDefaultTaxRate, 2) & "." & Right(gDefaultTaxRate, 3)))
+            comFlag.Items.Add("Y - " & CDec(Microsoft.VisualBasic.Left(gDefaultTaxRate, 2) & "." & Microsoft.VisualBasic.Right(gDefaultTaxRate, 3)))
         End If
 
         ' try vendor to get use tax rates for combobox if any
@@ -523,7 +523,7 @@ Partial Public Class frmTCInfo
             ' default rate and the line rate. For example, with a default of "08000" (8.000), a
             ' rate of 7.25 and an amount of 100, the result is 7.25 / 1.0075, about 7.20. A line
             ' rate equal to the default gives the same result as the "Y" branch.
-            _uAmount = _uTrate / 100 * ndx / (1.0 + (CDec(Left(gDefaultTaxRate, 2) & "." & Right(gDefaultTaxRate, 3)) - _uTrate) / 100)
+            _uAmount = _uTrate / 100 * ndx / (1.0 + (CDec(Microsoft.VisualBasic.Left(gDefaultTaxRate, 2) & "." & Microsoft.VisualBasic.Right(gDefaultTaxRate, 3)) - _uTrate) / 100)
         End If
         qgTC.Rows(qgTC.CurrentRow.Index).Cells(COL_Seq_5).Value = _uAmount.ToString("C")
     End Sub

@@ -9,6 +9,7 @@ Imports TELTANORSystem.Databases.GLDSYS
 Imports TELTANORSystem.ConstantsAndStructures.TELTANOREnumerations
 Imports System.ComponentModel
 Imports System.Threading
+Imports CybeLia.GlobalServerCalls
 #End Region
 
 Partial Public Class frmTCInfo
@@ -78,6 +79,56 @@ Partial Public Class frmTCInfo
                         '.ApdtAmount contains F4 of credit card purchase which includes tax 
                         'ie 102.00 includes tax
                         .ApdtUAmount = .ApdtUTrate / 100 * (.ApdtAmount / (1 + (defaultUtaxRateAsDbl - .ApdtUTrate) / 100))
+                    End If
+                End If
+            End If
+        End With
+    End Sub
+
+    ''' <summary>
+    ''' Use tax of one grid line held in a PO_PAYMENT: flag "Y" takes the default rate, "1" and "2"
+    ''' the vendor's first or second rate when it is nonzero; any other flag leaves no tax. The
+    ''' liability object codes come from the option record, or from the vendor with its rate.
+    ''' </summary>
+    Private Sub ComputeUTaxPO(ByRef PaymentRec As PO_PAYMENT, ByVal VendorRec As GlobalServerCalls.VendorRecord)
+        With PaymentRec
+            .UTrate = 0
+            .UAmount = 0
+            .UOb2 = "00000000"
+            .UOb4 = "00000000"
+            If .Flag <> "N" Then
+                Dim defaultUtaxRateAsDbl As Double = GlobalServerCalls.GetDefaultTaxRate_PXENCM(_MySocketProxy, UserDiNo)
+                If .Flag = "Y" Then
+                    .UTrate = defaultUtaxRateAsDbl
+                    .UAmount = .UTrate * .Amount / 100
+                    Dim cssfOptions As GlobalServerCalls.CSSFOptionRecord = GlobalServerCalls.GetCSSFOptionRecord(_MySocketProxy)
+                    Try
+                        .UOb4 = cssfOptions.Value.UtLiabOb
+                        .UOb2 = cssfOptions.Value.UtLiabSo
+                    Catch ex As Exception
+                    End Try
+                ElseIf .Flag = "1" OrElse .Flag = "2" Then
+                    Dim cssfOptions As GlobalServerCalls.CSSFOptionRecord = GlobalServerCalls.GetCSSFOptionRecord(_MySocketProxy)
+                    Try
+                        .UOb4 = cssfOptions.Value.UtLiabOb
+                        .UOb2 = cssfOptions.Value.UtLiabSo
+                    Catch ex As Exception
+                    End Try
+                    If VendorRec IsNot Nothing Then
+                        If .Flag = "1" And VendorRec.Value.UTaxRate(0) <> 0 Then
+                            .UTrate = VendorRec.Value.UTaxRate(0)
+                            .UOb4 = VendorRec.Value.UTOb1
+                            .UOb2 = VendorRec.Value.UTSo1
+                        ElseIf .Flag = "2" And VendorRec.Value.UTaxRate(1) <> 0 Then
+                            .UTrate = VendorRec.Value.UTaxRate(1)
+                            .UOb4 = VendorRec.Value.UTOb2
+                            .UOb2 = VendorRec.Value.UTSo2
+                        End If
+                    End If
+                    If UserSecurityManager.USERSEC_APYUTX.APYUTXSwitch Then
+                        .UAmount = .UTrate * .Amount / 100
+                    Else
+                        .UAmount = .UTrate / 100 * (.Amount / (1 + (defaultUtaxRateAsDbl - .UTrate) / 100))
                     End If
                 End If
             End If

@@ -43,6 +43,11 @@ Partial Public Class frmTCInfo
 
     Private _SkipValidation As Boolean
 
+    ''' <summary>
+    ''' The open batches, fetched on first use by the batch selection and reused after.
+    ''' </summary>
+    Private ef As GlobalServerCalls.BatchMetaData()
+
 #Region "Private constants"
     ' Used to disable the "X"
     Private Const WM_CLOSE As Integer = &H10
@@ -127,6 +132,16 @@ Partial Public Class frmTCInfo
     Private Const C_COL_OVERDRAWNAMT As Integer = 9
     Private Const C_COL_REMAINBAL As Integer = 10
     Private Const C_COL_FUNDSTATUS As Integer = 11
+    ''' <summary>
+    ''' The same grid positions by sequence: 0 lookup, 1 account, 2 payment, 4 use tax flag, 5 use
+    ''' tax amount, 6 1099 flag.
+    ''' </summary>
+    Private Const COL_Seq_0 As Integer = C_COL_ACCTLOOKUP
+    Private Const COL_Seq_1 As Integer = C_COL_ACCTNUMBER
+    Private Const COL_Seq_2 As Integer = C_COL_PAYMENT
+    Private Const COL_Seq_4 As Integer = C_COL_USETAX
+    Private Const COL_Seq_5 As Integer = C_COL_USETAXAMT
+    Private Const COL_Seq_6 As Integer = C_COL_1099
     ''' <summary>
     ''' .NET custom format: one decimal digit is always shown, and a second only when it is not
     ''' zero. 12 gives "12.0", 3.5 gives "3.5", 3.456 rounds to "3.46", and 1234.5 gives "1234.5"

@@ -91,9 +91,9 @@ Public Class frmTestVendorDisplayControl
         txtDiscount.Text = UcVendorDisplay1.VendorDiscountPct.ToString
     End Sub
 
-    Private _currVendorRecord As TELTANORSystem.TELTANORNetBase.GlobalServerCalls.VendorRecord
-    Private _currVendorAddtlAddresses As SortedDictionary(Of String, TELTANORSystem.TELTANORNetBase.GlobalServerCalls.VendorAddtlAddressRecord)
-    Private _currVendorHoldMessageInfo As TELTANORSystem.TELTANORNetBase.GlobalServerCalls.VendorHoldMessageInfo
+    Private _currVendorRecord As GlobalServerCalls.VendorRecord
+    Private _currVendorAddtlAddresses As SortedDictionary(Of String, GlobalServerCalls.VendorAddtlAddressRecord)
+    Private _currVendorHoldMessageInfo As GlobalServerCalls.VendorHoldMessageInfo
 
     ''' <summary>
     ''' The record and addresses are kept in fields so they can be inspected later. Hold message
@@ -104,7 +104,7 @@ Public Class frmTestVendorDisplayControl
         _currVendorRecord = UcVendorDisplay1.CurrVendorRecord
         _currVendorAddtlAddresses = UcVendorDisplay1.CurrVendorAddtlAddresses
         txtEvent.AppendText("default 1099stuff=" & UcVendorDisplay1.The1099stuff & vbCrLf)
-        _currVendorHoldMessageInfo = UcVendorDisplay1.GetCurrVendorHoldMessageInfo(Apps.Payments.EntryPoint._MySocketProxy, TELTANORClass.UserDiNo, TELTANORClass.UserYear)
+        _currVendorHoldMessageInfo = UcVendorDisplay1.GetCurrVendorHoldMessageInfo(EntryPoint._MySocketProxy, TELTANORClass.UserDiNo, TELTANORClass.UserYear)
 
         ' OrElse short-circuits, so .Value is never read on Nothing. A record with no vendor
         ' number is logged the same way as no record.

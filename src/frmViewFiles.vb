@@ -96,7 +96,7 @@ Public Class frmViewFiles
         ' *******************************************************************************
         '   Set up status strip...
         ' *******************************************************************************
-        _SSManager = New TELTANORSystem.QSSNETBase.TELTANORStatusStripManager(Me)
+        _SSManager = New TELTANORSystem.TELTANORNetBase.TELTANORStatusStripManager(Me)
         ' Mode may be set before Load, while _SSManager is still Nothing and the setter's call
         ' fails silently. This call applies the current Mode once the manager exists.
         _SSManager.SetUpStatusStrips(True, True, True, True, False, True, True, True, True, ConstantsAndStructures.TELTANOREnumerations.TELTANORStatusStripMode.Edit, Mode)
@@ -458,7 +458,7 @@ Public Class frmViewFiles
 
         '  Load the Dist dropdown
         Try
-            Me.cboDistrict.DataSource = modViewFilesSupport._DistrictRecord.get_DistrictDropdown(TELTANORNetBase.TELTANORClass.UserYear, False, True)
+            Me.cboDistrict.DataSource = modViewFilesSupport._DistrictRecord.DistrictDropdown(TELTANORNetBase.TELTANORClass.UserYear, False, True)
             Me.cboDistrict.DisplayMember = "Display"
             Me.cboDistrict.ValueMember = "No"
             Me.cboDistrict.SelectedValue = TELTANORNetBase.TELTANORClass.UserDiNo

@@ -258,11 +258,11 @@ Public Class frmViewFilesQuick
     ''' AttachmentAdded reloads the grid once the upload form reports a new file.
     ''' </summary>
     Private Sub tsmImport_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuImport.Click, tsbImport.Click
-        Dim oUploadResults As frmUploadFileQuick
+        Dim oUploadResults As frmViewFilesUploadQuick
         _District = _AttachmentProcessing.District
         _Year = _AttachmentProcessing.Year
         ' "APY" is the same AppID that RefreshData and GetAttachmentData set on the processor.
-        oUploadResults = New frmUploadFileQuick(_District, _Year, "APY", _DocumentType, _DocumentNum, "")
+        oUploadResults = New frmViewFilesUploadQuick(_District, _Year, "APY", _DocumentType, _DocumentNum)
 
         AddHandler oUploadResults.AttachmentAdded, AddressOf AttachmentAdded
 

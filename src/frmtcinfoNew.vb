@@ -281,6 +281,11 @@ Partial Public Class frmTCInfo
     End Sub
 
     ''' <summary>
+    ''' True while cmdCentral runs a command.
+    ''' </summary>
+    Private ec As Boolean
+
+    ''' <summary>
     ''' Runs one toolbar or menu command by name. Unknown names do nothing.
     ''' </summary>
     Private Sub cmdCentral(ByVal strCommand As String)

@@ -6,6 +6,7 @@ Imports TELTANORSystem.TELTANORNetBase
 Imports TELTANORSystem.GUI.Controls
 Imports TELTANORSystem.GUI.Controls.SharedClasses
 Imports TELTANORSystem.Databases
+Imports CybeLia.GlobalServerCalls
 
 Public Class ucApproveTransaction
 
@@ -284,6 +285,44 @@ Public Class ucApproveTransaction
             If .Items.Count = 1 Then .SelectedIndex = 0
         End With
     End Sub
+
+    ''' <summary>
+    ''' Fills a district combo with the district numbers of the GLDSYS district master ("01"; the
+    ''' name is shown beside the combo), blankText first when withBlank, "00" for all districts
+    ''' when withAll, and selects the logon district.
+    ''' </summary>
+    Private Sub LoadDistrictDropdownGLDSYS(ByVal combo As TELTANORComboBox, ByVal withBlank As Boolean, ByVal withAll As Boolean, ByVal blankText As String)
+        Dim userDi As String = Trim(UserDiNo).PadLeft(2, "0"c)
+        Dim districts As New SortedSet(Of String)
+        combo.Items.Clear()
+        If withBlank Then combo.AddItem(New TELTANORListItem(blankText, ""))
+        If withAll Then combo.AddItem(New TELTANORListItem("00", "00"))
+        If EntryPoint._GLDSYSDistrictsDictionary Is Nothing Then
+            EntryPoint._GLDSYSDistrictsDictionary = GlobalServerCalls.GetGLDSYSDistrictsDictionary(EntryPoint._MySocketProxy)
+        End If
+        If EntryPoint._GLDSYSDistrictsDictionary IsNot Nothing Then
+            For Each d As GlobalServerCalls.GLDSYSDistrict In EntryPoint._GLDSYSDistrictsDictionary.Values
+                If IsNumeric(d.DistNo) Then districts.Add(CInt(d.DistNo).ToString("00"))
+            Next
+        End If
+        districts.Add(userDi)
+        For Each di As String In districts
+            combo.AddItem(New TELTANORListItem(di, di))
+        Next
+        SelectItemByTag(combo, userDi)
+    End Sub
+
+    ''' <summary>
+    ''' The name of a district for a year (a blank year means the user's year); "" when no such
+    ''' district is found.
+    ''' </summary>
+    Private Function GetDistrictName(ByVal District As String, ByVal Year As String) As String
+        If Trim(District) = "" Then Return ""
+        If Trim(Year) = "" Then Year = UserYear
+        Dim d As TELTANORSystem.Databases.GLDSYS.DISTRICT = GetDistrict(District, Year)
+        If d Is Nothing OrElse Val(d.No) <> Val(District) Then Return ""
+        Return Trim(d.Name)
+    End Function
 
     Private Sub LoadBatches()
         Me.qdlBatch.Items.Clear()

@@ -5,6 +5,7 @@ Imports TELTANORSystem.TELTANORNetBase.TELTANORClass
 Imports TELTANORSystem.TELTANORNetBase.CoreRoutines
 Imports TELTANORSystem.TELTANORNetBase.TELTANORGlobal
 Imports TELTANORSystem.Databases.GLDSYS
+Imports CybeLia.GlobalServerCalls
 
 Public Class ucCreditMemosResults
     Private Const C_CMD_CM = "06"    'AP Credit Memo Data

@@ -2,6 +2,7 @@ Imports System.ComponentModel
 Imports TELTANORSystem.TELTANORNetBase
 Imports TELTANORSystem.ConstantsAndStructures
 Imports TELTANORSystem.ConstantsAndStructures.TELTANORDataStructures
+Imports CybeLia.GlobalServerCalls
 
 Public Class ucLiabilitesResults
     ''' <summary>

@@ -62,11 +62,11 @@ Public Class ucPOXREFResults
         On Error Resume Next
 
         Dim columns = qgResults.Columns().Cast(Of DataGridViewColumn).ToList()
-        columns.ForEach(Sub(c)
+        For Each c In columns
                             If c.Frozen() Then
                                 c.HeaderCell.Style.BackColor = DefaultHederBackColor
                             End If
-                        End Sub)
+        Next
     End Sub
 
     Private Sub LaunchNotepad(ByVal docType As AttachmentDocType)

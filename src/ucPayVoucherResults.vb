@@ -10,6 +10,7 @@ Imports System.Windows.Forms
 
 Imports CybeLia.modGlobal
 Imports TELTANORSystem.ConstantsAndStructures
+Imports CybeLia.GlobalServerCalls
 #End Region
 
 Partial Public Class ucPayVoucherResults

@@ -42,6 +42,17 @@ Partial Public Class ucSearchPayablesResults
     ''' </summary>
     Private _RestoringColumnWidths As Boolean
 
+    ''' <summary>
+    ''' The results grid's column widths, read from the GENERAL setting UCCLRESULTSCOLUMNWIDTHS at
+    ''' load and kept for the session.
+    ''' </summary>
+    Friend Shared ucSearchPayablesResultsColumnWidths() As Integer
+
+    ''' <summary>
+    ''' When set, opening a payable goes straight to adding a payment on it.
+    ''' </summary>
+    Friend Shared _QuickPayCL As Boolean
+
     Public Event GridSelectionChanged(ByVal sender As Object, ByVal e As EventArgs)
 
     Property CurrFY() As String

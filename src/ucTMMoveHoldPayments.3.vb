@@ -1,6 +1,7 @@
 Imports TELTANORSystem.QSSNETBase
 Imports TELTANORSystem.GUI.Controls
 Imports CybeLia.EntryPoint
+Imports TELTANORSystem.TELTANORNetBase
 
 Partial Public Class ucTMMoveHoldPayments
     Inherits UserControl

@@ -4,6 +4,7 @@ Imports QSSNET.[Shared].Windows
 Imports QSSNET.[Shared].Security
 Imports QSSNET.[Shared].Utilities
 Imports CybeLia.PCL010Manager
+Imports CybeLia.UserSecurityManager
 
 Partial Public Class ucTMMoveHoldPayments
     Inherits System.Windows.Forms.UserControl

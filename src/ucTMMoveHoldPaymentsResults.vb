@@ -76,11 +76,11 @@ Public Class ucTMMoveHoldPaymentsResults
         End Set
     End Property
 
-    Property ResultsGrid() As TELTANORGridNET
+    Property ResultsGrid() As TELTANORSystem.GUI.Controls.TELTANORGridNET
         Get
             Return Me.qgResults
         End Get
-        Set(ByVal Value As TELTANORGridNET)
+        Set(ByVal Value As TELTANORSystem.GUI.Controls.TELTANORGridNET)
             Me.qgResults = Value
         End Set
     End Property
@@ -241,7 +241,7 @@ Public Class ucTMMoveHoldPaymentsResults
                 ' later calls, while a failure leaves the field Nothing so the next call tries
                 ' again.
                 _currBatchEnvironment = GlobalServerCalls.GetBatchEnvironments(_MySocketProxy,
-                    New GlobalServerCalls.GetBatchEnvironmentParms(TELTANORClass.UserDiNo, TELTANORClass.UserYear))(0)
+                    New GlobalServerCalls.GetBatchEnvironmentParms(TELTANORClass.UserDiNo, TELTANORClass.UserYear, False))(0)
 
             Catch ex As Exception
                 _currBatchEnvironment = Nothing
@@ -266,7 +266,7 @@ Public Class ucTMMoveHoldPaymentsResults
 
             ' only show batch information if it exists
             If (_currBatchEnvironment IsNot Nothing AndAlso
-                _currBatchEnvironment.BatchType <> GlobalServerCalls.BatchEnvironment.BatchType.NONE) Then
+                _currBatchEnvironment.BatchType <> GlobalServerCalls.BatchEnvironment.BatchTypes.NoBatching) Then
 
                 .Append(".  [Batch: ")
                 .Append(batchNumber)

@@ -815,6 +815,29 @@ Partial Public Class ucVendorDisplay
 #Region "********************************* Helper Functions *********************************"
 
     ''' <summary>
+    ''' The vendor's own name and address (not the remit ones), one line each, blank lines left
+    ''' out: name, address lines 1 to 3, then city, state and zip.
+    ''' </summary>
+    Private Function ResolvedVendorPrimaryNameAndAddress(ByVal vendor As TELTANORSystem.Databases.GLDSYS.VENDOR) As String
+        Dim lines As New List(Of String)
+        If vendor Is Nothing Then Return ""
+        lines.Add(Trim(vendor.Name))
+        lines.Add(Trim(vendor.Addr1))
+        lines.Add(Trim(vendor.Addr2))
+        lines.Add(Trim(vendor.Addr3))
+        lines.Add((Trim(vendor.City) & " " & Trim(vendor.State) & " " & Trim(vendor.Zip)).Trim)
+        lines.RemoveAll(Function(l As String) l = "")
+        Return String.Join(vbCrLf, lines.ToArray)
+    End Function
+
+    ''' <summary>
+    ''' Sets the text box to newWidth pixels wide; a width that is not positive leaves it as it is.
+    ''' </summary>
+    Private Sub WidenQtb(ByVal qtb As TELTANORSystem.GUI.Controls.TELTANORTextBox, ByVal newWidth As Integer)
+        If qtb IsNot Nothing AndAlso newWidth > 0 Then qtb.Width = newWidth
+    End Sub
+
+    ''' <summary>
     ''' Checks run in this order: no record, then the RC-only rule, then the RC-not-allowed rule,
     ''' then inactive. The first failure sets _InValidReason. Every failure except a missing record
     ''' also raises _Message.

@@ -1,6 +1,7 @@
 Imports TELTANORSystem.TELTANORNetBase
 Imports TELTANORSystem.GUI.Controls
 Imports TELTANORSystem.ConstantsAndStructures
+Imports CybeLia.GlobalServerCalls
 
 Public Class ucVendorDisplayLite
     Dim _CurrVendorRecord As VendorRecord

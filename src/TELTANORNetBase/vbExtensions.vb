@@ -2,7 +2,7 @@ Imports CybeLia
 Imports QSSNETBase
 Imports QSSNETShared
 
-Namespace Global.TELTANORNetBase
+Namespace Global.TELTANORSystem.TELTANORNetBase
 Public Module vbExtensions
 
     ''' <summary>

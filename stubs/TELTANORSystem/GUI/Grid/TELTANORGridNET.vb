@@ -1,0 +1,547 @@
+' Stand-in for outside code that can't be had: the framework's data grid (cell helpers, tabbing, output and import).
+Imports System.ComponentModel
+Imports System.IO
+Imports System.Text
+Imports TELTANORSystem.TELTANORNetBase
+
+Namespace TELTANORSystem.GUI.Controls
+
+    ''' <summary>
+    ''' A DataGridView with the framework's helpers: cells read and written by (column, row), row
+    ''' and cell navigation, fonts and row height set in one place, tabbing over read-only cells,
+    ''' a Dirty notice when the user changes a cell, grid output to a file and import of a user's
+    ''' text file (see TELTANORGridNET.Import.vb).
+    ''' </summary>
+    Partial Public Class TELTANORGridNET
+        Inherits DataGridView
+
+#Region "Enumerations"
+        Public Enum ColumnImportType
+            octAnyText
+            octNumberOnly
+            octApplicationFy
+            TextImport
+            NumberImport
+            Text
+            tString
+            tNumeric
+            tAcct
+            Account
+        End Enum
+
+        Public Enum GridColumnType
+            [Default]
+            None
+            NotSet
+            Standard
+            Normal
+            NormalColumn
+            SortOnClick
+            AlwaysBasicTextBox
+            Text
+            TextBox
+            colText
+            Name
+            Descriptive
+            DescriptionLookup
+            GridColumn
+            GridDefaultColumnTypes
+            DATA_COLUMN
+            [ReadOnly]
+            [Protected]
+            User
+            AccountNo
+            AcctDist
+            CreditMemo
+            PayVoucherDetail
+            PCL010_Detail
+            PO_REQ_GRID
+            Transactions
+        End Enum
+
+        ''' <summary>Designer values of ImportColumns: each means "no import columns defined yet".</summary>
+        Public Enum ImportColumnsOption
+            ProcessAllEnabledColumns = 0
+        End Enum
+
+        Public Enum ImportColumnLayout
+            ImportColumnsSpecifiedByUser = 0
+        End Enum
+
+        Public Enum qgImportColumnDefinitionJournal
+            ColumnsIgnored = 0
+        End Enum
+#End Region
+
+#Region "Events"
+        ''' <summary>Raised when the user changes the grid's data (Reason tells how).</summary>
+        Public Event Dirty(ByVal Reason As String)
+        ''' <summary>Raised when a column header is clicked, before the grid sorts.</summary>
+        Public Event BeforeColumSort(ByVal ColumnNumber As Integer, ByVal Cancel As Boolean)
+        ''' <summary>Raised after the grid sorted its rows.</summary>
+        Public Event AfterColumnSort()
+        ''' <summary>Raised while a cell the user edited is validated.</summary>
+        Public Event ValidateCell(ByVal Row As Integer, ByVal Column As Integer, ByVal Value As String, ByVal Cancel As Boolean)
+#End Region
+
+        Private _editable As Boolean = True
+        Private _gridFont As Font
+        Private _headerFont As Font
+        Private _gridBold As Boolean
+        Private _headerBold As Boolean
+        Private _wordWrap As Boolean
+        Private _userEditing As Boolean
+        Private ReadOnly _globalAccountClass As New TELTANORAccountClass
+        Private ReadOnly _globalMoneyTextBox As New TELTANORMoneyTextBoxControl
+
+#Region "Properties"
+        ''' <summary>Whether the user may change the grid; False refuses every edit and row deletion.</summary>
+        Public Property Editable As Boolean
+            Get
+                Return _editable
+            End Get
+            Set(ByVal value As Boolean)
+                _editable = value
+                If Not value AndAlso IsCurrentCellInEditMode Then EndEdit()
+            End Set
+        End Property
+
+        ''' <summary>The empty row at the bottom for adding rows (the grid's AllowUserToAddRows).</summary>
+        Public Property AllowAddNew As Boolean
+            Get
+                Return AllowUserToAddRows
+            End Get
+            Set(ByVal value As Boolean)
+                AllowUserToAddRows = value
+            End Set
+        End Property
+
+        ''' <summary>Height of every row, present and future.</summary>
+        Public Property RowHeight As Integer
+            Get
+                Return RowTemplate.Height
+            End Get
+            Set(ByVal value As Integer)
+                If value <= 0 Then Return
+                RowTemplate.Height = value
+                For Each r As DataGridViewRow In Rows
+                    r.Height = value
+                Next
+            End Set
+        End Property
+
+        ''' <summary>Font of the cells (made bold by GridBold).</summary>
+        Public Property GridFont As Font
+            Get
+                Return If(_gridFont, DefaultCellStyle.Font)
+            End Get
+            Set(ByVal value As Font)
+                _gridFont = value
+                ApplyFonts()
+            End Set
+        End Property
+
+        ''' <summary>Font of the column headers (made bold by HeaderBold).</summary>
+        Public Property HeaderFont As Font
+            Get
+                Return If(_headerFont, ColumnHeadersDefaultCellStyle.Font)
+            End Get
+            Set(ByVal value As Font)
+                _headerFont = value
+                ApplyFonts()
+            End Set
+        End Property
+
+        Public Property GridBold As Boolean
+            Get
+                Return _gridBold
+            End Get
+            Set(ByVal value As Boolean)
+                _gridBold = value
+                ApplyFonts()
+            End Set
+        End Property
+
+        Public Property HeaderBold As Boolean
+            Get
+                Return _headerBold
+            End Get
+            Set(ByVal value As Boolean)
+                _headerBold = value
+                ApplyFonts()
+            End Set
+        End Property
+
+        ''' <summary>Whether cell text wraps onto more lines.</summary>
+        Public Property WordWrap As Boolean
+            Get
+                Return _wordWrap
+            End Get
+            Set(ByVal value As Boolean)
+                _wordWrap = value
+                DefaultCellStyle.WrapMode = If(value, DataGridViewTriState.True, DataGridViewTriState.False)
+            End Set
+        End Property
+
+        ''' <summary>Tab and Shift+Tab step over read-only and hidden cells.</summary>
+        Public Property AutoTabInReadOnlyCell As Boolean
+        ''' <summary>A right click makes the clicked cell the current one.</summary>
+        Public Property ChangeCellOnRightClick As Boolean
+        Public Property ColumnType As GridColumnType
+        Public Property GrowingCombo As Boolean
+        Public Property SmartCombo As Boolean
+        Public Property InterceptTabs As Boolean
+        Public Property ProcessBackTabKeyPressed As Boolean
+        Public Property JustCalculateNoOfPages As Boolean
+        Public Property Persistence As Boolean
+        Public Property PresetNewAccountClassColumnWithWildCards As Boolean
+        ''' <summary>The folder OutputGrid offers first.</summary>
+        Public Property FileSaveLocation As String
+        ''' <summary>The district record (GLDSYS.DISTRICT) whose account layout the grid's account columns use.</summary>
+        Public Property GlobalGLDSYSDistrict As IMasterfileRetriever
+
+        ''' <summary>Account layout for the grid's account columns; set up by the form when the district is not enough.</summary>
+        <Browsable(False), DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)>
+        Public ReadOnly Property GlobalAccountClass As TELTANORAccountClass
+            Get
+                Return _globalAccountClass
+            End Get
+        End Property
+
+        ''' <summary>Money settings for the grid's money columns.</summary>
+        <Browsable(False), DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)>
+        Public ReadOnly Property GlobalMoneyTextBox As TELTANORMoneyTextBoxControl
+            Get
+                Return _globalMoneyTextBox
+            End Get
+        End Property
+
+        ''' <summary>Column index of the current cell, -1 when there is none.</summary>
+        Public ReadOnly Property ColIndex As Integer
+            Get
+                Return GetCurrentColumn()
+            End Get
+        End Property
+
+        ''' <summary>Row index of the current cell, -1 when there is none.</summary>
+        Public ReadOnly Property RowIndex As Integer
+            Get
+                Return GetCurrentRow()
+            End Get
+        End Property
+#End Region
+
+#Region "Cells and rows"
+        ''' <summary>The value of cell (column, row); Nothing when the cell does not exist.</summary>
+        Public Function GetCellValue(ByVal column As Object, ByVal row As Integer) As Object
+            Dim c As Integer = ColumnOf(column)
+            If c < 0 OrElse row < 0 OrElse row >= RowCount Then Return Nothing
+            Return Rows(row).Cells(c).Value
+        End Function
+
+        ''' <summary>Puts value into cell (column, row), and into the editor too when that cell is being edited.</summary>
+        Public Sub SetCellValue(ByVal column As Object, ByVal row As Integer, ByVal value As Object)
+            Dim c As Integer = ColumnOf(column)
+            If c < 0 OrElse row < 0 OrElse row >= RowCount Then Return
+            ' A bound grid's new row has no list item yet (a grid makes one when the row is entered): make it first.
+            If Rows(row).IsNewRow AndAlso DataSource IsNot Nothing AndAlso Columns(c).IsDataBound Then CType(BindingContext(DataSource, DataMember), CurrencyManager).AddNew()
+            Dim cell As DataGridViewCell = Rows(row).Cells(c)
+            If IsCurrentCellInEditMode AndAlso cell Is CurrentCell AndAlso EditingControl IsNot Nothing Then
+                EditingControl.Text = If(value Is Nothing, "", value.ToString)
+            End If
+            If TypeOf cell Is DataGridViewComboBoxCell AndAlso value IsNot Nothing Then
+                Dim combo As DataGridViewComboBoxCell = DirectCast(cell, DataGridViewComboBoxCell)
+                If combo.DataSource Is Nothing AndAlso Not combo.Items.Contains(value) Then combo.Items.Add(value)
+            End If
+            cell.Value = value
+        End Sub
+
+        Private Function ColumnOf(ByVal column As Object) As Integer
+            If column Is Nothing Then Return -1
+            If TypeOf column Is String Then
+                If Not Columns.Contains(CStr(column)) Then Return -1
+                Return Columns(CStr(column)).Index
+            End If
+            If TypeOf column Is DataGridViewColumn Then Return DirectCast(column, DataGridViewColumn).Index
+            Dim c As Integer = CInt(column)
+            Return If(c >= 0 AndAlso c < ColumnCount, c, -1)
+        End Function
+
+        ''' <summary>Row index of the current cell, -1 when there is none.</summary>
+        Public Function GetCurrentRow() As Integer
+            Return If(CurrentCell Is Nothing, -1, CurrentCell.RowIndex)
+        End Function
+
+        ''' <summary>Column index of the current cell, -1 when there is none.</summary>
+        Public Function GetCurrentColumn() As Integer
+            Return If(CurrentCell Is Nothing, -1, CurrentCell.ColumnIndex)
+        End Function
+
+        ''' <summary>All rows, the empty add-row included.</summary>
+        Public Function GetTotalRows() As Integer
+            Return RowCount
+        End Function
+
+        Public Function GetTotalColumns() As Integer
+            Return ColumnCount
+        End Function
+
+        ''' <summary>Makes row the current row, keeping the current column where it can.</summary>
+        Public Sub GoToRow(ByVal row As Integer)
+            If row < 0 OrElse row >= RowCount Then Return
+            Dim c As Integer = GetCurrentColumn()
+            If c < 0 OrElse Not Columns(c).Visible Then c = FirstVisibleColumn()
+            If c < 0 Then Return
+            CurrentCell = Rows(row).Cells(c)
+        End Sub
+
+        ''' <summary>Makes cell (column, row) current; with setFocus the grid takes the focus and starts editing it.</summary>
+        Public Sub GotoCell(ByVal row As Integer, ByVal column As Integer, Optional ByVal setFocus As Boolean = False)
+            If row < 0 OrElse row >= RowCount OrElse column < 0 OrElse column >= ColumnCount Then Return
+            If Not Columns(column).Visible Then Return
+            CurrentCell = Rows(row).Cells(column)
+            If setFocus Then
+                Focus()
+                If _editable AndAlso Not CurrentCell.ReadOnly Then BeginEdit(True)
+            End If
+        End Sub
+
+        ''' <summary>Scrolls so that row is the first row shown.</summary>
+        Public Sub TopDisplayRow(ByVal row As Integer)
+            If row >= 0 AndAlso row < RowCount AndAlso Rows(row).Visible Then FirstDisplayedScrollingRowIndex = row
+        End Sub
+
+        ''' <summary>Adds count empty rows (before the add-row when there is one).</summary>
+        Public Sub AddRow(Optional ByVal count As Integer = 1)
+            If count <= 0 OrElse ColumnCount = 0 Then Return
+            Dim table As DataTable = BoundTable()
+            If table IsNot Nothing Then
+                For i As Integer = 1 To count
+                    table.Rows.Add(table.NewRow())
+                Next
+            Else
+                Rows.Add(count)
+            End If
+        End Sub
+
+        ''' <summary>Removes row number row.</summary>
+        Public Sub RemoveRow(ByVal row As Integer)
+            If row < 0 OrElse row >= RowCount OrElse Rows(row).IsNewRow Then Return
+            Rows.RemoveAt(row)
+        End Sub
+
+        Public Sub RemoveRow(ByVal row As DataGridViewRow)
+            If row Is Nothing OrElse row.IsNewRow OrElse row.DataGridView IsNot Me Then Return
+            Rows.Remove(row)
+        End Sub
+
+        ''' <summary>Removes every row (a bound table loses its rows).</summary>
+        Public Sub ClearGrid()
+            If IsCurrentCellInEditMode Then CancelEdit()
+            Dim table As DataTable = BoundTable()
+            If table IsNot Nothing Then
+                table.Rows.Clear()
+            ElseIf DataSource Is Nothing Then
+                Rows.Clear()
+            End If
+        End Sub
+
+        Private Function BoundTable() As DataTable
+            If DataSource Is Nothing Then Return Nothing
+            Dim src As Object = DataSource
+            Dim member As String = DataMember
+            If TypeOf src Is BindingSource Then
+                member = DirectCast(src, BindingSource).DataMember
+                src = DirectCast(src, BindingSource).DataSource
+            End If
+            If TypeOf src Is DataTable Then Return DirectCast(src, DataTable)
+            If TypeOf src Is DataView Then Return DirectCast(src, DataView).Table
+            If TypeOf src Is DataSet Then
+                Dim ds As DataSet = DirectCast(src, DataSet)
+                If Not String.IsNullOrEmpty(member) AndAlso ds.Tables.Contains(member) Then Return ds.Tables(member)
+                If ds.Tables.Count > 0 Then Return ds.Tables(0)
+            End If
+            Return Nothing
+        End Function
+
+        Public Function GetColumnWidths() As Integer()
+            Dim widths(ColumnCount - 1) As Integer
+            For i As Integer = 0 To ColumnCount - 1
+                widths(i) = Columns(i).Width
+            Next
+            Return widths
+        End Function
+
+        Public Sub ChangeAColumnsBackColor(ByVal column As Integer, ByVal color As Color)
+            If column >= 0 AndAlso column < ColumnCount Then Columns(column).DefaultCellStyle.BackColor = color
+        End Sub
+
+        Public Sub ChangeARowsBackColor(ByVal row As Integer, ByVal color As Color)
+            If row >= 0 AndAlso row < RowCount Then Rows(row).DefaultCellStyle.BackColor = color
+        End Sub
+
+        Public Sub ChangeARowsForeColor(ByVal row As Integer, ByVal color As Color)
+            If row >= 0 AndAlso row < RowCount Then Rows(row).DefaultCellStyle.ForeColor = color
+        End Sub
+
+        Private Function FirstVisibleColumn() As Integer
+            Dim col As DataGridViewColumn = Columns.GetFirstColumn(DataGridViewElementStates.Visible)
+            Return If(col Is Nothing, -1, col.Index)
+        End Function
+
+        Private Sub ApplyFonts()
+            If _gridFont IsNot Nothing Then DefaultCellStyle.Font = New Font(_gridFont, If(_gridBold, _gridFont.Style Or FontStyle.Bold, _gridFont.Style And Not FontStyle.Bold))
+            If _headerFont IsNot Nothing Then ColumnHeadersDefaultCellStyle.Font = New Font(_headerFont, If(_headerBold, _headerFont.Style Or FontStyle.Bold, _headerFont.Style And Not FontStyle.Bold))
+        End Sub
+#End Region
+
+#Region "Grid output"
+        ''' <summary>The folder output goes to when FileSaveLocation names none: the user's documents.</summary>
+        Public Function GetDefaultFileSaveLocation() As String
+            Dim folder As String = Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments)
+            If String.IsNullOrEmpty(folder) Then folder = Environment.GetFolderPath(Environment.SpecialFolder.UserProfile)
+            Return folder
+        End Function
+
+        ''' <summary>Writes the shown columns and rows to a comma-separated file the user names.</summary>
+        Public Sub OutputGrid()
+            If IsCurrentCellInEditMode Then EndEdit()
+            Using dlg As New SaveFileDialog
+                dlg.Filter = "Comma separated (*.csv)|*.csv|Text (*.txt)|*.txt"
+                dlg.FileName = If(String.IsNullOrEmpty(Name), "Grid", Name) & ".csv"
+                Dim folder As String = If(String.IsNullOrEmpty(FileSaveLocation), GetDefaultFileSaveLocation(), FileSaveLocation)
+                If Directory.Exists(folder) Then dlg.InitialDirectory = folder
+                If dlg.ShowDialog(FindForm()) <> DialogResult.OK Then Return
+                File.WriteAllText(dlg.FileName, GridAsText(","), Encoding.UTF8)
+                FileSaveLocation = Path.GetDirectoryName(dlg.FileName)
+            End Using
+        End Sub
+
+        ''' <summary>Header line and one line per row of the visible columns in display order, fields quoted where needed.</summary>
+        Friend Function GridAsText(ByVal separator As String) As String
+            Dim cols As List(Of DataGridViewColumn) = Columns.Cast(Of DataGridViewColumn)().Where(Function(c) c.Visible).OrderBy(Function(c) c.DisplayIndex).ToList()
+            Dim sb As New StringBuilder
+            sb.AppendLine(String.Join(separator, cols.Select(Function(c) Quote(c.HeaderText, separator))))
+            For Each r As DataGridViewRow In Rows
+                If r.IsNewRow Then Continue For
+                sb.AppendLine(String.Join(separator, cols.Select(Function(c) Quote(Convert.ToString(r.Cells(c.Index).FormattedValue), separator))))
+            Next
+            Return sb.ToString()
+        End Function
+
+        Private Shared Function Quote(ByVal s As String, ByVal separator As String) As String
+            If s Is Nothing Then Return ""
+            If s.Contains(separator) OrElse s.Contains("""") OrElse s.Contains(vbCr) OrElse s.Contains(vbLf) Then Return """" & s.Replace("""", """""") & """"
+            Return s
+        End Function
+#End Region
+
+#Region "Behaviour"
+        Protected Overrides Sub OnCellBeginEdit(ByVal e As DataGridViewCellCancelEventArgs)
+            If Not _editable Then
+                e.Cancel = True
+                Return
+            End If
+            _userEditing = True
+            MyBase.OnCellBeginEdit(e)
+        End Sub
+
+        Protected Overrides Sub OnCellEndEdit(ByVal e As DataGridViewCellEventArgs)
+            MyBase.OnCellEndEdit(e)
+            _userEditing = False
+        End Sub
+
+        Protected Overrides Sub OnCellValueChanged(ByVal e As DataGridViewCellEventArgs)
+            MyBase.OnCellValueChanged(e)
+            If _userEditing AndAlso e.RowIndex >= 0 Then RaiseEvent Dirty("CellChanged")
+        End Sub
+
+        Protected Overrides Sub OnCurrentCellDirtyStateChanged(ByVal e As EventArgs)
+            MyBase.OnCurrentCellDirtyStateChanged(e)
+            ' check boxes and combo boxes change their value at once, so commit them now
+            If IsCurrentCellDirty AndAlso (TypeOf CurrentCell Is DataGridViewCheckBoxCell OrElse TypeOf CurrentCell Is DataGridViewComboBoxCell) Then
+                CommitEdit(DataGridViewDataErrorContexts.Commit)
+            End If
+        End Sub
+
+        Protected Overrides Sub OnUserDeletingRow(ByVal e As DataGridViewRowCancelEventArgs)
+            If Not _editable Then e.Cancel = True
+            MyBase.OnUserDeletingRow(e)
+        End Sub
+
+        Protected Overrides Sub OnUserDeletedRow(ByVal e As DataGridViewRowEventArgs)
+            MyBase.OnUserDeletedRow(e)
+            RaiseEvent Dirty("RowDeleted")
+        End Sub
+
+        Protected Overrides Sub OnUserAddedRow(ByVal e As DataGridViewRowEventArgs)
+            MyBase.OnUserAddedRow(e)
+            RaiseEvent Dirty("RowAdded")
+        End Sub
+
+        Protected Overrides Sub OnCellValidating(ByVal e As DataGridViewCellValidatingEventArgs)
+            MyBase.OnCellValidating(e)
+            If _userEditing AndAlso Not e.Cancel Then RaiseEvent ValidateCell(e.RowIndex, e.ColumnIndex, Convert.ToString(e.FormattedValue), False)
+        End Sub
+
+        Protected Overrides Sub OnColumnHeaderMouseClick(ByVal e As DataGridViewCellMouseEventArgs)
+            If e.ColumnIndex >= 0 AndAlso Columns(e.ColumnIndex).SortMode <> DataGridViewColumnSortMode.NotSortable Then
+                RaiseEvent BeforeColumSort(e.ColumnIndex, False)
+            End If
+            MyBase.OnColumnHeaderMouseClick(e)
+        End Sub
+
+        Protected Overrides Sub OnSorted(ByVal e As EventArgs)
+            MyBase.OnSorted(e)
+            RaiseEvent AfterColumnSort()
+        End Sub
+
+        ''' <summary>Row post-paint handlers draw with the row's inherited font; under Mono it may come without one, so the grid's is given.</summary>
+        Protected Overrides Sub OnRowPostPaint(ByVal e As DataGridViewRowPostPaintEventArgs)
+            If e.InheritedRowStyle IsNot Nothing AndAlso e.InheritedRowStyle.Font Is Nothing Then e.InheritedRowStyle.Font = If(DefaultCellStyle.Font, Font)
+            MyBase.OnRowPostPaint(e)
+        End Sub
+
+        Protected Overrides Sub OnCellMouseDown(ByVal e As DataGridViewCellMouseEventArgs)
+            If ChangeCellOnRightClick AndAlso e.Button = MouseButtons.Right AndAlso e.RowIndex >= 0 AndAlso e.ColumnIndex >= 0 Then
+                If Columns(e.ColumnIndex).Visible Then CurrentCell = Rows(e.RowIndex).Cells(e.ColumnIndex)
+            End If
+            MyBase.OnCellMouseDown(e)
+        End Sub
+
+        Protected Overrides Function ProcessDialogKey(ByVal keyData As Keys) As Boolean
+            If (keyData And Keys.KeyCode) = Keys.Tab AndAlso (keyData And (Keys.Control Or Keys.Alt)) = Keys.None AndAlso TabToNextCell((keyData And Keys.Shift) = Keys.Shift) Then Return True
+            Return MyBase.ProcessDialogKey(keyData)
+        End Function
+
+        Protected Overrides Function ProcessDataGridViewKey(ByVal e As KeyEventArgs) As Boolean
+            If e.KeyCode = Keys.Tab AndAlso Not e.Control AndAlso Not e.Alt AndAlso TabToNextCell(e.Shift) Then Return True
+            Return MyBase.ProcessDataGridViewKey(e)
+        End Function
+
+        ''' <summary>With AutoTabInReadOnlyCell, moves to the next (previous) visible cell that can be edited; False when there is none, so the focus leaves the grid.</summary>
+        Private Function TabToNextCell(ByVal back As Boolean) As Boolean
+            If Not AutoTabInReadOnlyCell OrElse CurrentCell Is Nothing Then Return False
+            Dim cols As List(Of DataGridViewColumn) = Columns.Cast(Of DataGridViewColumn)().Where(Function(c) c.Visible).OrderBy(Function(c) c.DisplayIndex).ToList()
+            If cols.Count = 0 Then Return False
+            Dim row As Integer = CurrentCell.RowIndex
+            Dim pos As Integer = cols.IndexOf(Columns(CurrentCell.ColumnIndex))
+            Do
+                pos += If(back, -1, 1)
+                If pos >= cols.Count Then pos = 0 : row += 1
+                If pos < 0 Then pos = cols.Count - 1 : row -= 1
+                If row < 0 OrElse row >= RowCount Then Return False
+                If Not Rows(row).Visible Then Continue Do
+                Dim cell As DataGridViewCell = Rows(row).Cells(cols(pos).Index)
+                If Not cell.ReadOnly Then
+                    If IsCurrentCellInEditMode AndAlso Not EndEdit() Then Return True
+                    CurrentCell = cell
+                    Return True
+                End If
+            Loop
+        End Function
+#End Region
+
+    End Class
+
+End Namespace

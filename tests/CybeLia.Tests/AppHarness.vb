@@ -1,0 +1,123 @@
+Imports System.IO
+Imports System.Threading
+
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+''' <summary>
+''' Starts the program once, as a user does (EntryPoint.main), on its own STA thread against the tests'
+''' data folder, and runs test steps on that thread through the main window's message loop.
+''' </summary>
+Public NotInheritable Class AppHarness
+
+    Private Shared _thread As Thread
+    Private Shared _startError As Exception
+    Private Shared ReadOnly _lock As New Object
+
+    ''' <summary>The tests' own small data folder (copied beside the test assembly).</summary>
+    Public Shared ReadOnly Property DataFolder As String
+        Get
+            Return Path.Combine(Path.GetDirectoryName(New Uri(GetType(AppHarness).Assembly.CodeBase).LocalPath), "data")
+        End Get
+    End Property
+
+    ''' <summary>The running main window; starts the program on first use.</summary>
+    Public Shared Function MainForm() As CybeLia.frmMain
+        SyncLock _lock
+            If _thread Is Nothing Then
+                ' Settings go to a folder of this run, so a test never reads a developer's saved settings.
+                Environment.SetEnvironmentVariable("HOME", Path.Combine(Path.GetTempPath(), "cybelia-tests-" & Process.GetCurrentProcess().Id))
+                _thread = New Thread(Sub()
+                                         Try
+                                             CybeLia.EntryPoint.main(New String() {"DATA=" & DataFolder})
+                                         Catch ex As Exception
+                                             _startError = ex
+                                         End Try
+                                     End Sub)
+                _thread.SetApartmentState(ApartmentState.STA)
+                _thread.IsBackground = True
+                _thread.Start()
+            End If
+        End SyncLock
+        Dim until As Date = Date.Now.AddSeconds(120)
+        Do
+            Dim f = CybeLia.EntryPoint._mainForm
+            If f IsNot Nothing AndAlso f.IsHandleCreated AndAlso f.Visible Then
+                If _dialogTimer Is Nothing Then f.Invoke(New Action(AddressOf StartDialogTimer))
+                Return f
+            End If
+            If _startError IsNot Nothing Then Throw New Exception("The program failed to start", _startError)
+            If Not _thread.IsAlive Then Throw New Exception("The program ended before showing its main window")
+            Thread.Sleep(50)
+        Loop While Date.Now < until
+        Throw New TimeoutException("The main window did not show")
+    End Function
+
+    ''' <summary>Runs a step on the program's UI thread and returns its result.</summary>
+    Public Shared Function Run(Of T)(ByVal fn As Func(Of T)) As T
+        Dim f = MainForm()
+        Return CType(f.Invoke(fn), T)
+    End Function
+
+    Public Shared Sub Run(ByVal action As Action)
+        Dim f = MainForm()
+        f.Invoke(action)
+    End Sub
+
+#Region "Message boxes and modal dialogs"
+
+    Private Shared _dialogTimer As System.Windows.Forms.Timer
+
+    ''' <summary>The texts of the message boxes the program showed, oldest first.</summary>
+    Public Shared ReadOnly Messages As New List(Of String)
+
+    ''' <summary>Answers for the next message boxes, in order; when empty, Yes/OK is given.</summary>
+    Public Shared ReadOnly Answers As New Queue(Of DialogResult)
+
+    ''' <summary>Called for every other modal form; returns True when it has closed or handled it.</summary>
+    Public Shared Property DialogHandler As Func(Of Form, Boolean)
+
+    Private Shared Sub StartDialogTimer()
+        _dialogTimer = New System.Windows.Forms.Timer With {.Interval = 100}
+        AddHandler _dialogTimer.Tick, AddressOf AnswerDialogs
+        _dialogTimer.Start()
+    End Sub
+
+    ''' <summary>A message box blocks the UI thread in its own loop, where this timer still ticks and answers it.</summary>
+    Private Shared Sub AnswerDialogs(ByVal sender As Object, ByVal e As EventArgs)
+        For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray()
+            If f.GetType().Name = "MessageBoxForm" Then
+                Dim flags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+                SyncLock Messages
+                    Messages.Add(CStr(f.GetType().GetField("msgbox_text", flags).GetValue(f)))
+                End SyncLock
+                Dim buttons = CType(f.GetType().GetField("msgbox_buttons", flags).GetValue(f), MessageBoxButtons)
+                If Answers.Count > 0 Then
+                    f.DialogResult = Answers.Dequeue()
+                ElseIf buttons = MessageBoxButtons.YesNo OrElse buttons = MessageBoxButtons.YesNoCancel Then
+                    f.DialogResult = DialogResult.Yes
+                Else
+                    f.DialogResult = DialogResult.OK
+                End If
+            ElseIf f.Modal AndAlso DialogHandler IsNot Nothing Then
+                DialogHandler.Invoke(f)
+            End If
+        Next
+    End Sub
+
+    ''' <summary>The last message box text, or "" when none was shown since ClearMessages.</summary>
+    Public Shared Function LastMessage() As String
+        SyncLock Messages
+            Return If(Messages.Count = 0, "", Messages(Messages.Count - 1))
+        End SyncLock
+    End Function
+
+    Public Shared Sub ClearMessages()
+        SyncLock Messages
+            Messages.Clear()
+        End SyncLock
+        Answers.Clear()
+    End Sub
+
+#End Region
+
+End Class
