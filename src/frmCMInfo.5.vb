@@ -345,7 +345,7 @@ Partial Public Class frmCMInfo
             tmpData(ChunkCount) = ""
 
             For iDetailRec As Integer = 0 To qgCM.RowCount - RowAdjustment
-
+                tmpPVDetailRecord(iDetailRec) = New GLDSYS.D_AP_DETAIL(Nothing)
                 tmpPVDetailRecord(iDetailRec).ApdtRefDist = TELTANORClass.UserDiNo
                 tmpPVDetailRecord(iDetailRec).ApdtRefYear = TELTANORClass.UserYear
                 tmpPVDetailRecord(iDetailRec).ApdtRefType = "CM"

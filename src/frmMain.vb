@@ -560,8 +560,24 @@ Public Class frmMain
                     FillPayables(PCL010Manager.SearchPayables(_MySocketProxy, spec, node))
                 Case "AP"
                     If _APPTCDData Is Nothing Then _APPTCDData = New APPTCDInfo
-                    _APPTCDData.Search(_MySocketProxy, ucApproveTransaction.GetSearchParms())
-                    ucApproveTransactionResults.qgResults.DataSource = If(_APPTCDData.SearchDataAsDataset Is Nothing, Nothing, _APPTCDData.SearchDataAsDataset.Tables("APTransactions"))
+                    ucApproveTransaction.SaveSearchSettings()
+                    Dim apParms As APPTCDInfo.APPTCDSearchParms = ucApproveTransaction.GetSearchParms()
+                    Dim apMsg As String = ""
+                    If Not apParms.IsValid(apMsg) Then
+                        DisplayStatus(apMsg.Trim, "", True, False)
+                        Exit Select
+                    End If
+                    _APPTCDData.Search(_MySocketProxy, apParms)
+                    With ucApproveTransactionResults
+                        .CurrDi = apParms.DiNo : .CurrFY = apParms.Year : .SearchStatus = Trim(apParms.Status)
+                        .qgResults.DataSource = If(_APPTCDData.SearchDataAsDataset Is Nothing, Nothing, _APPTCDData.SearchDataAsDataset.Tables("APTransactions"))
+                        .RecordsFound = .qgResults.RowCount > 0
+                        If .qgResults.RowCount = 0 Then
+                            DisplayStatus(If(APPTCDInfo._GetAPTransactionsResultErrorMsg <> "", APPTCDInfo._GetAPTransactionsResultErrorMsg, "No records found"))
+                        Else
+                            DisplayStatus("Received " & .qgResults.RowCount & " record" & If(.qgResults.RowCount = 1, "", "s"))
+                        End If
+                    End With
                 Case "AA"
                     ucAAUpdate.SaveSearchSettings()
                     Dim found As AAUpdateManager.WarrantSearchResult = AAUpdateManager.SearchWarrants(_MySocketProxy, ucAAUpdate.WarrantNumber.Text.Trim, currFY)

@@ -40,7 +40,7 @@ Partial Public Class frmTCInfo
                         ElseIf EntryPoint._mainForm.utlTravelClaimsResults.qgResults.GetCellValue(8, EntryPoint._mainForm.utlTravelClaimsResults.qgResults.GetCurrentRow()) IsNot DBNull.Value Then
                             boolEnableDelete = False
                             reason = "Cannot delete because this Travel Claim has been paid"
-                        ElseIf EntryPoint._mainForm.utlTravelClaimsResults.qgResults.GetCellValue(14, EntryPoint._mainForm.utlTravelClaimsResults.qgResults.GetCurrentRow()) = "Y" Then
+                        ElseIf EntryPoint._mainForm.utlTravelClaimsResults.qgResults.GetCellValue(13, EntryPoint._mainForm.utlTravelClaimsResults.qgResults.GetCurrentRow()) = "Y" Then
                             boolEnableDelete = False
                             reason = "Cannot delete because this Travel Claim is on hold"
                         ElseIf _BatchData.booEnvironmentSet And _BatchData._SearchData Is Nothing Then

@@ -677,6 +677,7 @@ Partial Public Class frmTCInfo
             ' of being added.
             If APDetailCount <= 27 And Not String.IsNullOrEmpty(CStr(qgTC.GetCellValue(1, Line))) Then
                 ReDim Preserve AP_DETAIL(APDetailCount)
+                AP_DETAIL(APDetailCount) = New TELTANORSystem.Databases.GLDSYS.D_AP_DETAIL(Nothing)
                 AP_DETAIL(APDetailCount).ApdtRefDist = TELTANORSystem.TELTANORNetBase.TELTANORClass.UserDiNo
                 AP_DETAIL(APDetailCount).ApdtRefYear = TELTANORSystem.TELTANORNetBase.TELTANORClass.UserYear
                 AP_DETAIL(APDetailCount).ApdtRefType = "TC"

@@ -41,7 +41,7 @@ Namespace TELTANORSystem.Server
             Dim types As String = r.Fld(29, 20)
             Dim xBatches As List(Of Integer) = Batches(dist, yr2).Where(Function(b) b.Kind = "X").Select(Function(b) CInt(Val(b.No))).ToList
             Dim ok = Function(b As Integer, due As Date, xdd As String, paid As Boolean) Not paid AndAlso xBatches.Contains(b) AndAlso (batch = "" OrElse Val(batch) = b) AndAlso
-                                                                              InDates(due, r.Fld(12, 8), r.Fld(20, 8)) AndAlso (st = "" OrElse Trim(xdd) = st)
+                                                                              InDates(due, r.Fld(12, 8), r.Fld(20, 8)) AndAlso (st = "" OrElse If(Trim(xdd) = "", "T", Trim(xdd)) = st)
             Dim wants = Function(t As String) Enumerable.Range(0, 10).Any(Function(i) Mid(types, i * 2 + 1, 2) = t)
             Dim found As New List(Of String)
             For Each h As D_AP_HEADER In Rows("D_AP_HEADER", AddressOf D_AP_HEADER.Parse).Where(Function(x) x.AphdDiNo = dist AndAlso x.AphdYrNo = yr2 AndAlso wants(x.AphdType))
