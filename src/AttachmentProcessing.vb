@@ -350,14 +350,14 @@ Public Class AttachmentProcessing
         Dim intNextStart As Integer = 1
         Dim intIndex As Integer = -1
         Dim intLen As Integer = Len(FileData)
-        Do While intNextStart < intLen
+        Do While intNextStart <= intLen
             intIndex = intIndex + 1
             ReDim Preserve strReturn(intIndex)
-            If intNextStart + 128 < intLen Then
+            If intNextStart + 128 <= intLen Then
                 strReturn(intIndex) = Mid(FileData, intNextStart, 128)
                 intNextStart = intNextStart + 128
             Else
-                strReturn(intIndex) = Mid(FileData, intNextStart, intLen - intNextStart)
+                strReturn(intIndex) = Mid(FileData, intNextStart, intLen - intNextStart + 1)
                 intNextStart = intLen + 1
             End If
         Loop
@@ -1186,9 +1186,8 @@ Public Class AttachmentProcessing
 
             Try
                 If IsInsideFolder(TELTANORGlobal.TELTANORPathDataQCCUser & "\temp\", strFile) Then
-                    Dim sFile As New System.IO.StreamWriter(strFile, True, System.Text.Encoding.Default)
-                    sFile.Write(Me.FileAsString)
-                    sFile.Close()
+                    ' The bytes of the ANSI text alone: a writer would put the encoding's preamble first where that is UTF-8.
+                    System.IO.File.WriteAllBytes(strFile, System.Text.Encoding.Default.GetBytes(Me.FileAsString))
                     bRetValue = True
                 Else
                     bRetValue = False
@@ -1223,7 +1222,7 @@ Public Class AttachmentProcessing
 
     Private Shared Function IsInsideFolder(ByVal pFolder As String, ByVal pFile As String) As Boolean
         Try
-            Dim strBase As String = System.IO.Path.GetFullPath(pFolder).TrimEnd("\"c) & "\"
+            Dim strBase As String = System.IO.Path.GetFullPath(pFolder).TrimEnd("\"c, "/"c) & System.IO.Path.DirectorySeparatorChar
             Dim strFull As String = System.IO.Path.GetFullPath(pFile)
             Return strFull.StartsWith(strBase, StringComparison.OrdinalIgnoreCase)
         Catch ex As Exception

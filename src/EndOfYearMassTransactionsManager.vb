@@ -12,7 +12,11 @@ Public Class EndOfYearMassTransactionsManager
     Private Shared _IsProcessing As Boolean
     Private Shared internalAcctControl As TELTANORAccountClass
     Public Shared ReadOnly __supportedDocTypes As List(Of AttachmentDocType)
-    Public Shared ReadOnly __columnDataTypes As List(Of Type)
+    ''' <summary>The type each grid column sorts as, by column index (the EM search and EM maintenance grids share their first 14 columns).</summary>
+    Public Shared ReadOnly __columnDataTypes As New List(Of Type) From {
+        GetType(String), GetType(Decimal), GetType(String), GetType(Date), GetType(String), GetType(String), GetType(String), GetType(String),
+        GetType(Decimal), GetType(Decimal), GetType(Decimal), GetType(Decimal), GetType(Decimal), GetType(Decimal),
+        GetType(String), GetType(String), GetType(String), GetType(String)}
     Private Shared swdate As Date
     Private Shared _getYearEndMassTransactionsResult As EndOfYearMassTransactions
     Private Shared _updateYearEndMassTransactionsResult As PORecordsBatchUpdateResult

@@ -151,7 +151,7 @@ Partial Public NotInheritable Class GlobalServerCalls
 
         Public Property Description() As String
             Get
-                Return GetFixedLengthString(Trim(_Description), _C_DESCRIPTION_LEN)
+                Return GetFixedLengthString(Trim(_Description), _C_DESCRIPTION_LEN, " "c, True)
             End Get
             Set(ByVal value As String)
                 _Description = value
@@ -160,7 +160,7 @@ Partial Public NotInheritable Class GlobalServerCalls
 
         Public Property Description2() As String
             Get
-                Return GetFixedLengthString(Trim(_Description2), _C_DESCRIPTION2_LEN)
+                Return GetFixedLengthString(Trim(_Description2), _C_DESCRIPTION2_LEN, " "c, True)
             End Get
             Set(ByVal value As String)
                 _Description2 = value
@@ -169,7 +169,7 @@ Partial Public NotInheritable Class GlobalServerCalls
 
         Public Property Ten99_flag() As String
             Get
-                Return GetFixedLengthString(Trim(_1099_flag), _C_1099_FLAG_LEN)
+                Return GetFixedLengthString(Trim(_1099_flag), _C_1099_FLAG_LEN, " "c, True)
             End Get
             Set(ByVal value As String)
                 _1099_flag = value
@@ -178,7 +178,7 @@ Partial Public NotInheritable Class GlobalServerCalls
 
         Public Property Use_tax_flag() As String
             Get
-                Return GetFixedLengthString(Trim(_Use_tax_flag), _C_USE_TAX_FLAG_LEN)
+                Return GetFixedLengthString(Trim(_Use_tax_flag), _C_USE_TAX_FLAG_LEN, " "c, True)
             End Get
             Set(ByVal value As String)
                 _Use_tax_flag = value
@@ -187,7 +187,7 @@ Partial Public NotInheritable Class GlobalServerCalls
 
         Public Property Acctclass() As String
             Get
-                Return GetFixedLengthString(Trim(_Acctclass), _C_ACCTCLASS_LEN)
+                Return GetFixedLengthString(Trim(_Acctclass), _C_ACCTCLASS_LEN, " "c, True)
             End Get
             Set(ByVal value As String)
                 _Acctclass = value
@@ -207,10 +207,10 @@ Partial Public NotInheritable Class GlobalServerCalls
                     If Trim(_Date_posted).Length = 6 Then
                         result = getCCYYMMDDStringFromDate(getDateFromYYMMDDString(_Date_posted))
                     Else
-                        result = GetFixedLengthString(Trim(_Date_posted), _C_DATE_POSTED_LEN)
+                        result = GetFixedLengthString(Trim(_Date_posted), _C_DATE_POSTED_LEN, " "c, True)
                     End If
                 Else
-                    result = GetFixedLengthString(Trim(_Date_posted), _C_DATE_POSTED_LEN)
+                    result = GetFixedLengthString(Trim(_Date_posted), _C_DATE_POSTED_LEN, " "c, True)
                 End If
                 Return result
             End Get
@@ -242,7 +242,7 @@ Partial Public NotInheritable Class GlobalServerCalls
 
         Public Property Ve_acct_no() As String
             Get
-                Return GetFixedLengthString(Trim(_Ve_acct_no), _C_VE_ACCT_NO_LEN)
+                Return GetFixedLengthString(Trim(_Ve_acct_no), _C_VE_ACCT_NO_LEN, " "c, True)
             End Get
             Set(ByVal value As String)
                 _Ve_acct_no = value
@@ -251,7 +251,7 @@ Partial Public NotInheritable Class GlobalServerCalls
 
         Public Property Separate_check() As String
             Get
-                Return GetFixedLengthString(Trim(_Separate_check), _C_SEPARATE_CHECK_LEN)
+                Return GetFixedLengthString(Trim(_Separate_check), _C_SEPARATE_CHECK_LEN, " "c, True)
             End Get
             Set(ByVal value As String)
                 _Separate_check = value
@@ -265,7 +265,7 @@ Partial Public NotInheritable Class GlobalServerCalls
                 If IsDate(_Pay_due_date) Then
                     Return getCCYYMMDDStringFromDate(CDate(Trim(_Pay_due_date)))
                 Else
-                    Return GetFixedLengthString(Trim(_Pay_due_date), _C_PAY_DUE_DATE_LEN)
+                    Return GetFixedLengthString(Trim(_Pay_due_date), _C_PAY_DUE_DATE_LEN, " "c, True)
                 End If
             End Get
             Set(ByVal value As String)
@@ -275,7 +275,7 @@ Partial Public NotInheritable Class GlobalServerCalls
 
         Public Property X_dd_status() As String
             Get
-                Return GetFixedLengthString(Trim(_X_dd_status), _C_X_DD_STATUS_LEN)
+                Return GetFixedLengthString(Trim(_X_dd_status), _C_X_DD_STATUS_LEN, " "c, True)
             End Get
             Set(ByVal value As String)
                 _X_dd_status = value
@@ -284,7 +284,7 @@ Partial Public NotInheritable Class GlobalServerCalls
 
         Public Property X_dd_aud_id() As String
             Get
-                Return GetFixedLengthString(Trim(_X_dd_aud_id), _C_X_DD_AUD_ID_LEN)
+                Return GetFixedLengthString(Trim(_X_dd_aud_id), _C_X_DD_AUD_ID_LEN, " "c, True)
             End Get
             Set(ByVal value As String)
                 _X_dd_aud_id = value
@@ -293,7 +293,7 @@ Partial Public NotInheritable Class GlobalServerCalls
 
         Public Property X_dd_aud_date() As String
             Get
-                Return GetFixedLengthString(Trim(_X_dd_aud_date), _C_X_DD_AUD_DATE_LEN)
+                Return GetFixedLengthString(Trim(_X_dd_aud_date), _C_X_DD_AUD_DATE_LEN, " "c, True)
             End Get
             Set(ByVal value As String)
                 _X_dd_aud_date = value
@@ -302,7 +302,7 @@ Partial Public NotInheritable Class GlobalServerCalls
 
         Public Property X_dd_aud_time() As String
             Get
-                Return GetFixedLengthString(Trim(_X_dd_aud_time), _C_X_DD_AUD_TIME_LEN)
+                Return GetFixedLengthString(Trim(_X_dd_aud_time), _C_X_DD_AUD_TIME_LEN, " "c, True)
             End Get
             Set(ByVal value As String)
                 _X_dd_aud_time = value
@@ -314,7 +314,7 @@ Partial Public NotInheritable Class GlobalServerCalls
                 If Trim(_Discount_Flag) = "" Then
                     Return Space(_C_DISCOUNT_FLAG_LEN)
                 Else
-                    Return GetFixedLengthString(Trim(_Discount_Flag), _C_DISCOUNT_FLAG_LEN)
+                    Return GetFixedLengthString(Trim(_Discount_Flag), _C_DISCOUNT_FLAG_LEN, " "c, True)
                 End If
             End Get
             Set(ByVal value As String)
@@ -324,7 +324,7 @@ Partial Public NotInheritable Class GlobalServerCalls
 
         Public Property Filler() As String
             Get
-                Return GetFixedLengthString(Trim(_Filler), _C_FILLER_LEN)
+                Return GetFixedLengthString(Trim(_Filler), _C_FILLER_LEN, " "c, True)
             End Get
             Set(ByVal value As String)
                 _Filler = value
@@ -369,7 +369,7 @@ Partial Public NotInheritable Class GlobalServerCalls
                         _Pv_error_flags(i) = ""
                     Next
                 End If
-                result = GetFixedLengthString(_Pv_error_flags(index), _C_PV_ERROR_FLAG_LEN)
+                result = GetFixedLengthString(_Pv_error_flags(index), _C_PV_ERROR_FLAG_LEN, " "c, True)
             Catch ex As Exception
                 result = " "
             End Try
@@ -624,7 +624,7 @@ Partial Public NotInheritable Class GlobalServerCalls
                 If Trim(_HeaderDesc) = "" Then
                     Return Space(_C_HEADERDESC_LEN)
                 Else
-                    Return GetFixedLengthString(Trim(_HeaderDesc), _C_HEADERDESC_LEN)
+                    Return GetFixedLengthString(Trim(_HeaderDesc), _C_HEADERDESC_LEN, " "c, True)
                 End If
             End Get
             Set(ByVal value As String)
@@ -765,7 +765,7 @@ Partial Public NotInheritable Class GlobalServerCalls
 
         Public Property Description() As String
             Get
-                Return GetFixedLengthString(Trim(_Description), _C_DESCRIPTION_LEN)
+                Return GetFixedLengthString(Trim(_Description), _C_DESCRIPTION_LEN, " "c, True)
             End Get
             Set(ByVal value As String)
                 _Description = value
@@ -774,7 +774,7 @@ Partial Public NotInheritable Class GlobalServerCalls
 
         Public Property Description2() As String
             Get
-                Return GetFixedLengthString(Trim(_Description2), _C_DESCRIPTION2_LEN)
+                Return GetFixedLengthString(Trim(_Description2), _C_DESCRIPTION2_LEN, " "c, True)
             End Get
             Set(ByVal value As String)
                 _Description2 = value
@@ -783,7 +783,7 @@ Partial Public NotInheritable Class GlobalServerCalls
 
         Public Property Ten99Flag() As String
             Get
-                Return GetFixedLengthString(Trim(_Ten99Flag), _C_TEN99FLAG_LEN)
+                Return GetFixedLengthString(Trim(_Ten99Flag), _C_TEN99FLAG_LEN, " "c, True)
             End Get
             Set(ByVal value As String)
                 _Ten99Flag = value

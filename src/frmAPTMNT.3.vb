@@ -493,7 +493,8 @@ Partial Public Class frmAPTMNT
         End If
 
         ' In add mode, a batch choice only marks the form dirty and refreshes the enabled state.
-        If Mode = DATA_FORM_MODE.ADD_MODE Then
+        ' So does choosing the batch to move to in update mode (SetEnabled reads that choice).
+        If Mode = DATA_FORM_MODE.ADD_MODE OrElse Mode = DATA_FORM_MODE.dfUpdate Then
             SetDirtyFlag()
             SetEnabled(-1)
             Exit Sub

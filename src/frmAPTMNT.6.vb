@@ -244,7 +244,7 @@ Partial Public Class frmAPTMNT
                 ' Moving a batch first needs at least one open batch, edit mode and a writable
                 ' application.
                 tsbChange.Enabled = (qcbBatchNumber.Items.Count > 0 AndAlso
-                     Mode = DATA_FORM_MODE.EDIT_MODE AndAlso SystemSecurityManager.IsApplicationWritable())
+                     Mode = DATA_FORM_MODE.VIEW_MODE AndAlso SystemSecurityManager.IsApplicationWritable())
             Else
                 qcbBatchRefresh.Visible = False
                 qcbBatchNumber.Visible = False
@@ -390,7 +390,7 @@ Partial Public Class frmAPTMNT
             If _BatchData.booEnvironmentSet Then
                 LoadOpenBatches()
                 tsbChange.Enabled = (qcbBatchNumber.Items.Count > 0 AndAlso
-                     Mode = DATA_FORM_MODE.EDIT_MODE AndAlso SystemSecurityManager.IsApplicationWritable())
+                     Mode = DATA_FORM_MODE.VIEW_MODE AndAlso SystemSecurityManager.IsApplicationWritable())
             Else
                 qcbBatchRefresh.Visible = False
                 qcbBatchNumber.Visible = False

@@ -90,6 +90,13 @@ Partial Public Class frmAPTMNT
     ''' </summary>
     Private Sub PopulateBatchesDropDown()
         Const ApplicationID As String = "AP"
+        ' The batch environment is read here too when GetAuditInfo has not read it yet.
+        If _currBatchEnvironment Is Nothing Then
+            Try
+                _currBatchEnvironment = GlobalServerCalls.GetBatchEnvironments(_MySocketProxy, New GlobalServerCalls.GetBatchEnvironmentParms(UserDiNo, _CurrFY2, False))(0)
+            Catch ex As Exception
+            End Try
+        End If
         modGlobal.PopulateBatchesDropDown(qcbBatchNumber, _currBatchEnvironment, TELTANORClass.UserYear, True, "")
         SetDroppedWidth(qcbBatchNumber, True)
         UcBatchInfoLabel1.SetBatchCombo(qcbBatchNumber, ApplicationID, True)

@@ -129,7 +129,7 @@ Partial Public Class frmChangePOPaymentX
         End Try
 
 
-        If Mode = TELTANOREnumerations.DATA_FORM_MODE.VIEW_MODE Then    ' view mode
+        If Mode = TELTANOREnumerations.DATA_FORM_MODE.ADD_MODE Then    ' view mode
 
             If CurrPOPaymentRecords IsNot Nothing AndAlso CurrPOPaymentRecords.POPayments IsNot Nothing Then
 
@@ -309,7 +309,7 @@ Partial Public Class frmChangePOPaymentX
 
                 End If
 
-                If Mode = TELTANOREnumerations.DATA_FORM_MODE.VIEW_MODE Then
+                If Mode = TELTANOREnumerations.DATA_FORM_MODE.ADD_MODE Then
 
                     ' We can select no change action only - or "F"inal or "C"lose according to the original POStatus?
 
@@ -438,7 +438,7 @@ Partial Public Class frmChangePOPaymentX
                         End If
                     Next
 
-                ElseIf Mode = TELTANOREnumerations.DATA_FORM_MODE.VALIDATION_MODE Then
+                ElseIf Mode = TELTANOREnumerations.DATA_FORM_MODE.VIEW_MODE Then
 
                     ' Validation mode lists only the line's current status, with no IsAllowed
                     ' check, and selects it.
@@ -470,8 +470,8 @@ Partial Public Class frmChangePOPaymentX
         Finally
             ' Finally also runs after the early Exit Sub, so with no actions both amount fields
             ' stay disabled.
-            qtbLiquidate.Enabled = Mode <> TELTANOREnumerations.DATA_FORM_MODE.VALIDATION_MODE AndAlso qcbStatus.SelectedIndex >= 0
-            qtbPayment.Enabled = Mode <> TELTANOREnumerations.DATA_FORM_MODE.VALIDATION_MODE AndAlso qcbStatus.SelectedIndex >= 0
+            qtbLiquidate.Enabled = Mode <> TELTANOREnumerations.DATA_FORM_MODE.VIEW_MODE AndAlso qcbStatus.SelectedIndex >= 0
+            qtbPayment.Enabled = Mode <> TELTANOREnumerations.DATA_FORM_MODE.VIEW_MODE AndAlso qcbStatus.SelectedIndex >= 0
         End Try
 
     End Sub

@@ -760,25 +760,27 @@ Partial Public Class frmChangePOPaymentX
         qtbPayment.Enabled = True
         qtbLiquidate.Enabled = True
         Try
-            If _displayingData Then Exit Try
-            qtbLiquidate.Text = ""
+            ' Shown data keeps its amounts; only a type the user picks refills them.
+            If Not _displayingData Then qtbLiquidate.Text = ""
             _maxliq = MaxLiquidatable()
             qlMaxLiq.Text = "Max Liquidatable = " & Format(_maxliq, "$#,##0.00")
             If s = "C" Then
                 qtbLiquidate.Editable = False
-                qtbLiquidate.Text = Format(_maxliq, "$#,##0.00")
                 qtbPayment.Editable = False
-                qtbPayment.Text = "0"
-                _fillOutAmt = True
-                ValidateNumericFields(qtbPayment, New System.ComponentModel.CancelEventArgs)
-                _fillOutAmt = False
+                If Not _displayingData Then
+                    qtbLiquidate.Text = Format(_maxliq, "$#,##0.00")
+                    qtbPayment.Text = "0"
+                    _fillOutAmt = True
+                    ValidateNumericFields(qtbPayment, New System.ComponentModel.CancelEventArgs)
+                    _fillOutAmt = False
+                End If
             ElseIf s = "F" Then
                 qtbLiquidate.Editable = False
-                qtbLiquidate.Text = Format(_maxliq, "$#,##0.00")
-                qtbPayment.Editable = True
+                If Not _displayingData Then qtbLiquidate.Text = Format(_maxliq, "$#,##0.00")
+                qtbPayment.Editable = Not AlwaysDisablePaymentFields
             Else
-                qtbLiquidate.Editable = Not _cannotChangeLiq
-                qtbPayment.Editable = True
+                qtbLiquidate.Editable = Not _cannotChangeLiq AndAlso Not AlwaysDisablePaymentFields
+                qtbPayment.Editable = Not AlwaysDisablePaymentFields
             End If
             ' A reversal (R) is never batched.
             If CurrBatchEnvironment IsNot Nothing AndAlso CurrBatchEnvironment.BatchType <> GlobalServerCalls.BatchTypeEnum.None Then

@@ -386,7 +386,7 @@ Partial Public Class frmEDD542ED
                 qcbDiNo.Enabled = _EDD542EDUserSec.CanChangeDistrict
 
             Case TELTANOREnumerations.DATA_FORM_MODE.EditMode
-                tsmDelete.Enabled = False
+                tsmDelete.Enabled = _CanDelete
                 tsmSave.Enabled = True
                 tsmSaveAndReturn.Enabled = True
                 tsmResetVendorAddress.Enabled = True

@@ -314,6 +314,8 @@ Partial Public Class frmImportPV
         Dim FY As String = TELTANORClass.UserYear
 
         modGlobal.PopulateBatchesDropDown(qcbBatchNumber, _currBatchEnvironment, FY, True, di)
+        ' The first entry is "no batch chosen": the import and the verification take entries from the second on.
+        qcbBatchNumber.Items.Insert(0, New TELTANORSystem.GUI.Controls.SharedClasses.TELTANORListItem("", Nothing))
         SetDroppedWidth(qcbBatchNumber, True)
 
         UcBatchInfoLabel1.SetBatchCombo(qcbBatchNumber, "PVImport", True)

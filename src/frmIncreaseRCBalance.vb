@@ -133,7 +133,7 @@ Public Class frmIncreaseRCBalance
     Public Sub GetData() Implements IDataForm.GetData
 
         MyRCData = New RCPYMTInfo
-        MyRCHeader = Nothing
+        MyRCHeader = New RCPYMTInfo.RevCashHeaderRecord("")
         With MyRCHeader.RevCashHeader
 
             ' insert values for RevCashRCHeader properties
@@ -265,7 +265,7 @@ Public Class frmIncreaseRCBalance
 
             ' The add runs only when _mode equals 2. With any other value, Saved stays False, and
             ' the failure branch below reports "Save Failed: " followed by an empty status.
-            If _mode = 2 Then
+            If _mode = TELTANORSystem.ConstantsAndStructures.TELTANOREnumerations.DATA_FORM_MODE.Add Then
                 If _RCData.AddRCRecord(MyRCData, _MySocketProxy, status, False) Then
                     Saved = True
                     If _AutonumberOn Then

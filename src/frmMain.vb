@@ -266,9 +266,11 @@ Public Class frmMain
         End If
     End Sub
 
-    ''' <summary>The move/hold criteria's PO lookup finished: the search runs.</summary>
+    ''' <summary>The move/hold criteria's PO lookup finished: the POs found are listed.</summary>
     Private Sub ucTMMoveHoldPayments_NotifyComplete(ByVal sender As Object, ByVal e As EventArgs)
-        cmdSearch("HP", "", False)
+        _APTMNTData._APTMNTPOSearchResults = TELTANORSystem.GUI.Libraries.POReqLookup.QSSPOReqLookup.ReturnDataAsArray
+        _APTMNTData.ProcessAPTMNTPOSearch()
+        Bind(ucTMMoveHoldPaymentsResults.APBindingSource, ucTMMoveHoldPaymentsResults.qgResults, _APTMNTData.SearchDataAsDataset)
     End Sub
 
     ''' <summary>The move/hold payables (CL) search answered: its results are listed.</summary>
@@ -296,6 +298,7 @@ Public Class frmMain
         Icon = TELTANORGlobal.GetTELTANORIcon("icoGLAPPLICATION24")
         BuildTree()
         SetToolbar()
+        __GlobalSoftwareDate = GlobalServerCalls.GetSoftwareDateForLogonFY()
     End Sub
 
     Private Sub frmMain_Shown(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Shown
@@ -304,6 +307,7 @@ Public Class frmMain
     End Sub
 
     Private Sub frmMain_FormClosed(ByVal sender As Object, ByVal e As FormClosedEventArgs) Handles Me.FormClosed
+        SaveResultsColumnWidths()
         SavePreferences()
         TELTANORClass.TELTANORCloseQCC()
     End Sub
@@ -346,6 +350,7 @@ Public Class frmMain
         CMPYMTUserSec = TELTANORClass.ProcessRequestForUSERSEC("CMPYMT", 1, 70)
         LBPYMTUserSec = TELTANORClass.ProcessRequestForUSERSEC("LBPYMT", 1, 70)
         APTMNTUserSec = TELTANORClass.ProcessRequestForUSERSEC("APTMNT", 1, 70)
+        _APTMNTUserSec.LoadUserSecAP(APTMNTUserSec)
         RCPYMTUserSec = TELTANORClass.ProcessRequestForUSERSEC("RCPYMT", 1, 70)
         APYPMTUserSec = TELTANORClass.ProcessRequestForUSERSEC("APYPMT", 1, 70)
         APDCTLUserSec = TELTANORClass.ProcessRequestForUSERSEC("APDCTL", 1, 70)
@@ -355,6 +360,8 @@ Public Class frmMain
         _APPTCDUserSec.LoadUserSecAPPTCD(APPTCDUserSec)
         _EDD542CFUserSec.LoadUserSec(EDD542CFUserSec)
         _EDD542EDUserSec.LoadUserSec(EDD542EDUserSec)
+        _TCPYMTUserSec.LoadUserSecTC(TCPYMTUserSec)
+        _CMPYMTUserSec.LoadUserSecCM(CMPYMTUserSec)
         APPVIMPUserSec = TELTANORClass.ProcessRequestForUSERSEC("APPVIMP", 1, 70)
         AAUPDTUserSec = TELTANORClass.ProcessRequestForUSERSEC("AAUPDT", 1, 70)
     End Sub
@@ -379,6 +386,8 @@ Public Class frmMain
         GetNodeControls(node, criteria, results)
         _selectNode = node
         SelectNode = node
+        ' The EDD 542 criteria load their district list for their transaction type when first shown.
+        If node = "CF" OrElse node = "ED" Then ucEDD542.TnxType = node
         pCriteria.Controls.Clear()
         pSearchResults.Controls.Clear()
         If criteria IsNot Nothing Then
@@ -389,8 +398,7 @@ Public Class frmMain
             pCriteria.Height = 0
         End If
         If results IsNot Nothing Then pSearchResults.Controls.Add(results)
-        If node = "CF" OrElse node = "ED" Then ucEDD542.TnxType = node
-        If node = "PVIMP" Then ucPVImport.Masterfile = Nothing
+        If node = "PVIMP" Then ucPVImport.Masterfile = New LinkNode With {.Description = "Import Pay Vouchers"}
         If node = "POIMP" Then ucPOImport.Masterfile = Nothing
         SetToolbar()
         DisplayStatus()
@@ -418,17 +426,12 @@ Public Class frmMain
 #End Region
 
 #Region "Settings"
-    ''' <summary>The fiscal years the user may pick (USERSEC CHGFY range, else the sign-on year) and the saved preferences.</summary>
+    ''' <summary>The fiscal years the user may pick (USERSEC CHGFY: its valid years, else the sign-on year only).</summary>
     Public Sub ApplySettings()
         Dim userFY As Integer = CInt(GetFullYear(TELTANORClass.UserYear))
-        Dim lo As Integer = userFY, hi As Integer = userFY
-        If UserSecurityManager.USERSEC_CHGFY.AllowChange Then
-            lo = Math.Min(userFY, If(UserSecurityManager.USERSEC_CHGFY.LoYear > 0, UserSecurityManager.USERSEC_CHGFY.LoYear, userFY))
-            hi = Math.Max(userFY, UserSecurityManager.USERSEC_CHGFY.HiYear)
-        End If
         tcbFY.Items.Clear()
-        For y As Integer = lo To hi
-            tcbFY.Items.Add(y.ToString)
+        For Each y As String In UserSecurityManager.USERSEC_CHGFY.GetValidYears().Where(Function(v) Not String.IsNullOrEmpty(v)).Union({userFY.ToString}).OrderBy(Function(v) v)
+            tcbFY.Items.Add(y)
         Next
         _InitialFY = userFY.ToString
         tcbFY.SelectedItem = _InitialFY
@@ -437,36 +440,27 @@ Public Class frmMain
         tsbResetFY.Visible = tcbFY.Enabled
         tsmResetFY.Enabled = tcbFY.Enabled
         mnuViewSearchStatus.Checked = False
-        LoadPreferences()
     End Sub
 
-    ''' <summary>The user's preferences: modGlobal's _Pref*, __LocalSetting_* and Settings* variables.</summary>
-    Private Shared Function PreferenceFields() As IEnumerable(Of Reflection.FieldInfo)
-        Return GetType(modGlobal).GetFields(Reflection.BindingFlags.Public Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).Where(
-            Function(f) (f.Name.StartsWith("_Pref") OrElse f.Name.StartsWith("__LocalSetting_") OrElse f.Name.StartsWith("Settings")) AndAlso
-                        {GetType(Boolean), GetType(Integer), GetType(String), GetType(Color)}.Contains(f.FieldType))
-    End Function
-
-    ''' <summary>Reads the preferences saved by SavePreferences back into their variables.</summary>
-    Private Sub LoadPreferences()
-        For Each f As Reflection.FieldInfo In PreferenceFields()
-            Dim v As String = QSSXDSProxy.SettingValue("PREFERENCES", f.Name, Nothing)
-            If v Is Nothing Then Continue For
-            Try
-                f.SetValue(Nothing, If(f.FieldType Is GetType(Color), CObj(Color.FromArgb(CInt(v))), Convert.ChangeType(v, f.FieldType)))
-            Catch ex As FormatException
-            End Try
-        Next
-    End Sub
-
-    ''' <summary>Saves the preferences (the preference form has set their variables) to the user's settings.</summary>
+    ''' <summary>
+    ''' Saves the preferences to the user's settings: modGlobal's _Pref*, __LocalSetting_* and Settings* properties queue
+    ''' their changes as they are set (and read them back from the settings), so the queue is written.
+    ''' </summary>
     Public Sub SavePreferences()
-        For Each f As Reflection.FieldInfo In PreferenceFields()
-            Dim v As Object = f.GetValue(Nothing)
-            If TypeOf v Is Color Then v = CType(v, Color).ToArgb
-            QSSXDSProxy.AddSettingsUpdate("PREFERENCES", f.Name, If(v Is Nothing, "", v.ToString), f.Name, False)
-        Next
         QSSXDSProxy.UpdateSettings()
+    End Sub
+
+    ''' <summary>The results grids' column widths, kept in the GENERAL settings each results control reads when it loads.</summary>
+    Private Sub SaveResultsColumnWidths()
+        For Each s As String() In {New String() {"ucPayVoucherResults", "qgResults", "UCPVRESULTSCOLUMNWIDTHS"}, New String() {"utlTravelClaimsResults", "qgResults", "UCTCRESULTSCOLUMNWIDTHS"},
+                                   New String() {"ucCreditMemosResults", "qgResults", "UCCMRESULTSCOLUMNWIDTHS"}, New String() {"ucLiabilitesResults", "qgResults", "UCLBRESULTSCOLUMNWIDTHS"},
+                                   New String() {"ucPurchaseOrderResults", "qgPOResults", "UCPORESULTSCOLUMNWIDTHS"}, New String() {"ctlSearchPayablesResults", "qgResults", "UCCLRESULTSCOLUMNWIDTHS"}}
+            Dim c As Control = Nothing
+            If Not _Controls.TryGetValue(s(0), c) OrElse Not c.Created Then Continue For
+            Dim grid As DataGridView = TryCast(c.Controls.Find(s(1), True).FirstOrDefault, DataGridView)
+            If grid Is Nothing OrElse grid.ColumnCount = 0 Then Continue For
+            QSSXDSProxy.AddSettingsUpdate("GENERAL", s(2), String.Join(",", grid.Columns.Cast(Of DataGridViewColumn).Select(Function(col) col.Width.ToString)), s(2), False)
+        Next
     End Sub
 
     ''' <summary>The tree's colours and boldness from the preferences.</summary>
@@ -533,9 +527,21 @@ Public Class frmMain
                     Bind(ucRevCashPaymentsResults.RCBindingSource, ucRevCashPaymentsResults.qgResults, _RCData.SearchDataAsDataset)
                 Case "HP"
                     ucTMMoveHoldPayments.SaveSearchSettings()
+                    ucTMMoveHoldPaymentsResults.TNXType = ucTMMoveHoldPayments.TNXType
+                    ucTMMoveHoldPaymentsResults.SetColumnsVisible()
                     If ucTMMoveHoldPayments.TNXType = "CL" Then
                         ucTMMoveHoldPayments.SearchCL()
+                    ElseIf ucTMMoveHoldPayments.TNXType = "PO" Then
+                        ucTMMoveHoldPayments.QsspoReqLookup1.CallThisToGetRecords(ucTMMoveHoldPayments.QsspoReqLookup1, TELTANORSystem.GUI.Libraries.POReqLookup.Enumerations.LOOKUP_MODE.Normal)
                     ElseIf ucTMMoveHoldPayments.TNXType <> "" Then
+                        ' Only unpaid transactions can be held or moved.
+                        With _APTMNTData.SearchParms
+                            .District = TELTANORClass.UserDiNo : .FiscalYear = currFY
+                            .TNXLoNumber = ucTMMoveHoldPayments.qtbTNXLo.Text.Trim : .TNXHiNumber = ucTMMoveHoldPayments.qtbTNXHi.Text.Trim
+                            .BatchLoNumber = ucTMMoveHoldPayments.qtbBatchLo.Text.Trim : .BatchHiNumber = ucTMMoveHoldPayments.qtbBatchHi.Text.Trim
+                            .Description = ucTMMoveHoldPayments.qtbDescription.Text.Trim : .UnpaidFlag = "Y"
+                            .Filler1 = "" : .Filler2 = "" : .Filler2RC = "" : .Filler3 = "" : .Filler3RC = ""
+                        End With
                         _APTMNTData.Search(_MySocketProxy, _APTMNTData.GetTypeCmd(ucTMMoveHoldPayments.TNXType), "05")
                         Bind(ucTMMoveHoldPaymentsResults.APBindingSource, ucTMMoveHoldPaymentsResults.qgResults, _APTMNTData.SearchDataAsDataset)
                     End If
@@ -588,7 +594,10 @@ Public Class frmMain
                     End If
                 Case "PO" : SearchPO()
                 Case "EM" : InvokeEMSearch(True)
-                Case "PR" : ucPOXREFResults.qgResults.DataSource = ucPOXREFSearch.PerformSearch()
+                Case "PR"
+                    If Not ucPOXREFSearch.ValidateData() Then Exit Select
+                    ucPOXREFResults.qgResults.DataSource = ucPOXREFSearch.PerformSearch()
+                    DisplayStatus(If(ucPOXREFResults.qgResults.RowCount > 0, "Received " & ucPOXREFResults.qgResults.RowCount & " record" & If(ucPOXREFResults.qgResults.RowCount = 1, "", "s"), "No records found"))
                 Case "CF", "ED" : ucEDD542.ShowDataForm()
                 Case Else : DisplayStatus("Searching is not available for this node.")
             End Select
@@ -622,6 +631,8 @@ Public Class frmMain
             p.PaymentDueBegin = DateParm(crit.PaymentDueBegin) : p.PaymentDueEnd = DateParm(crit.PaymentDueEnd)
             info.SearchParms = p
         End If
+        ' A new search starts from an empty list, so a search without a match lists nothing.
+        If Not append Then info.SearchDataAsDataset = New DataSet : bs.DataSource = Nothing
         ' Search is Protected Friend, which late binding cannot reach: each Info class is called by its type.
         If TypeOf info Is PayVoucherInfo Then
             CType(info, PayVoucherInfo).Search(_MySocketProxy, cmd, "05", append)
@@ -696,7 +707,20 @@ Public Class frmMain
     Public Sub InvokeEMSearch(ByVal refresh As Boolean)
         Dim found As EndOfYearMassTransactionsManager.EndOfYearMassTransactions =
             EndOfYearMassTransactionsManager.GetYearEndMassTransactions(_MySocketProxy, ucEndOfYearTransactions.GetSearchParms(currFY))
-        If found IsNot Nothing AndAlso found.ErrorOccurred Then DisplayStatus(found.ErrorMessage, "", True, False)
+        If found Is Nothing Then Exit Sub
+        ' The results list the account lines of every PO found, under their PO; frmEMInfo edits that list.
+        Dim lines As New List(Of EndOfYearMassTransactionsManager.POAccountRecord)
+        If found.POSearchResult IsNot Nothing Then
+            For Each h As EndOfYearMassTransactionsManager.POHeaderRecord In found.POSearchResult.POHeaders
+                lines.AddRange(h.AccountRecords)
+            Next
+        End If
+        ucEndOfYearTransactionsResults.qgResults.DataSource = lines
+        If found.ErrorOccurred Then
+            DisplayStatus(found.ErrorMessage, "", True, False)
+        Else
+            DisplayStatus("Received " & found.PORecordCount & " PO" & If(found.PORecordCount = 1, "", "s") & ", " & lines.Count & " account line" & If(lines.Count = 1, "", "s"))
+        End If
     End Sub
 
     ''' <summary>After a data form added <paramref name="tnxNo"/>: searches it and appends it to the node's results.</summary>
@@ -736,6 +760,7 @@ Public Class frmMain
                 _RCData.RevCashForm.Show()
             Case "EP"
                 Dim frm As New frmSetupPayables(DATA_FORM_MODE.ADD_MODE, Nothing, currFY)
+                frm.Mode = DATA_FORM_MODE.ADD_MODE
                 frm.DisplayData()
                 frm.Show()
         End Select
@@ -777,6 +802,27 @@ Public Class frmMain
     ''' <summary>True when the selected liability may be deleted; otherwise <paramref name="reason"/> says why.</summary>
     Public Function LBDeleteButton(Optional ByRef reason As String = "") As Boolean
         SetToolbar()
+        If SelectNode <> "LB" OrElse Not tsbDelete.Enabled Then Return False
+        ' The liability form's own delete rules: permission, fiscal year, not paid, not on hold.
+        With ucLiabilitesResults
+            Dim fy As String = ""
+            Dim tnx As String = .GetCurrentTNXNumber(fy)
+            If tnx = "" Then
+                reason = "no liability is selected"
+            ElseIf Mid(LBPYMTUserSec, 3, 1) = "N" Then
+                reason = "you do not have permission to delete a liability"
+            ElseIf fy <> TELTANORClass.UserYear Then
+                reason = tnx & " is not in " & GetFullYear(TELTANORClass.UserYear)
+            ElseIf .qgResults.GetCellValue(ucLiabilitesResults.ECOL.colDatePaid, .qgResults.GetCurrentRow) IsNot DBNull.Value Then
+                reason = tnx & " has been paid"
+            ElseIf Convert.ToString(.qgResults.GetCellValue(ucLiabilitesResults.ECOL.colHoldFlag, .qgResults.GetCurrentRow)) = "Y" Then
+                reason = tnx & " is on hold"
+            Else
+                reason = ""
+            End If
+        End With
+        tsbDelete.Enabled = reason = ""
+        tsmDelete.Enabled = tsbDelete.Enabled
         Return tsbDelete.Enabled
     End Function
 
@@ -824,7 +870,7 @@ Public Class frmMain
     End Sub
 
     Private Sub mnuPreferences_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuPreferences.Click
-        PreferencesForm.Show()
+        PreferencesForm.DisplayRetainedValues(True)
     End Sub
 
     Private Sub mnuExit_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuExit.Click

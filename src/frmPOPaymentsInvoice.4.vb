@@ -165,8 +165,8 @@ Partial Public Class frmPOPaymentsInvoice
 
                         tmpDr = tmpDt.NewRow
                         tmpDr("colAcctNumber") = item.AcctNumber
-                        tmpDr("colOrigAmount") = item.OrigAmount    'This is the Payment Amount (in ACCTS table)
-                        tmpDr("colCurrent") = item.Amount      'This is the Encumbered Amount (in ACCTS table)
+                        tmpDr("colOrigAmount") = ExtractNumericAmountFromDollarAmount(item.OrigAmount)    'This is the Payment Amount (in ACCTS table)
+                        tmpDr("colCurrent") = ExtractNumericAmountFromDollarAmount(item.Amount)      'This is the Encumbered Amount (in ACCTS table)
                         tmpDr("colStatus") = item.Status
                         tmpDr("colBalance") = 0
 

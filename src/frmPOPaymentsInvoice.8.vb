@@ -146,10 +146,10 @@ Partial Public Class frmPOPaymentsInvoice
             If qgPOPayments.Item("colStatus", ixRow).Value.ToString <> "C" AndAlso qgPOPayments.Item("colStatus", ixRow).Value.ToString <> "Max" Then
                 ReDim Preserve _POPRecords(ixRecord)
                 Dim pops As New POManager.POPaymentRecord
+                _POPRecords(ixRecord) = pops.Value
                 With _POPRecords(ixRecord)
-                    ' The element is reset to pops.Value here, so every field must be assigned
-                    ' after this line; anything set on the element before it would be wiped.
-                    _POPRecords(ixRecord) = pops.Value
+                    ' The element was reset to pops.Value just above (before With takes it), so every field is assigned
+                    ' after that line; anything set on the element before it would be wiped.
                     .No = CurrPurchaseOrderRecord._PurchaseOrder.POHeaderRec.PohxNo
                     .RefDist = UserDiNo
                     .RefYear = UserYear

@@ -192,7 +192,13 @@ Partial Public Class frmPOPaymentsX
     End Function
 
 #End Region
-    Private Sub lnkAllAttachments_LinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
+    ''' <summary>The link to every attachment (frmViewFiles), placed under lnkAttachments when the form loads.</summary>
+    Friend WithEvents lnkAllAttachments As New System.Windows.Forms.LinkLabel With {.Name = "lnkAllAttachments", .Text = "All Attachments", .AutoSize = True}
+    Private Sub lnkAllAttachments_Place(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
+        lnkAttachments.Parent.Controls.Add(lnkAllAttachments)
+        lnkAllAttachments.Location = New System.Drawing.Point(lnkAttachments.Left, lnkAttachments.Bottom + 2)
+    End Sub
+    Private Sub lnkAllAttachments_LinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lnkAllAttachments.LinkClicked
         Dim frmFiles As New frmViewFiles
         Try
             frmFiles.ShowDialog(Me)
@@ -449,7 +455,8 @@ Partial Public Class frmPOPaymentsX
             Else
                 ' When nothing is visible, intFirstVisibleIndex is -1. Rows(-1) then throws, and
                 ' the Catch clears the detail grid.
-                If qgPOPaymentDetail.DataSource Is Nothing Then
+                ' Without the dataset the detail grid never has a DataSource: it is reloaded only when it is empty.
+                If qgPOPaymentDetail.DataSource Is Nothing AndAlso (_UsePOPaymentsDataset OrElse qgPOPaymentDetail.RowCount = 0) Then
                     qgPOPayments.ClearSelection()
                     Dim evargs As DataGridViewCellEventArgs = New DataGridViewCellEventArgs(0, intFirstVisibleIndex)
                     qgPOPayments_CellClick(qgPOPayments, evargs)

@@ -329,6 +329,7 @@ Partial Public Class frmPOPaymentsX
                     qgPOPayments.SetCellValue(21, rowIdx, BooleanToHPYesNo(changeFlag, False))
                     'saving the value of the HPPayament object in the Tag property of the grids ROW
                     qgPOPayments.Rows(rowIdx).Tag = PayRec
+                    qgPOPayments.SetCellValue(25, rowIdx, PayRec.RecNumber) : qgPOPayments.SetCellValue(26, rowIdx, rowIdx.ToString) ' record number and payment position, as FillDataSet keeps them
 
                     'Need 3 totals: liq (not liq for 'Ys'), Amount (for display purposes), and Disc column
                     'TotalLiq is (liq for 'Open'; 0 for 'Close' ; prev bal less liq for all other payments)

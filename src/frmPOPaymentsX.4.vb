@@ -155,6 +155,7 @@ Partial Public Class frmPOPaymentsX
 
             Else
                 ppr = Me.qgPOPaymentDetail.Rows(rowIDX).Tag
+                If ppr IsNot Nothing Then Me.CurrTransactionLineIdx = Array.IndexOf(CurrPOPaymentRecords.POPayments, ppr)
             End If
 
 

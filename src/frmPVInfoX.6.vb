@@ -243,7 +243,7 @@ Partial Public Class frmPVInfoX
 
 			' Rows whose account cannot be set are skipped above. The totals are refreshed after
 			' each discounted row.
-			Dim isDiscountable As Boolean = HPYesNoToBoolean(CStr(qgPV.GetCellValue(qgPV.Columns(COLN_DiscountFlag).Index, rowIndex)))
+			Dim isDiscountable As Boolean = HPYesNoToBoolean(Convert.ToString(qgPV.GetCellValue(qgPV.Columns(COLN_DiscountFlag).Index, rowIndex)))
 			If isDiscountable = True Then
 				Dim DiscountPct As Double = 0.0
 				Double.TryParse(qtbDiscount.Text, DiscountPct)

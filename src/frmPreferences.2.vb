@@ -8,13 +8,13 @@ Partial Public Class frmPreferences
     Public Event _PrefChangedPVImportSort As _PrefChangedPVImportSortEventHandler
     Public Event _PrefChangedPVImportVerbose As _PrefChangedPVImportVerboseEventHandler
 
-    Private Sub frmPreferences_FormClosed(sender As Object, e As System.Windows.Forms.FormClosedEventArgs)
+    Private Sub frmPreferences_FormClosed(sender As Object, e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
         _FormLoaded = False
     End Sub
 
 #Region "  Form events and other form controls  "
 
-    Private Sub frmPreferences_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)
+    Private Sub frmPreferences_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         ' Only a normal-state location is kept, so the next load never restores a minimized or
         ' maximized position.
         If Me.WindowState = FormWindowState.Normal Then _PreferencesFormLocation = Me.Location
@@ -27,7 +27,7 @@ Partial Public Class frmPreferences
         End If
     End Sub
 
-    Private Sub frmPreferences_Load(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub frmPreferences_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         ' Save-and-stay, the opacity bar and the batch-info option stay hidden whatever the
         ' designer sets.
         tsmSaveAndStay.Visible = False
@@ -67,7 +67,7 @@ Partial Public Class frmPreferences
 
     End Sub
 
-    Private Sub frmPreferences_Shown(sender As Object, e As EventArgs)
+    Private Sub frmPreferences_Shown(sender As Object, e As EventArgs) Handles Me.Shown
         'run this procedure at show to pick up the system-wide colors
         Try
             SetupColorPrefs()

@@ -114,7 +114,7 @@ Partial Public Class frmSetupPayables
     Private _currPayablesRecord As PCL010Manager.PayablesDetail
     Private _currVendorAddtlAddresses As SortedDictionary(Of String, GlobalServerCalls.VendorAddtlAddressRecord)
     Private _currVendorHoldMessageInfo As GlobalServerCalls.VendorHoldMessageInfo
-    Private _MyDistrict As GLDSYS.DISTRICT
+    Private _MyDistrict As New GLDSYS.DISTRICT
     Private _SkipValidation As Boolean
 
 

@@ -29,7 +29,7 @@ Public Class frmViewFilesUploadQuick
     ''' Shared, so every open instance of this form reads and writes the same record keys and file
     ''' data. The constructor of a second window replaces the first one's values.
     ''' </summary>
-    Private Shared _AttachmentProcessing As AttachmentProcessing
+    Private Shared _AttachmentProcessing As New AttachmentProcessing
 
 #Region "Form Methods"
 

@@ -168,7 +168,7 @@ Partial Public Class frmTCInfo
 
                     If strSaveOption = "Return" Then
                         'returns to previous screen after saving
-                        If Mode = 1 Then
+                        If Mode = TELTANOREnumerations.DATA_FORM_MODE.dfChange Then
                             _SavedMsg = "Travel Claim " & _SavedTCNo & " successfully updated" & strFundErrorMsg
                             DisplayStatus(_SavedMsg)
                             EntryPoint._mainForm.DisplayStatus(_SavedMsg, "", False, False)
@@ -188,7 +188,7 @@ Partial Public Class frmTCInfo
                     Else
                         'Removed Call bottom routine since it basically did everything the single bottom line of code did.
                         Try
-                            If Mode = 1 Then
+                            If Mode = TELTANOREnumerations.DATA_FORM_MODE.dfChange Then
                                 _SavedMsg = "Travel Claim " & _SavedTCNo & " successfully updated" & warningStr
                                 DisplayStatus(_SavedMsg)
                                 EntryPoint._mainForm.DisplayStatus(_SavedMsg, "", False, False)

@@ -143,6 +143,8 @@ Partial Public Module modGlobal
             If (_BCUPDTUserSec.ProgramOptionForceDate OrElse Not IsDateInFiscalYear(strFY, Today)) AndAlso Not isZeroDate(__GlobalSoftwareDate) Then
                 d = __GlobalSoftwareDate
             End If
+            ' A date outside the year takes that year's software date from the server.
+            If Not IsDateInFiscalYear(strFY, d) AndAlso Not isZeroDate(GlobalServerCalls.GetSoftwareDate(strFY)) Then d = GlobalServerCalls.GetSoftwareDate(strFY)
         End If
         qdp.Value = d
     End Sub

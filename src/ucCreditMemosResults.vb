@@ -336,7 +336,7 @@ Public Class ucCreditMemosResults
         lngCurrentRow = qgResults.GetCurrentRow()
         lngTotalRow = qgResults.GetTotalRows() - 1
 
-        If Not (lngTotalRow = 0 And CMNumber = "") Then
+        If Not (lngTotalRow < 0 And CMNumber = "") Then
             If CMNumber <> "" Then
                 ' Numbers are zero-padded to six digits, e.g. "123" becomes "000123", to match
                 ' GetSearchDataIndex.

@@ -319,7 +319,7 @@ Public Class ucLiabilitesResults
         GetSearchDataIndex(qgResults.GetCellValue(1, lngCurrentRow))
 
         'Exit if there are no records and the parameter is blank
-        If lngTotalRow = 0 And LBNumber = "" Then Exit Sub
+        If lngTotalRow < 0 And LBNumber = "" Then Exit Sub
 
         If LBNumber <> "" Then
             ' Left-padding to six digits matches the form GetSearchDataIndex compares against. For

@@ -135,6 +135,8 @@ Public Class ucTMMoveHoldPaymentsResults
         DoVendorSearch(TELTANORClass.UserDiNo & qgResults.GetCellValue(ECOL.colVendor, qgResults.GetCurrentRow).ToString.Substring(0, 6))
 
         _mainForm.DisplayStatus("Loading Transaction Data ...")
+        ' The form offers batches once the district's batch environment is known (read once).
+        _BatchData.Search(CoreRoutines.GetFixedLengthString(TELTANORClass.UserDiNo, 2, "0"c, False) & CoreRoutines.GetFixedLengthString(TELTANORClass.UserYear, 2, "0"c, False), "02", "08")
 
         '* default the search parameters to user's district and year.
         _APTMNTData.SearchParms.District = TELTANORClass.UserDiNo

@@ -230,11 +230,11 @@ Public Class ucTravelClaimResults
                     _TCData.Search(EntryPoint._MySocketProxy, "04", "01", False)
                     If Not _TCData Is Nothing Then
                         Try
-                            _TCMode = DATA_FORM_MODE.UPDATE_MODE
+                            _TCMode = DATA_FORM_MODE.INSPECT_MODE
                             frmTC.Mode = _TCMode
                             ' The form may not accept update mode; then only the status bar is
                             ' cleared and nothing is loaded.
-                            If frmTC.Mode <> DATA_FORM_MODE.UPDATE_MODE Then
+                            If frmTC.Mode <> DATA_FORM_MODE.INSPECT_MODE Then
                                 EntryPoint._mainForm.DisplayStatus("", "", False, False)
                                 Exit Sub
                             Else

@@ -54,10 +54,10 @@ Public Class AA1099Tests
             AppHarness.Run(Sub()
                                Assert.Equal("00012390", frm.txtWarrant.Text)
                                Assert.Equal("N,N", Flags(frm))
-                               frm.tsbChange.PerformClick()
+                               UserClicks.Click(frm.tsbChange)
                                TypeFlag(frm, 0, "1")
                                TypeFlag(frm, 1, "e")
-                               frm.tsbSaveandReturn.PerformClick()
+                               UserClicks.Click(frm.tsbSaveandReturn)
                            End Sub)
             Assert.False(AppHarness.Run(Function() frm.Visible))
         Finally
@@ -87,7 +87,7 @@ Public Class AA1099Tests
         Dim frm = Retrieve("12390")
         Try
             Dim saved As Boolean = AppHarness.Run(Function()
-                                                      frm.tsbChange.PerformClick()
+                                                      UserClicks.Click(frm.tsbChange)
                                                       TypeFlag(frm, 0, "Z")
                                                       Return frm.SaveData()
                                                   End Function)
@@ -113,16 +113,29 @@ End Class
 Friend NotInheritable Class CustomMessageBoxes
 
     Public Shared Sub Install()
+        ' The main window shows before the start's last server calls end; a step sent in meanwhile would run inside
+        ' their wait loop and wait on them in turn. So the first step waits until no server call has run for a second.
+        AppHarness.MainForm()
+        Dim quietSince As Date = Date.Now, until As Date = Date.Now.AddSeconds(60)
+        Do While (Date.Now - quietSince).TotalMilliseconds < 1000 AndAlso Date.Now < until
+            If CybeLia.EntryPoint.__ServerCallInProgress Then quietSince = Date.Now
+            Threading.Thread.Sleep(50)
+        Loop
         AppHarness.DialogHandler = AddressOf Answer
     End Sub
 
     Public Shared Sub Remove()
         AppHarness.DialogHandler = Nothing
+        Others = Nothing
     End Sub
+
+    ''' <summary>Called for the other modal forms while installed.</summary>
+    Public Shared Others As Func(Of Form, Boolean)
 
     Private Shared Function Answer(ByVal f As Form) As Boolean
         Dim box As CybeLia.MessageBoxCustom = TryCast(f, CybeLia.MessageBoxCustom)
-        If box Is Nothing OrElse box.DialogResult <> DialogResult.None Then Return False
+        If box Is Nothing Then Return Others IsNot Nothing AndAlso Others.Invoke(f)
+        If box.DialogResult <> DialogResult.None Then Return False
         SyncLock AppHarness.Messages
             AppHarness.Messages.Add(box.TextBox1.Text)
         End SyncLock
@@ -133,5 +146,20 @@ Friend NotInheritable Class CustomMessageBoxes
         End If
         Return True
     End Function
+
+End Class
+
+''' <summary>Clicks as the user can: only an enabled, available item (Mono's PerformClick does not check that itself).</summary>
+Friend NotInheritable Class UserClicks
+
+    Public Shared Sub Click(ByVal item As ToolStripItem)
+        Assert.True(item.Enabled AndAlso item.Available, item.Name & " cannot be clicked")
+        item.PerformClick()
+    End Sub
+
+    Public Shared Sub Click(ByVal button As Button)
+        Assert.True(button.Enabled AndAlso button.Visible, button.Name & " cannot be clicked")
+        button.PerformClick()
+    End Sub
 
 End Class

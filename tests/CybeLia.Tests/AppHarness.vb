@@ -11,6 +11,8 @@ Public NotInheritable Class AppHarness
 
     Private Shared _thread As Thread
     Private Shared _startError As Exception
+    Private Shared _stuck As String
+    Private Shared _idleSince As Date
     Private Shared ReadOnly _lock As New Object
 
     ''' <summary>The tests' own small data folder (copied beside the test assembly).</summary>
@@ -24,8 +26,8 @@ Public NotInheritable Class AppHarness
     Public Shared Function MainForm() As CybeLia.frmMain
         SyncLock _lock
             If _thread Is Nothing Then
-                ' Settings go to a folder of this run, so a test never reads a developer's saved settings.
-                Environment.SetEnvironmentVariable("HOME", Path.Combine(Path.GetTempPath(), "cybelia-tests-" & Process.GetCurrentProcess().Id))
+                ' Settings go to a folder of this run, so a test never reads a user's saved settings.
+                TELTANORSystem.TELTANORNetBase.TELTANORGlobal.TELTANORPathDataQCCUser = Path.Combine(Path.GetTempPath(), "cybelia-tests-" & Process.GetCurrentProcess().Id, "QCCUser")
                 _thread = New Thread(Sub()
                                          Try
                                              CybeLia.EntryPoint.main(New String() {"DATA=" & DataFolder})
@@ -41,9 +43,17 @@ Public NotInheritable Class AppHarness
         Dim until As Date = Date.Now.AddSeconds(120)
         Do
             Dim f = CybeLia.EntryPoint._mainForm
-            If f IsNot Nothing AndAlso f.IsHandleCreated AndAlso f.Visible Then
-                If _dialogTimer Is Nothing Then f.Invoke(New Action(AddressOf StartDialogTimer))
-                Return f
+            ' The start is over once the tree is filled and no server call of the main window's Load has
+            ' been running for a second; a step sent earlier would run inside that call's wait loop.
+            If f IsNot Nothing AndAlso f.IsHandleCreated AndAlso f.Visible AndAlso f.tvMain.Nodes.Count > 0 AndAlso
+               Not CybeLia.EntryPoint.__ServerCallInProgress Then
+                If _idleSince = Date.MinValue Then _idleSince = Date.Now
+                If _dialogTimer IsNot Nothing OrElse Date.Now - _idleSince > TimeSpan.FromSeconds(1) Then
+                    If _dialogTimer Is Nothing Then f.Invoke(New Action(AddressOf StartDialogTimer))
+                    Return f
+                End If
+            Else
+                _idleSince = Date.MinValue
             End If
             If _startError IsNot Nothing Then Throw New Exception("The program failed to start", _startError)
             If Not _thread.IsAlive Then Throw New Exception("The program ended before showing its main window")
@@ -54,14 +64,25 @@ Public NotInheritable Class AppHarness
 
     ''' <summary>Runs a step on the program's UI thread and returns its result.</summary>
     Public Shared Function Run(Of T)(ByVal fn As Func(Of T)) As T
-        Dim f = MainForm()
-        Return CType(f.Invoke(fn), T)
+        Return CType(RunOnUi(fn), T)
     End Function
 
     Public Shared Sub Run(ByVal action As Action)
-        Dim f = MainForm()
-        f.Invoke(action)
+        RunOnUi(action)
     End Sub
+
+    ''' <summary>A step still running after two minutes fails its test instead of hanging the run.</summary>
+    Private Shared Function RunOnUi(ByVal uiStep As [Delegate]) As Object
+        If _stuck IsNot Nothing Then Throw New TimeoutException("The UI thread is still held by an earlier step: " & _stuck)
+        Dim f = MainForm()
+        If Not f.InvokeRequired Then Return uiStep.DynamicInvoke()
+        Dim ar = f.BeginInvoke(uiStep)
+        If Not ar.AsyncWaitHandle.WaitOne(TimeSpan.FromMinutes(2)) Then
+            _stuck = "open forms: " & _openForms & "; last message box: " & LastMessage()
+            Throw New TimeoutException("A step on the UI thread did not finish; " & _stuck)
+        End If
+        Return f.EndInvoke(ar)
+    End Function
 
 #Region "Message boxes and modal dialogs"
 
@@ -73,7 +94,10 @@ Public NotInheritable Class AppHarness
     ''' <summary>Answers for the next message boxes, in order; when empty, Yes/OK is given.</summary>
     Public Shared ReadOnly Answers As New Queue(Of DialogResult)
 
-    ''' <summary>Called for every other modal form; returns True when it has closed or handled it.</summary>
+    ''' <summary>
+    ''' Called, from a timer tick, for every other modal form; returns True when it has closed or handled it.
+    ''' A step that may show a message box of its own should be started with the form's BeginInvoke.
+    ''' </summary>
     Public Shared Property DialogHandler As Func(Of Form, Boolean)
 
     Private Shared Sub StartDialogTimer()
@@ -83,9 +107,15 @@ Public NotInheritable Class AppHarness
     End Sub
 
     ''' <summary>A message box blocks the UI thread in its own loop, where this timer still ticks and answers it.</summary>
+    Private Shared _openForms As String = ""
+    Private Shared ReadOnly _answered As New HashSet(Of Form)
+
     Private Shared Sub AnswerDialogs(ByVal sender As Object, ByVal e As EventArgs)
+        _openForms = String.Join(", ", Application.OpenForms.Cast(Of Form).Select(Function(o) o.Name & If(o.Modal, " (modal)", "")))
         For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray()
+            If _answered.Contains(f) Then Continue For
             If f.GetType().Name = "MessageBoxForm" Then
+                _answered.Add(f)
                 Dim flags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
                 SyncLock Messages
                     Messages.Add(CStr(f.GetType().GetField("msgbox_text", flags).GetValue(f)))
@@ -98,8 +128,20 @@ Public NotInheritable Class AppHarness
                 Else
                     f.DialogResult = DialogResult.OK
                 End If
-            ElseIf f.Modal AndAlso DialogHandler IsNot Nothing Then
-                DialogHandler.Invoke(f)
+            ElseIf f.Modal AndAlso DialogHandler IsNot Nothing AndAlso DialogHandler.Invoke(f) Then
+                ' The test's own handler took it.
+            ElseIf TypeOf f Is CybeLia.MessageBoxCustom Then
+                ' The program's own message box (CybeLia.MessageBox.Show).
+                Dim box = CType(f, CybeLia.MessageBoxCustom)
+                _answered.Add(f)
+                SyncLock Messages
+                    Messages.Add(box.TextBox1.Text)
+                End SyncLock
+                If Answers.Count > 0 Then
+                    box.DialogResult = Answers.Dequeue()
+                Else
+                    box.DialogResult = If(box.Yes.Visible, DialogResult.Yes, DialogResult.OK)
+                End If
             End If
         Next
     End Sub

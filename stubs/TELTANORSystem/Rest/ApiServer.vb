@@ -139,6 +139,7 @@ Namespace TELTANORNetRestClients
                 .UseTaxFlag = e.UseTaxFlag, .Flag1099 = e.Flag1099, .DiscountFlag = e.DiscountFlag, .DiscountPct = e.DiscountPct, .AddressNo = e.AddressNo,
                 .SeparateCheckFlag = e.SeparateCheckFlag}
             Dim msgs As New List(Of String)
+            Dim key As String = Nothing, before As Decimal = 0D
             Dim d2 As String = di.ToString("00"), y2 As String = Yr2(yr), po As String = e.PoNo.ToString("000000"), line As String = CInt(e.AcctLine).ToString("0000")
             Dim header As PO_HEADER = Table("PO_HEADER").Select(Function(l) New PO_HEADER(l)).FirstOrDefault(Function(h) h.PohxDist = d2 AndAlso h.PohxYear = y2 AndAlso h.PohxNo = po)
             If header Is Nothing Then
@@ -151,14 +152,13 @@ Namespace TELTANORNetRestClients
                 ElseIf detail.PodxAtStat = "C" Then
                     msgs.Add("Account line " & CInt(e.AcctLine) & " of PO " & po & " is closed")
                 Else
-                    Dim key As String = po & line
+                    key = po & line
                     Dim done As Decimal = CDec(Table("PO_PAYMENT").Select(Function(l) New PO_PAYMENT(l)).
                         Where(Function(p) p.DiNo = d2 AndAlso p.YrNo = y2 AndAlso p.No = po AndAlso p.Line = line).Sum(Function(p) p.Liq))
-                    Dim before As Decimal = If(liquidated.ContainsKey(key), liquidated(key), 0D)
+                    before = If(liquidated.ContainsKey(key), liquidated(key), 0D)
                     If e.LiquidateAmt + before > CDec(detail.PodxAtAmt) - done Then
                         msgs.Add("Liquidation " & e.LiquidateAmt.ToString("0.00", Inv) & " exceeds the open encumbrance " & (CDec(detail.PodxAtAmt) - done - before).ToString("0.00", Inv) & " of the line")
                     End If
-                    liquidated(key) = before + e.LiquidateAmt
                 End If
             End If
             If Not {"P", "F"}.Contains(If(e.PaymentType, "").Trim.ToUpperInvariant) Then msgs.Add("Payment type must be P or F")
@@ -172,6 +172,8 @@ Namespace TELTANORNetRestClients
                 Dim b As BATCH = Table("BATCH").Select(Function(l) New BATCH(l)).FirstOrDefault(Function(t) t.DiNo = d2 AndAlso t.YrNo = y2 AndAlso t.No = batch.ToString("0000"))
                 If b Is Nothing OrElse b.Status <> "O" Then msgs.Add("Batch " & batch.ToString("0000") & " is not open")
             End If
+            ' Only an entry that passes takes its liquidation from what is left for the entries after it.
+            If msgs.Count = 0 AndAlso key IsNot Nothing Then liquidated(key) = before + e.LiquidateAmt
             x.ValidatedMsgs.AddRange(msgs.Select(Function(m) New POPaymentImportMsgDto With {.PoPaymentImportMsg = m}))
             x.Validated = msgs.Count = 0
             Return x

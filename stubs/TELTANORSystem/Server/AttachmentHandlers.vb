@@ -67,8 +67,8 @@ Namespace TELTANORSystem.Server
                     If _uploadHeader Is Nothing Then Return Answer(r, "04", "No upload was started")
                     Dim h As String = _uploadHeader
                     Dim temp As String = Path.Combine(Path.GetTempPath(), "upload." & Trim(Mid(h, 101, 4)).ToLowerInvariant)
-                    File.WriteAllText(temp, _uploadText.ToString, System.Text.Encoding.Default)
-                    Dim a As ATTACHMENT = AttachmentStore.Add(Mid(h, 2, 3), Mid(h, 5, 4), Trim(Mid(h, 9, 6)), Trim(Mid(h, 15, 6)), Trim(Mid(h, 21, 20)), Trim(Mid(h, 41, 60)), temp, "APUS")
+                    File.WriteAllBytes(temp, System.Text.Encoding.Default.GetBytes(_uploadText.ToString))
+                    Dim a As ATTACHMENT = AttachmentStore.Add(Mid(h, 2, 3), Mid(h, 5, 4), Trim(Mid(h, 9, 6)), Trim(Mid(h, 15, 6)), Trim(Mid(h, 21, 20)), Trim(Mid(h, 41, 60)), temp, TELTANORSystem.TELTANORNetBase.TELTANORClass.UserName)
                     File.Delete(temp)
                     _uploadHeader = Nothing
                     Dim info As String = Space(33) & a.DocId.ToString("000000000")

@@ -174,7 +174,8 @@ Namespace TELTANORSystem.Server
                 Dim key As String = Di(Left(rec, 2)) & Z(Mid(rec, 3, 6), 6)
                 If FindVendor(Left(key, 2), Right(key, 6)) Is Nothing Then Return Answer(r, "04", "Vendor " & Right(key, 6) & " does not exist")
                 t.RemoveAll(Function(l) l.StartsWith(key))
-                If r.Fld(1, 1) <> "Y" Then t.Add(key & Mid(rec, 9))
+                ' The record's audit filler (309-350) gets the audit id and stamp of this change.
+                If r.Fld(1, 1) <> "Y" Then t.Add(Left((key & Mid(rec, 9)).PadRight(398), 308) & "APUS" & Date.Now.ToString("yyyyMMddHHmmss") & Mid((key & Mid(rec, 9)).PadRight(398), 327))
                 Return Answer(r, "03", "Updated")
             End If
             Dim dist As String = Di(r.Fld(1, 3)), ven As String = Z(r.Fld(4, 6), 6)
@@ -182,10 +183,12 @@ Namespace TELTANORSystem.Server
             Dim v As VENDOR = FindVendor(dist, ven)
             If e Is Nothing OrElse v Is Nothing Then Return Answer(r, "04", "No EDD 542 record for vendor " & ven)
             Dim f = Function(pos As Integer, len As Integer) Mid(e.PadRight(398), pos, len)
+            ' Dates go out as stored (CCYYMMDD, as the form reads and writes them); amounts as cents, as the form's money boxes hold them.
+            Dim cents = Function(x As String) CLng(Math.Round(Val(Trim(x)) * 100)).ToString("000000000000")
             Dim d542 As String = f(128, 8)
             Dim out As String = Left(v.Name.PadRight(30), 30) & Left(v.IdNo.PadRight(9), 9) & "N" & f(127, 1) &
-                                If(Val(d542) = 0, Space(10), Mid(d542, 5, 2) & "/" & Mid(d542, 7, 2) & "/" & Left(d542, 4)) & f(375, 12) & f(69, 16) & f(85, 1) & f(39, 30) &
-                                f(87, 9) & f(136, 120) & f(288, 10) & f(387, 12) & f(298, 10) & f(308, 1) & Space(4) & Space(14) & Space(60)
+                                If(Val(d542) = 0, Space(10), d542 & "  ") & cents(f(375, 12)) & f(69, 16) & f(85, 1) & f(39, 30) &
+                                f(87, 9) & f(136, 120) & f(288, 10) & cents(f(387, 12)) & f(298, 10) & f(308, 1) & f(309, 4) & f(313, 14) & Space(60)
             Return Records(r, {Left(out.PadRight(350), 350)})
         End Function
 

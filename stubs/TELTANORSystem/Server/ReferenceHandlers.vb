@@ -65,7 +65,7 @@ Namespace TELTANORSystem.Server
                                                                Where(Function(d) Di(d.No) = Di(r.Fld(1, 3)) AndAlso Yr(d.YrNo) = Yr(r.Fld(4, 4))).Select(Function(d) d.AsString)))
 
             ' Every district and year: di3 fy4 + district record.
-            Handle("GLD.WARR.GENERAL.10.05", Function(r) Records(r, Rows("DISTRICT", AddressOf DISTRICT.Parse).Select(Function(d) Z(d.No, 3) & Z(d.YrNo, 4) & d.AsString)))
+            Handle("GLD.WARR.GENERAL.10.05", Function(r) Records(r, Rows("DISTRICT", AddressOf DISTRICT.Parse).Select(Function(d) Z(d.No, 3) & (2000 + CInt(Yr(d.YrNo))).ToString("0000") & d.AsString)))
 
             ' District options (all districts).
             Handle("GLD.AP.GENERAL.10.03", Function(r) Records(r, Table("CSSF_OPTION").ToList))

@@ -207,11 +207,16 @@ Namespace TELTANORSystem.Server
             For n As Integer = 0 To items.Count - 1
                 Dim line As Integer = n + 1
                 Dim text As String = items(n).Text
+                ' A new PO payment carries its district and year only as RefDist / RefYear; the server fills the key from them.
+                If isPO AndAlso Trim(Left(text, 4)) = "" Then
+                    Dim np As PO_PAYMENT = PO_PAYMENT.Parse(text)
+                    np.DiNo = Di(np.RefDist) : np.YrNo = Yr(np.RefYear) : text = np.AsString
+                End If
                 Dim dist As String = Di(Left(text, 2)), yr2 As String = Yr(Mid(text, 3, 2)), no As String = Z(Mid(text, 5, 6), 6)
                 Dim key As String = If(isPO, dist & yr2 & no & Z(Mid(text, 11, 4), 4) & Z(Mid(text, 15, 4), 4), dist & yr2 & no & Z(Mid(text, 11, 4), 4))
                 Dim i As Integer = t.FindIndex(Function(l) l.StartsWith(key))
                 Dim isNew As Boolean = mode <> "D" AndAlso (i < 0 OrElse Val(Mid(text, If(isPO, 15, 11), 4)) = 0)
-                If Not isNew AndAlso mode = "C" AndAlso items(n).Flag = "N" Then Continue For
+                If Not isNew AndAlso mode <> "D" AndAlso items(n).Flag = "N" Then Continue For
                 If Not isNew AndAlso i < 0 Then errs.Add(ErrRec(line, 6, "Payment " & key & " does not exist")) : Continue For
                 Dim oldText As String = If(i >= 0 AndAlso Not isNew, t(i), Nothing)
                 ' What the payment is booked against.
@@ -296,6 +301,7 @@ Namespace TELTANORSystem.Server
         ''' <summary>
         ''' Hold (P), unhold (U) or move to another batch (M) of one transaction: di2 fy2 type2 no6 line4 recNo9 option1
         ''' origBatch4 newBatch4. PV/TC/CM/LB and RC change their header, PO and CL the payment with that record number.
+        ''' A move releases the hold (the program shows a moved item unheld).
         ''' </summary>
         Private Function HoldOrMove(ByVal r As ServerRequest) As List(Of ServerReply)
             Dim dist As String = Di(r.Fld(1, 2)), yr2 As String = Yr(r.Fld(3, 2)), type As String = r.Fld(5, 2), no As String = Z(r.Fld(7, 6), 6)
@@ -316,12 +322,12 @@ Namespace TELTANORSystem.Server
                     If type = "PO" Then
                         Dim p As PO_PAYMENT = PO_PAYMENT.Parse(tbl(recNo - 1))
                         If p.DatePaid.Year >= 1900 Then Return Answer(r, "04", "The payment is already paid")
-                        If opt = "M" Then p.Batch = newBatch Else p.Hold = hold
+                        p.Hold = hold : If opt = "M" Then p.Batch = newBatch
                         tbl(recNo - 1) = p.AsString
                     Else
                         Dim p As EP_PAYMENT = EP_PAYMENT.Parse(tbl(recNo - 1))
                         If p.DatePaid.Year >= 1900 Then Return Answer(r, "04", "The payment is already paid")
-                        If opt = "M" Then p.Batch = newBatch Else p.Hold = hold
+                        p.Hold = hold : If opt = "M" Then p.Batch = newBatch
                         tbl(recNo - 1) = p.AsString
                     End If
                 Case "RC"
@@ -330,7 +336,7 @@ Namespace TELTANORSystem.Server
                     If i < 0 Then Return Answer(r, "04", "RC " & no & " not found")
                     Dim h As RC_HEADER = RC_HEADER.Parse(tbl(i))
                     If h.DatePaid.Year >= 1900 Then Return Answer(r, "04", "RC " & no & " is already paid")
-                    If opt = "M" Then h.Batch = newBatch Else h.Hold = hold
+                    h.Hold = hold : If opt = "M" Then h.Batch = newBatch
                     tbl(i) = h.AsString
                 Case Else
                     Dim tbl As List(Of String) = Table("D_AP_HEADER")
@@ -338,7 +344,7 @@ Namespace TELTANORSystem.Server
                     If i < 0 Then Return Answer(r, "04", type & " " & no & " not found")
                     Dim h As D_AP_HEADER = D_AP_HEADER.Parse(tbl(i))
                     If h.AphdDatePaid.Year >= 1900 Then Return Answer(r, "04", type & " " & no & " is already paid")
-                    If opt = "M" Then h.AphdBatch = newBatch Else h.AphdHoldFlag = hold
+                    h.AphdHoldFlag = hold : If opt = "M" Then h.AphdBatch = newBatch
                     tbl(i) = h.AsString
             End Select
             Return Answer(r, "03", "Updated")

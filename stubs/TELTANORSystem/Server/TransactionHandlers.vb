@@ -179,6 +179,8 @@ Namespace TELTANORSystem.Server
             For n As Integer = 0 To dets.Count - 1
                 With dets(n)
                     .ApdtDiNo = h.AphdDiNo : .ApdtYrNo = h.AphdYrNo : .ApdtType = type : .ApdtNo = h.AphdNo : .ApdtSeqNo = n + 1
+                    ' A line no warrant has paid yet carries warrant number zero.
+                    If Trim(.ApdtWrNo) = "" Then .ApdtWrNo = "00000000"
                 End With
             Next
             Dim ht As List(Of String) = Table("D_AP_HEADER"), dt As List(Of String) = Table("D_AP_DETAIL")

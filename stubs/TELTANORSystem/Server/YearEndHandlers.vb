@@ -102,13 +102,16 @@ Namespace TELTANORSystem.Server
         End Function
 
         ''' <summary>
-        ''' 12.60: di3 yr4 years2 ref6 type2 (RQ, PO or CL); answers 124-character lines (type2 fy4 ref6 acct60 amount16 vendor6
+        ''' 12.60: di3 yr4 years2 ref6 type2 (RQ, PO or CL; in year yr and the years before it); answers 124-character lines (type2 fy4 ref6 acct60 amount16 vendor6
         ''' name30) for the PO behind the reference, its requisition and the payables established on it.
         ''' </summary>
         Private Function CrossReference(ByVal r As ServerRequest) As List(Of ServerReply)
             Dim dist As String = Di(r.Fld(1, 3)), yr2 As String = Yr(r.Fld(4, 4)), ref As String = Z(r.Fld(10, 6), 6), type As String = r.Fld(16, 2)
-            Dim heads As List(Of PO_HEADER) = Rows("PO_HEADER", AddressOf PO_HEADER.Parse).Where(Function(x) x.PohxDist = dist).ToList
-            Dim eps As List(Of EST_PAYABLES) = Rows("EST_PAYABLES", AddressOf EST_PAYABLES.Parse).Where(Function(x) x.DiNo = dist).ToList
+            ' The year searched and as many years before it as the request's years field says.
+            Dim lastYr As Integer = CInt(Val(r.Fld(4, 4))), firstYr As Integer = lastYr - CInt(Val(r.Fld(8, 2)))
+            Dim inYears = Function(y As String) CInt(FullYear(y)) >= firstYr AndAlso CInt(FullYear(y)) <= lastYr
+            Dim heads As List(Of PO_HEADER) = Rows("PO_HEADER", AddressOf PO_HEADER.Parse).Where(Function(x) x.PohxDist = dist AndAlso inYears(x.PohxYear)).ToList
+            Dim eps As List(Of EST_PAYABLES) = Rows("EST_PAYABLES", AddressOf EST_PAYABLES.Parse).Where(Function(x) x.DiNo = dist AndAlso inYears(x.YrNo)).ToList
             Dim pos As IEnumerable(Of PO_HEADER)
             Select Case type
                 Case "RQ" : pos = heads.Where(Function(h) Z(h.PohxReqNo, 6) = ref)
@@ -137,7 +140,8 @@ Namespace TELTANORSystem.Server
 
         ''' <summary>
         ''' 05.02 (answered raw): di2 yr2 req10 po10; the PO as quick-view lines of 120 (type2 subtype2 line4 special2 rfu10 text100):
-        ''' 01 header (00 title, 01 header with V1/V2 vendor lines, 06 phone), 03 account summary (00 labels, 01 lines).
+        ''' 01 header (00 title, 01 header with V1/V2 vendor lines, 06 phone), 02 items (00 labels, 01 line, 02 account, 04 its payments),
+        ''' 03 account summary (00 labels, 01 lines).
         ''' </summary>
         Private Function QuickView(ByVal r As ServerRequest) As List(Of ServerReply)
             Dim dist As String = Di(r.Fld(1, 2)), yr2 As String = Yr(r.Fld(3, 2))
@@ -154,6 +158,15 @@ Namespace TELTANORSystem.Server
             add("0101", 0, "", "PO " & h.PohxNo & "   Date " & If(h.PohxDate.Year < 1900, "", h.PohxDate.ToString("MM\/dd\/yyyy")) & "   Req " & h.PohxReqNo & "   Vendor " & h.PohxVeNo)
             add("0101", 0, "", h.PohxDesc)
             If v IsNot Nothing Then add("0106", 0, "", "Phone (" & v.PhoneAc & ") " & Left(v.PhoneNo, 3) & "-" & Mid(v.PhoneNo, 4))
+            add("0200", 0, "", "Item Status         Amount   Payments: seq invoice, date, amount, liquidated")
+            For Each d As PO_DETAIL In Lines("PO_DETAIL", dist & yr2 & h.PohxNo).Select(AddressOf PO_DETAIL.Parse)
+                Dim ln As Integer = CInt(Val(d.PodxAtLine))
+                add("0201", ln, "", Z(d.PodxAtLine, 4) & " " & If(d.PodxAtStat = "C", "Closed", "Open  ") & Money(d.PodxAtAmt, 15))
+                add("0202", ln, "", "     Account " & Trim(d.PodxAtAcctclass))
+                For Each p As PO_PAYMENT In Lines("PO_PAYMENT", dist & yr2 & h.PohxNo & Z(d.PodxAtLine, 4)).Select(AddressOf PO_PAYMENT.Parse)
+                    add("0204", ln, "", "     Payment " & p.SeqNo & " " & Left(Trim(p.InvNo).PadRight(20), 20) & " " & If(p.InvDate.Year < 1900, "          ", p.InvDate.ToString("MM\/dd\/yyyy")) & Money(p.Amount, 13) & Money(p.Liq, 13))
+                Next
+            Next
             add("0300", 0, "", "Line Account                                   Amount     Liquidated        Balance")
             For Each d As PO_DETAIL In Lines("PO_DETAIL", dist & yr2 & h.PohxNo).Select(AddressOf PO_DETAIL.Parse)
                 Dim bal As Double = LineBalance(d)

@@ -158,8 +158,9 @@ Namespace TELTANORSystem.ConstantsAndStructures
             dfmSelect = 5
             SELECT_MODE = 5
             SEARCH_MODE_ON = 5
+            ' The credit memo form's add mode (it saves with 06.02 whatever the source of the copy).
+            COPY_FROM_MODE = 1
             ' 6: adding by copying another record
-            COPY_FROM_MODE = 6
             enmAddByCopy = 6
             ' 7: extending a record
             Extend_Mode = 7

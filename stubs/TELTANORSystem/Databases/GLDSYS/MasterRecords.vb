@@ -1,5 +1,5 @@
 ' Stand-in for the framework's master-file record layouts that can't be had. Tables in Server/data (one record per
-' line, as AsString writes it): DISTRICT.txt (key No 3 + YrNo 4; GlDiNo is the 2-digit district the program uses;
+' line, as AsString writes it): DISTRICT.txt (key No 2 + YrNo 2, as the program compares them with the sign-on's district and year; GlDiNo 2;
 ' the account-class layout is AcNoFields fields AcFieldId/Start/Len/Type/Delim), PERPAY.DISTRICT.txt, ACCOUNT.txt
 ' (DiNo 2 + YrNo 2 + Acctclass 40; balance = Budget - Expended - Encumbered), VENDOR.txt (DiNo 2 + No 6),
 ' VENDOR_EXT.txt (D_VENDOR_EXT), BATCH.txt (DiNo 2 + YrNo 2 + No 4; Kind S standard / R revolving / X due-date,
@@ -8,7 +8,7 @@
 
 Namespace TELTANORSystem.Databases.GLDSYS
 
-    <RecordLayout("No 3, YrNo 4, GlDiNo 2, Name 30, AcctTitle 30, AcctclassLen 2, AcNoFields 2, AcFieldId 8x16, AcFieldStart 2x16, AcFieldLen 2x16, " &
+    <RecordLayout("No 2, YrNo 2, GlDiNo 2, Name 30, AcctTitle 30, AcctclassLen 2, AcNoFields 2, AcFieldId 8x16, AcFieldStart 2x16, AcFieldLen 2x16, " &
                   "AcFieldType 1x16, AcFieldDelim 1x16, AcctPreset 40!, FundLoc 2, ObjectLoc 2, SubobjectLoc 2, PseudocodeLen 2, OveridePwd 8")>
     Public Class DISTRICT
         Inherits GldRecord(Of DISTRICT)

@@ -321,12 +321,11 @@ Namespace TELTANORSystem.GUI.Controls
             If isAccount Then value = New String(value.Where(Function(ch) Char.IsLetterOrDigit(ch) OrElse ch = "?"c).ToArray())
             If value = "" Then Return If(d.Required, "a value is required", Nothing)
             Select Case d.Type
-                Case ColumnImportType.octNumberOnly, ColumnImportType.NumberImport, ColumnImportType.tNumeric, ColumnImportType.octApplicationFy
+                Case ColumnImportType.octNumberOnly, ColumnImportType.NumberImport, ColumnImportType.tNumeric
                     Dim plain As String = value.Replace("$", "").Replace(",", "")
                     If plain.StartsWith("(") AndAlso plain.EndsWith(")") Then plain = "-" & plain.Trim("("c, ")"c)
                     Dim number As Decimal
                     If Not Decimal.TryParse(plain, Globalization.NumberStyles.Number, Globalization.CultureInfo.InvariantCulture, number) Then Return "'" & value & "' is not a number"
-                    If d.Type = ColumnImportType.octApplicationFy AndAlso (number <> Decimal.Truncate(number) OrElse (plain.Length <> 2 AndAlso plain.Length <> 4)) Then Return "'" & value & "' is not a year"
                     If (d.MaxVal <> 0 OrElse d.MinVal <> 0) AndAlso (number < CDec(d.MinVal) OrElse number > CDec(d.MaxVal)) Then Return "'" & value & "' is not between " & d.MinVal & " and " & d.MaxVal
                     value = If(d.Format <> "", number.ToString(d.Format, Globalization.CultureInfo.InvariantCulture), plain)
             End Select

@@ -236,6 +236,8 @@ Namespace TELTANORSystem.GUI.Controls
         Public Function GetCellValue(ByVal column As Object, ByVal row As Integer) As Object
             Dim c As Integer = ColumnOf(column)
             If c < 0 OrElse row < 0 OrElse row >= RowCount Then Return Nothing
+            ' The empty row for adding of a bound grid holds no values yet: its cells read as DBNull, as blank cells of the list do.
+            If Rows(row).IsNewRow AndAlso DataSource IsNot Nothing AndAlso Rows(row).Cells(c).Value Is Nothing Then Return DBNull.Value
             Return Rows(row).Cells(c).Value
         End Function
 
@@ -243,8 +245,12 @@ Namespace TELTANORSystem.GUI.Controls
         Public Sub SetCellValue(ByVal column As Object, ByVal row As Integer, ByVal value As Object)
             Dim c As Integer = ColumnOf(column)
             If c < 0 OrElse row < 0 OrElse row >= RowCount Then Return
-            ' A bound grid's new row has no list item yet (a grid makes one when the row is entered): make it first.
-            If Rows(row).IsNewRow AndAlso DataSource IsNot Nothing AndAlso Columns(c).IsDataBound Then CType(BindingContext(DataSource, DataMember), CurrencyManager).AddNew()
+            ' A bound grid's new row has no list item: when it is the grid's only or current row, the item a grid makes on entering
+            ' it is made now; otherwise the value has nowhere to go.
+            If Rows(row).IsNewRow AndAlso Columns(c).IsDataBound AndAlso BoundTable() IsNot Nothing Then
+                If RowCount > 1 Then Return
+                AddBoundRecord(BoundTable())
+            End If
             Dim cell As DataGridViewCell = Rows(row).Cells(c)
             If IsCurrentCellInEditMode AndAlso cell Is CurrentCell AndAlso EditingControl IsNot Nothing Then
                 EditingControl.Text = If(value Is Nothing, "", value.ToString)
@@ -317,7 +323,7 @@ Namespace TELTANORSystem.GUI.Controls
             Dim table As DataTable = BoundTable()
             If table IsNot Nothing Then
                 For i As Integer = 1 To count
-                    table.Rows.Add(table.NewRow())
+                    AddBoundRecord(table)
                 Next
             Else
                 Rows.Add(count)
@@ -327,6 +333,8 @@ Namespace TELTANORSystem.GUI.Controls
         ''' <summary>Removes row number row.</summary>
         Public Sub RemoveRow(ByVal row As Integer)
             If row < 0 OrElse row >= RowCount OrElse Rows(row).IsNewRow Then Return
+            ' A bound row leaves its list as the Windows grid does it (Mono's grid removes the list's current item instead).
+            If TypeOf Rows(row).DataBoundItem Is DataRowView Then CType(Rows(row).DataBoundItem, DataRowView).Delete() : Return
             Rows.RemoveAt(row)
         End Sub
 
@@ -344,6 +352,21 @@ Namespace TELTANORSystem.GUI.Controls
             ElseIf DataSource Is Nothing Then
                 Rows.Clear()
             End If
+        End Sub
+
+        ''' <summary>
+        ''' Adds an empty record to the bound table. The first record of an empty table is added with the grid unbound and
+        ''' bound again: Mono's grid otherwise mislays its add-row and makes records of its own when a cell is next entered.
+        ''' </summary>
+        Private Sub AddBoundRecord(ByVal table As DataTable)
+            If table.Rows.Count > 0 Then
+                table.Rows.Add(table.NewRow())
+                Return
+            End If
+            Dim src As Object = DataSource
+            DataSource = Nothing
+            table.Rows.Add(table.NewRow())
+            DataSource = src
         End Sub
 
         Private Function BoundTable() As DataTable
@@ -472,6 +495,37 @@ Namespace TELTANORSystem.GUI.Controls
         Protected Overrides Sub OnUserDeletedRow(ByVal e As DataGridViewRowEventArgs)
             MyBase.OnUserDeletedRow(e)
             RaiseEvent Dirty("RowDeleted")
+        End Sub
+
+        Private _validatedDepth As Integer
+
+        Protected Overrides Sub OnCellValidated(ByVal e As DataGridViewCellEventArgs)
+            _validatedDepth += 1
+            Try
+                MyBase.OnCellValidated(e)
+            Finally
+                _validatedDepth -= 1
+            End Try
+        End Sub
+
+        ''' <summary>
+        ''' Ends the edit. Mono raises CellValidated before it stores the edited value; a CellValidated handler ending the edit
+        ''' only stores the value here (once), and on the row for adding leaves it to the edit already ending (Mono would
+        ''' otherwise commit that row twice, making an extra row).
+        ''' </summary>
+        Public Shadows Function EndEdit() As Boolean
+            If _validatedDepth = 0 Then Return MyBase.EndEdit()
+            If _validatedDepth > 1 OrElse CurrentCell Is Nothing OrElse CurrentCell.OwningRow.IsNewRow Then Return True
+            Return MyBase.CommitEdit(DataGridViewDataErrorContexts.Commit)
+        End Function
+
+        ''' <summary>An icon in an image column is shown as its bitmap, as a framework grid shows it (Mono fails to paint it).</summary>
+        Protected Overrides Sub OnCellFormatting(ByVal e As DataGridViewCellFormattingEventArgs)
+            If TypeOf e.Value Is Icon AndAlso e.ColumnIndex >= 0 AndAlso TypeOf Columns(e.ColumnIndex) Is DataGridViewImageColumn Then
+                e.Value = CType(e.Value, Icon).ToBitmap()
+                e.FormattingApplied = True
+            End If
+            MyBase.OnCellFormatting(e)
         End Sub
 
         Protected Overrides Sub OnUserAddedRow(ByVal e As DataGridViewRowEventArgs)

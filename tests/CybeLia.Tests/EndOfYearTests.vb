@@ -1,0 +1,103 @@
+''' <summary>
+''' End-of-year mass transactions (node EM): PO 000880 of the tests' data has two open lines, 400.00 and 300.00.
+''' </summary>
+Public Class EndOfYearTests
+    Implements IDisposable
+
+    ''' <summary>The rows of the update results dialog, as "po line type amount message" each.</summary>
+    Private ReadOnly _results As New List(Of String)
+
+    Public Sub New()
+        CustomMessageBoxes.Install()
+        CustomMessageBoxes.Others = Function(f As Form)
+                                        Dim dlg = TryCast(f, CybeLia.frmEndOfYearMassTransactionsUpdateResults)
+                                        If dlg Is Nothing OrElse dlg.SaveResult Is Nothing Then Return False
+                                        For Each st In dlg.SaveResult.PORecordUpdateStatusList
+                                            _results.Add(Trim(st.PONo) & " " & Trim(st.LineNo) & " " & st.TransactionType & " " & Trim(st.AmountPosted) & " " & Trim(st.StatusMessage))
+                                        Next
+                                        dlg.SaveResult = Nothing
+                                        UserClicks.Click(dlg.btnOK)
+                                        Return True
+                                    End Function
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        CustomMessageBoxes.Remove()
+    End Sub
+
+    ''' <summary>Node EM, PO range 880, Search; the results as "line balance" each.</summary>
+    Private Shared Function Search() As String
+        Dim f = AppHarness.MainForm()
+        Dim until As Date = Date.Now.AddSeconds(60)
+        Do While AppHarness.Run(Function() f.tvMain.Nodes.Find("EM", True).Length) = 0 AndAlso Date.Now < until
+            Threading.Thread.Sleep(100)
+        Loop
+        AppHarness.Run(Sub()
+                           f.tvMain.SelectedNode = f.tvMain.Nodes.Find("EM", True)(0)
+                           Application.DoEvents()
+                       End Sub)
+        Return AppHarness.Run(Function()
+                                  f.ucEndOfYearTransactions.txtPOFrom_1.Text = "880"
+                                  UserClicks.Click(f.tsbSearch)
+                                  Return Lines(f.ucEndOfYearTransactionsResults.qgResults)
+                              End Function)
+    End Function
+
+    Private Shared Function Lines(ByVal grid As DataGridView) As String
+        Dim recs = TryCast(grid.DataSource, List(Of CybeLia.EndOfYearMassTransactionsManager.POAccountRecord))
+        If recs Is Nothing Then Return ""
+        Return String.Join(",", recs.Select(Function(r) CInt(r.LineNo) & " " & r.AccountBalanceAsDecimal.ToString("0.00")))
+    End Function
+
+    ''' <summary>Opens the results in frmEMInfo (Add Item) and enters a liquidation and a roll amount per line.</summary>
+    Private Shared Function Enter(ByVal liq1 As String, ByVal roll2 As String) As CybeLia.frmEMInfo
+        Dim f = AppHarness.MainForm()
+        Return AppHarness.Run(Function()
+                                  UserClicks.Click(f.ucEndOfYearTransactionsResults.tsbAddItem)
+                                  Application.DoEvents()
+                                  Dim em = Application.OpenForms.OfType(Of CybeLia.frmEMInfo).Single
+                                  For Each r As DataGridViewRow In em.qgRecords.Rows
+                                      Dim rec = CType(r.DataBoundItem, CybeLia.EndOfYearMassTransactionsManager.POAccountRecord)
+                                      If CInt(rec.LineNo) = 1 Then rec.LiabilityAmount = liq1
+                                      If CInt(rec.LineNo) = 2 Then rec.RollAmount = roll2
+                                  Next
+                                  Return em
+                              End Function)
+    End Function
+
+    <Fact>
+    Public Sub LiquidateOneLineAndRollAnother_BalancesFall_AndResultsListBoth()
+        Assert.Equal("1 400.00,2 300.00", Search())
+        Dim em = Enter("100.00", "50.00")
+        Try
+            AppHarness.Run(Sub() UserClicks.Click(em.tsbSaveAndReturn))
+            Assert.Equal(2, _results.Count)
+            Assert.Contains("000880 0001 L 100.00 LIABILITY POSTED", _results)
+            Assert.Contains("000880 0002 R 50.00 ROLLED", _results)
+            ' Save and return searched again.
+            Assert.Equal("1 300.00,2 250.00", AppHarness.Run(Function() Lines(AppHarness.MainForm().ucEndOfYearTransactionsResults.qgResults)))
+            Assert.True(AppHarness.Run(Function() em.IsDisposed))
+        Finally
+            AppHarness.Run(Sub() If Not em.IsDisposed Then em.Close())
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub AmountsAboveTheBalance_AreRefusedAndNothingIsPosted()
+        Dim before As String = Search()
+        Dim em = Enter("250.00", "9999.00")
+        Try
+            Dim status As String = AppHarness.Run(Function()
+                                                      UserClicks.Click(em.tsbSaveAndReturn)
+                                                      Return String.Join("|", em.Controls.OfType(Of StatusStrip).SelectMany(Function(s) s.Items.Cast(Of ToolStripItem)).Select(Function(i) i.Text))
+                                                  End Function)
+            Assert.Contains("Liquidation amount exceeds the account balance for 1 record(s)", status)
+            Assert.Empty(_results)
+            Assert.False(AppHarness.Run(Function() em.IsDisposed))
+        Finally
+            AppHarness.Run(Sub() If Not em.IsDisposed Then em.Close())
+        End Try
+        Assert.Equal(before, Search())
+    End Sub
+
+End Class

@@ -1,0 +1,109 @@
+Imports CybeLia
+
+''' <summary>
+''' Move / hold transactions (HP node): pick a transaction type, search, open an item, set or reset its hold flag and
+''' move it to another open batch, through frmMain's criteria and results as a user does.
+''' </summary>
+Public Class MoveHoldTests
+
+#Region "Steps"
+
+    ''' <summary>Chooses transaction type <paramref name="type"/> and number <paramref name="no"/> and runs the HP search.</summary>
+    Private Shared Sub Search(ByVal f As frmMain, ByVal type As String, ByVal no As String)
+        AppHarness.Run(Sub()
+                           Dim crit As ucTMMoveHoldPayments = f.ucTMMoveHoldPayments
+                           For i As Integer = 0 To crit.qdlTNXType.Items.Count - 1
+                               If crit.qdlTNXType.Items(i).ToString.StartsWith(type) Then crit.qdlTNXType.SelectedIndex = i
+                           Next
+                           crit.qtbTNXLo.Text = no
+                           crit.qtbTNXHi.Text = no
+                           f.tsbSearch.PerformClick()
+                       End Sub)
+    End Sub
+
+    ''' <summary>Hold flag (a blank flag is not held: N) and batch of the results row of <paramref name="no"/> (Nothing when it is not listed).</summary>
+    Private Shared Function HoldAndBatch(ByVal f As frmMain, ByVal type As String, ByVal no As String) As String()
+        Return AppHarness.Run(Function()
+                                  Dim r As ucTMMoveHoldPaymentsResults = f.ucTMMoveHoldPaymentsResults
+                                  Dim row As Integer = r.GetRowByTnxNo(type, no)
+                                  If row < 0 Then Return Nothing
+                                  Dim hold As String = CStr(r.qgResults.GetCellValue(r.qgResults.Columns("colHoldFlag").Index, row)).Trim
+                                  Return New String() {If(hold = "", "N", hold),
+                                                       CStr(r.qgResults.GetCellValue(r.qgResults.Columns("colBatch").Index, row)).Trim}
+                              End Function)
+    End Function
+
+    ''' <summary>Opens the listed item (as a double-click does) and puts its form in change mode.</summary>
+    Private Shared Function Open(ByVal f As frmMain, ByVal type As String, ByVal no As String) As frmAPTMNT
+        AppHarness.Run(Sub()
+                           Dim r As ucTMMoveHoldPaymentsResults = f.ucTMMoveHoldPaymentsResults
+                           r.qgResults.CurrentCell = r.qgResults.Rows(r.GetRowByTnxNo(type, no)).Cells(0)
+                           r.GenerateAPInfo()
+                       End Sub)
+        PayablesTests.Pump()
+        Dim frm As frmAPTMNT = AppHarness.Run(Function() _APTMNTData.APTMNTForm)
+        AppHarness.Run(Sub() frm.tsbChange.PerformClick())
+        Return frm
+    End Function
+
+    Private Shared Function Shown() As String
+        Return PayablesTests.LastShown("Move/Hold Payments")
+    End Function
+
+#End Region
+
+    <Fact>
+    Public Sub HP_HoldTwoMoveOneAndRefuseAClosedOrUnknownBatch()
+        Dim f = AppHarness.MainForm()
+        AppHarness.ClearMessages()
+        PayablesTests.SelectNode(f, "HP")
+
+        ' Hold a travel claim.
+        Search(f, "TC", "000370")
+        Assert.Equal({"N", "0001"}, HoldAndBatch(f, "TC", "000370"))
+        Dim frm As frmAPTMNT = Open(f, "TC", "000370")
+        AppHarness.Run(Sub() frm.tsbSetHoldFlag.PerformClick())
+        Assert.Equal("Y", HoldAndBatch(f, "TC", "000370")(0))
+        AppHarness.Run(Sub() frm.Close())
+
+        ' Hold a pay voucher and move it to open batch 0005: the results show the new batch, no longer held.
+        Search(f, "PV", "000170")
+        frm = Open(f, "PV", "000170")
+        AppHarness.Run(Sub() frm.tsbSetHoldFlag.PerformClick())
+        Assert.Equal("Y", HoldAndBatch(f, "PV", "000170")(0))
+        AppHarness.Run(Sub()
+                           modGlobal.SelectItemByString(frm.qcbBatchNumber, "0005", True, True, -1)
+                           frm.tsbMoveToBatch.PerformClick()
+                       End Sub)
+        Assert.Equal("Update Successful", Shown())
+        Assert.Equal({"N", "0005"}, HoldAndBatch(f, "PV", "000170"))
+        AppHarness.Run(Sub() frm.Close())
+
+        ' Later searches of each type show the same.
+        Search(f, "PV", "000170")
+        Assert.Equal({"N", "0005"}, HoldAndBatch(f, "PV", "000170"))
+        Search(f, "TC", "000370")
+        Assert.Equal({"Y", "0001"}, HoldAndBatch(f, "TC", "000370"))
+
+        ' The held claim cannot go to closed batch 0002 nor to 9999, which does not exist: neither is among the
+        ' open batches offered, so the form refuses them and it stays in its batch.
+        frm = Open(f, "TC", "000370")
+        For Each batch As String In {"0002", "9999"}
+            ' Typed into the batch box; leaving the box validates it (raised here as the focus change raises it).
+            AppHarness.Run(Sub()
+                               frm.qcbBatchNumber.SelectedIndex = -1
+                               frm.qcbBatchNumber.Text = batch
+                               GetType(Control).GetMethod("OnValidating", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).
+                                   Invoke(frm.qcbBatchNumber, New Object() {New ComponentModel.CancelEventArgs})
+                           End Sub)
+            Assert.Equal("Batch " & batch & " not found", Shown())
+            Assert.Equal("", AppHarness.Run(Function() frm.qcbBatchNumber.Text))
+        Next
+        Assert.Equal({"Y", "0001"}, HoldAndBatch(f, "TC", "000370"))
+        ' Reset its hold.
+        AppHarness.Run(Sub() frm.tsbResetHoldFlag.PerformClick())
+        Assert.Equal({"N", "0001"}, HoldAndBatch(f, "TC", "000370"))
+        AppHarness.Run(Sub() frm.Close())
+    End Sub
+
+End Class

@@ -1,0 +1,229 @@
+Imports CybeLia
+
+''' <summary>
+''' PO payments (PO node): find a PO, pay one of its lines, change and delete that payment, and the rules the payment
+''' form checks, through frmMain's tree, search and results as a user does. The tests use their own POs 000777-000779.
+''' </summary>
+Public Class POPaymentTests
+
+#Region "Steps"
+
+    ''' <summary>Selects the PO node once the tree is built.</summary>
+    Private Shared Sub SelectPONode(ByVal f As frmMain)
+        Dim until As Date = Date.Now.AddSeconds(30)
+        While AppHarness.Run(Function() f.tvMain.Nodes.Find("PO", True).Length) = 0 AndAlso Date.Now < until
+            PayablesTests.Pump(200)
+        End While
+        AppHarness.Run(Sub() f.tvMain.SelectedNode = f.tvMain.Nodes.Find("PO", True)(0))
+    End Sub
+
+    ''' <summary>Searches PO <paramref name="po"/> and opens the first result's payments form.</summary>
+    Private Shared Function OpenPO(ByVal f As frmMain, ByVal po As String) As frmPOPaymentsX
+        SelectPONode(f)
+        AppHarness.Run(Sub()
+                           f.pCriteria.Controls.Find("txtPOFrom", True)(0).Text = po
+                           f.pCriteria.Controls.Find("txtPOTo", True)(0).Text = po
+                           f.tsbSearch.PerformClick()
+                       End Sub)
+        PayablesTests.Pump()
+        Assert.Equal(1, AppHarness.Run(Function() f.ucPurchaseOrderResults.qgPOResults.RowCount))
+        AppHarness.Run(Sub()
+                           Dim g = f.ucPurchaseOrderResults.qgPOResults
+                           g.CurrentCell = g.Rows(0).Cells(0)
+                           f.ucPurchaseOrderResults.GetPaymentRecords()
+                       End Sub)
+        PayablesTests.Pump(800)
+        Return PayablesTests.OpenForm(Of frmPOPaymentsX)()
+    End Function
+
+    ''' <summary>Picks account line <paramref name="row"/> and opens the add-payment form on it.</summary>
+    Private Shared Function AddOnLine(ByVal frm As frmPOPaymentsX, ByVal row As Integer) As frmChangePOPaymentX
+        AppHarness.Run(Sub()
+                           frm.qgPOPayments.CurrentCell = frm.qgPOPayments.Rows(row).Cells(0)
+                           frm.tsbAdd.PerformClick()
+                       End Sub)
+        PayablesTests.Pump(600)
+        Return PayablesTests.OpenForm(Of frmChangePOPaymentX)()
+    End Function
+
+    ''' <summary>Fills the payment form: type, invoice, payment and liquidate, and the first open batch.</summary>
+    Private Shared Sub FillPayment(ByVal chg As frmChangePOPaymentX, ByVal type As String, ByVal invoice As String, ByVal amount As String)
+        AppHarness.Run(Sub()
+                           chg.qcbStatus.SelectItemByTag(type)
+                           If invoice IsNot Nothing Then chg.qtbDescription.Text = invoice
+                           chg.qtbPayment.Text = amount
+                           chg.qtbLiquidate.Text = amount
+                           If chg.qcbBatchNumber.Items.Count > 0 AndAlso chg.qcbBatchNumber.SelectedIndex < 0 Then chg.qcbBatchNumber.SelectedIndex = 0
+                       End Sub)
+    End Sub
+
+    ''' <summary>The stand-in server's payments of PO <paramref name="po"/>, each as (line, amount).</summary>
+    Private Shared Function ServerPayments(ByVal po As String) As List(Of Tuple(Of String, Double))
+        Return AppHarness.Run(Function() TELTANORSystem.Server.AppServer.Current.Table("PO_PAYMENT").Where(Function(l) l.StartsWith("0526" & po)).Select(
+                                  Function(l) Tuple.Create(Mid(l, 11, 4), TELTANORSystem.Databases.GLDSYS.PO_PAYMENT.Parse(l).Amount)).ToList)
+    End Function
+
+    ''' <summary>Answers the program's own custom message boxes with Yes (or OK).</summary>
+    Private Shared Function AnswerYes(ByVal frm As Form) As Boolean
+        If frm.GetType.Name <> "MessageBoxCustom" Then Return False
+        For Each name As String In {"Yes", "OK"}
+            Dim b = TryCast(frm.Controls.Find(name, True).FirstOrDefault, Button)
+            If b IsNot Nothing AndAlso b.Visible Then frm.DialogResult = b.DialogResult : Return True
+        Next
+        Return False
+    End Function
+
+    Private Shared Sub CloseForms()
+        AppHarness.Run(Sub()
+                           For Each frm As Form In Application.OpenForms.Cast(Of Form).Where(Function(x) TypeOf x Is frmChangePOPaymentX OrElse TypeOf x Is frmPOPaymentsX).ToArray
+                               frm.Close()
+                           Next
+                       End Sub)
+        PayablesTests.Pump()
+    End Sub
+
+#End Region
+
+    <Fact>
+    Public Sub PO_PayALineThenChangeAndDeleteThePayment()
+        Dim f = AppHarness.MainForm()
+        AppHarness.ClearMessages()
+        AppHarness.DialogHandler = AddressOf AnswerYes
+        Try
+            Dim frm = OpenPO(f, "778")
+            Assert.NotNull(frm)
+            Assert.Equal("000778", AppHarness.Run(Function() frm.qtbPONumber.Text))
+            Assert.Equal(2, AppHarness.Run(Function() frm.qgPOPayments.RowCount))
+
+            ' Add: a partial payment of 100.00 on line 1, saved with Save All and Return.
+            Dim chg = AddOnLine(frm, 0)
+            Assert.NotNull(chg)
+            FillPayment(chg, "P", "J4 INV 778-1", "100.00")
+            AppHarness.Run(Sub() chg.tsbSaveAllAndReturn.PerformClick())
+            PayablesTests.Pump(1000)
+            Assert.Equal({Tuple.Create("0001", 100.0)}, ServerPayments("000778").ToArray)
+            Assert.Equal("J4 INV 778-1", AppHarness.Run(Function() CStr(frm.qgPOPaymentDetail.Rows(0).Cells("colPayInvoiceDesc").Value)))
+            Assert.Equal("900.00", AppHarness.Run(Function() CStr(frm.qgPOPaymentDetail.Rows(0).Cells("colPayBalance").Value)))
+
+            ' Change: the payment becomes 150.00.
+            AppHarness.Run(Sub()
+                               frm.qgPOPaymentDetail.CurrentCell = frm.qgPOPaymentDetail.Rows(0).Cells(1)
+                               frm.tsmChange.PerformClick()
+                           End Sub)
+            PayablesTests.Pump(600)
+            chg = PayablesTests.OpenForm(Of frmChangePOPaymentX)()
+            Assert.Equal("$100.00", AppHarness.Run(Function() chg.qtbPayment.Text))
+            AppHarness.Run(Sub()
+                               chg.qtbPayment.Text = "150.00"
+                               chg.qtbLiquidate.Text = "150.00"
+                               chg.tsbSaveAllAndReturn.PerformClick()
+                           End Sub)
+            PayablesTests.Pump(1000)
+            Assert.Equal({Tuple.Create("0001", 150.0)}, ServerPayments("000778").ToArray)
+            CloseForms()
+
+            ' Reopened, the PO shows the changed payment; then it is deleted.
+            frm = OpenPO(f, "778")
+            Assert.Equal("150.00", AppHarness.Run(Function() CStr(frm.qgPOPaymentDetail.Rows(0).Cells("colPayPayment").Value)))
+            AppHarness.Run(Sub()
+                               frm.qgPOPaymentDetail.CurrentCell = frm.qgPOPaymentDetail.Rows(0).Cells(1)
+                               frm.tsbDelete.PerformClick()
+                           End Sub)
+            PayablesTests.Pump(1000)
+            Assert.Empty(ServerPayments("000778"))
+        Finally
+            AppHarness.DialogHandler = Nothing
+            CloseForms()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub PO_PaymentAboveTheLineBalance_IsRefused_AndOverrideAsksThePassword()
+        Dim f = AppHarness.MainForm()
+        AppHarness.ClearMessages()
+        Dim asked As Boolean = False
+        AppHarness.DialogHandler = Function(frm As Form)
+                                       If TypeOf frm Is frmOverridePassword Then
+                                           asked = True
+                                           CType(frm, frmOverridePassword).qtbPassword.Text = "NOT-THE-PASSWORD"
+                                           CType(frm, frmOverridePassword).cmdOK.PerformClick()
+                                           Return True
+                                       End If
+                                       Return AnswerYes(frm)
+                                   End Function
+        Try
+            Dim frm = OpenPO(f, "779")
+            Dim chg = AddOnLine(frm, 1)
+            Assert.NotNull(chg)
+            ' Line 2 holds 600.00: liquidating 5,000.00 is refused and nothing reaches the server.
+            FillPayment(chg, "P", "J4 INV 779-2", "5000.00")
+            AppHarness.Run(Sub() chg.tsbSaveAllAndReturn.PerformClick())
+            PayablesTests.Pump(800)
+            Assert.Equal("Cannot liquidate more than balance", PayablesTests.LastShown("Change PO Payment"))
+            Assert.True(AppHarness.Run(Function() chg.Visible))
+            Assert.Empty(ServerPayments("000779"))
+
+            ' The override password menu asks for the password; a wrong one is told so.
+            AppHarness.Run(Sub() chg.OverridePWMenuItem.PerformClick())
+            PayablesTests.Pump(800)
+            Assert.True(asked)
+            Assert.Equal("Incorrect override password", AppHarness.LastMessage())
+            Assert.True(AppHarness.Run(Function() chg.OverridePWMenuItem.Enabled))
+        Finally
+            AppHarness.DialogHandler = Nothing
+            CloseForms()
+        End Try
+    End Sub
+
+
+    <Fact>
+    Public Sub PO_InvoicePaidAcrossTwoLines_CreatesBothPayments_AndTheHistoryListsThem()
+        Dim f = AppHarness.MainForm()
+        AppHarness.ClearMessages()
+        AppHarness.DialogHandler = AddressOf AnswerYes
+        Try
+            Dim frm = OpenPO(f, "777")
+            Dim before As Integer = ServerPayments("000777").Count
+            AppHarness.Run(Sub() frm.tsbAddInvoice.PerformClick())
+            PayablesTests.Pump(800)
+            Dim inv = PayablesTests.OpenForm(Of frmPOPaymentsInvoice)()
+            Assert.NotNull(inv)
+            Assert.Equal(2, AppHarness.Run(Function() inv.qgPOPayments.RowCount))
+            ' 320.00 split by balance over lines of 1,000.00 and 600.00 gives 200.00 and 120.00.
+            AppHarness.Run(Sub()
+                               inv.qcbStatus.SelectItemByTag("P")
+                               inv.qtbDescription.Text = "J4 INVOICE SPLIT"
+                               If inv.qcbBatchNumber.Items.Count > 0 Then inv.qcbBatchNumber.SelectedIndex = 0
+                               inv.qtbPayment.Text = "320.00"
+                               inv.qtbPayment.Focus()
+                               inv.qtbDescription.Focus()
+                           End Sub)
+            PayablesTests.Pump(600)
+            Assert.Equal("200.00", AppHarness.Run(Function() CDec(inv.qgPOPayments.Item("colPayment", 0).Value).ToString("0.00")))
+            Assert.Equal("120.00", AppHarness.Run(Function() CDec(inv.qgPOPayments.Item("colPayment", 1).Value).ToString("0.00")))
+            AppHarness.Run(Sub() inv.tsbSaveandReturn.PerformClick())
+            PayablesTests.Pump(1200)
+            Dim added = ServerPayments("000777").Skip(before).ToList
+            Assert.Equal({Tuple.Create("0001", 200.0), Tuple.Create("0002", 120.0)}, added.ToArray)
+
+            ' The payment history of line 1 lists the new payment.
+            AppHarness.Run(Sub() frm.tsbAddInvoice.PerformClick())
+            PayablesTests.Pump(800)
+            inv = PayablesTests.OpenForm(Of frmPOPaymentsInvoice)()
+            AppHarness.Run(Sub() inv.mnuActionViewHist.PerformClick())
+            PayablesTests.Pump(1000)
+            Dim hist = PayablesTests.OpenForm(Of frmPODetailView)()
+            Assert.NotNull(hist)
+            Dim descs = AppHarness.Run(Function() hist.qgPOPaymentDetail.Rows.Cast(Of DataGridViewRow).Select(Function(r) If(r.Cells("colPayInvoiceDesc").Value, "").ToString.Trim).ToList)
+            Assert.Contains("J4 INVOICE SPLIT", descs)
+            AppHarness.Run(Sub()
+                               hist.Close()
+                               inv.Close()
+                           End Sub)
+        Finally
+            AppHarness.DialogHandler = Nothing
+            CloseForms()
+        End Try
+    End Sub
+
+End Class

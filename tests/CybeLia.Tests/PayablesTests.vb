@@ -1,0 +1,225 @@
+Imports CybeLia
+
+''' <summary>
+''' Established payables (EP node: set up, find, change, delete) and payables payments (CL node: pay last year's
+''' payables), through frmMain's tree, toolbar and payables results as a user does.
+''' </summary>
+Public Class PayablesTests
+
+#Region "Steps"
+
+    ''' <summary>Selects tree node <paramref name="key"/> of the main window.</summary>
+    Friend Shared Sub SelectNode(ByVal f As frmMain, ByVal key As String)
+        AppHarness.Run(Sub() f.tvMain.SelectedNode = f.tvMain.Nodes.Find(key, True)(0))
+        Assert.Equal(key, frmMain.SelectNode)
+    End Sub
+
+    ''' <summary>Fills the payables criteria (number range, description) and runs the node's search.</summary>
+    Friend Shared Sub SearchPayables(ByVal f As frmMain, ByVal numberFrom As String, Optional ByVal numberTo As String = "", Optional ByVal description As String = "")
+        AppHarness.Run(Sub()
+                           f.pCriteria.Controls.Find("txtEPFrom", True)(0).Text = numberFrom
+                           f.pCriteria.Controls.Find("txtEPTo", True)(0).Text = numberTo
+                           f.pCriteria.Controls.Find("txtEPDescription", True)(0).Text = description
+                           f.tsbSearch.PerformClick()
+                       End Sub)
+    End Sub
+
+    ''' <summary>The payables results: the cells of each row as text.</summary>
+    Friend Shared Function ResultRows(ByVal f As frmMain) As List(Of String())
+        Return AppHarness.Run(Function()
+                                  Dim grid As DataGridView = f.ctlSearchPayablesResults.qgResults
+                                  Return grid.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells.Cast(Of DataGridViewCell).Select(Function(c) If(c.Value, "").ToString).ToArray).ToList
+                              End Function)
+    End Function
+
+    ''' <summary>Makes row <paramref name="row"/> current and opens it as a double-click does.</summary>
+    Friend Shared Sub OpenRow(ByVal f As frmMain, ByVal row As Integer)
+        AppHarness.Run(Sub()
+                           Dim grid As DataGridView = f.ctlSearchPayablesResults.qgResults
+                           grid.CurrentCell = grid.Rows(row).Cells(0)
+                           If frmMain.SelectNode = "EP" Then f.ctlSearchPayablesResults.ShowPayablesDetail() Else f.ctlSearchPayablesResults.ShowEMDetail()
+                       End Sub)
+    End Sub
+
+    ''' <summary>The open form of type T shown last.</summary>
+    Friend Shared Function OpenForm(Of T As Form)() As T
+        Return AppHarness.Run(Function() Application.OpenForms.OfType(Of T).LastOrDefault)
+    End Function
+
+    ''' <summary>Lets the program's queued work (vendor lookups, replies) run for a moment.</summary>
+    Friend Shared Sub Pump(Optional ByVal ms As Integer = 400)
+        Dim until As Date = Date.Now.AddMilliseconds(ms)
+        While Date.Now < until
+            AppHarness.Run(Sub() Application.DoEvents())
+            Threading.Thread.Sleep(20)
+        End While
+    End Sub
+
+    ''' <summary>The last message a form showed under <paramref name="topic"/> (its status line), "" when none.</summary>
+    Friend Shared Function LastShown(ByVal topic As String) As String
+        Return AppHarness.Run(Function()
+                                  If Not modGlobal._DisplayedMessagesDictionary.ContainsKey(topic) Then Return ""
+                                  Return Mid(modGlobal._DisplayedMessagesDictionary(topic).Last, 11)
+                              End Function)
+    End Function
+
+    ''' <summary>Fills an EP form: description, vendor, account and amount of its one line.</summary>
+    Private Shared Sub FillPayable(ByVal frm As frmSetupPayables, ByVal desc As String, ByVal vendor As String, ByVal acct As String, ByVal amount As String)
+        AppHarness.Run(Sub()
+                           frm.qtbDescription.Text = desc
+                           frm.VendorNumber = vendor
+                           If frm.qgPV.RowCount < 1 Then frm.qgPV.AddRow()
+                           frm.qgPV.SetCellValue(1, 0, frm.qacAccount.FormatAcct(acct))
+                           frm.qgPV.SetCellValue(2, 0, amount)
+                       End Sub)
+        Pump()
+    End Sub
+
+#End Region
+
+    <Fact>
+    Public Sub EP_SetUpFindChangeAndDelete()
+        Dim f = AppHarness.MainForm()
+        AppHarness.ClearMessages()
+        CustomMessageBoxes.Install()
+        Try
+            SetUpFindChangeAndDelete(f)
+        Finally
+            CustomMessageBoxes.Remove()
+        End Try
+    End Sub
+
+    Private Sub SetUpFindChangeAndDelete(ByVal f As frmMain)
+        SelectNode(f, "EP")
+        ' Set up a new payable: Add on the EP node opens the form in add mode.
+        AppHarness.Run(Sub() f.tsbAdd.PerformClick())
+        Dim frm As frmSetupPayables = OpenForm(Of frmSetupPayables)()
+        Assert.NotNull(frm)
+        FillPayable(frm, "J5 EP TEST PAYABLE", "000101", "0100004300001", "250.00")
+        AppHarness.Run(Sub() frm.tsbSaveandReturn.PerformClick())
+        Dim added As String = AppHarness.LastMessage()
+        Assert.StartsWith("Added Payables No: ", added)
+        Dim epNo As String = added.Split(" "c)(3)
+
+        ' A later search finds it.
+        SearchPayables(f, epNo)
+        Dim rows = ResultRows(f)
+        Assert.Single(rows)
+        Assert.Equal(epNo, rows(0)(0))
+        Assert.Equal("J5 EP TEST PAYABLE", rows(0)(1).Trim)
+        Assert.Equal("250.00", rows(0)(8))
+
+        ' Open, change the description and amount, save; reopening shows the change.
+        OpenRow(f, 0)
+        frm = OpenForm(Of frmSetupPayables)()
+        AppHarness.Run(Sub() frm.tsbChange.PerformClick())
+        AppHarness.Run(Sub()
+                           frm.qtbDescription.Text = "J5 EP TEST CHANGED"
+                           frm.qgPV.SetCellValue(2, 0, "300.00")
+                       End Sub)
+        AppHarness.ClearMessages()
+        AppHarness.Run(Sub() frm.tsbSaveandReturn.PerformClick())
+        SearchPayables(f, epNo)
+        OpenRow(f, 0)
+        frm = OpenForm(Of frmSetupPayables)()
+        Assert.Equal("J5 EP TEST CHANGED", AppHarness.Run(Function() frm.qtbDescription.Text.Trim))
+        Assert.Equal("300.00", AppHarness.Run(Function() CStr(frm.qgPV.GetCellValue(2, 0))))
+
+        ' Delete from the form (confirmed): it leaves the results and a new search finds nothing.
+        AppHarness.Run(Sub() frm.tsbDelete.PerformClick())
+        Assert.Empty(ResultRows(f))
+        SearchPayables(f, epNo)
+        Assert.Empty(ResultRows(f))
+    End Sub
+
+    ''' <summary>Fills the payment form: payment action, amounts, invoice and batch.</summary>
+    Private Shared Sub FillPayment(ByVal chg As frmChangePCL020, ByVal action As String, ByVal amount As String, ByVal liquidate As String, ByVal invoice As String, ByVal batch As String)
+        AppHarness.Run(Sub()
+                           modGlobal.SelectItemByTag(chg.qcbStatus, action)
+                           chg.qtbPayment.Text = amount
+                           chg.qtbLiquidate.Text = liquidate
+                           chg.qtbDescription.Text = invoice
+                           modGlobal.SelectItemByString(chg.qcbBatchNumber, batch, True, True, -1)
+                       End Sub)
+        Pump(800)
+    End Sub
+
+    <Fact>
+    Public Sub CL_PaymentLowersTheOpenBalanceAndIsChangedAndDeleted()
+        Dim f = AppHarness.MainForm()
+        AppHarness.ClearMessages()
+        CustomMessageBoxes.Install()
+        Try
+            SelectNode(f, "CL")
+            ' CL lists last year's payables (FY 2026 pays those of 2025).
+            SearchPayables(f, "000801")
+            Dim rows = ResultRows(f)
+            Assert.Single(rows)
+            Assert.Equal("2000.00", rows(0)(8))
+            OpenRow(f, 0)
+            Dim info As frmPCL020Info = OpenForm(Of frmPCL020Info)()
+            Assert.Equal(2000.0, AppHarness.Run(Function() info.CurrBalance))
+
+            ' Add a partial payment of 500 in open batch 0001.
+            AppHarness.Run(Sub() info.tsbAdd.PerformClick())
+            Pump()
+            Dim chg As frmChangePCL020 = OpenForm(Of frmChangePCL020)()
+            FillPayment(chg, "P", "500.00", "500.00", "J5 INV 1", "0001")
+            AppHarness.Run(Sub() chg.tsbSaveandStay.PerformClick())
+            Pump()
+            Assert.Equal("Payment Saved", LastShown("Payables Payments (CL)"))
+            Assert.Equal(1500.0, AppHarness.Run(Function() info.CurrBalance))
+
+            ' More than the balance left is refused by the payment form.
+            FillPayment(chg, "P", "1600.00", "1600.00", "J5 INV 2", "0001")
+            AppHarness.Run(Sub() chg.tsbSaveandStay.PerformClick())
+            Pump()
+            Assert.Equal("Cannot liquidate more than balance", LastShown("Change Payables Payments (CL)"))
+            AppHarness.Run(Sub() chg.Close())
+
+            ' A later search shows the amount paid; reopening shows the payment and the balance left.
+            AppHarness.Run(Sub() info.Close())
+            SearchPayables(f, "000801")
+            Assert.Equal("500.00", ResultRows(f)(0)(10))
+            OpenRow(f, 0)
+            info = OpenForm(Of frmPCL020Info)()
+            Assert.Equal(1, AppHarness.Run(Function() info.CurrEMPaymentRecords.EMPayments.Length))
+            Assert.Equal(1500.0, AppHarness.Run(Function() info.CurrBalance))
+
+            ' Change the payment to 800.
+            AppHarness.Run(Sub()
+                               info.qgPV.CurrentCell = info.qgPV.Rows(0).Cells(1)
+                               info.mnuChangeLine.PerformClick()
+                           End Sub)
+            Pump()
+            chg = OpenForm(Of frmChangePCL020)()
+            AppHarness.Run(Sub()
+                               chg.qtbPayment.Text = "800.00"
+                               chg.qtbLiquidate.Text = "800.00"
+                           End Sub)
+            Pump(800)
+            AppHarness.Run(Sub() chg.tsbSaveandStay.PerformClick())
+            Pump()
+            AppHarness.Run(Sub() chg.Close())
+            AppHarness.Run(Sub() info.Close())
+            SearchPayables(f, "000801")
+            Assert.Equal("800.00", ResultRows(f)(0)(10))
+
+            ' Delete it: the payable is unpaid again.
+            OpenRow(f, 0)
+            info = OpenForm(Of frmPCL020Info)()
+            AppHarness.Run(Sub()
+                               info.qgPV.CurrentCell = Nothing
+                               info.qgPV.CurrentCell = info.qgPV.Rows(0).Cells(1)
+                               info.tsbDelete.PerformClick()
+                           End Sub)
+            Pump()
+            AppHarness.Run(Sub() info.Close())
+            SearchPayables(f, "000801")
+            Assert.Equal("0.00", ResultRows(f)(0)(10))
+        Finally
+            CustomMessageBoxes.Remove()
+        End Try
+    End Sub
+
+End Class
