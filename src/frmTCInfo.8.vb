@@ -220,6 +220,13 @@ Partial Public Class frmTCInfo
     End Sub
 
     Private Sub PopulateBatchesDropDown()
+        ' The batch environment is read here when it has not been read yet.
+        If _currBatchEnvironment Is Nothing Then
+            Try
+                _currBatchEnvironment = GlobalServerCalls.GetBatchEnvironments(_MySocketProxy, New GlobalServerCalls.GetBatchEnvironmentParms(UserDiNo, UserYear, False))(0)
+            Catch ex As Exception
+            End Try
+        End If
         modGlobal.PopulateBatchesDropDown(qcbBatchNumber, _currBatchEnvironment, UserYear, True, "")
         SetDroppedWidth(qcbBatchNumber, True)
         UcBatchInfoLabel1.SetBatchCombo(qcbBatchNumber, "TC", True)

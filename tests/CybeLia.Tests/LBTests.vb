@@ -96,7 +96,8 @@ Public Class LBTests
         AppHarness.ClearMessages()
         AppHarness.Run(Sub() Click(frm.tsbSaveandReturn))
         Dim m = System.Text.RegularExpressions.Regex.Match(AppHarness.LastMessage(), "Liability (\d{6}) successfully (added|updated)")
-        Assert.True(m.Success, "Save gave: " & AppHarness.LastMessage())
+        Assert.True(m.Success, "Save gave: " & AppHarness.LastMessage() & " / status: " & AppHarness.Run(Function() If(frm.IsDisposed, "closed", FormStatus(frm))) &
+                    " / forms: " & AppHarness.Run(Function() String.Join(",", Application.OpenForms.Cast(Of Form).Select(Function(x) x.Name & If(x.Visible, "+", "-")))))
         Return m.Groups(1).Value
     End Function
 
@@ -190,7 +191,7 @@ Public Class LBTests
                                                                End Function))
     End Sub
 
-    <Fact(Skip:="Fails now and then in the full run; being mended")>
+    <Fact>
     Public Sub AddFrom_CopiesTheSelectedLiabilityUnderANewNumber()
         SearchAndSelect("000510")
         Dim f = AppHarness.MainForm()
@@ -203,6 +204,8 @@ Public Class LBTests
                            Assert.Equal("*AUTO*", frm.qtbPayvoucher.Text)
                            Assert.Equal("000103", frm.VendorNumber)
                            frm.qtbDescription.Text = "LB J3 COPY"
+                           ' Once the batch environment is set (any form that loaded batches sets it) a blank batch is refused.
+                           frm.qcbBatchNumber.SelectedIndex = Enumerable.Range(0, frm.qcbBatchNumber.Items.Count).First(Function(i) frm.qcbBatchNumber.Items(i).ToString.StartsWith("0001"))
                        End Sub)
         Dim no As String = SaveAndReturn(frm)
         Assert.NotEqual("000510", no)

@@ -132,7 +132,8 @@ Public Class POImportTests
                            frm.tsbImport.PerformClick()
                            rows = frm.grdMain.Rows.Cast(Of DataGridViewRow).Count(Function(r) Not r.IsNewRow)
                        End Sub)
-        Assert.Equal({"A batch must be selected.", "A description must be entered."}, ProgramMessages)
+        ' The program's own message boxes reach the DialogHandler, or the harness when it takes them first.
+        Assert.Equal({"A batch must be selected.", "A description must be entered."}, ProgramMessages.Concat(AppHarness.Messages).ToArray)
         Assert.Equal(0, rows)
     End Sub
 

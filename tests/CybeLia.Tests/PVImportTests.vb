@@ -18,6 +18,7 @@ Public Class PVImportTests
 
     Public Sub Dispose() Implements IDisposable.Dispose
         AppHarness.DialogHandler = Nothing
+        _pickFile = Nothing
         AppHarness.Run(Sub()
                            For Each m In Application.OpenForms.OfType(Of CybeLia.frmMessage).ToArray
                                m.Close()
@@ -80,9 +81,9 @@ Public Class PVImportTests
     <Fact>
     Public Sub Import_UnknownVendorFlaggedThenSaveCreatesVouchers()
         Dim bad = MakeFile("bad", {"000101", "J1 IMPORT ONE", "0100004300001", "100.00"}, {"000999", "J1 IMPORT BAD", "0100004300001", "200.00"},
-                           {"000102", "J1 IMPORT TWO", "0100005800001", "300.00"})
+                           {"000102", "J1 IMPORT TWO", "0100004400001", "300.00"})
         Dim good = MakeFile("good", {"000101", "J1 IMPORT ONE", "0100004300001", "100.00"}, {"000104", "J1 IMPORT FIXED", "0100004300001", "200.00"},
-                            {"000102", "J1 IMPORT TWO", "0100005800001", "300.00"})
+                            {"000102", "J1 IMPORT TWO", "0100004400001", "300.00"})
         WaitReady()
         _boxes.Clear()
         Dim f = AppHarness.MainForm()

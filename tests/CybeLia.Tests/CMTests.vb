@@ -1,0 +1,172 @@
+''' <summary>
+''' Credit memos (node CM). CM 000450 and 000451 of the tests' data belong to these tests (vendor 000101, account
+''' 01-0000-4300-001).
+''' </summary>
+Public Class CMTests
+    Implements IDisposable
+
+    Private ReadOnly _batching As Boolean
+    Private ReadOnly _openBatches() As CybeLia.BatchInfo.BatchRecord
+
+    ''' <summary>
+    ''' These tests work as the program does before the district's batch environment is read (no batch to pick);
+    ''' another part (node HP) may have read it, so that is put aside here and given back afterwards.
+    ''' </summary>
+    Public Sub New()
+        _batching = AppHarness.Run(Function() CybeLia.modGlobal._BatchData.booEnvironmentSet)
+        _openBatches = AppHarness.Run(Function() CybeLia.modGlobal._BatchData._SearchData)
+        AppHarness.Run(Sub() CybeLia.modGlobal._BatchData.booEnvironmentSet = False)
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        AppHarness.Run(Sub()
+                           CybeLia.modGlobal._BatchData.booEnvironmentSet = _batching
+                           CybeLia.modGlobal._BatchData._SearchData = _openBatches
+                       End Sub)
+    End Sub
+
+    ''' <summary>Selects node CM, searches numbers lo to hi and returns the results' rows as "CM#|description".</summary>
+    Private Shared Function Search(ByVal lo As String, ByVal hi As String) As List(Of String)
+        Dim f = TCTests.Main()
+        Return AppHarness.Run(Function()
+                                  f.tvMain.SelectedNode = f.tvMain.Nodes.Find("CM", True)(0)
+                                  f.ucCreditmemos.CMLoNumber.Text = lo
+                                  f.ucCreditmemos.CMHiNumber.Text = hi
+                                  f.tsbSearch.PerformClick()
+                                  Return f.ucCreditMemosResults.qgResults.Rows.Cast(Of DataGridViewRow).
+                                      Select(Function(r) CStr(r.Cells("colPVNumber").Value) & "|" & Trim(CStr(r.Cells("colDesc").Value))).ToList
+                              End Function)
+    End Function
+
+    ''' <summary>Makes the result row of <paramref name="cmNo"/> the current one, as a click on it does.</summary>
+    Private Shared Sub SelectRow(ByVal cmNo As String)
+        Dim f = TCTests.Main()
+        AppHarness.Run(Sub()
+                           Dim g = f.ucCreditMemosResults.qgResults
+                           g.CurrentCell = g.Rows(f.ucCreditMemosResults.GetRowIndex(cmNo)).Cells(1)
+                       End Sub)
+    End Sub
+
+    ''' <summary>Opens the result row of <paramref name="cmNo"/> as a double-click does; returns the memo form.</summary>
+    Private Shared Function Open(ByVal cmNo As String) As CybeLia.frmCMInfo
+        SelectRow(cmNo)
+        Dim f = TCTests.Main()
+        Return AppHarness.Run(Function()
+                                  f.ucCreditMemosResults.GetCMInfo()
+                                  Return CybeLia.My.MyProject.Forms.frmCMInfo
+                              End Function)
+    End Function
+
+    Private Shared Function Lines(ByVal frm As CybeLia.frmCMInfo) As String
+        Return String.Join(",", frm.qgCM.Rows.Cast(Of DataGridViewRow).Where(Function(r) Not r.IsNewRow).
+                           Select(Function(r) Convert.ToString(r.Cells("colAcctNumber").Value) & "=" & Convert.ToString(r.Cells("colPayment").Value)))
+    End Function
+
+    ''' <summary>The status messages the memo form showed since the last ClearDisplayedMessages.</summary>
+    Private Shared Function FormMessages() As String
+        Return AppHarness.Run(Function() If(CybeLia.modGlobal._DisplayedMessagesDictionary.ContainsKey("Credit Memos"),
+                                            String.Join(" / ", CybeLia.modGlobal._DisplayedMessagesDictionary("Credit Memos")), ""))
+    End Function
+
+    Private Shared Sub Reset()
+        AppHarness.ClearMessages()
+        AppHarness.Run(Sub() CybeLia.modGlobal.ClearDisplayedMessages())
+    End Sub
+
+    ''' <summary>Add From on the selected memo <paramref name="cmNo"/> (main toolbar); returns the memo form in add mode.</summary>
+    Private Shared Function AddFrom(ByVal cmNo As String) As CybeLia.frmCMInfo
+        SelectRow(cmNo)
+        Dim f = TCTests.Main()
+        Return AppHarness.Run(Function()
+                                  TCTests.Click(f.tsbAddFrom)
+                                  Return CybeLia.My.MyProject.Forms.frmCMInfo
+                              End Function)
+    End Function
+
+    Private Shared Sub CloseForm(ByVal frm As CybeLia.frmCMInfo)
+        AppHarness.Run(Sub()
+                           For Each m As Form In Application.OpenForms.OfType(Of CybeLia.frmMessage).ToArray
+                               m.Close()
+                           Next
+                           If Not frm.IsDisposed AndAlso frm.Visible Then frm.ExitMenuItem.PerformClick()
+                       End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub SearchOpenChangeAddFromAndDelete_AsTheUserDoes()
+        Reset()
+        Assert.Equal({"000450|J2 CREDIT RETURN", "000451|J2 CREDIT TO DELETE"}, Search("450", "451"))
+
+        ' Open 450, Change, new description, Save and Return; the search and the reopened memo show it.
+        Dim frm = Open("000450")
+        AppHarness.Run(Sub()
+                           Assert.Equal("J2 CREDIT RETURN", frm.qtbDescription.Text)
+                           Assert.Equal("01-0000-4300-001=30", Lines(frm))
+                           TCTests.Click(frm.tsbChange)
+                           frm.qtbDescription.Text = "J2 CREDIT RETURN CHANGED"
+                           TCTests.Click(frm.tsbSaveandReturn)
+                       End Sub)
+        Assert.True(AppHarness.Messages.Contains("Credit Memo 000450 successfully updated"), TCTests.State(frm, frm.qcbBatchNumber, frm.qtbBatchNumber, "Credit Memos"))
+        Assert.Contains("000450|J2 CREDIT RETURN CHANGED", Search("450", "451"))
+        frm = Open("000450")
+        Assert.Equal("J2 CREDIT RETURN CHANGED", AppHarness.Run(Function() frm.qtbDescription.Text))
+        CloseForm(frm)
+
+        ' Add From 450 on the full list: the copy gets the next number and shows in the results.
+        Search("", "")
+        frm = AddFrom("000450")
+        AppHarness.Run(Sub()
+                           Assert.Equal("*AUTO*", frm.qtbInvoiceNo.Text)
+                           frm.qtbDescription.Text = "J2 COPIED CREDIT"
+                           TCTests.Click(frm.tsbSaveandReturn)
+                       End Sub)
+        Dim added As String = AppHarness.Messages.Select(Function(m) System.Text.RegularExpressions.Regex.Match(m, "Credit Memo (\d{6}) successfully added")).
+            Where(Function(m) m.Success).Select(Function(m) m.Groups(1).Value).Single
+        Dim f = TCTests.Main()
+        Assert.Contains(added, AppHarness.Run(Function() f.ucCreditMemosResults.qgResults.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("colPVNumber").Value)).ToList))
+        frm = Open(added)
+        Assert.Equal("01-0000-4300-001=30", AppHarness.Run(Function() Lines(frm)))
+        CloseForm(frm)
+
+        ' Delete 451, the only memo listed, from the results; the next search no longer finds it.
+        Search("451", "451")
+        SelectRow("000451")
+        AppHarness.Run(Sub() TCTests.Click(f.tsbDelete))
+        Assert.Equal({"000450|J2 CREDIT RETURN CHANGED"}, Search("450", "451"))
+    End Sub
+
+    <Fact>
+    Public Sub MemoOnAnAccountThatDoesNotExist_IsRefusedByTheValidation()
+        Reset()
+        Dim before As Integer = Search("", "").Count
+        Dim frm = AddFrom("000450")
+        AppHarness.Run(Sub()
+                           frm.qgCM.Rows(0).Cells("colAcctNumber").Value = "01-0000-9999-001"
+                           frm.qtbDescription.Text = "J2 NO SUCH ACCOUNT"
+                           TCTests.Click(frm.tsbSaveandReturn)
+                       End Sub)
+        Dim said As String = FormMessages() & " / " & String.Join(" / ", AppHarness.Messages)
+        Dim seen As String = TCTests.State(frm, frm.qcbBatchNumber, frm.qtbBatchNumber, "Credit Memos")
+        CloseForm(frm)
+        Assert.True(said.Contains("does not exist"), seen)
+        Assert.Contains("Account 0100009999001 does not exist", said)
+        Assert.DoesNotContain("successfully added", said)
+        Assert.Equal(before, Search("", "").Count)
+    End Sub
+
+    <Fact>
+    Public Sub MemoWithoutInvoiceDate_IsRefusedWithTheFormsMessage()
+        Reset()
+        Dim before As Integer = Search("", "").Count
+        Dim frm = AddFrom("000450")
+        AppHarness.Run(Sub()
+                           frm.qdpInvoiceDate.ClearDate()
+                           TCTests.Click(frm.tsbSaveandReturn)
+                       End Sub)
+        Dim said As String = FormMessages()
+        CloseForm(frm)
+        Assert.Contains("Please enter the Invoice date", said)
+        Assert.Equal(before, Search("", "").Count)
+    End Sub
+
+End Class
