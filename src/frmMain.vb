@@ -523,6 +523,8 @@ Public Class frmMain
                         .AuditDateLo = PickerDate(rc.qdpAuditDateBegin, .MinDate) : .AuditDateHi = PickerDate(rc.qdpAuditDateEnd, .MinDate)
                         .PaymentDueLo = PickerDate(rc.qdpPaymentDueBegin, .MinDate) : .PaymentDueHi = PickerDate(rc.qdpPaymentDueEnd, .MinDate)
                     End With
+                    ' As for the PV kinds: a new search starts from an empty list (the grid lets go of the old one, whose current row may lie past the new list's end).
+                    _RCData.SearchDataAsDataset = New DataSet : ucRevCashPaymentsResults.RCBindingSource.DataSource = Nothing
                     _RCData.Search(_MySocketProxy, "11", "05")
                     Bind(ucRevCashPaymentsResults.RCBindingSource, ucRevCashPaymentsResults.qgResults, _RCData.SearchDataAsDataset)
                 Case "HP"

@@ -277,4 +277,49 @@ Public Class PVTests
         IO.File.Delete(file)
     End Sub
 
+    ''' <summary>Import reads lines from a CSV file (made from an exported voucher's accounts and amounts) into a new voucher: saved and reopened, the lines are there.</summary>
+    <Fact>
+    Public Sub Import_LinesFromFileAreSavedWithTheVoucher()
+        Dim exported As String = Path.Combine(Path.GetTempPath(), "k4-pv-export-" & Process.GetCurrentProcess().Id & ".csv")
+        Dim import As String = Path.ChangeExtension(exported, ".import.csv")
+        If IO.File.Exists(exported) Then IO.File.Delete(exported)
+        Search("000101", "000101")
+        AppHarness.Answers.Enqueue(DialogResult.Cancel)
+        Dim shown = AppHarness.Run(Function()
+                                       Dim frm = Open("000101")
+                                       _saveAs = exported
+                                       frm.tsbExport.PerformClick()
+                                       Dim l = Lines(frm)
+                                       frm.Close()
+                                       Return l
+                                   End Function)
+        ' The import file holds a header line, then the account, amount, invoice, description, use tax, 1099 and discount of each exported line.
+        Dim rows = IO.File.ReadAllLines(exported).Skip(1).Select(Function(l) New Microsoft.VisualBasic.FileIO.TextFieldParser(New StringReader(l)) With {.Delimiters = {","}, .HasFieldsEnclosedInQuotes = True}.ReadFields())
+        IO.File.WriteAllLines(import, {"Account,Amount,Invoice,Description,Use Tax,1099,Discount"}.Concat(rows.Select(Function(f) f(7) & "," & f(9).Replace(",", "") & ",K4INV,K4 IMPORTED,N,N,N")))
+        Search("", "")
+        Dim newNo As String = AppHarness.Run(Function()
+                                                 AppHarness.MainForm().tsbAdd.PerformClick()
+                                                 Dim frm = CybeLia.PayVoucherInfo._frmPVInfoX
+                                                 frm.VendorNumber = "000102"
+                                                 frm.qtbDescription.Text = "K4 IMPORTED LINES"
+                                                 frm.qcbBatchNumber.SelectedIndex = frm.qcbBatchNumber.FindString("0001")
+                                                 frm.qgPV.ImportFileLocation = import
+                                                 frm.tsbImport.PerformClick()
+                                                 Assert.Equal(shown.Select(Function(l) l.Replace(",", "")), Lines(frm).Select(Function(l) l.Replace(",", "")))
+                                                 frm.tsbSaveandStay.PerformClick()
+                                                 Dim no As String = frm.qtbPayvoucher.Text.Trim
+                                                 frm.Close()
+                                                 Return no
+                                             End Function)
+        Assert.Matches("^\d{6}$", newNo)
+        Search(newNo, newNo)
+        AppHarness.Run(Sub()
+                           Dim frm = Open(newNo)
+                           Assert.Equal(shown, Lines(frm))
+                           frm.Close()
+                       End Sub)
+        IO.File.Delete(exported)
+        IO.File.Delete(import)
+    End Sub
+
 End Class

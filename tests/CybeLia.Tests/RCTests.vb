@@ -64,4 +64,28 @@ Public Class RCTests
         Assert.StartsWith("000601|RC REIMB SEPT|", shown)
     End Sub
 
+    ''' <summary>
+    ''' Delete from the main toolbar: RC 000601 in the revolving batch (type R) is refused, RC 000690 (batch 0001) is deleted
+    ''' on the server; a later search with fewer rows than the row that was current still lists its results.
+    ''' </summary>
+    <Fact>
+    Public Sub Delete_RemovesThePaymentUnlessItsBatchIsRevolving_AndTheNextSearchStillWorks()
+        Dim f = AppHarness.MainForm()
+        Dim deleteRow = Sub(no As String)
+                            Dim rows = Search("", "")
+                            AppHarness.Run(Sub()
+                                               f.ucRevCashPaymentsResults.qgResults.GoToRow(rows.FindIndex(Function(r) r.StartsWith(no)))
+                                               f.tsbDelete.PerformClick()
+                                           End Sub)
+                        End Sub
+        AppHarness.ClearMessages()
+        deleteRow("000601")
+        Assert.StartsWith("Cannot delete #000601", AppHarness.LastMessage())
+        Assert.Contains("000690/R", Search("", ""))
+        deleteRow("000690")
+        Assert.Equal({"000601/R"}, Search("000601", "000601").ToArray)
+        Assert.DoesNotContain("Search failed", AppHarness.Run(Function() f.tsslStatus.Text))
+        Assert.Empty(Search("000690", "000690"))
+    End Sub
+
 End Class
