@@ -250,8 +250,8 @@ Partial Public Class frmLBInfo
                             MsgBox("Liability " & Trim(EntryPoint._Records(UBound(EntryPoint._Records))) & " successfully added", MsgBoxStyle.Information, "LB add successful")
                             EntryPoint._mainForm.DisplayStatus("Liability " & Trim(EntryPoint._Records(UBound(EntryPoint._Records))) & " successfully added", "", False, False)
                         End If
+                        ' Closed by cmdSaveLBInfo once its wait for this reply has ended.
                         _FormIsClosing = True
-                        Me.Close()
                     Else
                         Try
                             If _mode = TELTANORSystem.ConstantsAndStructures.TELTANOREnumerations.DATA_FORM_MODE.CHANGE_MODE Then

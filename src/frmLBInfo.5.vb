@@ -570,6 +570,8 @@ Partial Public Class frmLBInfo
         ' "Stay" brings this form back in front after the main window refresh.
         If strSaveOption = "Stay" Then
             Me.BringToFront()
+        ElseIf _FormIsClosing Then
+            Me.Close()
         End If
     End Sub
 

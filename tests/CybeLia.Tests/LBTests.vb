@@ -221,4 +221,19 @@ Public Class LBTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub ChangeSavedWithSaveAndReturn_ClosesTheForm_AndShowsAfterReopening()
+        Dim frm = Open("000511")
+        AppHarness.Run(Sub()
+                           Click(frm.tsbChange)
+                           frm.qtbDescription.Text = "LB J3 RETURNED"
+                       End Sub)
+        Assert.Equal("000511", SaveAndReturn(frm))
+        Assert.True(AppHarness.Run(Function() frm.IsDisposed OrElse Not frm.Visible))
+
+        frm = Open("000511")
+        Assert.Equal("LB J3 RETURNED", AppHarness.Run(Function() frm.qtbDescription.Text))
+        AppHarness.Run(Sub() frm.Close())
+    End Sub
+
 End Class
