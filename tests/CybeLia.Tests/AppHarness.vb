@@ -160,6 +160,32 @@ Public NotInheritable Class AppHarness
         Answers.Clear()
     End Sub
 
+    ''' <summary>
+    ''' Answers a file dialog as the user does: types <paramref name="file"/> into its name box and clicks its button
+    ''' <paramref name="button"/> ("Open", "Save"); <paramref name="file"/> is used up. False when <paramref name="f"/> is no
+    ''' such dialog or no file is waiting.
+    ''' </summary>
+    Public Shared Function AnswerFileDialog(ByVal f As Form, ByVal button As String, ByRef file As String) As Boolean
+        Dim all As List(Of Control) = AllControls(f)
+        Dim click As Button = all.OfType(Of Button).FirstOrDefault(Function(b) b.Text.Replace("&", "") = button)
+        Dim name As ComboBox = all.OfType(Of ComboBox).FirstOrDefault(Function(c) c.GetType() Is GetType(ComboBox) AndAlso c.DropDownStyle = ComboBoxStyle.DropDown)
+        If click Is Nothing OrElse name Is Nothing OrElse file Is Nothing Then Return False
+        name.Text = file
+        file = Nothing
+        click.PerformClick()
+        Return True
+    End Function
+
+    ''' <summary>Every control under <paramref name="c"/>, children after their parent.</summary>
+    Public Shared Function AllControls(ByVal c As Control) As List(Of Control)
+        Dim list As New List(Of Control)
+        For Each child As Control In c.Controls
+            list.Add(child)
+            list.AddRange(AllControls(child))
+        Next
+        Return list
+    End Function
+
 #End Region
 
 End Class

@@ -44,23 +44,7 @@ Public Class AttachmentTests
                                       End Sub))
             Return True
         End If
-        Dim all As List(Of Control) = AllControls(f)
-        Dim open As Button = all.OfType(Of Button).FirstOrDefault(Function(b) b.Text.Replace("&", "") = "Open")
-        Dim name As ComboBox = all.OfType(Of ComboBox).FirstOrDefault(Function(c) c.GetType() Is GetType(ComboBox) AndAlso c.DropDownStyle = ComboBoxStyle.DropDown)
-        If open Is Nothing OrElse name Is Nothing OrElse _pickFile Is Nothing Then Return False
-        name.Text = _pickFile
-        _pickFile = Nothing
-        open.PerformClick()
-        Return True
-    End Function
-
-    Private Shared Function AllControls(ByVal c As Control) As List(Of Control)
-        Dim list As New List(Of Control)
-        For Each child As Control In c.Controls
-            list.Add(child)
-            list.AddRange(AllControls(child))
-        Next
-        Return list
+        Return AppHarness.AnswerFileDialog(f, "Open", _pickFile)
     End Function
 
     ''' <summary>A text file of <paramref name="length"/> characters under the temp folder.</summary>
@@ -86,7 +70,7 @@ Public Class AttachmentTests
     End Function
 
     Private Shared Function Status(ByVal v As Form) As String
-        Return AppHarness.Run(Function() AllControls(v).OfType(Of StatusStrip).SelectMany(Function(s) s.Items.Cast(Of ToolStripItem)).
+        Return AppHarness.Run(Function() AppHarness.AllControls(v).OfType(Of StatusStrip).SelectMany(Function(s) s.Items.Cast(Of ToolStripItem)).
                                   First(Function(i) i.Name = "tsslMessage").Text)
     End Function
 

@@ -34,23 +34,7 @@ Public Class PVImportTests
             f.DialogResult = DialogResult.OK
             Return True
         End If
-        Dim all As List(Of Control) = AllControls(f)
-        Dim open As Button = all.OfType(Of Button).FirstOrDefault(Function(b) b.Text.Replace("&", "") = "Open")
-        Dim name As ComboBox = all.OfType(Of ComboBox).FirstOrDefault(Function(c) c.GetType() Is GetType(ComboBox) AndAlso c.DropDownStyle = ComboBoxStyle.DropDown)
-        If open Is Nothing OrElse name Is Nothing OrElse _pickFile Is Nothing Then Return False
-        name.Text = _pickFile
-        _pickFile = Nothing
-        open.PerformClick()
-        Return True
-    End Function
-
-    Private Shared Function AllControls(ByVal c As Control) As List(Of Control)
-        Dim list As New List(Of Control)
-        For Each child As Control In c.Controls
-            list.Add(child)
-            list.AddRange(AllControls(child))
-        Next
-        Return list
+        Return AppHarness.AnswerFileDialog(f, "Open", _pickFile)
     End Function
 
     ''' <summary>A file of PV lines (blank PV number, vendor, description, account, amount), one per vendor given.</summary>

@@ -43,23 +43,7 @@ Public Class PVTests
             f.DialogResult = If(box.TextBox1.Text.Contains("not found"), DialogResult.OK, DialogResult.Cancel)
             Return True
         End If
-        Dim all As List(Of Control) = AllControls(f)
-        Dim save As Button = all.OfType(Of Button).FirstOrDefault(Function(b) b.Text.Replace("&", "") = "Save")
-        Dim name As ComboBox = all.OfType(Of ComboBox).FirstOrDefault(Function(c) c.GetType() Is GetType(ComboBox) AndAlso c.DropDownStyle = ComboBoxStyle.DropDown)
-        If save Is Nothing OrElse name Is Nothing OrElse _saveAs Is Nothing Then Return False
-        name.Text = _saveAs
-        _saveAs = Nothing
-        save.PerformClick()
-        Return True
-    End Function
-
-    Private Shared Function AllControls(ByVal c As Control) As List(Of Control)
-        Dim list As New List(Of Control)
-        For Each child As Control In c.Controls
-            list.Add(child)
-            list.AddRange(AllControls(child))
-        Next
-        Return list
+        Return AppHarness.AnswerFileDialog(f, "Save", _saveAs)
     End Function
 
     ''' <summary>Selects node PV, sets the number range and searches, as the user does; returns the PV numbers listed.</summary>
