@@ -788,7 +788,7 @@ Public Class RCPYMTInfo
     Private _RevCashInfo_Dataset As New DataSet
     Public _RevCashHeaderData As RevCashHeaderRecord
     Public _RevCashDetailData() As RevCashDetailRecord
-    Public _RevCashRCHeaderData As RevCashRCHeaderRecord
+    Public _RevCashRCHeaderData As New RevCashRCHeaderRecord("")
     Public _RevCashRCDetailData() As RevCashRCDetailRecord
     Dim _Header() As RevCashHeaderRecord
     Dim _Detail() As RevCashDetailRecord

@@ -758,6 +758,8 @@ Public Class frmMain
                 frmLBInfo.Mode = _LBMode
                 frmLBInfo.Show()
             Case "RC"
+                ' The form's Load takes its mode from _RCMode.
+                _RCMode = DATA_FORM_MODE.ADD_MODE
                 _RCData.RevCashForm.Mode = DATA_FORM_MODE.ADD_MODE
                 _RCData.RevCashForm.Show()
             Case "EP"

@@ -254,7 +254,7 @@ Partial Public Class frmRevCash
     Public Sub GetData() Implements IDataForm.GetData
 
         MyRCData = New RCPYMTInfo
-        MyRCHeader = New RCPYMTInfo.RevCashHeaderRecord
+        MyRCHeader = New RCPYMTInfo.RevCashHeaderRecord("")
 
         Try
             With MyRCHeader.RevCashHeader
@@ -275,11 +275,11 @@ Partial Public Class frmRevCash
                 .InvDate = qdpInvoiceDate.DateOnScreen
                 .PaymentDueDate = qdpPaymentDue.Value
                 .InvNo = qtbDescription.Text
-                If _AutonumberOn Then
+                If _AutonumberOn AndAlso _mode <> DATA_FORM_MODE.EDIT_MODE Then
                     .No = ""
                 Else
                     ' Pads the number to 6 characters, so "42" becomes "000042". With autonumber
-                    ' on, the number is blank, and each detail copies that blank number.
+                    ' on, an added RC's number is blank, and each detail copies that blank number.
                     .No = qtbTNXNo.Text.PadLeft(6, "0")
                 End If
 

@@ -1,6 +1,7 @@
 ''' <summary>
 ''' Revolving cash (node RC) through the main window, on the tests' own data: RC 000601 (vendor 000104, two lines on
-''' 0100004300001 and 0100005200001, unpaid); the revolving cash account is 0100009130000.
+''' 0100004300001 and 0100005200001, unpaid); the revolving cash account is 0100009130000. Payments added here go to the RC
+''' vendor 000190; 0100005900001 has 100.00 to spend and is used only for the over-balance warning.
 ''' </summary>
 Public Class RCTests
 
@@ -21,6 +22,55 @@ Public Class RCTests
     ''' <summary>The message the form shows in its status bar.</summary>
     Private Shared Function FormStatus(ByVal frm As Form) As String
         Return CStr(frm.GetType.GetField("_SSManager", Flags).GetValue(frm).getStatusMessage())
+    End Function
+
+    ''' <summary>Add on node RC (main toolbar); the payment form in add mode.</summary>
+    Private Shared Function StartAdd() As CybeLia.frmRevCash
+        Dim f = AppHarness.MainForm()
+        LBTests.SelectNode("RC")
+        Return AppHarness.Run(Function()
+                                  f.tsbAdd.PerformClick()
+                                  Return Application.OpenForms.OfType(Of CybeLia.frmRevCash).Last
+                              End Function)
+    End Function
+
+    ''' <summary>
+    ''' Fills a new payment as the user does: RC vendor 000190, description, invoice date, batch 0003 (when batches show), Add
+    ''' Row, and the line's date, account, amount, check 2001 and payee 000104.
+    ''' </summary>
+    Private Shared Sub FillNew(ByVal frm As CybeLia.frmRevCash, ByVal desc As String, ByVal acct As String, ByVal amount As Decimal)
+        AppHarness.Run(Sub()
+                           frm.UcVendorDisplay1.VendorNumber = "000190"
+                           frm.qtbDescription.Text = desc
+                           frm.qdpInvoiceDate.Value = New Date(2025, 9, 20)
+                           If frm.qcbBatchNumber.Visible Then frm.qcbBatchNumber.SelectedIndex = Enumerable.Range(0, frm.qcbBatchNumber.Items.Count).First(Function(i) frm.qcbBatchNumber.Items(i).ToString.StartsWith("0003"))
+                           frm.tsbAddRow.PerformClick()
+                           frm.qgPV.EndEdit()
+                           With frm.qgPV
+                               .SetCellValue("colTransDate", 0, New Date(2025, 9, 20))
+                               .SetCellValue("colAcctNumber", 0, acct)
+                               .SetCellValue("colPayment", 0, amount)
+                               .SetCellValue("colCheckNo", 0, "2001")
+                               .SetCellValue("colVendorNumber", 0, "000104")
+                           End With
+                       End Sub)
+    End Sub
+
+    ''' <summary>Save and Stay as the mouse gives it (the button's MouseUp, which arms the form's save, comes before its Click).</summary>
+    Private Shared Sub ClickSaveAndStay(ByVal frm As CybeLia.frmRevCash)
+        GetType(ToolStripItem).GetMethod("OnMouseUp", Flags).Invoke(frm.tsbSaveandStay, New Object() {New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0)})
+        LBTests.Click(frm.tsbSaveandStay)
+    End Sub
+
+    ''' <summary>Save and Stay of a new payment; its number.</summary>
+    Private Shared Function SaveNew(ByVal frm As CybeLia.frmRevCash) As String
+        Dim status As String = AppHarness.Run(Function()
+                                                  ClickSaveAndStay(frm)
+                                                  Return FormStatus(frm)
+                                              End Function)
+        Dim m = System.Text.RegularExpressions.Regex.Match(status, "New RC # is (\d{6})")
+        Assert.True(m.Success, "Save gave: " & status & " / " & AppHarness.LastMessage())
+        Return m.Groups(1).Value
     End Function
 
     <Fact>
@@ -86,6 +136,88 @@ Public Class RCTests
         Assert.Equal({"000601/R"}, Search("000601", "000601").ToArray)
         Assert.DoesNotContain("Search failed", AppHarness.Run(Function() f.tsslStatus.Text))
         Assert.Empty(Search("000690", "000690"))
+    End Sub
+
+    ''' <summary>
+    ''' Two payments added (from the main toolbar, then from inside the form, which hands it to the main window's Add) join the
+    ''' results standing in the main window; a change shows after reopening; Add From copies one under a new number.
+    ''' </summary>
+    <Fact>
+    Public Sub AddedPayments_JoinTheResults_AChangeShowsAfterReopening_AndAddFromCopiesOne()
+        Dim f = AppHarness.MainForm()
+        Search("", "")
+        AppHarness.Run(Sub() CybeLia.modGlobal._PrefAppendToGridRC = True)
+        Try
+            Dim frm = StartAdd()
+            FillNew(frm, "RC J3 FIRST", "01-0000-4300-001", 12.5D)
+            AppHarness.ClearMessages()
+            Dim first As String = SaveNew(frm)
+            Assert.Empty(AppHarness.Messages)
+            Assert.Contains(first, AppHarness.Run(Function() f.ucRevCashPaymentsResults.qgResults.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("colItemNo").Value)).ToList))
+
+            Dim status As String = AppHarness.Run(Function()
+                                                      LBTests.Click(frm.tsbChange)
+                                                      frm.qtbDescription.Text = "RC J3 CHANGED"
+                                                      ClickSaveAndStay(frm)
+                                                      Return FormStatus(frm)
+                                                  End Function)
+            Assert.Equal("Save succeeded", status)
+
+            AppHarness.Run(Sub() LBTests.Click(frm.tsbAdd))
+            Dim second = AppHarness.Run(Function() Application.OpenForms.OfType(Of CybeLia.frmRevCash).Last)
+            Assert.True(AppHarness.Run(Function() frm.IsDisposed AndAlso second.Mode = TELTANORSystem.ConstantsAndStructures.TELTANOREnumerations.DATA_FORM_MODE.ADD_MODE))
+            FillNew(second, "RC J3 SECOND", "01-0000-4300-001", 20D)
+            Dim secondNo As String = SaveNew(second)
+            AppHarness.Run(Sub() second.Close())
+
+            Search(first, first)
+            Dim shown As String = AppHarness.Run(Function()
+                                                     f.ucRevCashPaymentsResults.qgResults.GoToRow(0)
+                                                     f.ucRevCashPaymentsResults.GenerateRCInfo()
+                                                     Dim opened = Application.OpenForms.OfType(Of CybeLia.frmRevCash).Last
+                                                     Dim text As String = opened.qtbDescription.Text
+                                                     opened.Close()
+                                                     Return text
+                                                 End Function)
+            Assert.Equal("RC J3 CHANGED", shown)
+
+            Dim copy = AppHarness.Run(Function()
+                                          f.tsbAddFrom.PerformClick()
+                                          Return Application.OpenForms.OfType(Of CybeLia.frmRevCash).Last
+                                      End Function)
+            AppHarness.Run(Sub()
+                               Assert.Equal("*AUTO*", copy.qtbTNXNo.Text)
+                               Assert.Equal("000190", copy.UcVendorDisplay1.VendorNumber)
+                               copy.qtbDescription.Text = "RC J3 COPY"
+                               If copy.qcbBatchNumber.Visible Then copy.qcbBatchNumber.SelectedIndex = Enumerable.Range(0, copy.qcbBatchNumber.Items.Count).First(Function(i) copy.qcbBatchNumber.Items(i).ToString.StartsWith("0003"))
+                           End Sub)
+            Dim copyNo As String = SaveNew(copy)
+            AppHarness.Run(Sub() copy.Close())
+            Assert.Equal({first, secondNo, copyNo}, Search(first, copyNo).Select(Function(r) r.Split("/"c)(0)).ToArray)
+        Finally
+            AppHarness.Run(Sub() CybeLia.modGlobal._PrefAppendToGridRC = False)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' A payment of 150.00 on an account with 100.00 left is saved by the server with its balance warning, which the form
+    ''' shows (payments within the balance, as in the test above, are saved without it).
+    ''' </summary>
+    <Fact>
+    Public Sub PaymentOverTheAccountBalance_IsSavedWithTheBalanceWarning()
+        Dim frm = StartAdd()
+        FillNew(frm, "RC J3 OVER", "01-0000-5900-001", 150D)
+        AppHarness.ClearMessages()
+        Try
+            Dim status As String = AppHarness.Run(Function()
+                                                      ClickSaveAndStay(frm)
+                                                      Return FormStatus(frm)
+                                                  End Function)
+            Assert.Equal({"Balance Check Warning"}, AppHarness.Messages.ToArray)
+            Assert.Matches("New RC # is \d{6}", status)
+        Finally
+            AppHarness.Run(Sub() frm.Close())
+        End Try
     End Sub
 
 End Class

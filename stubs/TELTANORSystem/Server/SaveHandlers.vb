@@ -87,7 +87,8 @@ Namespace TELTANORSystem.Server
         ''' </summary>
         Private Function SaveRC(ByVal r As ServerRequest, ByVal isAdd As Boolean) As List(Of ServerReply)
             Dim h As RC_HEADER = RC_HEADER.Parse(r.Header)
-            Dim override As Boolean = OverrideOf(r.Header)
+            ' RC lines are budget-checked as warnings (type W, frmRevCash._BudgetTypeFlagRC): an overdrawn account is saved with 05.
+            Dim override As Boolean = True
             Dim rcLines As List(Of REV_CASH) = Cut(r.Data, REV_CASH.GetSize).Select(AddressOf REV_CASH.Parse).ToList
             h.DiNo = Di(h.DiNo) : h.YrNo = Yr(h.YrNo)
             Dim errs As New List(Of String), warns As New List(Of String)
@@ -129,7 +130,8 @@ Namespace TELTANORSystem.Server
                 End With
             Next
             If warns.Count > 0 Then Return Records(r, {h.No}.Concat(warns), "05", "Saved with warnings")
-            Return Records(r, {h.No}, "03", "OK")
+            ' The form takes "Status 03 Done. " as the plain success text (frmRevCash.SaveData).
+            Return Records(r, {h.No}, "03", "Done")
         End Function
 
         ''' <summary>RC delete: di2 yr2 no6; an unpaid RC goes and its spending is given back.</summary>

@@ -105,7 +105,8 @@ Namespace TELTANORSystem.GUI.Controls
 
         Private Function Allowed(ByVal c As Char) As Boolean
             Select Case ContentSpec
-                Case TELTANORTextSpec.Char_0_9, TELTANORTextSpec.DigitsOnly, TELTANORTextSpec.NumericOnly, TELTANORTextSpec.csNumericInteger
+                ' Char_0_9 (characters and digits) falls to Case Else: the RC description carries it.
+                Case TELTANORTextSpec.DigitsOnly, TELTANORTextSpec.NumericOnly, TELTANORTextSpec.csNumericInteger
                     Return Char.IsDigit(c) OrElse (c = "-"c AndAlso AllowNegativeNumbers)
                 Case TELTANORTextSpec.Money, TELTANORTextSpec.Currency, TELTANORTextSpec.Quantity, TELTANORTextSpec.AllPositive, TELTANORTextSpec.PercentOnlyAllowed
                     Return Char.IsDigit(c) OrElse c = "."c OrElse c = ","c OrElse (c = "$"c AndAlso ContentSpec <> TELTANORTextSpec.Quantity) OrElse (c = "-"c AndAlso AllowNegativeNumbers)
