@@ -135,8 +135,10 @@ Public Class ucTMMoveHoldPaymentsResults
         DoVendorSearch(TELTANORClass.UserDiNo & qgResults.GetCellValue(ECOL.colVendor, qgResults.GetCurrentRow).ToString.Substring(0, 6))
 
         _mainForm.DisplayStatus("Loading Transaction Data ...")
-        ' The form offers batches once the district's batch environment is known (read once).
+        ' The form offers batches once the district's batch environment is known (read once); with batching on,
+        ' the open batches the data forms check a transaction's batch against are loaded with it.
         _BatchData.Search(CoreRoutines.GetFixedLengthString(TELTANORClass.UserDiNo, 2, "0"c, False) & CoreRoutines.GetFixedLengthString(TELTANORClass.UserYear, 2, "0"c, False), "02", "08")
+        If _BatchData.booEnvironmentSet Then GetAllOpenBatches()
 
         '* default the search parameters to user's district and year.
         _APTMNTData.SearchParms.District = TELTANORClass.UserDiNo
