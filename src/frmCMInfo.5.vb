@@ -547,7 +547,7 @@ Partial Public Class frmCMInfo
             For index As Integer = 0 To tmpData.Length - 1
                 ' Unused slots, and the empty chunk opened after a chunk fills exactly, are
                 ' skipped.
-                If tmpData(index).Length > 0 Then
+                If Not String.IsNullOrEmpty(tmpData(index)) Then
 
 
                     Dim sCmd As TELTANORDataStructures.ServerCommandInfo

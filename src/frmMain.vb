@@ -750,7 +750,9 @@ Public Class frmMain
                 _TCData.TCForm.Mode = DATA_FORM_MODE.ADD_MODE
                 _TCData.TCForm.Show()
             Case "CM"
-                frmCMInfo.Mode = DATA_FORM_MODE.Add
+                ' The form's Load takes its mode from _CMMode.
+                _CMMode = DATA_FORM_MODE.Add
+                frmCMInfo.Mode = _CMMode
                 frmCMInfo.Show()
             Case "LB"
                 ' The form's Load takes its mode from _LBMode.

@@ -89,7 +89,7 @@ Partial Public Class frmPVInfoX
             ' Audit fields are carried over from the loaded header only while the voucher number
             ' is unchanged. If the number is edited, those fields stay as they are in the current
             ' record.
-            If _mode = DATA_FORM_MODE.CHG_MODE AndAlso _PVData._PVHeaderData.PVHeader IsNot Nothing AndAlso _PVData._PVHeaderData.PVHeader.AphdNo = currHdr.AphdNo Then
+            If _mode = DATA_FORM_MODE.CHG_MODE AndAlso _PVData._PVHeaderData.PVHeader.AphdNo = currHdr.AphdNo Then
                 currHdr.AphdXDdAuditDate = _PVData._PVHeaderData.PVHeader.AphdXDdAuditDate
                 currHdr.AphdXDdAuditId = _PVData._PVHeaderData.PVHeader.AphdXDdAuditId
                 currHdr.AphdXDdAuditTime = _PVData._PVHeaderData.PVHeader.AphdXDdAuditTime

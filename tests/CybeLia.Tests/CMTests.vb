@@ -136,6 +136,35 @@ Public Class CMTests
     End Sub
 
     <Fact>
+    Public Sub PlainAdd_TypedLinesAreSavedAndTheNewNumberShowsInTheResults()
+        Reset()
+        Dim main = TCTests.Main()
+        Dim frm = AppHarness.Run(Function()
+                                     main.tvMain.SelectedNode = main.tvMain.Nodes.Find("CM", True)(0)
+                                     TCTests.Click(main.tsbAdd)
+                                     Return CybeLia.My.MyProject.Forms.frmCMInfo
+                                 End Function)
+        AppHarness.Run(Sub()
+                           frm.qtbDescription.Text = "J2 TYPED CREDIT"
+                           frm.VendorNumber = "000101"
+                           TCTests.TypeCell(frm.qgCM, 0, "colAcctNumber", "0100004300001")
+                           TCTests.TypeCell(frm.qgCM, 0, "colPayment", "12.50")
+                           TCTests.TypeCell(frm.qgCM, frm.qgCM.NewRowIndex, "colAcctNumber", "0100004300001")
+                           TCTests.TypeCell(frm.qgCM, 1, "colPayment", "2.25")
+                           frm.qgCM.CurrentCell = frm.qgCM.Rows(1).Cells("colUseTax")
+                           Assert.Equal("01-0000-4300-001=12.50,01-0000-4300-001=2.25", Lines(frm))
+                           TCTests.Click(frm.tsbSaveandReturn)
+                       End Sub)
+        Dim added As String = AppHarness.Messages.Select(Function(m) System.Text.RegularExpressions.Regex.Match(m, "Credit Memo (\d{6}) successfully added")).
+            Where(Function(m) m.Success).Select(Function(m) m.Groups(1).Value).FirstOrDefault
+        Assert.True(added IsNot Nothing, TCTests.State(frm, frm.qcbBatchNumber, frm.qtbBatchNumber, "Credit Memos"))
+        Assert.Contains(added, AppHarness.Run(Function() main.ucCreditMemosResults.qgResults.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("colPVNumber").Value)).ToList))
+        frm = Open(added)
+        Assert.Equal("01-0000-4300-001=12.5,01-0000-4300-001=2.25", AppHarness.Run(Function() Lines(frm)))
+        CloseForm(frm)
+    End Sub
+
+    <Fact>
     Public Sub MemoOnAnAccountThatDoesNotExist_IsRefusedByTheValidation()
         Reset()
         Dim before As Integer = Search("", "").Count

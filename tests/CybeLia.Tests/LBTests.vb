@@ -62,6 +62,8 @@ Public Class LBTests
     ''' <summary>Fills detail line 0 of the form: account, amount, line description, no discount, no use tax, 1099 N.</summary>
     Private Shared Sub FillLine(ByVal frm As CybeLia.frmLBInfo, ByVal acct As String, ByVal amount As Decimal, ByVal desc As String)
         With frm.qgLB
+            ' the user enters the line first (its new record gets the form's defaults)
+            .CurrentCell = .Rows(0).Cells("colAcctNumber")
             .SetCellValue("colAcctNumber", 0, acct)
             .SetCellValue("colPayment", 0, amount)
             .SetCellValue("colDescription", 0, desc)

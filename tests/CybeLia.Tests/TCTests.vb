@@ -167,6 +167,41 @@ Public Class TCTests
         Assert.Empty(Search("351", "351"))
     End Sub
 
+    ''' <summary>Types <paramref name="text"/> into cell (row, column) of <paramref name="grid"/> as a user does: enters the cell and edits it (the next cell entered commits it).</summary>
+    Friend Shared Sub TypeCell(ByVal grid As DataGridView, ByVal row As Integer, ByVal column As String, ByVal text As String)
+        grid.Focus()
+        grid.CurrentCell = grid.Rows(row).Cells(column)
+        grid.BeginEdit(True)
+        grid.EditingControl.Text = text
+    End Sub
+
+    <Fact>
+    Public Sub PlainAdd_TypedLineIsSavedAndFoundBySearch()
+        Reset()
+        Dim main = TCTests.Main()
+        Dim frm = AppHarness.Run(Function()
+                                     main.tvMain.SelectedNode = main.tvMain.Nodes.Find("TC", True)(0)
+                                     Click(main.tsbAdd)
+                                     Return CybeLia.modGlobal._TCData.TCForm
+                                 End Function)
+        AppHarness.Run(Sub()
+                           frm.qtbDescription.Text = "J2 TYPED CLAIM"
+                           frm.VendorNumber = "000101"
+                           TypeCell(frm.qgTC, 0, "colAcctNumber", "0100005200001")
+                           TypeCell(frm.qgTC, 0, "colPayment", "25.00")
+                           frm.qgTC.CurrentCell = frm.qgTC.Rows(0).Cells("colUseTax")
+                           Assert.Equal("01-0000-5200-001=25.00", Lines(frm))
+                           Click(frm.tsbSaveandReturn)
+                       End Sub)
+        Dim added As String = AppHarness.Messages.Select(Function(m) System.Text.RegularExpressions.Regex.Match(m, "Travel Claim (\d{6}) successfully added")).
+            Where(Function(m) m.Success).Select(Function(m) m.Groups(1).Value).FirstOrDefault
+        Assert.True(added IsNot Nothing, State(frm, frm.qcbBatchNumber, frm.qtbBatchNumber, "Travel Claims"))
+        Assert.Contains(added & "|J2 TYPED CLAIM", Search(added, added))
+        frm = Open(added)
+        Assert.Equal("01-0000-5200-001=25.00", AppHarness.Run(Function() Lines(frm)))
+        CloseForm(frm)
+    End Sub
+
     <Fact>
     Public Sub ClaimThatOverdrawsItsAccount_IsRefusedWithTheAmountOverTheBalance()
         Reset()

@@ -234,7 +234,7 @@ Namespace TELTANORSystem.Server
         ''' <summary>Where an invoice of a vendor is already used (PV/TC/CM/LB header, PO payment, CL payment), or Nothing.</summary>
         Private Function DuplicateInvoice(ByVal dist As String, ByVal ven As String, ByVal inv As String) As String
             Dim h As D_AP_HEADER = Rows("D_AP_HEADER", AddressOf D_AP_HEADER.Parse).FirstOrDefault(Function(x) x.AphdDiNo = dist AndAlso x.AphdViVe = ven AndAlso x.AphdViInv = inv)
-            If h IsNot Nothing Then Return h.AphdType & " " & h.AphdNo
+            If h.AphdNo IsNot Nothing Then Return h.AphdType & " " & h.AphdNo
             Dim p As PO_PAYMENT = Rows("PO_PAYMENT", AddressOf PO_PAYMENT.Parse).FirstOrDefault(Function(x) x.DiNo = dist AndAlso x.ViVe = ven AndAlso x.InvNo = inv)
             If p IsNot Nothing Then Return "PO " & p.No & " line " & p.Line
             Dim e As EP_PAYMENT = Rows("EP_PAYMENT", AddressOf EP_PAYMENT.Parse).FirstOrDefault(Function(x) x.DiNo = dist AndAlso x.ViVe = ven AndAlso x.InvNo = inv)

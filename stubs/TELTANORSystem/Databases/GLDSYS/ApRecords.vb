@@ -15,25 +15,74 @@ End Namespace
 
 Namespace TELTANORSystem.Databases.GLDSYS
 
-    ''' <summary>Header of a PV/TC/CM/LB transaction (Type PV, TC, CM or LB).</summary>
-    <RecordLayout("AphdDiNo 2, AphdYrNo 2, AphdType 2, AphdNo 6, AphdDist 2, AphdYear 2, AphdBatch 4, AphdDateEnt 8, AphdInvDate 8, AphdDatePaid 8, AphdPaymentDueDate 8, " &
-                  "AphdViDi 2, AphdViVe 6, AphdViInv 30, AphdVeAddrNo 2, AphdDiscountPct 5.2, AphdHoldFlag 1, AphdMileageFlag 1, AphdSeparateCheckFlag 1, " &
-                  "AphdRefDist 2, AphdRefType 2, AphdRefYear 2, AphdAddtlDesc 30, AphdLocalUse 8, AphdRfu 49!, AphdRfuFlags 8!, AphdAuditDate 8, AphdAuditId 4, AphdAuditTime 8, " &
-                  "AphdXDdStatus 1, AphdXDdAuditDate 8, AphdXDdAuditId 4, AphdXDdAuditTime 8, AphdFiller 58!")>
-    Public Class D_AP_HEADER
-        Inherits GldRecord(Of D_AP_HEADER)
+    ''' <summary>
+    ''' Header of a PV/TC/CM/LB transaction (Type PV, TC, CM or LB). A value type, as the program copies a header and stores
+    ''' it back, and a header never set reads as empty.
+    ''' </summary>
+    Public Structure D_AP_HEADER
+        Implements TELTANORSystem.TELTANORNetBase.IMasterfileRetriever
         Public AphdDiNo, AphdYrNo, AphdType, AphdNo, AphdDist, AphdYear, AphdViDi, AphdViVe, AphdViInv, AphdVeAddrNo As String
         Public AphdHoldFlag, AphdMileageFlag, AphdSeparateCheckFlag, AphdRefDist, AphdRefType, AphdRefYear, AphdAddtlDesc, AphdLocalUse As String
         Public AphdRfu, AphdRfuFlags, AphdAuditId, AphdXDdStatus, AphdXDdAuditId, AphdFiller As String
         Public AphdBatch, AphdAuditTime, AphdXDdAuditTime As Integer
         Public AphdDiscountPct As Double
         Public AphdDateEnt, AphdInvDate, AphdDatePaid, AphdPaymentDueDate, AphdAuditDate, AphdXDdAuditDate As Date
-        Public Sub New()
-        End Sub
+
+        ''' <summary>The fixed-width layout, read and written through a class (Visual Basic fills a boxed structure's copy, not the structure).</summary>
+        <RecordLayout("AphdDiNo 2, AphdYrNo 2, AphdType 2, AphdNo 6, AphdDist 2, AphdYear 2, AphdBatch 4, AphdDateEnt 8, AphdInvDate 8, AphdDatePaid 8, AphdPaymentDueDate 8, " &
+                      "AphdViDi 2, AphdViVe 6, AphdViInv 30, AphdVeAddrNo 2, AphdDiscountPct 5.2, AphdHoldFlag 1, AphdMileageFlag 1, AphdSeparateCheckFlag 1, " &
+                      "AphdRefDist 2, AphdRefType 2, AphdRefYear 2, AphdAddtlDesc 30, AphdLocalUse 8, AphdRfu 49!, AphdRfuFlags 8!, AphdAuditDate 8, AphdAuditId 4, AphdAuditTime 8, " &
+                      "AphdXDdStatus 1, AphdXDdAuditDate 8, AphdXDdAuditId 4, AphdXDdAuditTime 8, AphdFiller 58!")>
+        Private NotInheritable Class Record
+            Inherits GldRecord(Of Record)
+            Public AphdDiNo, AphdYrNo, AphdType, AphdNo, AphdDist, AphdYear, AphdViDi, AphdViVe, AphdViInv, AphdVeAddrNo As String
+            Public AphdHoldFlag, AphdMileageFlag, AphdSeparateCheckFlag, AphdRefDist, AphdRefType, AphdRefYear, AphdAddtlDesc, AphdLocalUse As String
+            Public AphdRfu, AphdRfuFlags, AphdAuditId, AphdXDdStatus, AphdXDdAuditId, AphdFiller As String
+            Public AphdBatch, AphdAuditTime, AphdXDdAuditTime As Integer
+            Public AphdDiscountPct As Double
+            Public AphdDateEnt, AphdInvDate, AphdDatePaid, AphdPaymentDueDate, AphdAuditDate, AphdXDdAuditDate As Date
+            Public Sub New()
+            End Sub
+            Public Sub New(ByVal s As String)
+                Init(s)
+            End Sub
+        End Class
+
+        ''' <summary>New(s) reads s when it is a whole record, else blanks the fields (for Nothing: text Nothing, numbers 0, dates zero).</summary>
         Public Sub New(ByVal s As String)
-            Init(s)
+            Dim r As Record = If(s Is Nothing, New Record, New Record(s))
+            AphdDiNo = r.AphdDiNo : AphdYrNo = r.AphdYrNo : AphdType = r.AphdType : AphdNo = r.AphdNo : AphdDist = r.AphdDist : AphdYear = r.AphdYear
+            AphdViDi = r.AphdViDi : AphdViVe = r.AphdViVe : AphdViInv = r.AphdViInv : AphdVeAddrNo = r.AphdVeAddrNo : AphdHoldFlag = r.AphdHoldFlag
+            AphdMileageFlag = r.AphdMileageFlag : AphdSeparateCheckFlag = r.AphdSeparateCheckFlag : AphdRefDist = r.AphdRefDist : AphdRefType = r.AphdRefType
+            AphdRefYear = r.AphdRefYear : AphdAddtlDesc = r.AphdAddtlDesc : AphdLocalUse = r.AphdLocalUse : AphdRfu = r.AphdRfu : AphdRfuFlags = r.AphdRfuFlags
+            AphdAuditId = r.AphdAuditId : AphdXDdStatus = r.AphdXDdStatus : AphdXDdAuditId = r.AphdXDdAuditId : AphdFiller = r.AphdFiller
+            AphdBatch = r.AphdBatch : AphdAuditTime = r.AphdAuditTime : AphdXDdAuditTime = r.AphdXDdAuditTime : AphdDiscountPct = r.AphdDiscountPct
+            AphdDateEnt = r.AphdDateEnt : AphdInvDate = r.AphdInvDate : AphdDatePaid = r.AphdDatePaid : AphdPaymentDueDate = r.AphdPaymentDueDate
+            AphdAuditDate = r.AphdAuditDate : AphdXDdAuditDate = r.AphdXDdAuditDate
         End Sub
-    End Class
+
+        Public Shared Function GetSize(Optional ByVal dataType As String = "") As Integer
+            Return Record.GetSize()
+        End Function
+
+        ''' <summary>A header read from <paramref name="s"/> (padded when short).</summary>
+        Public Shared Function FromString(ByVal s As String, Optional ByVal dataType As String = "") As D_AP_HEADER
+            Return New D_AP_HEADER(If(s, "").PadRight(GetSize()))
+        End Function
+
+        Public Function AsString(Optional ByVal dataType As String = "") As String
+            Dim r As New Record
+            Dim boxed As Object = Me
+            For Each f As Reflection.FieldInfo In GetType(Record).GetFields()
+                f.SetValue(r, GetType(D_AP_HEADER).GetField(f.Name).GetValue(boxed))
+            Next
+            Return r.AsString()
+        End Function
+
+        Public Shared Function Parse(ByVal s As String) As D_AP_HEADER
+            Return FromString(s)
+        End Function
+    End Structure
 
     ''' <summary>Account line of a PV/TC/CM/LB transaction.</summary>
     <RecordLayout("ApdtDiNo 2, ApdtYrNo 2, ApdtType 2, ApdtNo 6, ApdtDist 2, ApdtYear 2, ApdtSeqNo 4, ApdtAcctclass 40, ApdtAmount 14.2, Apdt1099 1, " &

@@ -246,10 +246,10 @@ Namespace TELTANORSystem.GUI.Controls
             Dim c As Integer = ColumnOf(column)
             If c < 0 OrElse row < 0 OrElse row >= RowCount Then Return
             ' A bound grid's new row has no list item: when it is the grid's only or current row, the item a grid makes on entering
-            ' it is made now; otherwise the value has nowhere to go.
+            ' it is made now (through a binding source a new item, pending until the row is committed); otherwise the value has nowhere to go.
             If Rows(row).IsNewRow AndAlso Columns(c).IsDataBound AndAlso BoundTable() IsNot Nothing Then
                 If RowCount > 1 Then Return
-                AddBoundRecord(BoundTable())
+                AddBoundRecord(BoundTable(), True)
             End If
             Dim cell As DataGridViewCell = Rows(row).Cells(c)
             If IsCurrentCellInEditMode AndAlso cell Is CurrentCell AndAlso EditingControl IsNot Nothing Then
@@ -355,18 +355,41 @@ Namespace TELTANORSystem.GUI.Controls
         End Sub
 
         ''' <summary>
-        ''' Adds an empty record to the bound table. The first record of an empty table is added with the grid unbound and
-        ''' bound again: Mono's grid otherwise mislays its add-row and makes records of its own when a cell is next entered.
+        ''' Adds an empty record to the bound table; <paramref name="pending"/>: through the binding source, a new item not yet
+        ''' committed (as a grid makes on entering its new row). The first record of an empty table is added with the grid unbound
+        ''' and bound again: Mono's grid otherwise mislays its add-row and makes records of its own when a cell is next entered.
         ''' </summary>
-        Private Sub AddBoundRecord(ByVal table As DataTable)
-            If table.Rows.Count > 0 Then
-                table.Rows.Add(table.NewRow())
-                Return
-            End If
+        Private Sub AddBoundRecord(ByVal table As DataTable, Optional ByVal pending As Boolean = False)
             Dim src As Object = DataSource
-            DataSource = Nothing
-            table.Rows.Add(table.NewRow())
-            DataSource = src
+            If table.Rows.Count = 0 Then DataSource = Nothing
+            If pending AndAlso TypeOf src Is BindingSource Then DirectCast(src, BindingSource).AddNew() Else table.Rows.Add(table.NewRow())
+            If DataSource Is Nothing Then DataSource = src
+        End Sub
+
+        Private _boundSource As BindingSource
+
+        Protected Overrides Sub OnDataSourceChanged(ByVal e As EventArgs)
+            If _boundSource IsNot Nothing Then RemoveHandler _boundSource.ListChanged, AddressOf BoundListChanged
+            _boundSource = TryCast(DataSource, BindingSource)
+            If _boundSource IsNot Nothing Then AddHandler _boundSource.ListChanged, AddressOf BoundListChanged
+            MyBase.OnDataSourceChanged(e)
+        End Sub
+
+        ''' <summary>
+        ''' Mono's grid adds a row for every item its list reports added, also when a new item it already shows is committed;
+        ''' that extra row, past the list's end, stands for no item and is taken out again, and the binding source's new item
+        ''' is ended (else its CancelEdit would drop the committed item).
+        ''' </summary>
+        Private Sub BoundListChanged(ByVal sender As Object, ByVal e As System.ComponentModel.ListChangedEventArgs)
+            If e.ListChangedType <> System.ComponentModel.ListChangedType.ItemAdded OrElse DataSource IsNot sender Then Return
+            Dim bound As Integer = Rows.Cast(Of DataGridViewRow).Count(Function(r) Not r.IsNewRow)
+            If bound <= DirectCast(sender, BindingSource).Count Then Return
+            ' the extra row is the last one that is not the grid's row for adding
+            Const flags As Reflection.BindingFlags = Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic
+            Dim addRow As Object = GetType(DataGridView).GetProperty("EditingRow", flags).GetValue(Me, Nothing)
+            Dim extra As Integer = Rows.Cast(Of DataGridViewRow).Last(Function(r) r IsNot addRow).Index
+            Rows.GetType().GetMethod("RemoveAtInternal", flags).Invoke(Rows, New Object() {extra})
+            DirectCast(sender, BindingSource).EndEdit()
         End Sub
 
         Private Function BoundTable() As DataTable
@@ -498,8 +521,18 @@ Namespace TELTANORSystem.GUI.Controls
         End Sub
 
         Private _validatedDepth As Integer
+        Private _validatingCell As DataGridViewCell
+        Private _validatingValue As Object
 
+        ''' <summary>
+        ''' Mono raises CellValidated while it commits an edit, before it stores the edited value (which it handed to
+        ''' CellValidating already parsed); the value is stored first, as handlers read the cell and the Windows grid has
+        ''' stored it by then (not on the row for adding, see EndEdit).
+        ''' </summary>
         Protected Overrides Sub OnCellValidated(ByVal e As DataGridViewCellEventArgs)
+            Dim cell As DataGridViewCell = _validatingCell
+            _validatingCell = Nothing
+            If cell IsNot Nothing AndAlso cell Is CurrentCell AndAlso IsCurrentCellInEditMode AndAlso Not cell.OwningRow.IsNewRow Then cell.Value = _validatingValue
             _validatedDepth += 1
             Try
                 MyBase.OnCellValidated(e)
@@ -536,6 +569,8 @@ Namespace TELTANORSystem.GUI.Controls
         Protected Overrides Sub OnCellValidating(ByVal e As DataGridViewCellValidatingEventArgs)
             MyBase.OnCellValidating(e)
             If _userEditing AndAlso Not e.Cancel Then RaiseEvent ValidateCell(e.RowIndex, e.ColumnIndex, Convert.ToString(e.FormattedValue), False)
+            If Type.GetType("Mono.Runtime") IsNot Nothing AndAlso Not e.Cancel AndAlso IsCurrentCellInEditMode AndAlso e.RowIndex >= 0 AndAlso e.ColumnIndex >= 0 Then _validatingCell = Rows(e.RowIndex).Cells(e.ColumnIndex)
+            _validatingValue = e.FormattedValue
         End Sub
 
         Protected Overrides Sub OnColumnHeaderMouseClick(ByVal e As DataGridViewCellMouseEventArgs)
