@@ -336,7 +336,7 @@ Public Class AccountsBulkValidation
         Return
       End If
 
-      Dim ve As ValidationError
+      Dim ve As New ValidationError
       With ve
         .LineNo = LineNo
         .Msg = msg

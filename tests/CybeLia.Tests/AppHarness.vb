@@ -130,6 +130,17 @@ Public NotInheritable Class AppHarness
                 End If
             ElseIf f.Modal AndAlso DialogHandler IsNot Nothing AndAlso DialogHandler.Invoke(f) Then
                 ' The test's own handler took it.
+            ElseIf TypeOf f Is CybeLia.frmMessage AndAlso f.Visible AndAlso (f.Modal OrElse CType(f, CybeLia.frmMessage).btnOK.Enabled) Then
+                ' The program's list of validation errors and warnings, when a save waits on it: its lines are kept as one
+                ' message, and it is answered as the user does, Continue when it is offered, else Cancel (or what Answers
+                ' holds). A list of errors shown without waiting stays open for the user to read.
+                Dim list = CType(f, CybeLia.frmMessage)
+                _answered.Add(f)
+                SyncLock Messages
+                    Messages.Add(String.Join(vbCrLf, list.qg1.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("colMessage").Value))))
+                End SyncLock
+                Dim answer As DialogResult = If(Answers.Count > 0, Answers.Dequeue(), If(list.btnOK.Enabled, DialogResult.OK, DialogResult.Cancel))
+                If answer = DialogResult.OK Then list.btnOK.PerformClick() Else list.btnCancel.PerformClick()
             ElseIf TypeOf f Is CybeLia.MessageBoxCustom Then
                 ' The program's own message box (CybeLia.MessageBox.Show).
                 Dim box = CType(f, CybeLia.MessageBoxCustom)

@@ -200,8 +200,8 @@ Public Class RCTests
     End Sub
 
     ''' <summary>
-    ''' A payment of 150.00 on an account with 100.00 left is saved by the server with its balance warning, which the form
-    ''' shows (payments within the balance, as in the test above, are saved without it).
+    ''' A payment of 150.00 on an account with 100.00 left gets the form's balance warning, and is saved by the server with its
+    ''' own, which the form shows (payments within the balance, as in the test above, are saved without either).
     ''' </summary>
     <Fact>
     Public Sub PaymentOverTheAccountBalance_IsSavedWithTheBalanceWarning()
@@ -213,7 +213,10 @@ Public Class RCTests
                                                       ClickSaveAndStay(frm)
                                                       Return FormStatus(frm)
                                                   End Function)
-            Assert.Equal({"Balance Check Warning"}, AppHarness.Messages.ToArray)
+            ' The form's own check first lists the warning computed from the account's balance; the save goes on with it.
+            Assert.Equal(2, AppHarness.Messages.Count)
+            Assert.Contains("account balance $100.00 will be overdrawn by $50.00", AppHarness.Messages(0))
+            Assert.Equal("Balance Check Warning", AppHarness.Messages(1))
             Assert.Matches("New RC # is \d{6}", status)
         Finally
             AppHarness.Run(Sub() frm.Close())

@@ -216,7 +216,10 @@ Public Class TCTests
                        End Sub)
         Dim shown As String = AppHarness.LastMessage()
         Dim seen As String = State(frm, frm.qcbBatchNumber, frm.qtbBatchNumber, "Travel Claims")
+        Dim warned As Boolean = AppHarness.Messages.Any(Function(m) m.Contains("account balance $100.00 will be overdrawn by $50.00"))
         CloseForm(frm)
+        ' The form's own check warns with the amount computed from the account's balance; the server then refuses the save.
+        Assert.True(warned, String.Join(" / ", AppHarness.Messages))
         Assert.True(shown.Contains("ACCOUNT OVERDRAWN"), seen)
         Assert.Contains("ACCOUNT OVERDRAWN: 0100005210001 by 50.00", shown)
         Assert.Contains("use the override password", shown)
