@@ -200,3 +200,28 @@ Public NotInheritable Class AppHarness
 #End Region
 
 End Class
+
+''' <summary>
+''' Tests that work as the program does before the district's batch environment is read (no batch to pick); another part
+''' (node HP) may have read it, so that is put aside for each test and given back afterwards.
+''' </summary>
+Public MustInherit Class BeforeBatchEnvironment
+    Implements IDisposable
+
+    Private ReadOnly _batching As Boolean
+    Private ReadOnly _openBatches() As CybeLia.BatchInfo.BatchRecord
+
+    Protected Sub New()
+        _batching = AppHarness.Run(Function() CybeLia.modGlobal._BatchData.booEnvironmentSet)
+        _openBatches = AppHarness.Run(Function() CybeLia.modGlobal._BatchData._SearchData)
+        AppHarness.Run(Sub() CybeLia.modGlobal._BatchData.booEnvironmentSet = False)
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        AppHarness.Run(Sub()
+                           CybeLia.modGlobal._BatchData.booEnvironmentSet = _batching
+                           CybeLia.modGlobal._BatchData._SearchData = _openBatches
+                       End Sub)
+    End Sub
+
+End Class

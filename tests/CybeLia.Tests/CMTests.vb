@@ -3,27 +3,7 @@
 ''' 01-0000-4300-001).
 ''' </summary>
 Public Class CMTests
-    Implements IDisposable
-
-    Private ReadOnly _batching As Boolean
-    Private ReadOnly _openBatches() As CybeLia.BatchInfo.BatchRecord
-
-    ''' <summary>
-    ''' These tests work as the program does before the district's batch environment is read (no batch to pick);
-    ''' another part (node HP) may have read it, so that is put aside here and given back afterwards.
-    ''' </summary>
-    Public Sub New()
-        _batching = AppHarness.Run(Function() CybeLia.modGlobal._BatchData.booEnvironmentSet)
-        _openBatches = AppHarness.Run(Function() CybeLia.modGlobal._BatchData._SearchData)
-        AppHarness.Run(Sub() CybeLia.modGlobal._BatchData.booEnvironmentSet = False)
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        AppHarness.Run(Sub()
-                           CybeLia.modGlobal._BatchData.booEnvironmentSet = _batching
-                           CybeLia.modGlobal._BatchData._SearchData = _openBatches
-                       End Sub)
-    End Sub
+    Inherits BeforeBatchEnvironment
 
     ''' <summary>Selects node CM, searches numbers lo to hi and returns the results' rows as "CM#|description".</summary>
     Private Shared Function Search(ByVal lo As String, ByVal hi As String) As List(Of String)

@@ -3,27 +3,7 @@
 ''' account 01-0000-5200-001); account 01-0000-5210-001 has a budget of 100.00 and nothing spent.
 ''' </summary>
 Public Class TCTests
-    Implements IDisposable
-
-    Private ReadOnly _batching As Boolean
-    Private ReadOnly _openBatches() As CybeLia.BatchInfo.BatchRecord
-
-    ''' <summary>
-    ''' These tests work as the program does before the district's batch environment is read (no batch to pick);
-    ''' another part (node HP) may have read it, so that is put aside here and given back afterwards.
-    ''' </summary>
-    Public Sub New()
-        _batching = AppHarness.Run(Function() CybeLia.modGlobal._BatchData.booEnvironmentSet)
-        _openBatches = AppHarness.Run(Function() CybeLia.modGlobal._BatchData._SearchData)
-        AppHarness.Run(Sub() CybeLia.modGlobal._BatchData.booEnvironmentSet = False)
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        AppHarness.Run(Sub()
-                           CybeLia.modGlobal._BatchData.booEnvironmentSet = _batching
-                           CybeLia.modGlobal._BatchData._SearchData = _openBatches
-                       End Sub)
-    End Sub
+    Inherits BeforeBatchEnvironment
 
     ''' <summary>The main window once its tree is built (the window may show while it still loads).</summary>
     Friend Shared Function Main() As CybeLia.frmMain
