@@ -497,6 +497,24 @@ Namespace TELTANORSystem.GUI.Controls
             _userEditing = False
         End Sub
 
+        Private _entered As Boolean
+
+        ''' <summary>
+        ''' Enter is raised when the focus comes into the grid, and not again until it has left. Mono raises it again each time
+        ''' the focus moves between the grid and its cell editor (an editor taking the focus, or dropping it as the edit ends);
+        ''' a form's Enter handler that re-selects the cell there would end the edit the grid is in the middle of starting.
+        ''' </summary>
+        Protected Overrides Sub OnEnter(ByVal e As EventArgs)
+            If _entered Then Return
+            _entered = True
+            MyBase.OnEnter(e)
+        End Sub
+
+        Protected Overrides Sub OnLeave(ByVal e As EventArgs)
+            _entered = False
+            MyBase.OnLeave(e)
+        End Sub
+
         Protected Overrides Sub OnCellValueChanged(ByVal e As DataGridViewCellEventArgs)
             MyBase.OnCellValueChanged(e)
             If _userEditing AndAlso e.RowIndex >= 0 Then RaiseEvent Dirty("CellChanged")
