@@ -297,9 +297,9 @@ Partial Public Class frmCMInfo
         Dim sAcctNumberFormatted As String = ""
         Dim testval2 As String = ""
         If qgCM.GetCellValue(qgCM.Columns("colAcctNumber").Index, RowIndex) IsNot DBNull.Value Then
-            sAcctNumberFormatted = qgCM.GetCellValue(qgCM.Columns("colAcctNumber").Index, RowIndex).ToString
+            sAcctNumberFormatted = qgCM.Rows(RowIndex).Cells("colAcctNumber").EditedFormattedValue.ToString
             qacAccount.Text = sAcctNumberFormatted
-            ' The cell holds the formatted account. ClipText gives the unformatted value passed to
+            ' The cell holds the formatted account (as typed, while edited). ClipText gives the unformatted value passed to
             ' ValidateAccountClass, and a DBNull cell passes an empty string.
             testval2 = qacAccount.ClipText()
         End If

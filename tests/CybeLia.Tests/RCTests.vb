@@ -75,7 +75,7 @@ Public Class RCTests
 
     <Fact>
     Public Sub IncreaseOfTheBalance_IsSavedAsANewBalanceTransaction_FoundByASearch()
-        Assert.Contains("000601/R", Search("", ""))
+        Assert.Contains("000601/ ", Search("", ""))
         Dim f = AppHarness.MainForm()
         Dim frm = AppHarness.Run(Function()
                                      Assert.True(f.tsmIncreaseRCBalance.Enabled)
@@ -101,7 +101,7 @@ Public Class RCTests
 
     <Fact>
     Public Sub OpeningAPayment_ShowsItsVendorAndLines()
-        Assert.Equal({"000601/R"}, Search("000601", "000601").ToArray)
+        Assert.Equal({"000601/ "}, Search("000601", "000601").ToArray)
         Dim f = AppHarness.MainForm()
         Dim shown As String = AppHarness.Run(Function()
                                                  f.ucRevCashPaymentsResults.qgResults.GoToRow(0)
@@ -131,9 +131,9 @@ Public Class RCTests
         AppHarness.ClearMessages()
         deleteRow("000601")
         Assert.StartsWith("Cannot delete #000601", AppHarness.LastMessage())
-        Assert.Contains("000690/R", Search("", ""))
+        Assert.Contains("000690/ ", Search("", ""))
         deleteRow("000690")
-        Assert.Equal({"000601/R"}, Search("000601", "000601").ToArray)
+        Assert.Equal({"000601/ "}, Search("000601", "000601").ToArray)
         Assert.DoesNotContain("Search failed", AppHarness.Run(Function() f.tsslStatus.Text))
         Assert.Empty(Search("000690", "000690"))
     End Sub
@@ -153,7 +153,7 @@ Public Class RCTests
             AppHarness.ClearMessages()
             Dim first As String = SaveNew(frm)
             Assert.Empty(AppHarness.Messages)
-            Assert.Contains(first, AppHarness.Run(Function() f.ucRevCashPaymentsResults.qgResults.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("colItemNo").Value)).ToList))
+            Assert.Contains(first & "/ ", AppHarness.Run(Function() f.ucRevCashPaymentsResults.qgResults.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("colItemNo").Value) & "/" & CStr(r.Cells("colTransType").Value)).ToList))
 
             Dim status As String = AppHarness.Run(Function()
                                                       LBTests.Click(frm.tsbChange)

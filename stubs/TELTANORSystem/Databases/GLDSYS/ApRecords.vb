@@ -140,7 +140,7 @@ Namespace TELTANORSystem.Databases.GLDSYS
         End Sub
     End Class
 
-    ''' <summary>Header of a revolving-cash (RC) transaction; TransType R = reimbursement, I = increase.</summary>
+    ''' <summary>Header of a revolving-cash (RC) transaction; TransType B = increase of the balance, blank for a payment.</summary>
     <RecordLayout("DiNo 2, YrNo 2, No 6, Batch 4, TransType 1, VeNo 6, VeAddrNo 2, InvNo 30, InvDate 8, PaymentDueDate 8, DatePaid 8, DateEntered 8, WrNo 8, " &
                   "Hold 1, RefDist 2, RefYear 2, Tag 1, Velposted 1, Rfu 20!, AuditDate 8, AuditId 4, AuditTime 8, XDdStatus 1, XDdAuditDate 8, XDdAuditId 4, XDdAuditTime 8, Filler 19!")>
     Public Class RC_HEADER
