@@ -570,6 +570,13 @@ Namespace TELTANORSystem.GUI.Controls
             Return MyBase.CommitEdit(DataGridViewDataErrorContexts.Commit)
         End Function
 
+        ''' <summary>Begins editing the current cell; its editor takes the focus, as the Windows grid gives it (Mono leaves the focus where it was).</summary>
+        Public Overrides Function BeginEdit(ByVal selectAll As Boolean) As Boolean
+            If Not MyBase.BeginEdit(selectAll) Then Return False
+            If EditingControl IsNot Nothing AndAlso Not EditingControl.Focused Then EditingControl.Focus()
+            Return True
+        End Function
+
         ''' <summary>An icon in an image column is shown as its bitmap, as a framework grid shows it (Mono fails to paint it).</summary>
         Protected Overrides Sub OnCellFormatting(ByVal e As DataGridViewCellFormattingEventArgs)
             If TypeOf e.Value Is Icon AndAlso e.ColumnIndex >= 0 AndAlso TypeOf Columns(e.ColumnIndex) Is DataGridViewImageColumn Then
