@@ -187,6 +187,11 @@ Public NotInheritable Class AppHarness
         Return True
     End Function
 
+    ''' <summary>The message a data form shows in its status bar (its status-strip manager's text).</summary>
+    Public Shared Function FormStatus(ByVal frm As Form) As String
+        Return CStr(frm.GetType.GetField("_SSManager", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(frm).getStatusMessage())
+    End Function
+
     ''' <summary>Every control under <paramref name="c"/>, children after their parent.</summary>
     Public Shared Function AllControls(ByVal c As Control) As List(Of Control)
         Dim list As New List(Of Control)

@@ -73,11 +73,6 @@ Public Class LBTests
         End With
     End Sub
 
-    ''' <summary>The message the liability form shows in its status bar.</summary>
-    Private Shared Function FormStatus(ByVal frm As CybeLia.frmLBInfo) As String
-        Return CStr(frm.GetType.GetField("_SSManager", Flags).GetValue(frm).getStatusMessage())
-    End Function
-
     ''' <summary>Add on node LB with vendor, description, batch 0001 and one line; the form, not yet saved.</summary>
     Private Shared Function StartAdd(ByVal vendor As String, ByVal desc As String, ByVal amount As Decimal) As CybeLia.frmLBInfo
         Dim f = AppHarness.MainForm()
@@ -98,7 +93,7 @@ Public Class LBTests
         AppHarness.ClearMessages()
         AppHarness.Run(Sub() Click(frm.tsbSaveandReturn))
         Dim m = System.Text.RegularExpressions.Regex.Match(AppHarness.LastMessage(), "Liability (\d{6}) successfully (added|updated)")
-        Assert.True(m.Success, "Save gave: " & AppHarness.LastMessage() & " / status: " & AppHarness.Run(Function() If(frm.IsDisposed, "closed", FormStatus(frm))) &
+        Assert.True(m.Success, "Save gave: " & AppHarness.LastMessage() & " / status: " & AppHarness.Run(Function() If(frm.IsDisposed, "closed", AppHarness.FormStatus(frm))) &
                     " / forms: " & AppHarness.Run(Function() String.Join(",", Application.OpenForms.Cast(Of Form).Select(Function(x) x.Name & If(x.Visible, "+", "-")))))
         Return m.Groups(1).Value
     End Function
@@ -171,13 +166,13 @@ Public Class LBTests
             AppHarness.Run(Sub()
                                frm.qdpInvoiceDate.ClearDate()
                                Click(frm.tsbSaveandReturn)
-                               Assert.Equal("Please enter the Invoice date", FormStatus(frm))
+                               Assert.Equal("Please enter the Invoice date", AppHarness.FormStatus(frm))
                                Assert.True(frm.Visible)
 
                                frm.qdpInvoiceDate.Value = New Date(2025, 9, 15)
                                frm.VendorNumber = ""
                                Click(frm.tsbSaveandReturn)
-                               Assert.Equal("An active vendor must be used", FormStatus(frm))
+                               Assert.Equal("An active vendor must be used", AppHarness.FormStatus(frm))
                                Assert.True(frm.Visible)
                            End Sub)
         Finally

@@ -16,12 +16,6 @@ Public Class POImportTests
         Return path
     End Function
 
-    ''' <summary>The status text of the import form.</summary>
-    Private Shared Function Status(ByVal frm As Form) As String
-        Dim ss = frm.GetType.GetField("_SSManager", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(frm)
-        Return CStr(ss.getStatusMessage())
-    End Function
-
     ''' <summary>Each grid row as "PO line ticked: status".</summary>
     Private Shared Function GridRows(ByVal frm As CybeLia.frmPOPaymentsImport) As List(Of String)
         Return frm.grdMain.Rows.Cast(Of DataGridViewRow).Where(Function(r) Not r.IsNewRow).
@@ -96,10 +90,10 @@ Public Class POImportTests
                            frm.tsbImport.PerformClick()
                            imported = GridRows(frm)
                            frm.tsbVerify.PerformClick()
-                           verifyStatus = Status(frm)
+                           verifyStatus = AppHarness.FormStatus(frm)
                            verified = GridRows(frm)
                            frm.tsbSave.PerformClick()
-                           saveStatus = Status(frm)
+                           saveStatus = AppHarness.FormStatus(frm)
                            saved = GridRows(frm)
                        End Sub)
         Console.WriteLine(String.Join(vbCrLf, imported) & vbCrLf & verifyStatus & vbCrLf & String.Join(vbCrLf, verified) & vbCrLf & saveStatus & vbCrLf & String.Join(vbCrLf, saved))
@@ -154,7 +148,7 @@ Public Class POImportTests
                            frm.tsbVerify.PerformClick()
                            verified = GridRows(frm)
                            frm.tsbSave.PerformClick()
-                           saveStatus = Status(frm)
+                           saveStatus = AppHarness.FormStatus(frm)
                            saved = GridRows(frm)
                        End Sub)
         Console.WriteLine(String.Join(vbCrLf, verified) & vbCrLf & String.Join(vbCrLf, saved))

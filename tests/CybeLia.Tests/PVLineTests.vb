@@ -21,11 +21,7 @@ Public Class PVLineTests
     ''' </summary>
     <Fact>
     Public Sub OpenNextRow_FromTheBatchBox_TakesTheFocusToTheAccountCell()
-        Dim f = AppHarness.MainForm()
-        For i As Integer = 1 To 600
-            If AppHarness.Run(Function() Not Environment.StackTrace.Contains("DoEvents") AndAlso f.tvMain.Nodes.Find("PV", True).Length > 0) Then Exit For
-            Threading.Thread.Sleep(50)
-        Next
+        Dim f = TCTests.Main()
         AppHarness.Run(Sub()
                            f.tvMain.SelectedNode = f.tvMain.Nodes.Find("PV", True)(0)
                            f.tsbAdd.PerformClick()

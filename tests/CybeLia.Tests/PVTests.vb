@@ -93,12 +93,6 @@ Public Class PVTests
         g.EndEdit()
     End Sub
 
-    ''' <summary>The message shown in the status strip of the pay voucher form.</summary>
-    Private Shared Function FormStatus(ByVal frm As CybeLia.frmPVInfoX) As String
-        Dim ss = frm.GetType.GetField("_SSManager", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(frm)
-        Return CStr(ss.getStatusMessage())
-    End Function
-
     ''' <summary>Main window Add: a new voucher of vendor 000102 in batch 0001 with one line; returns the form, not saved.</summary>
     Private Shared Function FillNewVoucher(ByVal description As String, ByVal account As String, ByVal amount As String) As CybeLia.frmPVInfoX
         Dim f = AppHarness.MainForm()
@@ -125,7 +119,7 @@ Public Class PVTests
         Dim newNo As String = AppHarness.Run(Function()
                                                  Dim frm = FillNewVoucher("J1 OFFICE CHAIRS", "0100005800001", "245.10")
                                                  frm.tsbSaveandStay.PerformClick()
-                                                 Assert.True(FormStatus(frm).Contains("added"), "not added: status=" & FormStatus(frm) & " msgs=" & String.Join("|", AppHarness.Messages) & " mf=" & String.Join("|", Application.OpenForms.OfType(Of CybeLia.frmMessage).SelectMany(Function(m) m.qg1.Rows.Cast(Of DataGridViewRow)).SelectMany(Function(r) r.Cells.Cast(Of DataGridViewCell)).Select(Function(c) Convert.ToString(c.Value))) & " forms=" & String.Join(",", Application.OpenForms.Cast(Of Form).Select(Function(x) x.Name & If(x.Visible, "+", "-"))))
+                                                 Assert.True(AppHarness.FormStatus(frm).Contains("added"), "not added: status=" & AppHarness.FormStatus(frm) & " msgs=" & String.Join("|", AppHarness.Messages) & " mf=" & String.Join("|", Application.OpenForms.OfType(Of CybeLia.frmMessage).SelectMany(Function(m) m.qg1.Rows.Cast(Of DataGridViewRow)).SelectMany(Function(r) r.Cells.Cast(Of DataGridViewCell)).Select(Function(c) Convert.ToString(c.Value))) & " forms=" & String.Join(",", Application.OpenForms.Cast(Of Form).Select(Function(x) x.Name & If(x.Visible, "+", "-"))))
                                                  Dim no As String = frm.qtbPayvoucher.Text.Trim
                                                  frm.Close()
                                                  Return no
@@ -186,7 +180,7 @@ Public Class PVTests
                                                    frm.tsbSaveandReturn.PerformClick()
                                                    Assert.False(frm.IsDisposed, "the form closed")
                                                    Dim msgForm = Application.OpenForms.OfType(Of CybeLia.frmMessage).FirstOrDefault
-                                                   If msgForm Is Nothing Then Return "NO MESSAGE FORM; status=" & FormStatus(frm) & " forms=" & String.Join(",", Application.OpenForms.Cast(Of Form).Select(Function(x) x.Name))
+                                                   If msgForm Is Nothing Then Return "NO MESSAGE FORM; status=" & AppHarness.FormStatus(frm) & " forms=" & String.Join(",", Application.OpenForms.Cast(Of Form).Select(Function(x) x.Name))
                                                    Return String.Join("|", msgForm.qg1.Rows.Cast(Of DataGridViewRow).SelectMany(Function(r) r.Cells.Cast(Of DataGridViewCell)).Select(Function(c) Convert.ToString(c.Value)))
                                                End Function)
         Assert.Contains("Please specify the Vendor", refused)

@@ -5,8 +5,6 @@
 ''' </summary>
 Public Class RCTests
 
-    Private Shared ReadOnly Flags As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
-
     ''' <summary>Node RC, number range lo..hi, Retrieve; "number/type" of each row listed.</summary>
     Private Shared Function Search(ByVal lo As String, ByVal hi As String) As List(Of String)
         Dim f = AppHarness.MainForm()
@@ -17,11 +15,6 @@ Public Class RCTests
                                   f.tsmRetrieveData.PerformClick()
                                   Return f.ucRevCashPaymentsResults.qgResults.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("colItemNo").Value) & "/" & CStr(r.Cells("colTransType").Value)).ToList
                               End Function)
-    End Function
-
-    ''' <summary>The message the form shows in its status bar.</summary>
-    Private Shared Function FormStatus(ByVal frm As Form) As String
-        Return CStr(frm.GetType.GetField("_SSManager", Flags).GetValue(frm).getStatusMessage())
     End Function
 
     ''' <summary>Add on node RC (main toolbar); the payment form in add mode.</summary>
@@ -56,17 +49,11 @@ Public Class RCTests
                        End Sub)
     End Sub
 
-    ''' <summary>Save and Stay as the mouse gives it (the button's MouseUp, which arms the form's save, comes before its Click).</summary>
-    Private Shared Sub ClickSaveAndStay(ByVal frm As CybeLia.frmRevCash)
-        GetType(ToolStripItem).GetMethod("OnMouseUp", Flags).Invoke(frm.tsbSaveandStay, New Object() {New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0)})
-        LBTests.Click(frm.tsbSaveandStay)
-    End Sub
-
     ''' <summary>Save and Stay of a new payment; its number.</summary>
     Private Shared Function SaveNew(ByVal frm As CybeLia.frmRevCash) As String
         Dim status As String = AppHarness.Run(Function()
-                                                  ClickSaveAndStay(frm)
-                                                  Return FormStatus(frm)
+                                                  TCTests.Click(frm.tsbSaveandStay)
+                                                  Return AppHarness.FormStatus(frm)
                                               End Function)
         Dim m = System.Text.RegularExpressions.Regex.Match(status, "New RC # is (\d{6})")
         Assert.True(m.Success, "Save gave: " & status & " / " & AppHarness.LastMessage())
@@ -90,7 +77,7 @@ Public Class RCTests
                                                   frm.qtbAmount.Text = "250.00"
                                                   If frm.qcbBatchNumber.Visible Then frm.qcbBatchNumber.SelectedIndex = Enumerable.Range(0, frm.qcbBatchNumber.Items.Count).First(Function(i) frm.qcbBatchNumber.Items(i).ToString.StartsWith("0003"))
                                                   LBTests.Click(frm.tsbSaveandStay)
-                                                  Return FormStatus(frm)
+                                                  Return AppHarness.FormStatus(frm)
                                               End Function)
         Dim m = System.Text.RegularExpressions.Regex.Match(status, "New RC # is (\d{6})")
         Assert.True(m.Success, "Save gave: " & status & " / " & AppHarness.LastMessage())
@@ -158,8 +145,8 @@ Public Class RCTests
             Dim status As String = AppHarness.Run(Function()
                                                       LBTests.Click(frm.tsbChange)
                                                       frm.qtbDescription.Text = "RC J3 CHANGED"
-                                                      ClickSaveAndStay(frm)
-                                                      Return FormStatus(frm)
+                                                      TCTests.Click(frm.tsbSaveandStay)
+                                                      Return AppHarness.FormStatus(frm)
                                                   End Function)
             Assert.Equal("Save succeeded", status)
 
@@ -210,8 +197,8 @@ Public Class RCTests
         AppHarness.ClearMessages()
         Try
             Dim status As String = AppHarness.Run(Function()
-                                                      ClickSaveAndStay(frm)
-                                                      Return FormStatus(frm)
+                                                      TCTests.Click(frm.tsbSaveandStay)
+                                                      Return AppHarness.FormStatus(frm)
                                                   End Function)
             ' The form's own check first lists the warning computed from the account's balance; the save goes on with it.
             Assert.Equal(2, AppHarness.Messages.Count)
