@@ -358,11 +358,11 @@ Partial Public Class frmChangePOPaymentX
     End Sub
 
     ''' <summary>
-    ''' Formats the liquidation, payment or discount box as dollars when it is left. With status P
+    ''' Formats the liquidation or payment box as dollars when it is left. With status P
     ''' and no liquidation, leaving the payment fills the liquidation from it, capped at
     ''' CurrBalance. An empty liquidation or payment stays blank unless its fill-out flag is set.
     ''' </summary>
-    Private Sub ValidateNumericFields(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles qtbPayment.Validating, qtbLiquidate.Validating, qtbDiscount.Validating
+    Private Sub ValidateNumericFields(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles qtbPayment.Validating, qtbLiquidate.Validating
         Dim qtbCurr As TELTANORTextBox = TryCast(sender, TELTANORTextBox)
         If qtbCurr Is Nothing Then Exit Sub
         Dim s As String

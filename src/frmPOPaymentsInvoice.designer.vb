@@ -1036,7 +1036,6 @@ Partial Class frmPOPaymentsInvoice
         '
         'tsmAttachments
         '
-        Me.tsmAttachments.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.tsmATTCHPO, Me.tsmATTCHRQ, Me.tsmATTCHPM})
         Me.tsmAttachments.Name = "tsmAttachments"
         Me.tsmAttachments.Text = "Attachments"
         '

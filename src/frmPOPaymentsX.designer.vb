@@ -1192,7 +1192,6 @@ Partial Class frmPOPaymentsX
         '
         'tsmAttachments
         '
-        Me.tsmAttachments.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.tsmATTCHPO, Me.tsmATTCHRQ, Me.tsmATTCHPM})
         Me.tsmAttachments.Name = "tsmAttachments"
         Me.tsmAttachments.Text = "Attachments"
         '

@@ -359,7 +359,7 @@ Partial Public Class frmPVInfoX
 
                             sb.Append(hold).Append(del)
 
-                            columnKey = "col1099"
+                            columnKey = Me.COLN_1099Flag
                             data = modGlobal.GetCellValue_String(qgPV, rowNumber, -1, columnKey, "")
                             sb.Append(data).Append(del)
 
@@ -388,7 +388,6 @@ Partial Public Class frmPVInfoX
                             End If
 
                             sb.Append(hold).Append(del)
-                            sb.Append(modGlobal.GetCellValue_String(qgPV, rowNumber, -1, columnKey, "")).Append(del)
                             sb.Append(del & "")
 
                             If Me.qcbSeparateCheck.Checked Then

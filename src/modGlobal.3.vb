@@ -1051,17 +1051,17 @@ Partial Public Module modGlobal
         Dim addrNo As String = Trim(addressNumber)
         Try
             If addrNo <> "" AndAlso addrNo <> "00" AndAlso addtlAddresses IsNot Nothing AndAlso addtlAddresses.ContainsKey(addrNo) Then
-                Dim a As Object = addtlAddresses(addrNo).Value
-                If includeName Then lines.Add(Trim(CStr(a.Name)))
+                Dim a As Object = addtlAddresses(addrNo)
+                If includeName Then lines.Add(Trim(CStr(a.VendorName)))
                 If Not nameOnly Then
-                    lines.AddRange(New String() {Trim(CStr(a.Addr1)), Trim(CStr(a.Addr2)), Trim(CStr(a.Addr3)), (Trim(CStr(a.City)) & " " & Trim(CStr(a.State)) & " " & Trim(CStr(a.Zip))).Trim})
+                    lines.AddRange(New String() {Trim(CStr(a.VendorAddress1)), Trim(CStr(a.VendorAddress2)), Trim(CStr(a.VendorAddress3)), (Trim(CStr(a.VendorCity)) & " " & Trim(CStr(a.VendorState)) & " " & Trim(CStr(a.VendorZIP))).Trim})
                 End If
             ElseIf vendor IsNot Nothing Then
-                Dim useRemit As Boolean = Trim(CStr(vendor.RemitName)) <> ""
-                If includeName Then lines.Add(Trim(CStr(If(useRemit, vendor.RemitName, vendor.Name))))
+                Dim useRemit As Boolean = Trim(CStr(vendor.Rname)) <> ""
+                If includeName Then lines.Add(Trim(CStr(If(useRemit, vendor.Rname, vendor.Name))))
                 If Not nameOnly Then
                     If useRemit Then
-                        lines.AddRange(New String() {Trim(CStr(vendor.RemitAddr1)), Trim(CStr(vendor.RemitAddr2)), Trim(CStr(vendor.RemitAddr3)), (Trim(CStr(vendor.RemitCity)) & " " & Trim(CStr(vendor.RemitState)) & " " & Trim(CStr(vendor.RemitZip))).Trim})
+                        lines.AddRange(New String() {Trim(CStr(vendor.Raddr1)), Trim(CStr(vendor.Raddr2)), Trim(CStr(vendor.Raddr3)), (Trim(CStr(vendor.Rcity)) & " " & Trim(CStr(vendor.Rstate)) & " " & Trim(CStr(vendor.Rzip))).Trim})
                     Else
                         lines.AddRange(New String() {Trim(CStr(vendor.Addr1)), Trim(CStr(vendor.Addr2)), Trim(CStr(vendor.Addr3)), (Trim(CStr(vendor.City)) & " " & Trim(CStr(vendor.State)) & " " & Trim(CStr(vendor.Zip))).Trim})
                     End If
@@ -1173,6 +1173,7 @@ Partial Public Module modGlobal
             If rec Is Nothing Then
                 msg = "Account " & acctNo & " does not exist"
             Else
+                encumbrance = rec.Value.Balance
                 Dim info As GlobalServerCalls.AdditionalAcctClassValidationInfo = GlobalServerCalls.GetAdditionalAcctClassValidationInfo(EntryPoint._MySocketProxy, New GlobalServerCalls.AdditionalAcctClassValidationRequestBuffer(strDiNo, strYear, tnxType, acctNo))
                 If info IsNot Nothing AndAlso Not info.Success Then msg = info.ErrorMessage
             End If
