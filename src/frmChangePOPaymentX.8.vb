@@ -801,7 +801,6 @@ Partial Public Class frmChangePOPaymentX
         Else
             qtbDiscount.Editable = False
             qtbDiscount.Text = "0"
-            ValidateNumericFields(qtbDiscount, New System.ComponentModel.CancelEventArgs)
         End If
         DisplayDiscNet()
         SetDirtyFlag()

@@ -137,6 +137,29 @@ Public Class POPaymentTests
         End Try
     End Sub
 
+    ''' <summary>The discount is a percent of the payment: 2 on a payment of 100.00 stays 2 when left, a discount of $2.00 and a net of $98.00.</summary>
+    <Fact>
+    Public Sub PO_DiscountIsAPercentOfThePayment()
+        Dim f = AppHarness.MainForm()
+        AppHarness.ClearMessages()
+        AppHarness.DialogHandler = AddressOf AnswerYes
+        Try
+            Dim chg = AddOnLine(OpenPO(f, "778"), 0)
+            FillPayment(chg, "P", "J28 DISCOUNT", "100.00")
+            AppHarness.Run(Sub()
+                               chg.qcbDiscountFlag.Checked = True
+                               chg.qtbDiscount.Focus()
+                               chg.qtbDiscount.Text = "2"
+                               chg.qtbDescription.Focus()
+                           End Sub)
+            PayablesTests.Pump(300)
+            Assert.Equal({"2", "$2.00", "$98.00"}, AppHarness.Run(Function() {chg.qtbDiscount.Text, chg.qlDiscountAmount.Text, chg.qlNetAmount.Text}))
+        Finally
+            AppHarness.DialogHandler = Nothing
+            CloseForms()
+        End Try
+    End Sub
+
     <Fact>
     Public Sub PO_PaymentAboveTheLineBalance_IsRefused_AndOverrideAsksThePassword()
         Dim f = AppHarness.MainForm()

@@ -225,6 +225,21 @@ Public Class PVTests
                        End Sub)
     End Sub
 
+    ''' <summary>The vendor box shows where the payment goes: the vendor's remit-to name and address, or the additional address picked.</summary>
+    <Fact>
+    Public Sub VendorBox_ShowsTheRemitToNameAndAddress()
+        Search("000160", "000160")
+        Dim shown = AppHarness.Run(Function()
+                                       AppHarness.MainForm().tsbAdd.PerformClick()
+                                       Dim frm = CybeLia.PayVoucherInfo._frmPVInfoX
+                                       frm.VendorNumber = "000104"
+                                       Dim own As String = frm.UcVendorDisplay1.qtbRemitName.Text
+                                       frm.VendorAddress = "02"
+                                       Return {own, frm.UcVendorDisplay1.qtbRemitName.Text}
+                                   End Function)
+        Assert.Equal({"DELTA TRAVEL SERVICES" & vbCrLf & "5 DELTA RD" & vbCrLf & "RIVERTON CA 95030", "DELTA TRAVEL - REMIT" & vbCrLf & "PO BOX 450" & vbCrLf & "RIVERTON CA 95031"}, shown)
+    End Sub
+
     ''' <summary>Export writes the lines shown to the CSV file the user picks: one row per line with the PV, vendor, account and amount.</summary>
     <Fact>
     Public Sub Export_CsvHoldsTheLinesShown()
@@ -235,16 +250,22 @@ Public Class PVTests
         AppHarness.ClearMessages()
         ' The message that the file is written asks what to open next: Cancel opens nothing.
         AppHarness.Answers.Enqueue(DialogResult.Cancel)
+        Dim flags As List(Of String) = Nothing
         Dim shown = AppHarness.Run(Function()
                                        Dim frm = Open("000160")
                                        _saveAs = file
                                        frm.tsbExport.PerformClick()
+                                       flags = frm.qgPV.Rows.Cast(Of DataGridViewRow).Where(Function(r) Not r.IsNewRow).Select(Function(r) CStr(r.Cells("col1099Flag").Value)).ToList
                                        Return Lines(frm)
                                    End Function)
         Assert.True(IO.File.Exists(file), "no file; messages: " & String.Join("|", _customMessages))
         Dim csv = IO.File.ReadAllLines(file)
         Assert.StartsWith("PV #,Vendor,", csv(0))
         Assert.Equal(shown.Count, csv.Length - 1)
+        ' Each row has a field under every heading, and the 1099 field holds the line's 1099 flag.
+        Dim fields = csv.Select(Function(l) New Microsoft.VisualBasic.FileIO.TextFieldParser(New StringReader(l)) With {.Delimiters = {","}, .HasFieldsEnclosedInQuotes = True}.ReadFields()).ToList
+        Assert.All(fields, Sub(f) Assert.Equal(fields(0).Length, f.Length))
+        Assert.Equal(flags, fields.Skip(1).Select(Function(f) f(Array.IndexOf(fields(0), "1099"))).ToList)
         For i As Integer = 0 To shown.Count - 1
             Dim acct = shown(i).Split(" "c)(0), amount = shown(i).Split(" "c)(1)
             Assert.StartsWith("000160,000101,", csv(i + 1))

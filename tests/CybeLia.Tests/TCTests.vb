@@ -182,6 +182,27 @@ Public Class TCTests
         CloseForm(frm)
     End Sub
 
+    ''' <summary>A line typed into a claim shows its account's budget balance less its payment (01-0000-5210-001 has 100.00 left).</summary>
+    <Fact>
+    Public Sub TypedLine_ShowsTheAccountsBalanceLessThePayment()
+        Reset()
+        Dim main = TCTests.Main()
+        Dim frm = AppHarness.Run(Function()
+                                     main.tvMain.SelectedNode = main.tvMain.Nodes.Find("TC", True)(0)
+                                     Click(main.tsbAdd)
+                                     Return CybeLia.modGlobal._TCData.TCForm
+                                 End Function)
+        Dim balance As String = AppHarness.Run(Function()
+                                                   frm.VendorNumber = "000101"
+                                                   TypeCell(frm.qgTC, 0, "colAcctNumber", "0100005210001")
+                                                   TypeCell(frm.qgTC, 0, "colPayment", "25.00")
+                                                   frm.qgTC.CurrentCell = frm.qgTC.Rows(0).Cells("colUseTax")
+                                                   Return Convert.ToString(frm.qgTC.Rows(0).Cells("colBdgBal").Value)
+                                               End Function)
+        CloseForm(frm)
+        Assert.Equal("$75.00", balance)
+    End Sub
+
     <Fact>
     Public Sub ClaimThatOverdrawsItsAccount_IsRefusedWithTheAmountOverTheBalance()
         Reset()
