@@ -23,11 +23,11 @@ Namespace TELTANORSystem.Server
 
 #Region " Due-date approval (14.01, 14.02) "
 
-        ''' <summary>One payable line of the due-date list (212): type no date desc line acct status amount liq vendor name due uAmount xdd audit recNo.</summary>
-        Private Function DueLine(ByVal type As String, ByVal no As String, ByVal d As Date, ByVal desc As String, ByVal line As String, ByVal acct As String, ByVal paid As Boolean,
+        ''' <summary>One payable line of the due-date list (212): type no date desc line acct status amount liq vendor name due uAmount xdd audit recNo; status is the PO/CL payment's own, blank for other types.</summary>
+        Private Function DueLine(ByVal type As String, ByVal no As String, ByVal d As Date, ByVal desc As String, ByVal line As String, ByVal acct As String, ByVal status As String,
                                  ByVal amount As Double, ByVal liq As Double, ByVal dist As String, ByVal ven As String, ByVal due As Date, ByVal uAmount As Double,
                                  ByVal xdd As String, ByVal auditId As String, ByVal auditDate As Date, ByVal auditTime As Integer, ByVal recNo As Integer) As String
-            Return type & Z(no, 6) & Ymd(d) & Left(If(desc, "").PadRight(30), 30) & Z(line, 4) & Left(If(acct, "").PadRight(50), 50) & If(paid, "P", "O") &
+            Return type & Z(no, 6) & Ymd(d) & Left(If(desc, "").PadRight(30), 30) & Z(line, 4) & Left(If(acct, "").PadRight(50), 50) & Left(If(status, "") & " ", 1) &
                    Money(amount, 13) & Money(liq, 13) & Z(ven, 6) & VendorName(dist, ven) & Ymd(due) & Money(uAmount, 13) & Left(If(xdd, "") & " ", 1) &
                    Left(If(auditId, "").PadRight(4), 4) & Ymd(auditDate) & Left((auditTime \ 100).ToString("000000"), 6) & If(recNo > 0, recNo.ToString("000000000"), Space(9))
         End Function
@@ -47,14 +47,14 @@ Namespace TELTANORSystem.Server
             For Each h As D_AP_HEADER In Rows("D_AP_HEADER", AddressOf D_AP_HEADER.Parse).Where(Function(x) x.AphdDiNo = dist AndAlso x.AphdYrNo = yr2 AndAlso wants(x.AphdType))
                 If Not ok(h.AphdBatch, h.AphdPaymentDueDate, h.AphdXDdStatus, h.AphdDatePaid.Year >= 1900) Then Continue For
                 For Each d As D_AP_DETAIL In Details(HeaderKey(h))
-                    found.Add(DueLine(h.AphdType, h.AphdNo, h.AphdDateEnt, h.AphdViInv, d.ApdtSeqNo.ToString, d.ApdtAcctclass, False, d.ApdtAmount, 0, dist, h.AphdViVe,
+                    found.Add(DueLine(h.AphdType, h.AphdNo, h.AphdDateEnt, h.AphdViInv, d.ApdtSeqNo.ToString, d.ApdtAcctclass, "", d.ApdtAmount, 0, dist, h.AphdViVe,
                                       h.AphdPaymentDueDate, d.ApdtUAmount, h.AphdXDdStatus, h.AphdXDdAuditId, h.AphdXDdAuditDate, h.AphdXDdAuditTime, 0))
                 Next
             Next
             If wants("RC") Then
                 For Each h As RC_HEADER In Rows("RC_HEADER", AddressOf RC_HEADER.Parse).Where(Function(x) x.DiNo = dist AndAlso x.YrNo = yr2 AndAlso ok(x.Batch, x.PaymentDueDate, x.XDdStatus, x.DatePaid.Year >= 1900))
                     For Each l As REV_CASH In Lines("REV_CASH", dist & yr2 & h.No).Select(AddressOf REV_CASH.Parse)
-                        found.Add(DueLine("RC", h.No, h.DateEntered, l.VendorDesc, l.LineNo, l.Acctclass, False, l.Amount, 0, dist, h.VeNo, h.PaymentDueDate, 0,
+                        found.Add(DueLine("RC", h.No, h.DateEntered, l.VendorDesc, l.LineNo, l.Acctclass, "", l.Amount, 0, dist, h.VeNo, h.PaymentDueDate, 0,
                                           h.XDdStatus, h.XDdAuditId, h.XDdAuditDate, h.XDdAuditTime, 0))
                     Next
                 Next
@@ -68,13 +68,13 @@ Namespace TELTANORSystem.Server
                         Dim p As PO_PAYMENT = PO_PAYMENT.Parse(t(i))
                         If Not ok(p.Batch, p.PaymentDueDate, p.XDdStatus, p.DatePaid.Year >= 1900) Then Continue For
                         Dim d As String = Lines("PO_DETAIL", dist & yr2 & p.No & Z(p.Line, 4)).FirstOrDefault
-                        found.Add(DueLine("PO", p.No, p.DateEnt, p.InvNo, p.Line, If(d Is Nothing, "", PO_DETAIL.Parse(d).PodxAtAcctclass), False, p.Amount, p.Liq, dist, p.ViVe,
+                        found.Add(DueLine("PO", p.No, p.DateEnt, p.InvNo, p.Line, If(d Is Nothing, "", PO_DETAIL.Parse(d).PodxAtAcctclass), p.Status, p.Amount, p.Liq, dist, p.ViVe,
                                           p.PaymentDueDate, p.UAmount, p.XDdStatus, p.AuditId, p.AuditDate, p.AuditTime, i + 1))
                     Else
                         Dim p As EP_PAYMENT = EP_PAYMENT.Parse(t(i))
                         If Not ok(p.Batch, p.PaymentDueDate, p.XDdStatus, p.DatePaid.Year >= 1900) Then Continue For
                         Dim ep As String = Lines("EST_PAYABLES", dist & yr2 & p.No).FirstOrDefault
-                        found.Add(DueLine("CL", p.No, p.DateEnt, p.InvNo, p.SeqNo.ToString, If(ep Is Nothing, "", EST_PAYABLES.Parse(ep).Acctclass), False, p.Amount, p.Liq, dist, p.ViVe,
+                        found.Add(DueLine("CL", p.No, p.DateEnt, p.InvNo, p.SeqNo.ToString, If(ep Is Nothing, "", EST_PAYABLES.Parse(ep).Acctclass), p.Status, p.Amount, p.Liq, dist, p.ViVe,
                                           p.PaymentDueDate, p.UAmount, p.XDdStatus, p.AuditId, p.AuditDate, p.AuditTime, i + 1))
                     End If
                 Next

@@ -19,7 +19,13 @@ Namespace TELTANORSystem.Server
         Private Function WarrantText(ByVal dist As String, ByVal yr2 As String, ByVal no As String) As String
             If Val(no) = 0 Then Return Space(20)
             Dim w As String = Lines("WARRANT", dist & yr2 & Z(no, 8)).FirstOrDefault
-            Return Left(If(w Is Nothing, "NOT ISSUED", WARRANT.Parse(w).Status).PadRight(20), 20)
+            Return Left(If(w Is Nothing, "NOT ISSUED", WarrantWord(WARRANT.Parse(w).Status)).PadRight(20), 20)
+        End Function
+
+        ''' <summary>The word of a warrant status code (O C S V X R, as the 1099 form reads them); any other code as it is.</summary>
+        Friend Shared Function WarrantWord(ByVal code As String) As String
+            Dim i As Integer = "OCSVXR".IndexOf(Left(Trim(code) & " ", 1))
+            Return If(Trim(code).Length <> 1 OrElse i < 0, Trim(code), {"OUTSTANDING", "CANCELLED", "STOPPED", "VOIDED", "OUTLAWED", "REDEEMED"}(i))
         End Function
 
         Private Sub RegisterPaymentHandlers()
@@ -135,7 +141,7 @@ Namespace TELTANORSystem.Server
                                                    Return Records(r, found, emptyInfo:="No purchase orders found")
                                                End Function)
 
-            ' PO line balances (answered raw): di3 yr4 po6 line4 (0000 = all) flag1; 02 = "B" records len4 B line4 ... balance18 at 27.
+            ' PO line balances (answered raw): di3 yr4 po6 line4 (0000 = all) flag1; 02 = "B" records len4 B line4 ... balance18 at offset 27 (45 wide).
             Handle("GLD.AP.GENERAL.10.10", Function(r)
                                                Dim key As String = Di(r.Fld(1, 3)) & Yr(r.Fld(4, 4)) & Z(r.Fld(8, 6), 6)
                                                Dim line As Integer = CInt(Val(r.Fld(14, 4)))
@@ -143,7 +149,7 @@ Namespace TELTANORSystem.Server
                                                Dim sb As New System.Text.StringBuilder
                                                For Each d As PO_DETAIL In Lines("PO_DETAIL", key).Select(AddressOf PO_DETAIL.Parse).Where(Function(x) line = 0 OrElse Val(x.PodxAtLine) = line)
                                                    Dim bal As Double = d.PodxAtAmt - pays.Where(Function(p) Val(p.Line) = Val(d.PodxAtLine)).Sum(Function(p) p.Liq)
-                                                   sb.Append("0044B" & Z(d.PodxAtLine, 4) & Space(17) & Money(bal, 18))
+                                                   sb.Append("0045B" & Z(d.PodxAtLine, 4) & Space(18) & Money(bal, 18))
                                                Next
                                                If sb.Length = 0 Then Return Answer(r, "04", "PO not found")
                                                Return New List(Of ServerReply) From {Msg(r, "01", "", 0, 0), Msg(r, "02", sb.ToString, sb.Length, 1), Msg(r, "03", "", 0, 0)}

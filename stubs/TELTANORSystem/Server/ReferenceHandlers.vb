@@ -224,7 +224,7 @@ Namespace TELTANORSystem.Server
                                                Dim recs = WarrantNumbers(dist, yr2, r.Fld(5, 2), Z(r.Fld(7, 6), 6)).Select(
                                                    Function(n)
                                                        Dim w As WARRANT = ws.FirstOrDefault(Function(x) x.DiNo = dist AndAlso x.YrNo = yr2 AndAlso x.No = n)
-                                                       Return n & Left(If(w Is Nothing, "NOT ISSUED", w.Status).PadRight(20), 20) & If(w Is Nothing, "00000000", Ymd(w.DatePaid))
+                                                       Return n & Left(If(w Is Nothing, "NOT ISSUED", WarrantWord(w.Status)).PadRight(20), 20) & If(w Is Nothing, "00000000", Ymd(w.DatePaid))
                                                    End Function)
                                                Return Records(r, recs, emptyInfo:="No warrants")
                                            End Function)

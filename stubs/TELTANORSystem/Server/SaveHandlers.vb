@@ -157,6 +157,9 @@ Namespace TELTANORSystem.Server
             Dim e As EST_PAYABLES = EST_PAYABLES.Parse(r.Parms)
             Dim override As Boolean = Mid(r.Parms, size + 2, 1) = "Y"
             e.DiNo = Di(e.DiNo) : e.YrNo = Yr(e.YrNo)
+            ' With autonumbering on (an EP counter and PCL010's second option flag) an add takes the counter's number, whatever the request carries.
+            If mode = "A" AndAlso Lines("COUNTER", e.DiNo & e.YrNo & "EP").Any AndAlso
+               Rows("PROGRAM_OPTION", AddressOf PROGRAM_OPTION.Parse).Any(Function(p) p.Key = e.DiNo & "PCL010" AndAlso Mid(p.Data, 2, 1) = "Y") Then e.No = ""
             Dim t As List(Of String) = Table("EST_PAYABLES")
             Dim fail = Function(text As String) New List(Of ServerReply) From {Msg(r, "01", "", 0, 0), Msg(r, "02", ErrRec(0, 1, text), 86, 1), Msg(r, "04", text, 0, 0)}
             Dim i As Integer = t.FindIndex(Function(l) l.StartsWith(e.DiNo & e.YrNo & Z(e.No, 6)))
@@ -218,7 +221,7 @@ Namespace TELTANORSystem.Server
                 Dim key As String = If(isPO, dist & yr2 & no & Z(Mid(text, 11, 4), 4) & Z(Mid(text, 15, 4), 4), dist & yr2 & no & Z(Mid(text, 11, 4), 4))
                 Dim i As Integer = t.FindIndex(Function(l) l.StartsWith(key))
                 Dim isNew As Boolean = mode <> "D" AndAlso (i < 0 OrElse Val(Mid(text, If(isPO, 15, 11), 4)) = 0)
-                If Not isNew AndAlso mode <> "D" AndAlso items(n).Flag = "N" Then Continue For
+                If mode <> "D" AndAlso items(n).Flag = "N" Then Continue For
                 If Not isNew AndAlso i < 0 Then errs.Add(ErrRec(line, 6, "Payment " & key & " does not exist")) : Continue For
                 Dim oldText As String = If(i >= 0 AndAlso Not isNew, t(i), Nothing)
                 ' What the payment is booked against.

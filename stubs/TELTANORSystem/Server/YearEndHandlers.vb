@@ -41,6 +41,7 @@ Namespace TELTANORSystem.Server
             Dim masks As List(Of String) = Enumerable.Range(0, 10).Select(Function(i) r.Fld(240 + i * 50, 50)).Where(Function(m) Trim(m) <> "").ToList
             Dim sb As New System.Text.StringBuilder
             Dim mdy = Function(d As Date) If(d.Year < 1900, Space(10), d.ToString("MM\/dd\/yyyy"))
+            Dim openBatches As List(Of Integer) = Batches(dist, yr2).Where(Function(b) b.Status = "O").Select(Function(b) CInt(Val(b.No))).ToList
             For Each h As PO_HEADER In Rows("PO_HEADER", AddressOf PO_HEADER.Parse).Where(Function(x) x.PohxDist = dist AndAlso x.PohxYear = yr2).OrderBy(Function(x) x.PohxNo)
                 If vendors.Count > 0 AndAlso Not vendors.Any(Function(v) Val(v) = Val(h.PohxVeNo)) Then Continue For
                 If ranges.Count > 0 AndAlso Not ranges.Any(Function(t) InRange(h.PohxNo, t.Item1, If(Trim(t.Item2) = "", t.Item1, t.Item2))) Then Continue For
@@ -51,7 +52,12 @@ Namespace TELTANORSystem.Server
                 sb.Append(("0151H" & h.PohxNo & mdy(h.PohxDate) & Left(h.PohxDesc.PadRight(30), 30) & Z(h.PohxVeNo, 6) & VendorName(dist, h.PohxVeNo) &
                            open.Count.ToString("0000") & " " & Left(h.PohxReqNo.PadRight(6), 6)).PadRight(151))
                 For Each x In open
-                    sb.Append(("0131A" & Left(x.D.PodxAtAcctclass.PadRight(50), 50) & Money(x.Bal, 14) & Money(0, 14) & Money(0, 14) & Money(0, 14) & Z(x.D.PodxAtLine, 4)).PadRight(131))
+                    ' Liquidated by the line's L payments outside an open batch (posted) and in one (pending), and by its R payments (rolls on file).
+                    Dim pays As List(Of PO_PAYMENT) = Lines("PO_PAYMENT", dist & yr2 & h.PohxNo & Z(x.D.PodxAtLine, 4)).Select(AddressOf PO_PAYMENT.Parse).ToList
+                    Dim pending = Function(p As PO_PAYMENT) openBatches.Contains(p.Batch)
+                    sb.Append(("0131A" & Left(x.D.PodxAtAcctclass.PadRight(50), 50) & Money(x.Bal, 14) & Money(pays.Where(Function(p) p.Status = "L" AndAlso Not pending(p)).Sum(Function(p) p.Liq), 14) &
+                               Money(pays.Where(Function(p) p.Status = "L" AndAlso pending(p)).Sum(Function(p) p.Liq), 14) & Money(pays.Where(Function(p) p.Status = "R").Sum(Function(p) p.Liq), 14) &
+                               Z(x.D.PodxAtLine, 4)).PadRight(131))
                 Next
             Next
             If sb.Length = 0 Then Return Answer(r, "04", "No open purchase orders found")

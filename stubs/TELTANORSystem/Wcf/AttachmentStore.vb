@@ -46,9 +46,10 @@ Namespace TELTANORSystem.WCFServices
             End Select
         End Function
 
-        ''' <summary>Numbers compare as numbers ("7" = "007"); a 4-digit year matches its last two digits.</summary>
+        ''' <summary>Does value <paramref name="a"/> meet criterion <paramref name="b"/>? A blank criterion matches any; numbers compare as numbers ("7" = "007"); a 4-digit year matches its last two digits.</summary>
         Private Shared Function Same(ByVal a As String, ByVal b As String, Optional ByVal isYear As Boolean = False) As Boolean
             a = If(a, "").Trim : b = If(b, "").Trim
+            If b = "" Then Return True
             If IsNumeric(a) AndAlso IsNumeric(b) Then
                 Return If(isYear, CLng(a) Mod 100 = CLng(b) Mod 100, CLng(a) = CLng(b))
             End If

@@ -18,8 +18,8 @@ Namespace TELTANORSystem.GUI.Libraries.POReqLookup
     ''' <summary>
     ''' A PO / requisition range search: PO numbers from-to, requisition numbers from-to and the fiscal years
     ''' of each. CallThisToGetRecords asks the server (GLD.GLPXCM.GENERAL 02.01) for the POs of the user's
-    ''' district in the range, keeps those whose requisition is in its range, leaves them in
-    ''' ReturnDataAsArray and raises NotifyComplete.
+    ''' district in the range, keeps those whose requisition is in its range, marks the notes each has (06.01),
+    ''' leaves them in ReturnDataAsArray and raises NotifyComplete.
     ''' </summary>
     Public Class QSSPOReqLookup
         Inherits UserControl
@@ -130,6 +130,11 @@ Namespace TELTANORSystem.GUI.Libraries.POReqLookup
                         .DateEntered = r.Substring(12, 10), .VendorNo = r.Substring(22, 6), .VendorName = r.Substring(28, 30), .Amount = r.Substring(58, 15),
                         .RemoteReq = r.Substring(73, 1), .DatePrinted = r.Substring(74, 10), .SiteNo = r.Substring(84, 4), .SiteDesc = r.Substring(88, 30),
                         .NoLines = r.Substring(118, 2), .PODate = r.Substring(120, 10)}
+                    ' Notes of the PO, its requisition and its payments (kept under the PO number): 06.01 answers Y/N for each.
+                    Dim keys As String = parms.Substring(1, 4) & "PO  " & s.PONumber & Space(14) & "RQ  " & s.ReqNumber & Space(14) & "PM  " & s.PONumber & Space(22)
+                    Dim notes As String = Server.AppServer.Current.Process(task, New ServerCommandInfo(task, "06", "01", "00", "N", keys)).
+                        Where(Function(x) x.Header IsNot Nothing AndAlso x.Header.strStatus = "02").Select(Function(x) x.Info).FirstOrDefault
+                    If notes IsNot Nothing Then s.PONotesPresent = notes.StartsWith("Y") : s.RQNotesPresent = Mid(notes, 2, 1) = "Y" : s.PMNotesPresent = Mid(notes, 3, 1) = "Y"
                     Dim req As Long = CLng(Val(s.ReqNumber))
                     If (txtReqFrom.Text.Trim() = "" AndAlso txtReqTo.Text.Trim() = "") OrElse (req >= reqFrom AndAlso req <= reqTo) Then found.Add(s)
                 Next
