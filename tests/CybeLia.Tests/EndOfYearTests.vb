@@ -49,6 +49,13 @@ Public Class EndOfYearTests
         Return String.Join(",", recs.Select(Function(r) CInt(r.LineNo) & " " & r.AccountBalanceAsDecimal.ToString("0.00")))
     End Function
 
+    ''' <summary>The results as "line liabilityPosted liabilityPending rollOnFile" each.</summary>
+    Private Shared Function Sums(ByVal grid As DataGridView) As String
+        Dim recs = TryCast(grid.DataSource, List(Of CybeLia.EndOfYearMassTransactionsManager.POAccountRecord))
+        If recs Is Nothing Then Return ""
+        Return String.Join(",", recs.Select(Function(r) CInt(r.LineNo) & " " & Trim(r.AccountLiabilityPostedAmount) & " " & Trim(r.AccountLiabilityUnPostedAmount) & " " & Trim(r.AccountToRollAmount)))
+    End Function
+
     ''' <summary>Opens the results in frmEMInfo (Add Item) and enters a liquidation and a roll amount per line.</summary>
     Private Shared Function Enter(ByVal liq1 As String, ByVal roll2 As String) As CybeLia.frmEMInfo
         Dim f = AppHarness.MainForm()
@@ -66,7 +73,7 @@ Public Class EndOfYearTests
     End Function
 
     <Fact>
-    Public Sub LiquidateOneLineAndRollAnother_BalancesFall_AndResultsListBoth()
+    Public Sub LiquidateOneLineAndRollAnother_BalancesFall_ResultsListBoth_AndTheirSumsShow()
         Assert.Equal("1 400.00,2 300.00", Search())
         Dim em = Enter("100.00", "50.00")
         Try
@@ -76,6 +83,8 @@ Public Class EndOfYearTests
             Assert.Contains("000880 0002 R 50.00 ROLLED", _results)
             ' Save and return searched again.
             Assert.Equal("1 300.00,2 250.00", AppHarness.Run(Function() Lines(AppHarness.MainForm().ucEndOfYearTransactionsResults.qgResults)))
+            ' The posted liquidation and the roll are on file against their lines.
+            Assert.Equal("1 100.00 0.00 0.00,2 0.00 0.00 50.00", AppHarness.Run(Function() Sums(AppHarness.MainForm().ucEndOfYearTransactionsResults.qgResults)))
             Assert.True(AppHarness.Run(Function() em.IsDisposed))
         Finally
             AppHarness.Run(Sub() If Not em.IsDisposed Then em.Close())

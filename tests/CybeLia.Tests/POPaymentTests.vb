@@ -2,7 +2,7 @@ Imports CybeLia
 
 ''' <summary>
 ''' PO payments (PO node): find a PO, pay one of its lines, change and delete that payment, and the rules the payment
-''' form checks, through frmMain's tree, search and results as a user does. The tests use their own POs 000777-000779.
+''' form checks, through frmMain's tree, search and results as a user does. The tests use their own POs 000777-000780.
 ''' </summary>
 Public Class POPaymentTests
 
@@ -131,6 +131,44 @@ Public Class POPaymentTests
                            End Sub)
             PayablesTests.Pump(1000)
             Assert.Empty(ServerPayments("000778"))
+        Finally
+            AppHarness.DialogHandler = Nothing
+            CloseForms()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub PO_AccountLines_ShowTheirOpenBalances()
+        Dim f = AppHarness.MainForm()
+        AppHarness.ClearMessages()
+        Try
+            ' PO 000779's lines of 1,000.00 and 600.00 have nothing paid.
+            Dim frm = OpenPO(f, "779")
+            Assert.Equal({"1000.00", "600.00"}, AppHarness.Run(Function() frm.qgPOPayments.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("colBalance").Value)).ToArray))
+        Finally
+            CloseForms()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub PO_SaveAndStayThenSaveAndNext_SavesEachPaymentOnce()
+        Dim f = AppHarness.MainForm()
+        AppHarness.ClearMessages()
+        AppHarness.DialogHandler = AddressOf AnswerYes
+        Try
+            ' Payments on the PO's last line (Save and Next opens no further line).
+            Dim frm = OpenPO(f, "780")
+            Dim chg = AddOnLine(frm, 1)
+            Assert.NotNull(chg)
+            FillPayment(chg, "P", "J30 INV 780-1", "100.00")
+            AppHarness.Run(Sub() chg.tsbSaveandStay.PerformClick())
+            PayablesTests.Pump(1000)
+            Assert.Equal({Tuple.Create("0002", 100.0)}, ServerPayments("000780").ToArray)
+            ' The next payment of the line goes with the first one, which is not added again.
+            FillPayment(chg, "P", "J30 INV 780-2", "50.00")
+            AppHarness.Run(Sub() chg.tsbSaveAndNext.PerformClick())
+            PayablesTests.Pump(1000)
+            Assert.Equal({Tuple.Create("0002", 100.0), Tuple.Create("0002", 50.0)}, ServerPayments("000780").ToArray)
         Finally
             AppHarness.DialogHandler = Nothing
             CloseForms()

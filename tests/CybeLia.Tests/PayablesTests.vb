@@ -132,6 +132,40 @@ Public Class PayablesTests
         Assert.Empty(ResultRows(f))
     End Sub
 
+    <Fact>
+    Public Sub EP_AddFromAnEstablishedPayable_TakesTheNextNumber()
+        Dim f = AppHarness.MainForm()
+        AppHarness.ClearMessages()
+        CustomMessageBoxes.Install()
+        Try
+            ' With autonumbering on, the copy of EP 000701 is added under the counter's next number.
+            SelectNode(f, "EP")
+            SearchPayables(f, "000701")
+            AppHarness.Run(Sub()
+                               f.ctlSearchPayablesResults.qgResults.CurrentCell = f.ctlSearchPayablesResults.qgResults.Rows(0).Cells(0)
+                               f.tsbAddFrom.PerformClick()
+                           End Sub)
+            Dim frm As frmSetupPayables = OpenForm(Of frmSetupPayables)()
+            ' The copy is of a smaller amount, within the account's balance.
+            AppHarness.Run(Sub() frm.qgPV.SetCellValue(2, 0, "25.00"))
+            AppHarness.Run(Sub() frm.tsbSaveandReturn.PerformClick())
+            Dim added As String = AppHarness.LastMessage()
+            Assert.StartsWith("Added Payables No: ", added)
+            Dim epNo As String = added.Split(" "c)(3)
+            Assert.NotEqual("000701", epNo)
+
+            ' The copy is deleted again.
+            SearchPayables(f, epNo)
+            OpenRow(f, 0)
+            frm = OpenForm(Of frmSetupPayables)()
+            AppHarness.Run(Sub() frm.tsbDelete.PerformClick())
+            SearchPayables(f, epNo)
+            Assert.Empty(ResultRows(f))
+        Finally
+            CustomMessageBoxes.Remove()
+        End Try
+    End Sub
+
     ''' <summary>Fills the payment form: payment action, amounts, invoice and batch.</summary>
     Private Shared Sub FillPayment(ByVal chg As frmChangePCL020, ByVal action As String, ByVal amount As String, ByVal liquidate As String, ByVal invoice As String, ByVal batch As String)
         AppHarness.Run(Sub()

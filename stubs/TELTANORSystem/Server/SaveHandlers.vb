@@ -186,6 +186,8 @@ Namespace TELTANORSystem.Server
                 Book(old.DiNo, old.YrNo, old.Acctclass, 0, -old.Amount)
                 t(i) = e.AsString
             Else
+                ' A new payable has no payments yet (an Add From request carries those of the payable it copies).
+                e.PaidAmt = 0 : e.Status = ""
                 t.Add(e.AsString)
             End If
             Book(e.DiNo, e.YrNo, e.Acctclass, 0, e.Amount)
