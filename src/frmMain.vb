@@ -299,6 +299,9 @@ Public Class frmMain
         BuildTree()
         SetToolbar()
         __GlobalSoftwareDate = GlobalServerCalls.GetSoftwareDateForLogonFY()
+        ' The district's batch environment and, with batching on, its open batches, which the data forms check, are read once.
+        _BatchData.Search(CoreRoutines.GetFixedLengthString(TELTANORClass.UserDiNo, 2, "0"c, False) & CoreRoutines.GetFixedLengthString(TELTANORClass.UserYear, 2, "0"c, False), "02", "08")
+        If _BatchData.booEnvironmentSet Then GetAllOpenBatches()
     End Sub
 
     Private Sub frmMain_Shown(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Shown
@@ -349,6 +352,7 @@ Public Class frmMain
         BCUPDTUserSec = TELTANORClass.ProcessRequestForUSERSEC("BCUPDT", 1, 70)
         CMPYMTUserSec = TELTANORClass.ProcessRequestForUSERSEC("CMPYMT", 1, 70)
         LBPYMTUserSec = TELTANORClass.ProcessRequestForUSERSEC("LBPYMT", 1, 70)
+        _LBPYMTUserSec.LoadUserSecLB(LBPYMTUserSec)
         APTMNTUserSec = TELTANORClass.ProcessRequestForUSERSEC("APTMNT", 1, 70)
         _APTMNTUserSec.LoadUserSecAP(APTMNTUserSec)
         RCPYMTUserSec = TELTANORClass.ProcessRequestForUSERSEC("RCPYMT", 1, 70)
@@ -390,6 +394,14 @@ Public Class frmMain
         If node = "CF" OrElse node = "ED" Then ucEDD542.TnxType = node
         pCriteria.Controls.Clear()
         pSearchResults.Controls.Clear()
+        ' The move/hold criteria hide the fiscal year box when they go; the other nodes show it as ApplySettings sets it.
+        If node <> "HP" Then
+            tcbFY.Visible = True
+            tcbFY.Enabled = UserSecurityManager.USERSEC_CHGFY.AllowChange
+            tsmFY.Enabled = tcbFY.Enabled
+            tsbResetFY.Visible = tcbFY.Enabled
+            tsmResetFY.Enabled = tcbFY.Enabled
+        End If
         If criteria IsNot Nothing Then
             criteria.Dock = DockStyle.Fill
             pCriteria.Height = criteria.Height
@@ -486,6 +498,8 @@ Public Class frmMain
         tsbStop.Enabled = isSearching OrElse isProcessing
         tsmStop.Enabled = tsbStop.Enabled
         Cursor = If(isSearching OrElse isProcessing, Cursors.WaitCursor, Cursors.Default)
+        ' The search status window, while it is open (its closing unchecks the menu), lights its own indicators.
+        If mnuViewSearchStatus.Checked Then My.Forms.frmSearchStatus.SetStatusIndicator(node, isSearching, isProcessing)
     End Sub
 #End Region
 
@@ -504,7 +518,7 @@ Public Class frmMain
                 Case "CM" : SearchPVKind(_CMData, ucCreditmemos, "06", "CM", ucCreditMemosResults.PVBindingSource, ucCreditMemosResults.qgResults, tnxNo, append)
                 Case "LB" : SearchPVKind(_LBData, ucLiabilites, "05", "LB", ucLiabilitesResults.PVBindingSource, ucLiabilitesResults.qgResults, tnxNo, append)
                 Case "RC"
-                    ucRevCashPayments.SaveSearchCriteria()
+                    If _PrefSaveSearchSettingsRC Then ucRevCashPayments.SaveSearchCriteria()
                     Dim rc As ucRevCashPayments = ucRevCashPayments
                     With _RCData.SearchParms
                         .District = TELTANORClass.UserDiNo
@@ -528,7 +542,9 @@ Public Class frmMain
                     _RCData.Search(_MySocketProxy, "11", "05")
                     Bind(ucRevCashPaymentsResults.RCBindingSource, ucRevCashPaymentsResults.qgResults, _RCData.SearchDataAsDataset)
                 Case "HP"
-                    ucTMMoveHoldPayments.SaveSearchSettings()
+                    If _PrefSaveSearchSettingsHP Then ucTMMoveHoldPayments.SaveSearchSettings()
+                    ' As for RC: a new search starts from an empty list, which the grid binds only after letting go of the old one.
+                    _APTMNTData.SearchDataAsDataset = New DataSet : ucTMMoveHoldPaymentsResults.APBindingSource.DataSource = Nothing
                     ucTMMoveHoldPaymentsResults.TNXType = ucTMMoveHoldPayments.TNXType
                     ucTMMoveHoldPaymentsResults.SetColumnsVisible()
                     If ucTMMoveHoldPayments.TNXType = "CL" Then
@@ -568,7 +584,7 @@ Public Class frmMain
                     FillPayables(PCL010Manager.SearchPayables(_MySocketProxy, spec, node))
                 Case "AP"
                     If _APPTCDData Is Nothing Then _APPTCDData = New APPTCDInfo
-                    ucApproveTransaction.SaveSearchSettings()
+                    If _PrefSaveSearchSettingsAP Then ucApproveTransaction.SaveSearchSettings()
                     Dim apParms As APPTCDInfo.APPTCDSearchParms = ucApproveTransaction.GetSearchParms()
                     Dim apMsg As String = ""
                     If Not apParms.IsValid(apMsg) Then
@@ -587,7 +603,7 @@ Public Class frmMain
                         End If
                     End With
                 Case "AA"
-                    ucAAUpdate.SaveSearchSettings()
+                    If _PrefSaveSearchSettingsAA Then ucAAUpdate.SaveSearchSettings()
                     Dim found As AAUpdateManager.WarrantSearchResult = AAUpdateManager.SearchWarrants(_MySocketProxy, ucAAUpdate.WarrantNumber.Text.Trim, currFY)
                     If found IsNot Nothing AndAlso found.HaveWarrant Then
                         Call New frmAAUpdate(found).Show()
@@ -632,6 +648,8 @@ Public Class frmMain
             p.DatePaidBegin = DateParm(crit.PaidBegin) : p.DatePaidEnd = DateParm(crit.PaidEnd)
             p.PaymentDueBegin = DateParm(crit.PaymentDueBegin) : p.PaymentDueEnd = DateParm(crit.PaymentDueEnd)
             info.SearchParms = p
+            ' The criteria controls of TC, CM and LB keep their criteria for the next start when the node's preference says so.
+            If (prefix = "TC" AndAlso _PrefSaveSearchSettingsTC) OrElse (prefix = "CM" AndAlso _PrefSaveSearchSettingsCM) OrElse (prefix = "LB" AndAlso _PrefSaveSearchSettingsLB) Then crit.SaveSearchSettings()
         End If
         ' A new search starts from an empty list, so a search without a match lists nothing.
         If Not append Then info.SearchDataAsDataset = New DataSet : bs.DataSource = Nothing
@@ -653,6 +671,8 @@ Public Class frmMain
     ''' them as dlgPOLookup binds its own (PurchaseOrderInfo.AddPOToGrid, table "Table1").
     ''' </summary>
     Private Sub SearchPO()
+        ' The grid lets go of the old list first (its current row may lie past the new list's end).
+        ucPurchaseOrderResults._POBindingSource.DataSource = Nothing
         ucPOCriteria.CallThisToGetRecords(ucPOCriteria, TELTANORSystem.GUI.Libraries.POReqLookup.Enumerations.LOOKUP_MODE.Normal)
         _POSearchResults = TELTANORSystem.GUI.Libraries.POReqLookup.QSSPOReqLookup.ReturnDataAsArray
         _POData.AddPOToGrid()
@@ -784,8 +804,13 @@ Public Class frmMain
         End Select
     End Sub
 
-    ''' <summary>Deletes the selected record of the node shown.</summary>
+    ''' <summary>
+    ''' Deletes the selected record of the node shown once the user says Yes, shows the delete's status and, after a
+    ''' delete, searches the node again, as the data forms' own Delete does.
+    ''' </summary>
     Public Sub DeleteRecord()
+        If Not {"PV", "TC", "CM", "LB", "RC"}.Contains(SelectNode) OrElse MessageBox.Show("Do you want to delete this record?", "Confirm Delete", MessageBoxButtons.YesNo, MessageBoxIcon.Question) <> Windows.Forms.DialogResult.Yes Then Exit Sub
+        strStatusMessage = "" : lngReturnStat = 0
         Select Case SelectNode
             Case "PV" : ucPayVoucherResults.DeletePV()
             Case "TC" : utlTravelClaimsResults.DeleteTC()
@@ -793,6 +818,8 @@ Public Class frmMain
             Case "LB" : ucLiabilitesResults.DeleteLB()
             Case "RC" : ucRevCashPaymentsResults.DeleteRC()
         End Select
+        If lngReturnStat = 3 Then cmdSearch(SelectNode, "", False)
+        DisplayStatus(strStatusMessage)
         SetToolbar()
     End Sub
 

@@ -273,7 +273,7 @@ Public Module modGlobal
         Else
             strKind = "END  "
         End If
-        __ServerCallLog.AppendLine(Now.ToString("yyyy-MM-dd HH:mm:ss.fff") & " " & strKind & " " & strMessage)
+        __ServerCallLog.Append(Now.ToString("yyyy-MM-dd HH:mm:ss.fff") & " " & strKind & " " & strMessage & vbCrLf)
     End Sub
 
     Private _DistrictCache As New Dictionary(Of String, TELTANORSystem.Databases.GLDSYS.DISTRICT)

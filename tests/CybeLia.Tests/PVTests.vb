@@ -35,12 +35,12 @@ Public Class PVTests
     ''' <summary>Texts of the program's own message boxes (MessageBoxCustom) answered.</summary>
     Private Shared ReadOnly _customMessages As New List(Of String)
 
-    ''' <summary>Answers the save dialog with _saveAs and the program's own message boxes: OK to create a folder, else Cancel.</summary>
+    ''' <summary>Answers the save dialog with _saveAs and the program's own message boxes: OK to create a folder, Yes to a delete, else Cancel.</summary>
     Private Shared Function Answer(ByVal f As Form) As Boolean
         Dim box = TryCast(f, CybeLia.MessageBoxCustom)
         If box IsNot Nothing Then
             _customMessages.Add(box.TextBox1.Text)
-            f.DialogResult = If(box.TextBox1.Text.Contains("not found"), DialogResult.OK, DialogResult.Cancel)
+            f.DialogResult = If(box.TextBox1.Text.Contains("not found"), DialogResult.OK, If(box.TextBox1.Text.Contains("delete this record"), DialogResult.Yes, DialogResult.Cancel))
             Return True
         End If
         Return AppHarness.AnswerFileDialog(f, "Save", _saveAs)
