@@ -58,4 +58,24 @@ Public Class BatchTests
         Assert.Equal("True", MayChange(f, "CM", "000401"))
     End Sub
 
+    ''' <summary>
+    ''' The start (the main window's Load, raised again here on a batch state not yet read) reads the district's batch
+    ''' setting and its open batches, so the data forms offer and check batches before any move/hold item is opened.
+    ''' </summary>
+    <Fact>
+    Public Sub AtTheStart_BatchingIsOn_AndTheOpenBatchesAreRead()
+        Dim f = TCTests.Main()
+        Dim before As BatchInfo = AppHarness.Run(Function() modGlobal._BatchData)
+        Try
+            AppHarness.Run(Sub()
+                               modGlobal._BatchData = New BatchInfo
+                               GetType(Form).GetMethod("OnLoad", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(f, New Object() {EventArgs.Empty})
+                           End Sub)
+            Assert.True(AppHarness.Run(Function() modGlobal._BatchData.booEnvironmentSet))
+            Assert.Equal({"0001", "0003", "0004", "0005"}, AppHarness.Run(Function() modGlobal._BatchData._SearchData.Select(Function(b) CStr(b.BatchNo).Trim).ToArray))
+        Finally
+            AppHarness.Run(Sub() modGlobal._BatchData = before)
+        End Try
+    End Sub
+
 End Class

@@ -128,7 +128,15 @@ Public Class LBTests
         Dim reason As String = "?"
         Assert.True(AppHarness.Run(Function() f.LBDeleteButton(reason)))
         Assert.Equal("", reason)
+        ' Delete on the main window asks first: No keeps it; Yes deletes it, says so, and the list searched again drops it.
+        AppHarness.ClearMessages()
+        AppHarness.Answers.Enqueue(DialogResult.No)
         AppHarness.Run(Sub() f.tsbDelete.PerformClick())
+        Assert.Equal("Do you want to delete this record?", AppHarness.LastMessage())
+        Assert.Equal(1, AppHarness.Run(Function() f.ucLiabilitesResults.qgResults.RowCount))
+        AppHarness.Run(Sub() f.tsbDelete.PerformClick())
+        Assert.Equal("Deleted LB " & no & " successfully", AppHarness.Run(Function() f.tsslStatus.Text.Trim))
+        Assert.Equal(0, AppHarness.Run(Function() f.ucLiabilitesResults.qgResults.RowCount))
         Assert.Empty(Search(no, no))
     End Sub
 

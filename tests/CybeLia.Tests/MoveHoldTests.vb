@@ -106,4 +106,25 @@ Public Class MoveHoldTests
         AppHarness.Run(Sub() frm.Close())
     End Sub
 
+    ''' <summary>
+    ''' A narrower search after a lower row was picked lists its item (the grid lets go of the longer list first), and a
+    ''' search that finds nothing lists nothing.
+    ''' </summary>
+    <Fact>
+    Public Sub HP_NarrowerSearchAfterALowerRowWasPicked_ListsItsItem_AndNoMatchListsNothing()
+        Dim f = AppHarness.MainForm()
+        PayablesTests.SelectNode(f, "HP")
+        Search(f, "TC", "")
+        Dim rows As Integer = AppHarness.Run(Function() f.ucTMMoveHoldPaymentsResults.qgResults.RowCount)
+        Assert.True(rows > 1)
+        AppHarness.Run(Sub() f.ucTMMoveHoldPaymentsResults.qgResults.CurrentCell = f.ucTMMoveHoldPaymentsResults.qgResults.Rows(rows - 1).Cells(0))
+        Search(f, "TC", "000370")
+        Assert.DoesNotContain("Search failed", AppHarness.Run(Function() f.tsslStatus.Text))
+        Assert.Equal(1, AppHarness.Run(Function() f.ucTMMoveHoldPaymentsResults.qgResults.RowCount))
+        Assert.NotNull(HoldAndBatch(f, "TC", "000370"))
+        Search(f, "TC", "000999")
+        Assert.Equal("No records found", AppHarness.Run(Function() f.tsslStatus.Text.Trim))
+        Assert.Equal(0, AppHarness.Run(Function() f.ucTMMoveHoldPaymentsResults.qgResults.RowCount))
+    End Sub
+
 End Class

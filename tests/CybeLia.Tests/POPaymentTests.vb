@@ -17,16 +17,21 @@ Public Class POPaymentTests
         AppHarness.Run(Sub() f.tvMain.SelectedNode = f.tvMain.Nodes.Find("PO", True)(0))
     End Sub
 
-    ''' <summary>Searches PO <paramref name="po"/> and opens the first result's payments form.</summary>
-    Private Shared Function OpenPO(ByVal f As frmMain, ByVal po As String) As frmPOPaymentsX
+    ''' <summary>Searches POs <paramref name="lo"/> to <paramref name="hi"/> on the PO node; the PO numbers listed.</summary>
+    Private Shared Function Search(ByVal f As frmMain, ByVal lo As String, ByVal hi As String) As List(Of String)
         SelectPONode(f)
         AppHarness.Run(Sub()
-                           f.pCriteria.Controls.Find("txtPOFrom", True)(0).Text = po
-                           f.pCriteria.Controls.Find("txtPOTo", True)(0).Text = po
+                           f.pCriteria.Controls.Find("txtPOFrom", True)(0).Text = lo
+                           f.pCriteria.Controls.Find("txtPOTo", True)(0).Text = hi
                            f.tsbSearch.PerformClick()
                        End Sub)
         PayablesTests.Pump()
-        Assert.Equal(1, AppHarness.Run(Function() f.ucPurchaseOrderResults.qgPOResults.RowCount))
+        Return AppHarness.Run(Function() f.ucPurchaseOrderResults.qgPOResults.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(CType(r.DataBoundItem, DataRowView)("colPONumber"))).ToList)
+    End Function
+
+    ''' <summary>Searches PO <paramref name="po"/> and opens the first result's payments form.</summary>
+    Private Shared Function OpenPO(ByVal f As frmMain, ByVal po As String) As frmPOPaymentsX
+        Assert.Equal(1, Search(f, po, po).Count)
         AppHarness.Run(Sub()
                            Dim g = f.ucPurchaseOrderResults.qgPOResults
                            g.CurrentCell = g.Rows(0).Cells(0)
@@ -83,6 +88,16 @@ Public Class POPaymentTests
     End Sub
 
 #End Region
+
+    ''' <summary>A narrower search after a lower row was picked lists its PO (the grid lets go of the longer list first).</summary>
+    <Fact>
+    Public Sub PO_NarrowerSearchAfterALowerRowWasPicked_ListsItsPO()
+        Dim f = AppHarness.MainForm()
+        Assert.Equal({"000777", "000778", "000779"}, Search(f, "777", "779").ToArray)
+        AppHarness.Run(Sub() f.ucPurchaseOrderResults.qgPOResults.CurrentCell = f.ucPurchaseOrderResults.qgPOResults.Rows(2).Cells(0))
+        Assert.Equal({"000777"}, Search(f, "777", "777").ToArray)
+        Assert.DoesNotContain("Search failed", AppHarness.Run(Function() f.tsslStatus.Text))
+    End Sub
 
     <Fact>
     Public Sub PO_PayALineThenChangeAndDeleteThePayment()
