@@ -1,7 +1,7 @@
 Imports CybeLia
 
 ''' <summary>
-''' The district's batch setting, read when a move/hold (HP) item is opened, and the open batches read with it, which
+''' The district's batch setting, read at the start and when a move/hold (HP) item is opened, and the open batches read with it, which
 ''' the travel claim and credit memo results check a transaction's batch against. TC 000301 and CM 000401 (batch 0001,
 ''' open) are only read here.
 ''' </summary>
