@@ -1,7 +1,7 @@
 Imports CybeLia
 
 ''' <summary>
-''' The district's batch setting, read when a move/hold (HP) item is opened, and the open batches read with it, which
+''' The district's batch setting, read at the start and when a move/hold (HP) item is opened, and the open batches read with it, which
 ''' the travel claim and credit memo results check a transaction's batch against. TC 000301 and CM 000401 (batch 0001,
 ''' open) are only read here.
 ''' </summary>
@@ -56,6 +56,26 @@ Public Class BatchTests
         Assert.True(AppHarness.Run(Function() modGlobal._BatchData.booEnvironmentSet))
         Assert.Equal("True", MayChange(f, "TC", "000301"))
         Assert.Equal("True", MayChange(f, "CM", "000401"))
+    End Sub
+
+    ''' <summary>
+    ''' The start (the main window's Load, raised again here on a batch state not yet read) reads the district's batch
+    ''' setting and its open batches, so the data forms offer and check batches before any move/hold item is opened.
+    ''' </summary>
+    <Fact>
+    Public Sub AtTheStart_BatchingIsOn_AndTheOpenBatchesAreRead()
+        Dim f = TCTests.Main()
+        Dim before As BatchInfo = AppHarness.Run(Function() modGlobal._BatchData)
+        Try
+            AppHarness.Run(Sub()
+                               modGlobal._BatchData = New BatchInfo
+                               GetType(Form).GetMethod("OnLoad", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(f, New Object() {EventArgs.Empty})
+                           End Sub)
+            Assert.True(AppHarness.Run(Function() modGlobal._BatchData.booEnvironmentSet))
+            Assert.Equal({"0001", "0003", "0004", "0005"}, AppHarness.Run(Function() modGlobal._BatchData._SearchData.Select(Function(b) CStr(b.BatchNo).Trim).ToArray))
+        Finally
+            AppHarness.Run(Sub() modGlobal._BatchData = before)
+        End Try
     End Sub
 
 End Class
