@@ -38,6 +38,14 @@ Namespace TELTANORSystem.ConstantsAndStructures
             INIT = 0
             ROW_NOT_SELECTED = 0
             SEARCH_MODE_OFF = 0
+            ' The null mode in which a form shows its record read-only, offering Add and Change: the payables form opens
+            ' a payable in it and is read-only only in the zero mode (CBool), the PO form opens a PO looked up from the
+            ' results in it and offers Add only there, the payables payments form opens in it as its display mode.
+            DISPLAY_MODE = 0
+            DSPLY_MODE = 0
+            DATA_FORM_MODE_INSPECT = 0
+            READ_MODE = 0
+            enumLookupMode = 0
             ' 1: adding a new record
             ADD_MODE = 1
             Add = 1
@@ -114,13 +122,10 @@ Namespace TELTANORSystem.ConstantsAndStructures
             ' 3: looking at the record shown, read-only
             INSPECT_MODE = 3
             INSPECT = 3
-            DATA_FORM_MODE_INSPECT = 3
             DF_INSPECT = 3
             dfInquire = 3
             dfmInspect = 3
-            DISPLAY_MODE = 3
             Display = 3
-            DSPLY_MODE = 3
             INQUIRY_MODE = 3
             TYPE_INSPECT_MODE = 3
             VIEW_MODE = 3
@@ -133,7 +138,6 @@ Namespace TELTANORSystem.ConstantsAndStructures
             ViewOnlyMode = 3
             READ_ONLY_MODE = 3
             READONLY_MODE = 3
-            READ_MODE = 3
             READ_ONLY_BROWSE_MODE = 3
             DFM_READ_ONLY = 3
             FormMode_ReadOnly = 3
@@ -154,7 +158,6 @@ Namespace TELTANORSystem.ConstantsAndStructures
             QUERY_MODE = 5
             LOOKUP_MODE = 5
             QSSDF_LOOKUP = 5
-            enumLookupMode = 5
             dfmSelect = 5
             SELECT_MODE = 5
             SEARCH_MODE_ON = 5
