@@ -94,6 +94,7 @@ Public Class POPaymentTests
             Assert.NotNull(frm)
             Assert.Equal("000778", AppHarness.Run(Function() frm.qtbPONumber.Text))
             Assert.Equal(2, AppHarness.Run(Function() frm.qgPOPayments.RowCount))
+            Assert.True(AppHarness.Run(Function() frm.tsbAdd.Enabled AndAlso frm.tsbAddInvoice.Enabled))
 
             ' Add: a partial payment of 100.00 on line 1, saved with Save All and Return.
             Dim chg = AddOnLine(frm, 0)

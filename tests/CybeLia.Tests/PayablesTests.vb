@@ -63,14 +63,16 @@ Public Class PayablesTests
                               End Function)
     End Function
 
-    ''' <summary>Fills an EP form: description, vendor, account and amount of its one line.</summary>
+    ''' <summary>Fills an EP form: description, vendor, account and amount of its one line (typed into its cell, and left in edit for the save to end).</summary>
     Private Shared Sub FillPayable(ByVal frm As frmSetupPayables, ByVal desc As String, ByVal vendor As String, ByVal acct As String, ByVal amount As String)
         AppHarness.Run(Sub()
                            frm.qtbDescription.Text = desc
                            frm.VendorNumber = vendor
                            If frm.qgPV.RowCount < 1 Then frm.qgPV.AddRow()
                            frm.qgPV.SetCellValue(1, 0, frm.qacAccount.FormatAcct(acct))
-                           frm.qgPV.SetCellValue(2, 0, amount)
+                           frm.qgPV.CurrentCell = frm.qgPV.Rows(0).Cells("colPayment")
+                           frm.qgPV.BeginEdit(True)
+                           frm.qgPV.EditingControl.Text = amount
                        End Sub)
         Pump()
     End Sub
@@ -95,7 +97,7 @@ Public Class PayablesTests
         AppHarness.Run(Sub() f.tsbAdd.PerformClick())
         Dim frm As frmSetupPayables = OpenForm(Of frmSetupPayables)()
         Assert.NotNull(frm)
-        FillPayable(frm, "J5 EP TEST PAYABLE", "000101", "0100004300001", "250.00")
+        FillPayable(frm, "J5 EP TEST PAYABLE", "000101", "0100004300001", "250")
         AppHarness.Run(Sub() frm.tsbSaveandReturn.PerformClick())
         Dim added As String = AppHarness.LastMessage()
         Assert.StartsWith("Added Payables No: ", added)
@@ -109,9 +111,10 @@ Public Class PayablesTests
         Assert.Equal("J5 EP TEST PAYABLE", rows(0)(1).Trim)
         Assert.Equal("250.00", rows(0)(8))
 
-        ' Open, change the description and amount, save; reopening shows the change.
+        ' Open: shown read-only with Change and Delete offered; change the description and amount, save; reopening shows the change.
         OpenRow(f, 0)
         frm = OpenForm(Of frmSetupPayables)()
+        Assert.Equal("False True True", AppHarness.Run(Function() $"{frm.qtbDescription.Editable} {frm.tsbChange.Enabled} {frm.tsbDelete.Enabled}"))
         AppHarness.Run(Sub() frm.tsbChange.PerformClick())
         AppHarness.Run(Sub()
                            frm.qtbDescription.Text = "J5 EP TEST CHANGED"

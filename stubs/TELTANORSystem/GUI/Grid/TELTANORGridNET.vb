@@ -539,6 +539,7 @@ Namespace TELTANORSystem.GUI.Controls
         End Sub
 
         Private _validatedDepth As Integer
+        Private _validatingDepth As Integer
         Private _validatingCell As DataGridViewCell
         Private _validatingValue As Object
 
@@ -562,9 +563,11 @@ Namespace TELTANORSystem.GUI.Controls
         ''' <summary>
         ''' Ends the edit. Mono raises CellValidated before it stores the edited value; a CellValidated handler ending the edit
         ''' only stores the value here (once), and on the row for adding leaves it to the edit already ending (Mono would
-        ''' otherwise commit that row twice, making an extra row).
+        ''' otherwise commit that row twice, making an extra row). A CellValidating handler ending the edit leaves it to the
+        ''' edit being validated (Mono would validate the cell again, and again, until the stack overflows).
         ''' </summary>
         Public Shadows Function EndEdit() As Boolean
+            If _validatingDepth > 0 Then Return True
             If _validatedDepth = 0 Then Return MyBase.EndEdit()
             If _validatedDepth > 1 OrElse CurrentCell Is Nothing OrElse CurrentCell.OwningRow.IsNewRow Then Return True
             Return MyBase.CommitEdit(DataGridViewDataErrorContexts.Commit)
@@ -592,7 +595,12 @@ Namespace TELTANORSystem.GUI.Controls
         End Sub
 
         Protected Overrides Sub OnCellValidating(ByVal e As DataGridViewCellValidatingEventArgs)
-            MyBase.OnCellValidating(e)
+            _validatingDepth += 1
+            Try
+                MyBase.OnCellValidating(e)
+            Finally
+                _validatingDepth -= 1
+            End Try
             If _userEditing AndAlso Not e.Cancel Then RaiseEvent ValidateCell(e.RowIndex, e.ColumnIndex, Convert.ToString(e.FormattedValue), False)
             If Type.GetType("Mono.Runtime") IsNot Nothing AndAlso Not e.Cancel AndAlso IsCurrentCellInEditMode AndAlso e.RowIndex >= 0 AndAlso e.ColumnIndex >= 0 Then _validatingCell = Rows(e.RowIndex).Cells(e.ColumnIndex)
             _validatingValue = e.FormattedValue
