@@ -255,7 +255,7 @@ Public Class PVTests
         IO.File.Delete(file)
     End Sub
 
-    ''' <summary>Import reads lines from a CSV file (made from an exported voucher's accounts and amounts) into a new voucher: saved and reopened, the lines are there.</summary>
+    ''' <summary>Import reads lines from a CSV file (made from an exported voucher's accounts and amounts) into a new voucher, twice: saved and reopened, each import's lines are there once.</summary>
     <Fact>
     Public Sub Import_LinesFromFileAreSavedWithTheVoucher()
         Dim exported As String = Path.Combine(Path.GetTempPath(), "k4-pv-export-" & Process.GetCurrentProcess().Id & ".csv")
@@ -284,6 +284,10 @@ Public Class PVTests
                                                  frm.qgPV.ImportFileLocation = import
                                                  frm.tsbImport.PerformClick()
                                                  Assert.Equal(shown.Select(Function(l) l.Replace(",", "")), Lines(frm).Select(Function(l) l.Replace(",", "")))
+                                                 ' A second import adds its own file's lines once, not the first import's again.
+                                                 frm.qgPV.ImportFileLocation = import
+                                                 frm.tsbImport.PerformClick()
+                                                 Assert.Equal(shown.Concat(shown).Select(Function(l) l.Replace(",", "")), Lines(frm).Select(Function(l) l.Replace(",", "")))
                                                  frm.tsbSaveandStay.PerformClick()
                                                  Dim no As String = frm.qtbPayvoucher.Text.Trim
                                                  frm.Close()
@@ -293,7 +297,7 @@ Public Class PVTests
         Search(newNo, newNo)
         AppHarness.Run(Sub()
                            Dim frm = Open(newNo)
-                           Assert.Equal(shown, Lines(frm))
+                           Assert.Equal(shown.Concat(shown), Lines(frm))
                            frm.Close()
                        End Sub)
         IO.File.Delete(exported)

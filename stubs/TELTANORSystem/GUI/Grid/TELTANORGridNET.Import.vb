@@ -26,6 +26,7 @@ Namespace TELTANORSystem.GUI.Controls
         Public Property ImportColumns As Integer
         ''' <summary>The folder the file dialog opens in; after an import, the folder of the file read. A file named here is read without asking.</summary>
         Public Property ImportFileLocation As String
+        ''' <summary>Set by the forms' designers; the forms add the rows an import read to the grid themselves, so each import's rows replace the last's.</summary>
         Public Property ImportAppendData As Boolean
         Public Property ImportBypassRowsWithDuplicateData As Boolean
         Public Property ImportMaximumRows As Integer
@@ -243,7 +244,7 @@ Namespace TELTANORSystem.GUI.Controls
                 rows.Add(values)
             Next
 
-            If ImportMaximumRows > 0 AndAlso rows.Count + If(ImportAppendData, _importData.Count, 0) > ImportMaximumRows Then
+            If ImportMaximumRows > 0 AndAlso rows.Count > ImportMaximumRows Then
                 errors.Insert(0, "The file holds " & rows.Count & " rows; at most " & ImportMaximumRows & " can be imported.")
             End If
             If errors.Count > 0 Then
@@ -253,7 +254,7 @@ Namespace TELTANORSystem.GUI.Controls
                 Return False
             End If
 
-            If Not ImportAppendData Then _importData.Clear()
+            _importData.Clear()
             _importData.AddRange(rows)
             Return True
         End Function
