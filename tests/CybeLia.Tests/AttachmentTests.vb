@@ -97,6 +97,8 @@ Public Class AttachmentTests
             Dim second As String = MakeFile("receipt.txt", 129)
             Upload(v, first, "J7 invoice scan")
             Assert.Contains("Attachment was added", AppHarness.LastMessage())
+            ' The list bound again has a current row, and the viewer offers Delete for it at once.
+            Assert.True(AppHarness.Run(Function() v.tsbDelete.Enabled))
             Upload(v, second, "J7 receipt")
             Dim today As String = Date.Today.ToString("MM\/dd\/yyyy")
             Assert.Equal({"J7 invoice scan|" & today, "J7 receipt|" & today}, Rows(v).ToArray)
@@ -111,16 +113,10 @@ Public Class AttachmentTests
             If Not File.Exists(written) Then written = TELTANORSystem.TELTANORNetBase.TELTANORGlobal.TELTANORPathDataQCCUser & "\temp\" & docId & ".TXT"
             Assert.Equal(File.ReadAllBytes(second), File.ReadAllBytes(written))
 
-            ' Windows' grid makes its first row current after the viewer's refresh binds it, and the viewer sets its buttons for
-            ' that row; Mono's grid leaves no current row, so the row is made current and the buttons set as the refresh does.
-            Dim canDelete As Boolean = AppHarness.Run(Function()
-                                                          v.tsbRefresh.PerformClick()
-                                                          v.grdMain.CurrentCell = v.grdMain.Rows(0).Cells("Description")
-                                                          GetType(CybeLia.frmViewFilesQuick).GetMethod("EnableDisableFields", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(v, Nothing)
-                                                          Return v.tsbDelete.Enabled
-                                                      End Function)
-            Assert.True(canDelete)
-            AppHarness.Run(Sub() v.tsbDelete.PerformClick())
+            AppHarness.Run(Sub()
+                               v.grdMain.CurrentCell = v.grdMain.Rows(0).Cells("Description")
+                               v.tsbDelete.PerformClick()
+                           End Sub)
             Assert.Equal({"J7 receipt|" & today}, Rows(v).ToArray)
             AppHarness.Run(Sub() v.tsbRefresh.PerformClick())
             Assert.Equal({"J7 receipt|" & today}, Rows(v).ToArray)

@@ -376,11 +376,14 @@ Namespace TELTANORSystem.GUI.Controls
         End Sub
 
         ''' <summary>
+        ''' A grid whose list gains its items has a current row, its first, as a Windows grid has (Mono's grid leaves none).
         ''' Mono's grid adds a row for every item its list reports added, also when a new item it already shows is committed;
         ''' that extra row, past the list's end, stands for no item and is taken out again, and the binding source's new item
         ''' is ended (else its CancelEdit would drop the committed item).
         ''' </summary>
         Private Sub BoundListChanged(ByVal sender As Object, ByVal e As System.ComponentModel.ListChangedEventArgs)
+            Dim col As DataGridViewColumn = Columns.Cast(Of DataGridViewColumn).FirstOrDefault(Function(c) c.Visible)
+            If DataSource Is sender AndAlso CurrentCell Is Nothing AndAlso RowCount > 0 AndAlso Not Rows(0).IsNewRow AndAlso col IsNot Nothing Then CurrentCell = Rows(0).Cells(col.Index)
             If e.ListChangedType <> System.ComponentModel.ListChangedType.ItemAdded OrElse DataSource IsNot sender Then Return
             Dim bound As Integer = Rows.Cast(Of DataGridViewRow).Count(Function(r) Not r.IsNewRow)
             If bound <= DirectCast(sender, BindingSource).Count Then Return
