@@ -162,11 +162,12 @@ Public Class RCTests
                                                      f.ucRevCashPaymentsResults.qgResults.GoToRow(0)
                                                      f.ucRevCashPaymentsResults.GenerateRCInfo()
                                                      Dim opened = Application.OpenForms.OfType(Of CybeLia.frmRevCash).Last
-                                                     Dim text As String = opened.qtbDescription.Text
+                                                     Dim text As String = opened.qtbDescription.Text & "|" & opened.qdpPaymentDue.Text
                                                      opened.Close()
                                                      Return text
                                                  End Function)
-            Assert.Equal("RC J3 CHANGED", shown)
+            ' saved with no payment due, it shows none
+            Assert.Equal("RC J3 CHANGED|", shown)
 
             Dim copy = AppHarness.Run(Function()
                                           f.tsbAddFrom.PerformClick()

@@ -27,6 +27,8 @@ Namespace TELTANORSystem.GUI.Controls
             CustomFormat = "MM/dd/yyyy"
             _box.Mask = DATE_MASK
             _box.PromptChar = " "c
+            ' A date is typed over the box's digits (Mono inserts, and a full box then takes no digit).
+            _box.InsertKeyMode = InsertKeyMode.Overwrite
             _box.BorderStyle = BorderStyle.None
             _box.TextMaskFormat = MaskFormat.IncludePromptAndLiterals
             _box.CutCopyMaskFormat = MaskFormat.IncludeLiterals
@@ -115,9 +117,10 @@ Namespace TELTANORSystem.GUI.Controls
             End Set
         End Property
 
-        ''' <summary>The picker's date; setting it shows it in the box even when it equals the date before a ClearDate.</summary>
+        ''' <summary>The picker's date, ZERO_DATE when the box is blank; setting it shows it in the box even when it equals the date before a ClearDate.</summary>
         Public Shadows Property Value As Date
             Get
+                If IsBlank() Then Return ZERO_DATE
                 Return MyBase.Value
             End Get
             Set(ByVal v As Date)
@@ -172,7 +175,7 @@ Namespace TELTANORSystem.GUI.Controls
         Private Sub ShowValue()
             If _box Is Nothing Then Return
             _syncing = True
-            _box.Text = Value.ToString("MM/dd/yyyy", CultureInfo.InvariantCulture)
+            _box.Text = MyBase.Value.ToString("MM/dd/yyyy", CultureInfo.InvariantCulture)
             _syncing = False
         End Sub
 
