@@ -319,8 +319,8 @@ Partial Public Class frmCMInfo
 
     Private Sub qcbBatchNumber_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles qcbBatchNumber.SelectedIndexChanged
         DisplayStatus("")       ' clear old message if any... handles case for closed batch being selected
-        ' The grid is enabled only in change mode with a valid vendor and a non-blank batch.
-        ' Otherwise it is disabled only in add mode.
+        ' The grid is enabled in change mode with a valid vendor and a non-blank batch.
+        ' Otherwise, in add mode, it follows the vendor as UcVendorDisplay1__VendorNumberChanged sets it.
         If Me.VendorValid And Not CoreRoutines.BlankStringValue(qcbBatchNumber.Text) Then
             If Mode = TELTANOREnumerations.DATA_FORM_MODE.CHANGE_MODE Then
                 qgCM.Enabled = True
@@ -329,8 +329,8 @@ Partial Public Class frmCMInfo
             End If
         Else ' this case marks the beginning of a NEW process, reset everything as in "cancel"
             If Mode = TELTANOREnumerations.DATA_FORM_MODE.ADD_MODE Then
-                qgCM.Enabled = False
-                qgCM.Editable = False
+                qgCM.Enabled = Me.VendorValid
+                qgCM.Editable = Me.VendorValid
                 ToolTip1.SetToolTip(qgCM, "")
             End If
         End If
