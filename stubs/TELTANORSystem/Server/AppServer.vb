@@ -244,6 +244,11 @@ Namespace TELTANORSystem.Server
             Return CInt(Date.Now.ToString("HHmmss")) * 100
         End Function
 
+        ''' <summary>The audit id the server stamps on a change: the signed-on user's (signon.txt) first four letters.</summary>
+        Friend Function AuditUser() As String
+            Return Left(If(Table("signon").FirstOrDefault, "").PadRight(4), 4)
+        End Function
+
         ''' <summary>
         ''' Next number of transaction type <paramref name="type"/> from COUNTER (di2 yr2 type2 next6 desc30), moved on by one;
         ''' with no counter, one more than the highest number already used.

@@ -103,14 +103,14 @@ Namespace TELTANORSystem.Server
                         Dim i As Integer = t.FindIndex(Function(l) l.StartsWith(dist & yr2 & no))
                         If i < 0 Then Return Answer(r, "04", "RC " & no & " not found")
                         Dim h As RC_HEADER = RC_HEADER.Parse(t(i))
-                        h.XDdStatus = st : h.XDdAuditDate = Date.Today : h.XDdAuditTime = NowTime() : h.XDdAuditId = "APUS"
+                        h.XDdStatus = st : h.XDdAuditDate = Date.Today : h.XDdAuditTime = NowTime() : h.XDdAuditId = AuditUser()
                         t(i) = h.AsString
                     Case Else
                         Dim t As List(Of String) = Table("D_AP_HEADER")
                         Dim i As Integer = t.FindIndex(Function(l) l.StartsWith(dist & yr2 & type & no))
                         If i < 0 Then Return Answer(r, "04", type & " " & no & " not found")
                         Dim h As D_AP_HEADER = D_AP_HEADER.Parse(t(i))
-                        h.AphdXDdStatus = st : h.AphdXDdAuditDate = Date.Today : h.AphdXDdAuditTime = NowTime() : h.AphdXDdAuditId = "APUS"
+                        h.AphdXDdStatus = st : h.AphdXDdAuditDate = Date.Today : h.AphdXDdAuditTime = NowTime() : h.AphdXDdAuditId = AuditUser()
                         t(i) = h.AsString
                 End Select
             Next
@@ -155,7 +155,7 @@ Namespace TELTANORSystem.Server
             If r.Command.Option2 = "02" Then
                 Dim dist As String = Di(r.Fld(1, 2))
                 t.RemoveAll(Function(l) l.StartsWith(dist))
-                t.Add(Left(r.Parms.PadRight(159), 159).Remove(0, 2).Insert(0, dist) & Space(15) & Date.Now.ToString("yyyyMMddHHmmss") & "APUS" & Space(24))
+                t.Add(Left(r.Parms.PadRight(159), 159).Remove(0, 2).Insert(0, dist) & Space(15) & Date.Now.ToString("yyyyMMddHHmmss") & AuditUser() & Space(24))
                 Return Answer(r, "03", "Updated")
             End If
             Dim l0 As String = t.FirstOrDefault(Function(l) l.StartsWith(Di(r.Fld(1, 3))))
@@ -175,7 +175,7 @@ Namespace TELTANORSystem.Server
                 If FindVendor(Left(key, 2), Right(key, 6)) Is Nothing Then Return Answer(r, "04", "Vendor " & Right(key, 6) & " does not exist")
                 t.RemoveAll(Function(l) l.StartsWith(key))
                 ' The record's audit filler (309-350) gets the audit id and stamp of this change.
-                If r.Fld(1, 1) <> "Y" Then t.Add(Left((key & Mid(rec, 9)).PadRight(398), 308) & "APUS" & Date.Now.ToString("yyyyMMddHHmmss") & Mid((key & Mid(rec, 9)).PadRight(398), 327))
+                If r.Fld(1, 1) <> "Y" Then t.Add(Left((key & Mid(rec, 9)).PadRight(398), 308) & AuditUser() & Date.Now.ToString("yyyyMMddHHmmss") & Mid((key & Mid(rec, 9)).PadRight(398), 327))
                 Return Answer(r, "03", "Updated")
             End If
             Dim dist As String = Di(r.Fld(1, 3)), ven As String = Z(r.Fld(4, 6), 6)
@@ -241,7 +241,7 @@ Namespace TELTANORSystem.Server
                 h.AphdViDi = dist : h.AphdViVe = Mid(first, 7, 6) : h.AphdVeAddrNo = Z(Mid(first, 13, 2), 2) : h.AphdViInv = Trim(Mid(first, 15, 30))
                 h.AphdDateEnt = Date.Today : h.AphdInvDate = ToDate(Mid(first, 111, 8)) : h.AphdPaymentDueDate = ToDate(Mid(first, 155, 8))
                 h.AphdSeparateCheckFlag = Mid(first, 154, 1) : h.AphdHoldFlag = " " : h.AphdMileageFlag = "N" : h.AphdRefDist = dist : h.AphdRefType = "PV" : h.AphdRefYear = yr2
-                h.AphdAuditDate = Date.Today : h.AphdAuditTime = NowTime() : h.AphdAuditId = "APUS"
+                h.AphdAuditDate = Date.Today : h.AphdAuditTime = NowTime() : h.AphdAuditId = AuditUser()
                 Dim n As Integer = 0
                 For Each row As String In grp
                     n += 1
@@ -250,7 +250,7 @@ Namespace TELTANORSystem.Server
                     d.ApdtAcctclass = Trim(Mid(row, 47, 64)) : d.ApdtAmount = CDec(Val(Trim(Mid(row, 119, 15)))) : d.Apdt1099 = Mid(row, 45, 1) : d.ApdtUFlag = If(Mid(row, 46, 1) = " ", "N", Mid(row, 46, 1))
                     d.ApdtDiscountFlag = If(Mid(row, 188, 1) = "Y", "Y", "N") : d.ApdtViDi = dist : d.ApdtViVe = h.AphdViVe : d.ApdtViInv = h.AphdViInv
                     d.ApdtCustomerAcct = Trim(Mid(row, 134, 20)) : d.ApdtAddtlDesc = Trim(Mid(row, 189, 30)) : d.ApdtRefDist = dist : d.ApdtRefType = "PV" : d.ApdtRefYear = yr2
-                    d.ApdtWrNo = "00000000" : d.ApdtOverrideTrans = "N" : d.ApdtAuditId = "APUS"
+                    d.ApdtWrNo = "00000000" : d.ApdtOverrideTrans = "N" : d.ApdtAuditId = AuditUser()
                     Table("D_AP_DETAIL").Add(d.AsString)
                     Post({d}, 1)
                     saved.Add(h.AphdNo & Mid(row, 7))

@@ -115,7 +115,7 @@ Namespace TELTANORSystem.Server
             Dim key As String = h.DiNo & h.YrNo & h.No
             If h.DateEntered.Year < 1900 Then h.DateEntered = Date.Today
             h.AuditDate = Date.Today : h.AuditTime = NowTime()
-            If Trim(h.AuditId) = "" Then h.AuditId = "APUS"
+            If Trim(h.AuditId) = "" Then h.AuditId = AuditUser()
             For Each o As REV_CASH In oldLines
                 Book(h.DiNo, h.YrNo, o.Acctclass, -o.Amount, 0)
             Next
@@ -180,7 +180,7 @@ Namespace TELTANORSystem.Server
             e.No = Z(e.No, 6)
             If e.DateStamp.Year < 1900 Then e.DateStamp = Date.Today
             e.AuditDate = Date.Today : e.AuditTime = NowTime()
-            If Trim(e.AuditId) = "" Then e.AuditId = "APUS"
+            If Trim(e.AuditId) = "" Then e.AuditId = AuditUser()
             If old IsNot Nothing Then
                 e.PaidAmt = old.PaidAmt : e.Status = old.Status
                 Book(old.DiNo, old.YrNo, old.Acctclass, 0, -old.Amount)
@@ -295,13 +295,13 @@ Namespace TELTANORSystem.Server
                 Dim p As PO_PAYMENT = PO_PAYMENT.Parse(text)
                 If p.DateEnt.Year < 1900 Then p.DateEnt = Date.Today
                 p.AuditDate = Date.Today : p.AuditTime = NowTime()
-                If Trim(p.AuditId) = "" Then p.AuditId = "APUS"
+                If Trim(p.AuditId) = "" Then p.AuditId = Current.AuditUser()
                 Return p.AsString
             End If
             Dim e As EP_PAYMENT = EP_PAYMENT.Parse(text)
             If e.DateEnt.Year < 1900 Then e.DateEnt = Date.Today
             e.AuditDate = Date.Today : e.AuditTime = NowTime()
-            If Trim(e.AuditId) = "" Then e.AuditId = "APUS"
+            If Trim(e.AuditId) = "" Then e.AuditId = Current.AuditUser()
             Return e.AsString
         End Function
 

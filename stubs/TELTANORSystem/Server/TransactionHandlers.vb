@@ -175,7 +175,7 @@ Namespace TELTANORSystem.Server
             If isAdd Then key = HeaderKey(h)
             If h.AphdDateEnt.Year < 1900 Then h.AphdDateEnt = Date.Today
             h.AphdAuditDate = Date.Today : h.AphdAuditTime = NowTime()
-            If Trim(h.AphdAuditId) = "" Then h.AphdAuditId = "APUS"
+            If Trim(h.AphdAuditId) = "" Then h.AphdAuditId = AuditUser()
             For n As Integer = 0 To dets.Count - 1
                 With dets(n)
                     .ApdtDiNo = h.AphdDiNo : .ApdtYrNo = h.AphdYrNo : .ApdtType = type : .ApdtNo = h.AphdNo : .ApdtSeqNo = n + 1
