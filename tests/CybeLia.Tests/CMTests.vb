@@ -145,6 +145,16 @@ Public Class CMTests
     End Sub
 
     <Fact>
+    Public Sub MemoOnlyViewed_ClosesWithoutAskingAboutChanges()
+        Reset()
+        Search("450", "450")
+        Dim frm = Open("000450")
+        AppHarness.Run(Sub() frm.ExitMenuItem.PerformClick())
+        Assert.False(AppHarness.Run(Function() frm.Visible))
+        Assert.DoesNotContain(AppHarness.Messages, Function(m) m.Contains("have not been saved"))
+    End Sub
+
+    <Fact>
     Public Sub MemoOnAnAccountThatDoesNotExist_IsRefusedByTheValidation()
         Reset()
         Dim before As Integer = Search("", "").Count

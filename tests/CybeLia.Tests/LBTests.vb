@@ -141,6 +141,16 @@ Public Class LBTests
     End Sub
 
     <Fact>
+    Public Sub ViewedLiability_DeletedFromItsForm_ClosesWithoutAskingAboutChanges()
+        Dim no As String = SaveAndReturn(StartAdd("000101", "LB J28 VIEWED", 5D))
+        Dim frm = Open(no)
+        AppHarness.ClearMessages()
+        AppHarness.Run(Sub() Click(frm.tsbDelete))
+        Assert.DoesNotContain(AppHarness.Messages, Function(m) m.Contains("have not been saved"))
+        Assert.Empty(Search(no, no))
+    End Sub
+
+    <Fact>
     Public Sub PaidLiability_CannotBeDeleted_AndTheReasonShows()
         SearchAndSelect("000501")
         Dim f = AppHarness.MainForm()

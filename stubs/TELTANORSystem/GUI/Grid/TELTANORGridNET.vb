@@ -518,7 +518,30 @@ Namespace TELTANORSystem.GUI.Controls
             MyBase.OnLeave(e)
         End Sub
 
+        Private _changingTable As DataTable
+        Private _sameValueSet As DataColumnChangeEventArgs
+
+        ''' <summary>
+        ''' CellValueChanged is raised only when a cell gets another value, as the Windows grid does (Mono's grid raises it whenever
+        ''' the value set is another object, an equal one too, so a form putting into a bound cell the value it holds marked itself
+        ''' changed). A bound cell's write passes its table's ColumnChanging, which knows the value held and the one set.
+        ''' </summary>
+        Protected Overrides Sub OnDataBindingComplete(ByVal e As DataGridViewBindingCompleteEventArgs)
+            If _changingTable IsNot Nothing Then RemoveHandler _changingTable.ColumnChanging, AddressOf BoundColumnChanging
+            _changingTable = BoundTable()
+            If _changingTable IsNot Nothing Then AddHandler _changingTable.ColumnChanging, AddressOf BoundColumnChanging
+            MyBase.OnDataBindingComplete(e)
+        End Sub
+
+        Private Sub BoundColumnChanging(ByVal sender As Object, ByVal e As DataColumnChangeEventArgs)
+            _sameValueSet = If(Object.Equals(e.Row(e.Column), e.ProposedValue), e, Nothing)
+        End Sub
+
         Protected Overrides Sub OnCellValueChanged(ByVal e As DataGridViewCellEventArgs)
+            Dim same As DataColumnChangeEventArgs = _sameValueSet
+            _sameValueSet = Nothing
+            If same IsNot Nothing AndAlso e.RowIndex >= 0 AndAlso e.ColumnIndex >= 0 AndAlso TypeOf Rows(e.RowIndex).DataBoundItem Is DataRowView AndAlso
+               DirectCast(Rows(e.RowIndex).DataBoundItem, DataRowView).Row Is same.Row AndAlso Columns(e.ColumnIndex).DataPropertyName = same.Column.ColumnName Then Return
             MyBase.OnCellValueChanged(e)
             If _userEditing AndAlso e.RowIndex >= 0 Then RaiseEvent Dirty("CellChanged")
         End Sub
