@@ -108,8 +108,7 @@ Partial Public Class frmPOPaymentsX
     End Property
 
     Public Function SelectNextLine() As Boolean
-        ' CurrAccountLineNumber is used directly as the grid row index.
-        Dim lineNumber As Integer = CurrAccountLineNumber
+        Dim lineNumber As Integer = GetAccountRowIndex(CurrAccountLineNumber)
         Me.qgPOPayments.CurrentCell = Me.qgPOPayments.Item(0, lineNumber)
         ActivateAccountLine(lineNumber, True)
         ShowPOPaymentMaintenanceScreen(True, LastAccountLine)

@@ -214,6 +214,29 @@ Public Class POPaymentTests
         End Try
     End Sub
 
+    ''' <summary>Save and Next on a PO's first line saves its payment and opens the add screen of the second line.</summary>
+    <Fact>
+    Public Sub PO_SaveAndNextFromTheFirstLine_OpensTheNextLinesAddScreen()
+        Dim f = AppHarness.MainForm()
+        AppHarness.ClearMessages()
+        AppHarness.DialogHandler = AddressOf AnswerYes
+        Try
+            Dim frm = OpenPO(f, "780")
+            Dim chg = AddOnLine(frm, 0)
+            FillPayment(chg, "P", "J32 INV 780-NEXT", "10.00")
+            AppHarness.Run(Sub() chg.tsbSaveAndNext.PerformClick())
+            PayablesTests.Pump(1000)
+            Assert.Contains(Tuple.Create("0001", 10.0), ServerPayments("000780"))
+            Dim nextChg = PayablesTests.OpenForm(Of frmChangePOPaymentX)()
+            Assert.NotSame(chg, nextChg)
+            Assert.Equal({2, 1}, AppHarness.Run(Function() {frm.CurrAccountLineNumber, frm.qgPOPayments.CurrentCell.RowIndex}))
+        Finally
+            AppHarness.DialogHandler = Nothing
+            CloseForms()
+            AppHarness.Run(Sub() TELTANORSystem.Server.AppServer.Current.Table("PO_PAYMENT").RemoveAll(Function(l) l.StartsWith("05260007800001")))
+        End Try
+    End Sub
+
     <Fact>
     Public Sub PO_PaymentAboveTheLineBalance_IsRefused_AndOverrideAsksThePassword()
         Dim f = AppHarness.MainForm()
