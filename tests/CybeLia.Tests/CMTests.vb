@@ -115,6 +115,26 @@ Public Class CMTests
         Assert.Equal({"000450|J2 CREDIT RETURN CHANGED"}, Search("450", "451"))
     End Sub
 
+    ''' <summary>An Add From's copied lines can be changed: the grid is open for editing, and a changed amount is saved.</summary>
+    <Fact>
+    Public Sub AddFrom_CopiedLineIsEditable_AndAChangedAmountIsSaved()
+        Reset()
+        Search("", "")
+        Dim frm = AddFrom("000450")
+        Assert.True(AppHarness.Run(Function() frm.qgCM.Enabled AndAlso frm.qgCM.Editable))
+        AppHarness.Run(Sub()
+                           frm.qtbDescription.Text = "J32 COPY CHANGED"
+                           TCTests.TypeCell(frm.qgCM, 0, "colPayment", "20.00")
+                           frm.qgCM.CurrentCell = frm.qgCM.Rows(0).Cells("colUseTax")
+                           TCTests.Click(frm.tsbSaveandReturn)
+                       End Sub)
+        Dim added As String = AppHarness.Messages.Select(Function(m) System.Text.RegularExpressions.Regex.Match(m, "Credit Memo (\d{6}) successfully added")).
+            Where(Function(m) m.Success).Select(Function(m) m.Groups(1).Value).Single
+        frm = Open(added)
+        Assert.Equal("01-0000-4300-001=20", AppHarness.Run(Function() Lines(frm)))
+        CloseForm(frm)
+    End Sub
+
     <Fact>
     Public Sub PlainAdd_TypedLinesAreSavedAndTheNewNumberShowsInTheResults()
         Reset()
