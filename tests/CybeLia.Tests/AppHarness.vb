@@ -207,8 +207,8 @@ Public NotInheritable Class AppHarness
 End Class
 
 ''' <summary>
-''' Tests that work as the program does before the district's batch environment is read (no batch to pick); another part
-''' (node HP) may have read it, so that is put aside for each test and given back afterwards.
+''' Tests that work as the program does before the district's batch environment is read (no batch to pick); the main
+''' window's Load reads it at start, so that is put aside for each test and given back afterwards.
 ''' </summary>
 Public MustInherit Class BeforeBatchEnvironment
     Implements IDisposable

@@ -115,7 +115,7 @@ Namespace TELTANORSystem.Databases.GLDSYS
         End Sub
     End Class
 
-    ''' <summary>Warrant (Status = status text, e.g. OUTSTANDING, CLEARED, VOID).</summary>
+    ''' <summary>Warrant (Status = status code: O outstanding, C cancelled, S stopped, V voided, X outlawed, R redeemed).</summary>
     <RecordLayout("DiNo 2, YrNo 2, No 8, Status 20, DatePaid 8, Amount 14.2, VeNo 6, Name 30")>
     Public Class WARRANT
         Inherits GldRecord(Of WARRANT)
