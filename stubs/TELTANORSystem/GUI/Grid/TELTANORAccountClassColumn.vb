@@ -38,6 +38,19 @@ Namespace TELTANORSystem.GUI.Controls
             End Get
         End Property
 
+        ''' <summary>
+        ''' Paints the cell. Mono draws no text at all where the style's padding leaves less than a line's height (the 1099 form's
+        ''' account column has Padding 3 on rows of 22), so there the vertical padding is left out.
+        ''' </summary>
+        Protected Overrides Sub Paint(ByVal graphics As Drawing.Graphics, ByVal clipBounds As Drawing.Rectangle, ByVal cellBounds As Drawing.Rectangle, ByVal rowIndex As Integer,
+                                      ByVal cellState As DataGridViewElementStates, ByVal value As Object, ByVal formattedValue As Object, ByVal errorText As String,
+                                      ByVal cellStyle As DataGridViewCellStyle, ByVal advancedBorderStyle As DataGridViewAdvancedBorderStyle, ByVal paintParts As DataGridViewPaintParts)
+            If Type.GetType("Mono.Runtime") IsNot Nothing AndAlso cellStyle.Padding.Vertical > 0 AndAlso cellBounds.Height - cellStyle.Padding.Vertical - 4 < cellStyle.Font.Height Then
+                cellStyle = New DataGridViewCellStyle(cellStyle) With {.Padding = New Padding(cellStyle.Padding.Left, 0, cellStyle.Padding.Right, 0)}
+            End If
+            MyBase.Paint(graphics, clipBounds, cellBounds, rowIndex, cellState, value, formattedValue, errorText, cellStyle, advancedBorderStyle, paintParts)
+        End Sub
+
         Public Overrides Sub InitializeEditingControl(ByVal rowIndex As Integer, ByVal initialFormattedValue As Object, ByVal dataGridViewCellStyle As DataGridViewCellStyle)
             ' Mono's text box cell puts an editing control of its own in place of this one, so there only the checks of DataGridViewCell are wanted
             If Type.GetType("Mono.Runtime") Is Nothing Then
