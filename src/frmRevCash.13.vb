@@ -382,7 +382,7 @@ Partial Public Class frmRevCash
     End Function
 
     Private Function CanAddRC() As Boolean
-        If _mode <> Nothing AndAlso
+        If _mode = Nothing AndAlso
             SystemSecurityManager.IsApplicationWritable() AndAlso
                 _RCPYMTUserSec.allowAddRC Then Return True
         Return False
@@ -390,14 +390,14 @@ Partial Public Class frmRevCash
     Private Function CanChangeRC() As Boolean
         ' AndAlso short-circuits, so the record checks run only after mode, writability and year
         ' pass.
-        If _mode <> Nothing AndAlso SystemSecurityManager.IsApplicationWritable() AndAlso IsRCInTheLogonFY() AndAlso
+        If _mode = Nothing AndAlso SystemSecurityManager.IsApplicationWritable() AndAlso IsRCInTheLogonFY() AndAlso
             _RCPYMTUserSec.allowChangeUnpaidRC AndAlso IsRCUnpaid() AndAlso IsOKToDeleteOrChangeConsideringXBatchStatus() Then Return True
 
         Return False
     End Function
     Private Function CanDeleteRC(ByRef msgOUT As String) As Boolean
         Dim retVal As Boolean = False
-        If _mode <> Nothing AndAlso SystemSecurityManager.IsApplicationWritable() AndAlso IsRCInTheLogonFY() AndAlso
+        If _mode = Nothing AndAlso SystemSecurityManager.IsApplicationWritable() AndAlso IsRCInTheLogonFY() AndAlso
             _RCPYMTUserSec.allowDeleteRC AndAlso IsRCUnpaid() AndAlso IsOKToDeleteOrChangeConsideringXBatchStatus() Then
             retVal = True
 

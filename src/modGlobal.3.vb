@@ -240,6 +240,8 @@ Partial Public Module modGlobal
 
     ''' <summary>The display name of a data form mode: Add, Change, Inspect, Search or the mode's name.</summary>
     Friend Function ModeString(ByVal theMode As DATA_FORM_MODE) As String
+        ' The zero mode has many names; it is the one in which a form shows its record read-only.
+        If theMode = DATA_FORM_MODE.INSPECT_MODE Then Return "Inspect"
         Dim name As String = [Enum].GetName(GetType(DATA_FORM_MODE), theMode)
         If name Is Nothing Then Return ""
         Dim u As String = name.ToUpperInvariant

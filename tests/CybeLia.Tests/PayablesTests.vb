@@ -259,4 +259,24 @@ Public Class PayablesTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub CL_InspectAfterChange_OffersChangeAndAddAgain()
+        Dim f = AppHarness.MainForm()
+        SelectNode(f, "CL")
+        SearchPayables(f, "000801")
+        OpenRow(f, 0)
+        Dim info As frmPCL020Info = OpenForm(Of frmPCL020Info)()
+        Try
+            ' Opened for display, Change and Add are offered; after Change, Inspect shows the payable read-only again and
+            ' offers them again.
+            Assert.Equal("True True", AppHarness.Run(Function() $"{info.tsbChange.Enabled} {info.tsbAdd.Enabled}"))
+            AppHarness.Run(Sub() info.tsbChange.PerformClick())
+            Assert.Equal("False True", AppHarness.Run(Function() $"{info.tsbChange.Enabled} {info.tsbInspect.Enabled}"))
+            AppHarness.Run(Sub() info.tsbInspect.PerformClick())
+            Assert.Equal("True True False", AppHarness.Run(Function() $"{info.tsbChange.Enabled} {info.tsbAdd.Enabled} {info.tsbInspect.Enabled}"))
+        Finally
+            AppHarness.Run(Sub() info.Close())
+        End Try
+    End Sub
+
 End Class

@@ -8,7 +8,7 @@ Namespace TELTANORSystem.ConstantsAndStructures
 
         ''' <summary>What a data form is doing. The forms name the same modes in many spellings; each spelling has the value of its mode.</summary>
         Public Enum DATA_FORM_MODE
-            ' 0: no record on the form
+            ' 0: the null mode: no record on the form, or its record shown read-only (inspect)
             _MODE_NONE = 0
             NothingMode = 0
             nullDataMode = 0
@@ -38,14 +38,40 @@ Namespace TELTANORSystem.ConstantsAndStructures
             INIT = 0
             ROW_NOT_SELECTED = 0
             SEARCH_MODE_OFF = 0
-            ' The null mode in which a form shows its record read-only, offering Add and Change: the payables form opens
-            ' a payable in it and is read-only only in the zero mode (CBool), the PO form opens a PO looked up from the
-            ' results in it and offers Add only there, the payables payments form opens in it as its display mode.
+            ' The forms show a record read-only, offering Add and Change, in the null mode: the payables form is read-only
+            ' only in the zero mode (CBool), the PO form offers Add only in the null mode, the RC form allows Add, Change and
+            ' Delete only while its mode is Nothing, the PV form offers them only in mode 0, the TC form's Inspect sets mode 0.
             DISPLAY_MODE = 0
             DSPLY_MODE = 0
             DATA_FORM_MODE_INSPECT = 0
             READ_MODE = 0
             enumLookupMode = 0
+            INSPECT_MODE = 0
+            INSPECT = 0
+            DF_INSPECT = 0
+            dfInquire = 0
+            dfmInspect = 0
+            Display = 0
+            INQUIRY_MODE = 0
+            TYPE_INSPECT_MODE = 0
+            VIEW_MODE = 0
+            View = 0
+            VIEW_DATA_FORM_MODE = 0
+            VIEW_ONLY = 0
+            VIEW_ONLY_MODE = 0
+            VIEW_RECORD_MODE = 0
+            ViewDataMode = 0
+            ViewOnlyMode = 0
+            READ_ONLY_MODE = 0
+            READONLY_MODE = 0
+            READ_ONLY_BROWSE_MODE = 0
+            DFM_READ_ONLY = 0
+            FormMode_ReadOnly = 0
+            BROWSE = 0
+            BROWSE_MODE = 0
+            DATA_FORM_MODE_OPEN = 0
+            InspectMode = 0
+            ViewOnly = 0
             ' 1: adding a new record
             ADD_MODE = 1
             Add = 1
@@ -119,33 +145,6 @@ Namespace TELTANORSystem.ConstantsAndStructures
             UPDATE_INITIALIZE = 2
             UpdateMode = 2
             ChangeMode = 2
-            ' 3: looking at the record shown, read-only
-            INSPECT_MODE = 3
-            INSPECT = 3
-            DF_INSPECT = 3
-            dfInquire = 3
-            dfmInspect = 3
-            Display = 3
-            INQUIRY_MODE = 3
-            TYPE_INSPECT_MODE = 3
-            VIEW_MODE = 3
-            View = 3
-            VIEW_DATA_FORM_MODE = 3
-            VIEW_ONLY = 3
-            VIEW_ONLY_MODE = 3
-            VIEW_RECORD_MODE = 3
-            ViewDataMode = 3
-            ViewOnlyMode = 3
-            READ_ONLY_MODE = 3
-            READONLY_MODE = 3
-            READ_ONLY_BROWSE_MODE = 3
-            DFM_READ_ONLY = 3
-            FormMode_ReadOnly = 3
-            BROWSE = 3
-            BROWSE_MODE = 3
-            DATA_FORM_MODE_OPEN = 3
-            InspectMode = 3
-            ViewOnly = 3
             ' 4: deleting
             Delete_Mode = 4
             DATA_DELETE_MODE = 4
