@@ -240,8 +240,12 @@ Partial Public Module modGlobal
 
     ''' <summary>The display name of a data form mode: Add, Change, Inspect, Search or the mode's name.</summary>
     Friend Function ModeString(ByVal theMode As DATA_FORM_MODE) As String
-        ' The zero mode has many names; it is the one in which a form shows its record read-only.
-        If theMode = DATA_FORM_MODE.INSPECT_MODE Then Return "Inspect"
+        ' A mode has many names and GetName gives any one of them, so the modes a form shows its record in are named here.
+        Select Case theMode
+            Case DATA_FORM_MODE.INSPECT_MODE : Return "Inspect"
+            Case DATA_FORM_MODE.ADD_MODE : Return "Add"
+            Case DATA_FORM_MODE.CHANGE_MODE : Return "Change"
+        End Select
         Dim name As String = [Enum].GetName(GetType(DATA_FORM_MODE), theMode)
         If name Is Nothing Then Return ""
         Dim u As String = name.ToUpperInvariant

@@ -37,7 +37,6 @@ Namespace TELTANORSystem.ConstantsAndStructures
             DATA_ENTRY_MODE_OFF = 0
             INIT = 0
             ROW_NOT_SELECTED = 0
-            SEARCH_MODE_OFF = 0
             ' The forms show a record read-only, offering Add and Change, in the null mode: the payables form is read-only
             ' only in the zero mode (CBool), the PO form offers Add only in the null mode, the RC form allows Add, Change and
             ' Delete only while its mode is Nothing, the PV form offers them only in mode 0, the TC form's Inspect sets mode 0.
@@ -175,6 +174,9 @@ Namespace TELTANORSystem.ConstantsAndStructures
             OPEN_MODE = 10
             ' 11: regular (record open)
             REGULAR_MODE = 11
+            ' 12: a mode no form is in: the RC results tell the open RC form of a deleted RC unless it is in this mode (the
+            ' form itself passes over add mode and another RC), so an RC being inspected is closed when it is deleted.
+            SEARCH_MODE_OFF = 12
         End Enum
 
         ''' <summary>Where a control puts its caption label.</summary>
