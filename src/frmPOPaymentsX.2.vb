@@ -193,7 +193,7 @@ Partial Public Class frmPOPaymentsX
                                                Mode, CurrPurchaseOrderRecord,
                                                CurrAccountLineNumber, CurrPOPaymentRecords, CurrPOPaymentRecord,
                                                CurrVendorRecord, CurrVendorAddtlAddresses, CurrAccountRecord,
-                                               CurrBalanceAtChangePoint, resetAmountsInChangeMode,
+                                               CurrBalance, resetAmountsInChangeMode,
                                                CurrDefaultDiscountPct, False, budgetAmount, isLastPaymentLine, isPaymentLinePriorToCFX)
                 End If
             Else

@@ -189,6 +189,21 @@ Public Class POPaymentTests
         End Try
     End Sub
 
+    ''' <summary>Add on a PO's second line, clicked in the grid, shows that line's balance (600.00 on PO 000779), not the first line's.</summary>
+    <Fact>
+    Public Sub PO_AddOnTheSecondLine_ShowsThatLinesBalance()
+        Dim f = AppHarness.MainForm()
+        AppHarness.ClearMessages()
+        Try
+            Dim frm = OpenPO(f, "779")
+            AppHarness.Run(Sub() frm.ActivateAccountLine(1))
+            Dim chg = AddOnLine(frm, 1)
+            Assert.Equal("$600.00", AppHarness.Run(Function() chg.qtbAcctBal.Text))
+        Finally
+            CloseForms()
+        End Try
+    End Sub
+
     <Fact>
     Public Sub PO_SaveAndStayThenSaveAndNext_SavesEachPaymentOnce()
         Dim f = AppHarness.MainForm()
