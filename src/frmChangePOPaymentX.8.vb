@@ -365,6 +365,8 @@ Partial Public Class frmChangePOPaymentX
     Private Sub ValidateNumericFields(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles qtbPayment.Validating, qtbLiquidate.Validating
         Dim qtbCurr As TELTANORTextBox = TryCast(sender, TELTANORTextBox)
         If qtbCurr Is Nothing Then Exit Sub
+        ' The discount is a percent and stays a plain number (FormatNumericFields passes it too).
+        If qtbCurr Is qtbDiscount Then Exit Sub
         Dim s As String
         Dim num As Double = 0
         Dim statusTag As Object = GetSelectedListItemTag(qcbStatus)

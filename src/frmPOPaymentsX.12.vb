@@ -197,6 +197,8 @@ Partial Public Class frmPOPaymentsX
     Private Sub lnkAllAttachments_Place(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         lnkAttachments.Parent.Controls.Add(lnkAllAttachments)
         lnkAllAttachments.Location = New System.Drawing.Point(lnkAttachments.Left, lnkAttachments.Bottom + 2)
+        ' Added last, it lies under the panel's other controls; in front it can be seen and clicked.
+        lnkAllAttachments.BringToFront()
     End Sub
     Private Sub lnkAllAttachments_LinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lnkAllAttachments.LinkClicked
         Dim frmFiles As New frmViewFiles

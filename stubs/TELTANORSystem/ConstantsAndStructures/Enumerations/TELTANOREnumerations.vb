@@ -359,10 +359,10 @@ Namespace TELTANORSystem.ConstantsAndStructures
             INACTIVE_TYPE = 3
         End Enum
 
-        ''' <summary>Kind of batch of a batch environment.</summary>
+        ''' <summary>Kind of batch of a batch environment; Disbursement is none of the program's environment kinds (BatchEnvironment.BatchTypes 0-2).</summary>
         Public Enum BatchType
             NONE = 0
-            Disbursement = 1
+            Disbursement = 3
         End Enum
 
         ''' <summary>Older names of the data form modes.</summary>

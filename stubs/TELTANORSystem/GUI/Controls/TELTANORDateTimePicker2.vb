@@ -36,6 +36,7 @@ Namespace TELTANORSystem.GUI.Controls
             AddHandler _box.TextChanged, AddressOf BoxTextChanged
             AddHandler _box.Enter, AddressOf BoxEnter
             AddHandler _box.Leave, AddressOf BoxLeave
+            AddHandler _box.Click, AddressOf BoxClick
             ShowValue()
             PlaceBox()
         End Sub
@@ -210,6 +211,12 @@ Namespace TELTANORSystem.GUI.Controls
 
         Private Sub BoxLeave(ByVal sender As Object, ByVal e As EventArgs)
             If _box.BackColor = BackColorOnFocus Then PaintBox()
+        End Sub
+
+        ''' <summary>A click past the typed digits puts the caret after them (at the start of a blank box), so a date is typed straight in.</summary>
+        Private Sub BoxClick(ByVal sender As Object, ByVal e As EventArgs)
+            Dim nextPos As Integer = _box.MaskedTextProvider.LastAssignedPosition + 1
+            If _box.SelectionLength = 0 AndAlso _box.SelectionStart > nextPos Then _box.SelectionStart = nextPos
         End Sub
 
         Protected Overrides Sub OnValueChanged(ByVal eventargs As EventArgs)
