@@ -170,8 +170,26 @@ Public Class POPaymentTests
                            End Sub)
             PayablesTests.Pump(300)
             Assert.Equal({"2", "$2.00", "$98.00"}, AppHarness.Run(Function() {chg.qtbDiscount.Text, chg.qlDiscountAmount.Text, chg.qlNetAmount.Text}))
+            ' The save formats the amounts and leaves the percent as it is.
+            AppHarness.Run(Sub() chg.tsbSaveandStay.PerformClick())
+            PayablesTests.Pump(1000)
+            Assert.Equal("2", AppHarness.Run(Function() chg.qtbDiscount.Text))
         Finally
             AppHarness.DialogHandler = Nothing
+            CloseForms()
+            AppHarness.Run(Sub() TELTANORSystem.Server.AppServer.Current.Table("PO_PAYMENT").RemoveAll(Function(l) l.StartsWith("05260007780001")))
+        End Try
+    End Sub
+
+    ''' <summary>A payment in a due-date (X) batch needs a payment due date, so choosing that batch unlocks it.</summary>
+    <Fact>
+    Public Sub PO_DueDateBatch_UnlocksThePaymentDue()
+        Dim f = AppHarness.MainForm()
+        Try
+            Dim chg = AddOnLine(OpenPO(f, "778"), 0)
+            AppHarness.Run(Sub() chg.qcbBatchNumber.SelectItemByString("0004", True, True, -1))
+            Assert.True(AppHarness.Run(Function() chg.qdpPaymentDue.Enabled))
+        Finally
             CloseForms()
         End Try
     End Sub
