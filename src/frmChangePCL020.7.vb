@@ -313,7 +313,7 @@ Partial Public Class frmChangePCL020
 			End If
 			' An empty liquidation or payment stays blank unless its fill-out flag is set. Any
 			' pass that does not match a flag clears it, so each flag works for one validation
-			' only. An empty discount is always formatted as $0.00.
+			' only. An empty discount is always formatted as 0.00.
 			If qtbCurr.Name = qtbLiquidate.Name AndAlso Not _fillOutLiq Then
 				If String.IsNullOrEmpty(qtbCurr.Text) = True Then
 					Exit Sub
@@ -337,7 +337,8 @@ Partial Public Class frmChangePCL020
 			If num = 0 Then
 				Double.TryParse(s, num)
 			End If
-			s = "$" & FormatNumericString(num, "#,##0.00")
+			' The discount is a percent: it is formatted as a plain number, without the dollar sign.
+			s = If(qtbCurr Is qtbDiscount, "", "$") & FormatNumericString(num, "#,##0.00")
 			qtbCurr.Text = s
 		End If
 	End Sub

@@ -1,6 +1,6 @@
 ''' <summary>
 ''' Approve / change due-date status (node AP): PV 000191 and 000192 of the tests' data lie in due-date batch 0004, due
-''' 08/20/2025, entered (no approval status yet).
+''' 08/20/2025, entered (no approval status yet); so does CL payment 000802 0001.
 ''' </summary>
 Public Class ApproveTests
     Implements IDisposable
@@ -102,6 +102,19 @@ Public Class ApproveTests
                                                   Return f.tsslStatus.Text
                                               End Function)
         Assert.Equal("No transactions have been selected to be changed", status)
+    End Sub
+
+    <Fact>
+    Public Sub CLPaymentOfLastYearsPayable_ShowsThePayablesAccount()
+        Dim f = AppHarness.MainForm()
+        ' CL 000802 0001 of the tests' data, in batch 0004, pays EP 000802 of FY 25 (account 0100004300001).
+        Criteria(f, "T", #8/1/2025#, #8/31/2025#)
+        AppHarness.Run(Sub()
+                           f.ucApproveTransaction.qchkPV.Checked = False
+                           f.ucApproveTransaction.qchkCL.Checked = True
+                       End Sub)
+        Assert.Equal("CL000802", Search(f))
+        Assert.Equal("0100004300001", AppHarness.Run(Function() CStr(f.ucApproveTransactionResults.qgResults.Rows(0).Cells("colAcctClass").Value).Replace("-", "").Trim))
     End Sub
 
     <Fact>

@@ -147,7 +147,24 @@ Public Class LBTests
         AppHarness.ClearMessages()
         AppHarness.Run(Sub() Click(frm.tsbDelete))
         Assert.DoesNotContain(AppHarness.Messages, Function(m) m.Contains("have not been saved"))
+        ' The main window's results are searched again at once and no longer list it.
+        Assert.Equal(0, AppHarness.Run(Function() AppHarness.MainForm().ucLiabilitesResults.qgResults.RowCount))
         Assert.Empty(Search(no, no))
+    End Sub
+
+    <Fact>
+    Public Sub ChangeOfALiabilityWhoseVendorIsOnHold_SaveAndStay_NamesTheLiability()
+        ' Vendor 000103 is on hold: the save warns, and the message still names the liability.
+        Dim no As String = SaveAndReturn(StartAdd("000103", "LB J36 ON HOLD", 5D))
+        Dim frm = Open(no)
+        AppHarness.Run(Sub()
+                           Click(frm.tsbChange)
+                           frm.qtbDescription.Text = "LB J36 ON HOLD CHANGED"
+                       End Sub)
+        AppHarness.ClearMessages()
+        AppHarness.Run(Sub() Click(frm.tsbSaveandStay))
+        Assert.Equal("Liability " & no & " successfully updated", AppHarness.LastMessage())
+        AppHarness.Run(Sub() frm.Close())
     End Sub
 
     <Fact>

@@ -260,6 +260,26 @@ Public Class PayablesTests
     End Sub
 
     <Fact>
+    Public Sub CL_NewPayment_DiscountBoxStartsAsAPlainPercent()
+        Dim f = AppHarness.MainForm()
+        CustomMessageBoxes.Install()
+        SelectNode(f, "CL")
+        SearchPayables(f, "000801")
+        OpenRow(f, 0)
+        Dim info As frmPCL020Info = OpenForm(Of frmPCL020Info)()
+        Try
+            AppHarness.Run(Sub() info.tsbAdd.PerformClick())
+            Pump()
+            Dim chg As frmChangePCL020 = OpenForm(Of frmChangePCL020)()
+            Assert.Equal("0.00", AppHarness.Run(Function() chg.qtbDiscount.Text))
+            AppHarness.Run(Sub() chg.Close())
+        Finally
+            AppHarness.Run(Sub() info.Close())
+            CustomMessageBoxes.Remove()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub CL_InspectAfterChange_OffersChangeAndAddAgain()
         Dim f = AppHarness.MainForm()
         SelectNode(f, "CL")

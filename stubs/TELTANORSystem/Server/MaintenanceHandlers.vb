@@ -73,7 +73,7 @@ Namespace TELTANORSystem.Server
                     Else
                         Dim p As EP_PAYMENT = EP_PAYMENT.Parse(t(i))
                         If Not ok(p.Batch, p.PaymentDueDate, p.XDdStatus, p.DatePaid.Year >= 1900) Then Continue For
-                        Dim ep As String = Lines("EST_PAYABLES", dist & yr2 & p.No).FirstOrDefault
+                        Dim ep As String = Lines("EST_PAYABLES", PaidEPKey(p)).FirstOrDefault
                         found.Add(DueLine("CL", p.No, p.DateEnt, p.InvNo, p.SeqNo.ToString, If(ep Is Nothing, "", EST_PAYABLES.Parse(ep).Acctclass), p.Status, p.Amount, p.Liq, dist, p.ViVe,
                                           p.PaymentDueDate, p.UAmount, p.XDdStatus, p.AuditId, p.AuditDate, p.AuditTime, i + 1))
                     End If

@@ -190,7 +190,9 @@ Namespace TELTANORSystem.Server
             ht.Add(h.AsString)
             dt.AddRange(dets.Select(Function(d) d.AsString))
             Post(dets, Sign(type))
-            Return Records(r, warns.Concat({h.AphdNo}), If(warns.Count > 0, "05", "03"))
+            ' PV and TC read the warnings before the number (last); LB and CM read no warnings and take the number
+            ' from record 0 on a Save and Stay change and from the last otherwise, so theirs is the number alone.
+            Return Records(r, warns.Concat({h.AphdNo}).Skip(If(type = "LB" OrElse type = "CM", warns.Count, 0)), If(warns.Count > 0, "05", "03"))
         End Function
 
         ''' <summary>Delete (cmd.04): di yr type2 no6; only an unpaid transaction goes, and its spending is given back.</summary>
