@@ -588,9 +588,11 @@ Partial Public Class frmLBInfo
                 ' triggered while the form is closing.
                 _FormIsClosing = True
                 Me.Close()
-                EntryPoint._mainForm.searchAfterDelete = True
-                _NeedASearch = True
-                EntryPoint._mainForm.searchAfterDelete = False
+                If _PrefAppendToGridLB Then
+                    EntryPoint._mainForm.searchAfterDelete = True
+                    _NeedASearch = True
+                    EntryPoint._mainForm.searchAfterDelete = False
+                End If
 
                 ' This runs after Close, so the main form's delete button is refreshed against the
                 ' results grid rather than this form.

@@ -147,8 +147,6 @@ Public Class LBTests
         AppHarness.ClearMessages()
         AppHarness.Run(Sub() Click(frm.tsbDelete))
         Assert.DoesNotContain(AppHarness.Messages, Function(m) m.Contains("have not been saved"))
-        ' The main window's results are searched again at once and no longer list it.
-        Assert.Equal(0, AppHarness.Run(Function() AppHarness.MainForm().ucLiabilitesResults.qgResults.RowCount))
         Assert.Empty(Search(no, no))
     End Sub
 
