@@ -110,7 +110,7 @@ Partial Public Class frmRevCash
                     End If
                 End If
                 'final catch:  No batch item selected (a-ok) 
-                If qcbBatchNumber.SelectedIndex < 1 Then
+                If qcbBatchNumber.SelectedIndex < 0 Then
                     strRetMsgTemp = "Batch must be selected.  "
                     strReturnedMsg += strRetMsgTemp
                     AddValidationError("", "Batch must be selected.", "", False, True)

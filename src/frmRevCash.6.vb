@@ -189,6 +189,8 @@ Partial Public Class frmRevCash
             If SaveData() Then
                 ' make sure everything is clean
                 IsDirty = False
+                ' the controls validated while the form closes must not mark it dirty again
+                _FormIsClosing = True
                 Me.Close()
             Else
                 ' to be here there was a problem saving, so make sure we can at least get the user to the menu

@@ -211,4 +211,32 @@ Public Class RCTests
         End Try
     End Sub
 
+    ''' <summary>Save and Return of a new payment closes the form without asking about unsaved changes.</summary>
+    <Fact>
+    Public Sub SaveAndReturn_ClosesTheFormWithoutTheUnsavedChangesQuestion()
+        Dim frm = StartAdd()
+        FillNew(frm, "RC J3 RETURN", "01-0000-4300-001", 5D)
+        AppHarness.ClearMessages()
+        Dim closed As Boolean = AppHarness.Run(Function()
+                                                   TCTests.Click(frm.tsbSaveandReturn)
+                                                   Return frm.IsDisposed
+                                               End Function)
+        Assert.True(closed, "Save gave: " & AppHarness.LastMessage())
+        Assert.DoesNotContain(AppHarness.Messages, Function(m) m.Contains("have not been saved"))
+    End Sub
+
+    ''' <summary>Batch 0001, the first open batch in the list, is taken by the save.</summary>
+    <Fact>
+    Public Sub TheFirstBatchInTheList_IsAcceptedOnSave()
+        Dim frm = StartAdd()
+        FillNew(frm, "RC J3 BATCH 0001", "01-0000-4300-001", 5D)
+        Try
+            AppHarness.Run(Sub() frm.qcbBatchNumber.SelectedIndex = 0)
+            Assert.StartsWith("0001", AppHarness.Run(Function() frm.qcbBatchNumber.Text))
+            SaveNew(frm)
+        Finally
+            AppHarness.Run(Sub() frm.Close())
+        End Try
+    End Sub
+
 End Class
