@@ -942,9 +942,8 @@ Public Class frmIncreaseRCBalance
         End If
 
         If _BatchData.booEnvironmentSet Then
-            ' Index 0 counts as no batch, so the first combo entry can never be the selected
-            ' batch.
-            If qcbBatchNumber.SelectedIndex <= 0 Then
+            ' No selection (-1) counts as no batch; the first open batch is entry 0.
+            If qcbBatchNumber.SelectedIndex < 0 Then
                 errorMsg &= "Batch must be selected.  "
             End If
         End If

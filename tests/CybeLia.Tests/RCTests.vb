@@ -75,7 +75,7 @@ Public Class RCTests
                                                   frm.qdpInvoiceDate.Value = New Date(2025, 9, 20)
                                                   frm.qacAccount.Text = "01-0000-9130-000"
                                                   frm.qtbAmount.Text = "250.00"
-                                                  If frm.qcbBatchNumber.Visible Then frm.qcbBatchNumber.SelectedIndex = Enumerable.Range(0, frm.qcbBatchNumber.Items.Count).First(Function(i) frm.qcbBatchNumber.Items(i).ToString.StartsWith("0003"))
+                                                  If frm.qcbBatchNumber.Visible Then frm.qcbBatchNumber.SelectedIndex = Enumerable.Range(0, frm.qcbBatchNumber.Items.Count).First(Function(i) frm.qcbBatchNumber.Items(i).ToString.StartsWith("0001"))
                                                   LBTests.Click(frm.tsbSaveandStay)
                                                   Return AppHarness.FormStatus(frm)
                                               End Function)
