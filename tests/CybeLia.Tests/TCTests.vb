@@ -155,15 +155,20 @@ Public Class TCTests
         grid.EditingControl.Text = text
     End Sub
 
+    ''' <summary>Add on the main window's TC node: the new claim's form.</summary>
+    Private Shared Function StartAdd() As CybeLia.frmTCInfo
+        Dim main = TCTests.Main()
+        Return AppHarness.Run(Function()
+                                  main.tvMain.SelectedNode = main.tvMain.Nodes.Find("TC", True)(0)
+                                  Click(main.tsbAdd)
+                                  Return CybeLia.modGlobal._TCData.TCForm
+                              End Function)
+    End Function
+
     <Fact>
     Public Sub PlainAdd_TypedLineIsSavedAndFoundBySearch()
         Reset()
-        Dim main = TCTests.Main()
-        Dim frm = AppHarness.Run(Function()
-                                     main.tvMain.SelectedNode = main.tvMain.Nodes.Find("TC", True)(0)
-                                     Click(main.tsbAdd)
-                                     Return CybeLia.modGlobal._TCData.TCForm
-                                 End Function)
+        Dim frm = StartAdd()
         AppHarness.Run(Sub()
                            frm.qtbDescription.Text = "J2 TYPED CLAIM"
                            frm.VendorNumber = "000101"
@@ -186,12 +191,7 @@ Public Class TCTests
     <Fact>
     Public Sub TypedLine_ShowsTheAccountsBalanceLessThePayment()
         Reset()
-        Dim main = TCTests.Main()
-        Dim frm = AppHarness.Run(Function()
-                                     main.tvMain.SelectedNode = main.tvMain.Nodes.Find("TC", True)(0)
-                                     Click(main.tsbAdd)
-                                     Return CybeLia.modGlobal._TCData.TCForm
-                                 End Function)
+        Dim frm = StartAdd()
         Dim balance As String = AppHarness.Run(Function()
                                                    frm.VendorNumber = "000101"
                                                    TypeCell(frm.qgTC, 0, "colAcctNumber", "0100005210001")
