@@ -46,9 +46,9 @@ Partial Public Class frmRevCash
             ' This entry has an empty line and message, so the tally at ShowErrors skips it.
             AddValidationError("", "", "", True, False)
 
-            If Not booAutonumberOn And _mode = DATA_FORM_MODE.EDIT_MODE Then
+            If Not booAutonumberOn And _mode = DATA_FORM_MODE.ADD_MODE Then
                 'when autonumber is set to false, a transaction number is required
-                'and when in edit mode (or Final Check Mode), the transaction number
+                'and when in add mode (or Final Check Mode), the transaction number
                 'has to be validated.  This check is here to make sure it is obtained 
                 'before the 2nd validation when the records are... 
                 'checked for existence in the database.  Kinda fuzzy (misty) about
@@ -69,7 +69,7 @@ Partial Public Class frmRevCash
 
                 End If 'If Not O.K.
 
-                'When in Edit Mode, the transaction number must be checked 
+                'When in Add Mode, the typed transaction number must be checked 
                 ' If it is a-ok, then allow to continue with save!
                 If strReturnedMsg = "" Then
                     ' booAutonumberOn is reused to hold the result of this check. A False result
@@ -129,9 +129,9 @@ Partial Public Class frmRevCash
                 UcVendorDisplay1.FocusVendorNumber()
             End If
             ' Not applies to the whole comparison, so this reads: any message so far, or
-            ' autonumber off in edit mode with booAutonumberOn still False. A non-numeric number
+            ' autonumber off in add mode with booAutonumberOn still False. A non-numeric number
             ' keeps it False, and so does a False from CheckTNXDoesNotExist.
-            If Not strReturnedMsg = "" Or Not booAutonumberOn And _mode = DATA_FORM_MODE.EDIT_MODE Then
+            If Not strReturnedMsg = "" Or Not booAutonumberOn And _mode = DATA_FORM_MODE.ADD_MODE Then
                 DisplayStatus(strReturnedMsg)
                 Return (Not VALIDATED)
             End If

@@ -101,6 +101,33 @@ Public Class RCTests
         Assert.StartsWith("000601|RC REIMB SEPT|", shown)
     End Sub
 
+    ''' <summary>A payment opened from the results is changed and saved (a fresh form reads no autonumber setting, and the check that a number is free is for a number typed in add mode).</summary>
+    <Fact>
+    Public Sub OpenedFromTheResults_AChangeIsSaved()
+        Dim added = StartAdd()
+        FillNew(added, "RC J3 OPENED", "01-0000-4300-001", 7D)
+        Dim no As String = SaveNew(added)
+        AppHarness.Run(Sub() added.Close())
+        Search(no, no)
+        Dim f = AppHarness.MainForm()
+        Dim frm = AppHarness.Run(Function()
+                                     f.ucRevCashPaymentsResults.qgResults.GoToRow(0)
+                                     f.ucRevCashPaymentsResults.GenerateRCInfo()
+                                     Return Application.OpenForms.OfType(Of CybeLia.frmRevCash).Last
+                                 End Function)
+        Try
+            Dim status As String = AppHarness.Run(Function()
+                                                      LBTests.Click(frm.tsbChange)
+                                                      frm.qtbDescription.Text = "RC J3 OPENED CHANGED"
+                                                      TCTests.Click(frm.tsbSaveandStay)
+                                                      Return AppHarness.FormStatus(frm)
+                                                  End Function)
+            Assert.Equal("Save succeeded", status)
+        Finally
+            AppHarness.Run(Sub() frm.Close())
+        End Try
+    End Sub
+
     ''' <summary>
     ''' Delete from the main toolbar: RC 000601 in the revolving batch (type R) is refused, RC 000690 (batch 0001) is deleted
     ''' on the server; a later search with fewer rows than the row that was current still lists its results.
