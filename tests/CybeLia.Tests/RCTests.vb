@@ -60,6 +60,26 @@ Public Class RCTests
         Return m.Groups(1).Value
     End Function
 
+    ''' <summary>Opens the first row of the RC results (as a double-click does); the payment form.</summary>
+    Private Shared Function OpenFirstResult() As CybeLia.frmRevCash
+        Dim f = AppHarness.MainForm()
+        Return AppHarness.Run(Function()
+                                  f.ucRevCashPaymentsResults.qgResults.GoToRow(0)
+                                  f.ucRevCashPaymentsResults.GenerateRCInfo()
+                                  Return Application.OpenForms.OfType(Of CybeLia.frmRevCash).Last
+                              End Function)
+    End Function
+
+    ''' <summary>Change, a new description, Save and Stay; the form's status.</summary>
+    Private Shared Function ChangeDescription(ByVal frm As CybeLia.frmRevCash, ByVal desc As String) As String
+        Return AppHarness.Run(Function()
+                                  LBTests.Click(frm.tsbChange)
+                                  frm.qtbDescription.Text = desc
+                                  TCTests.Click(frm.tsbSaveandStay)
+                                  Return AppHarness.FormStatus(frm)
+                              End Function)
+    End Function
+
     <Fact>
     Public Sub IncreaseOfTheBalance_IsSavedAsANewBalanceTransaction_FoundByASearch()
         Assert.Contains("000601/ ", Search("", ""))
@@ -89,11 +109,8 @@ Public Class RCTests
     <Fact>
     Public Sub OpeningAPayment_ShowsItsVendorAndLines()
         Assert.Equal({"000601/ "}, Search("000601", "000601").ToArray)
-        Dim f = AppHarness.MainForm()
+        Dim frm = OpenFirstResult()
         Dim shown As String = AppHarness.Run(Function()
-                                                 f.ucRevCashPaymentsResults.qgResults.GoToRow(0)
-                                                 f.ucRevCashPaymentsResults.GenerateRCInfo()
-                                                 Dim frm = Application.OpenForms.OfType(Of CybeLia.frmRevCash).Last
                                                  Dim text As String = frm.qtbTNXNo.Text & "|" & frm.qtbDescription.Text & "|" & frm.qgPV.RowCount
                                                  frm.Close()
                                                  Return text
@@ -109,20 +126,9 @@ Public Class RCTests
         Dim no As String = SaveNew(added)
         AppHarness.Run(Sub() added.Close())
         Search(no, no)
-        Dim f = AppHarness.MainForm()
-        Dim frm = AppHarness.Run(Function()
-                                     f.ucRevCashPaymentsResults.qgResults.GoToRow(0)
-                                     f.ucRevCashPaymentsResults.GenerateRCInfo()
-                                     Return Application.OpenForms.OfType(Of CybeLia.frmRevCash).Last
-                                 End Function)
+        Dim frm = OpenFirstResult()
         Try
-            Dim status As String = AppHarness.Run(Function()
-                                                      LBTests.Click(frm.tsbChange)
-                                                      frm.qtbDescription.Text = "RC J3 OPENED CHANGED"
-                                                      TCTests.Click(frm.tsbSaveandStay)
-                                                      Return AppHarness.FormStatus(frm)
-                                                  End Function)
-            Assert.Equal("Save succeeded", status)
+            Assert.Equal("Save succeeded", ChangeDescription(frm, "RC J3 OPENED CHANGED"))
         Finally
             AppHarness.Run(Sub() frm.Close())
         End Try
@@ -169,13 +175,7 @@ Public Class RCTests
             Assert.Empty(AppHarness.Messages)
             Assert.Contains(first & "/ ", AppHarness.Run(Function() f.ucRevCashPaymentsResults.qgResults.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("colItemNo").Value) & "/" & CStr(r.Cells("colTransType").Value)).ToList))
 
-            Dim status As String = AppHarness.Run(Function()
-                                                      LBTests.Click(frm.tsbChange)
-                                                      frm.qtbDescription.Text = "RC J3 CHANGED"
-                                                      TCTests.Click(frm.tsbSaveandStay)
-                                                      Return AppHarness.FormStatus(frm)
-                                                  End Function)
-            Assert.Equal("Save succeeded", status)
+            Assert.Equal("Save succeeded", ChangeDescription(frm, "RC J3 CHANGED"))
 
             AppHarness.Run(Sub() LBTests.Click(frm.tsbAdd))
             Dim second = AppHarness.Run(Function() Application.OpenForms.OfType(Of CybeLia.frmRevCash).Last)
@@ -185,10 +185,8 @@ Public Class RCTests
             AppHarness.Run(Sub() second.Close())
 
             Search(first, first)
+            Dim opened = OpenFirstResult()
             Dim shown As String = AppHarness.Run(Function()
-                                                     f.ucRevCashPaymentsResults.qgResults.GoToRow(0)
-                                                     f.ucRevCashPaymentsResults.GenerateRCInfo()
-                                                     Dim opened = Application.OpenForms.OfType(Of CybeLia.frmRevCash).Last
                                                      Dim text As String = opened.qtbDescription.Text & "|" & opened.qdpPaymentDue.Text
                                                      opened.Close()
                                                      Return text
