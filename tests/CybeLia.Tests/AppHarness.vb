@@ -24,6 +24,8 @@ Public NotInheritable Class AppHarness
 
     ''' <summary>The running main window; starts the program on first use.</summary>
     Public Shared Function MainForm() As CybeLia.frmMain
+        ' Once a step has held the UI thread past its time (or the start failed), every later test fails at once.
+        If _stuck IsNot Nothing Then Throw New TimeoutException("The UI thread is still held by an earlier step: " & _stuck)
         SyncLock _lock
             If _thread Is Nothing Then
                 ' Settings go to a folder of this run, so a test never reads a user's saved settings.
@@ -59,6 +61,7 @@ Public NotInheritable Class AppHarness
             If Not _thread.IsAlive Then Throw New Exception("The program ended before showing its main window")
             Thread.Sleep(50)
         Loop While Date.Now < until
+        _stuck = "the main window did not show"
         Throw New TimeoutException("The main window did not show")
     End Function
 
@@ -73,7 +76,6 @@ Public NotInheritable Class AppHarness
 
     ''' <summary>A step still running after two minutes fails its test instead of hanging the run.</summary>
     Private Shared Function RunOnUi(ByVal uiStep As [Delegate]) As Object
-        If _stuck IsNot Nothing Then Throw New TimeoutException("The UI thread is still held by an earlier step: " & _stuck)
         Dim f = MainForm()
         If Not f.InvokeRequired Then Return uiStep.DynamicInvoke()
         Dim ar = f.BeginInvoke(uiStep)
