@@ -324,6 +324,7 @@ Public Class PurchaseOrderInfo
 
         End While
 
+        UpdateSearchStatus()
         __ServerCallInProgress = False
         Call ServerCallInProgressLogger(strTemp, False, False)
         ' The value is always empty, here and on the early exit; balances are read from

@@ -202,6 +202,8 @@ Public Class POPaymentTests
             ' PO 000779's lines of 1,000.00 and 600.00 have nothing paid.
             Dim frm = OpenPO(f, "779")
             Assert.Equal({"1000.00", "600.00"}, AppHarness.Run(Function() frm.qgPOPayments.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("colBalance").Value)).ToArray))
+            ' The balances are read, so the main window no longer says PO is searching.
+            Assert.Equal("", AppHarness.Run(Function() f.tsslIndicator.Text))
         Finally
             CloseForms()
         End Try
