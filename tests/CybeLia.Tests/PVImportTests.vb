@@ -116,6 +116,46 @@ Public Class PVImportTests
         File.Delete(good)
     End Sub
 
+    ''' <summary>
+    ''' A saved import opens on the PV form with the header description typed on the import form, the line's invoice number
+    ''' and additional description in their own columns, and the software date as date entered.
+    ''' </summary>
+    <Fact>
+    Public Sub Import_SavedVoucherOpensWithItsFieldsInPlace()
+        Dim p As String = Path.Combine(Path.GetTempPath(), "e2-" & Process.GetCurrentProcess().Id & ".csv")
+        File.WriteAllLines(p, {",000101,00,E2 INV 7781,E2 PAPER SHIPPING,N,N,0100004300001,20250915,12.34,E2VENDORKEY,N,,N"})
+        WaitReady()
+        _boxes.Clear()
+        Dim f = AppHarness.MainForm()
+        Dim shown As String = AppHarness.Run(Function()
+                                                 f.tvMain.SelectedNode = f.tvMain.Nodes.Find("PVIMP", True)(0)
+                                                 f.ucPVImport.btnImport.PerformClick()
+                                                 Dim frm = CybeLia.My.MyProject.Forms.frmImportPV
+                                                 frm.qcbBatchNumber.SelectedIndex = frm.qcbBatchNumber.FindString("0001")
+                                                 frm.qtbHeaderDesc.Text = "E2 HEADER DESC"
+                                                 _pickFile = p
+                                                 frm.tsbImport.PerformClick()
+                                                 frm.tsbVerifyData.PerformClick()
+                                                 AppHarness.ClearMessages()
+                                                 frm.tsbSaveandReturn.PerformClick()
+                                                 Dim no As String = Text.RegularExpressions.Regex.Match(String.Join("|", _boxes.Concat(AppHarness.Messages)), "\b\d{6}\b").Value
+                                                 f.tvMain.SelectedNode = f.tvMain.Nodes.Find("PV", True)(0)
+                                                 f.ucPayvoucher.PVLoNumber.Text = no
+                                                 f.ucPayvoucher.PVHiNumber.Text = no
+                                                 f.tsmRetrieveData.PerformClick()
+                                                 Dim g = f.ucPayVoucherResults.qgResults
+                                                 g.CurrentCell = g.Rows(0).Cells("colPVNumber")
+                                                 f.ucPayVoucherResults.ShowPVDetail()
+                                                 Dim pv = CybeLia.PayVoucherInfo._frmPVInfoX
+                                                 Dim read As String = pv.qtbDescription.Text.Trim & "|" & CStr(pv.qgPV.Rows(0).Cells("colDescription").Value).Trim & "|" &
+                                                                      CStr(pv.qgPV.Rows(0).Cells("colDescription2").Value).Trim & "|" & CStr(g.Rows(0).Cells("colDateEntered").Value)
+                                                 pv.Close()
+                                                 Return read
+                                             End Function)
+        Assert.Equal("E2 HEADER DESC|E2 INV 7781|E2 PAPER SHIPPING|10/15/2025", shown)
+        File.Delete(p)
+    End Sub
+
     ''' <summary>Importing without choosing a batch is refused with the screen's own message, and nothing is read.</summary>
     <Fact>
     Public Sub Import_WithoutBatch_IsRefused()

@@ -325,4 +325,33 @@ Public Class PVTests
         IO.File.Delete(import)
     End Sub
 
+    ''' <summary>A line added to a saved voucher is listed after its old lines when the voucher is opened again.</summary>
+    <Fact>
+    Public Sub Change_AddedLineIsListedAfterTheOldLines()
+        Search("", "")
+        Dim no As String = AppHarness.Run(Function()
+                                              Dim frm = FillNewVoucher("E3 LINE ORDER", "0100004300001", "10.00")
+                                              TypeCell(frm.qgPV, 1, "colAcctNumber", "0100004400001")
+                                              TypeCell(frm.qgPV, 1, "colPayment", "20.00")
+                                              frm.tsbSaveandStay.PerformClick()
+                                              Dim n As String = frm.qtbPayvoucher.Text.Trim
+                                              frm.Close()
+                                              Return n
+                                          End Function)
+        Search(no, no)
+        AppHarness.Run(Sub()
+                           Dim frm = Open(no)
+                           frm.tsbChange.PerformClick()
+                           TypeCell(frm.qgPV, 2, "colAcctNumber", "0100005800001")
+                           TypeCell(frm.qgPV, 2, "colPayment", "30.00")
+                           frm.tsbSaveandReturn.PerformClick()
+                       End Sub)
+        Search(no, no)
+        AppHarness.Run(Sub()
+                           Dim frm = Open(no)
+                           Assert.Equal({"01-0000-4300-001 10.00", "01-0000-4400-001 20.00", "01-0000-5800-001 30.00"}.ToList, Lines(frm))
+                           frm.Close()
+                       End Sub)
+    End Sub
+
 End Class

@@ -227,7 +227,7 @@ Namespace TELTANORSystem.Server
             Return Records(r, rows, emptyInfo:="No import rows were sent")
         End Function
 
-        ''' <summary>16.02: saves the last verified import as pay vouchers (rows with one PV number, or one vendor and description, form one PV).</summary>
+        ''' <summary>16.02: saves the last verified import as pay vouchers (rows with one PV number, or one vendor and description, form one PV), described by the import's header description when given and entered on the year's software date.</summary>
         Private Function SaveImport(ByVal r As ServerRequest) As List(Of ServerReply)
             If _importRows Is Nothing OrElse _importRows.Count = 0 Then Return Answer(r, "04", "Nothing has been verified")
             If _importRows.Any(Function(x) Trim(Mid(x, 238, 20)) <> "") Then Return Answer(r, "04", "The import has errors; correct them and verify again")
@@ -238,8 +238,8 @@ Namespace TELTANORSystem.Server
                 Dim h As New D_AP_HEADER("")
                 h.AphdDiNo = dist : h.AphdYrNo = yr2 : h.AphdType = "PV" : h.AphdDist = dist : h.AphdYear = yr2 : h.AphdBatch = batch
                 h.AphdNo = If(Trim(Left(first, 6)) <> "", Z(Left(first, 6), 6), NextNumber(dist, yr2, "PV", Headers().Where(Function(x) x.AphdDiNo = dist AndAlso x.AphdYrNo = yr2 AndAlso x.AphdType = "PV").Select(Function(x) x.AphdNo)))
-                h.AphdViDi = dist : h.AphdViVe = Mid(first, 7, 6) : h.AphdVeAddrNo = Z(Mid(first, 13, 2), 2) : h.AphdViInv = Trim(Mid(first, 15, 30))
-                h.AphdDateEnt = Date.Today : h.AphdInvDate = ToDate(Mid(first, 111, 8)) : h.AphdPaymentDueDate = ToDate(Mid(first, 155, 8))
+                h.AphdViDi = dist : h.AphdViVe = Mid(first, 7, 6) : h.AphdVeAddrNo = Z(Mid(first, 13, 2), 2) : h.AphdViInv = If(Trim(Mid(_importHeader, 20, 30)) <> "", Trim(Mid(_importHeader, 20, 30)), Trim(Mid(first, 15, 30)))
+                h.AphdDateEnt = ToDate(Mid(Lines("SOFTDATE", yr2).FirstOrDefault, 3, 8)) : h.AphdInvDate = ToDate(Mid(first, 111, 8)) : h.AphdPaymentDueDate = ToDate(Mid(first, 155, 8))
                 h.AphdSeparateCheckFlag = Mid(first, 154, 1) : h.AphdHoldFlag = " " : h.AphdMileageFlag = "N" : h.AphdRefDist = dist : h.AphdRefType = "PV" : h.AphdRefYear = yr2
                 h.AphdAuditDate = Date.Today : h.AphdAuditTime = NowTime() : h.AphdAuditId = AuditUser()
                 Dim n As Integer = 0
@@ -249,7 +249,7 @@ Namespace TELTANORSystem.Server
                     d.ApdtDiNo = dist : d.ApdtYrNo = yr2 : d.ApdtType = "PV" : d.ApdtNo = h.AphdNo : d.ApdtDist = dist : d.ApdtYear = yr2 : d.ApdtSeqNo = n
                     d.ApdtAcctclass = Trim(Mid(row, 47, 64)) : d.ApdtAmount = CDec(Val(Trim(Mid(row, 119, 15)))) : d.Apdt1099 = Mid(row, 45, 1) : d.ApdtUFlag = If(Mid(row, 46, 1) = " ", "N", Mid(row, 46, 1))
                     d.ApdtDiscountFlag = If(Mid(row, 188, 1) = "Y", "Y", "N") : d.ApdtViDi = dist : d.ApdtViVe = h.AphdViVe : d.ApdtViInv = h.AphdViInv
-                    d.ApdtCustomerAcct = Trim(Mid(row, 134, 20)) : d.ApdtAddtlDesc = Trim(Mid(row, 189, 30)) : d.ApdtRefDist = dist : d.ApdtRefType = "PV" : d.ApdtRefYear = yr2
+                    d.ApdtAddtlDesc = Trim(Mid(row, 15, 30)) : d.ApdtCustomerAcct = Trim(Mid(row, 189, 30)) : d.ApdtRefDist = dist : d.ApdtRefType = "PV" : d.ApdtRefYear = yr2
                     d.ApdtWrNo = "00000000" : d.ApdtOverrideTrans = "N" : d.ApdtAuditId = AuditUser()
                     Table("D_AP_DETAIL").Add(d.AsString)
                     Post({d}, 1)

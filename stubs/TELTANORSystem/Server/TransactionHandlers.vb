@@ -176,9 +176,12 @@ Namespace TELTANORSystem.Server
             If h.AphdDateEnt.Year < 1900 Then h.AphdDateEnt = Date.Today
             h.AphdAuditDate = Date.Today : h.AphdAuditTime = NowTime()
             If Trim(h.AphdAuditId) = "" Then h.AphdAuditId = AuditUser()
+            ' Lines keep the sequence number they came with; new lines (sequence 0) are numbered after the highest.
+            Dim seq As Integer = dets.Max(Function(d) d.ApdtSeqNo)
             For n As Integer = 0 To dets.Count - 1
                 With dets(n)
-                    .ApdtDiNo = h.AphdDiNo : .ApdtYrNo = h.AphdYrNo : .ApdtType = type : .ApdtNo = h.AphdNo : .ApdtSeqNo = n + 1
+                    .ApdtDiNo = h.AphdDiNo : .ApdtYrNo = h.AphdYrNo : .ApdtType = type : .ApdtNo = h.AphdNo
+                    If .ApdtSeqNo = 0 Then seq += 1 : .ApdtSeqNo = seq
                     ' A line no warrant has paid yet carries warrant number zero.
                     If Trim(.ApdtWrNo) = "" Then .ApdtWrNo = "00000000"
                 End With
