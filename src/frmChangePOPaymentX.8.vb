@@ -717,10 +717,12 @@ Partial Public Class frmChangePOPaymentX
         Timer1.Enabled = True
     End Sub
 
-    ''' <summary>Saves as Save All and Return does, then the payments form opens the add screen of its next account line.</summary>
+    ''' <summary>Saves as Save All and Return does, the payments form staying in add mode, then it opens the add screen of its next account line.</summary>
     Private Sub tsbSaveAndNext_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsbSaveAndNext.Click, tsmSaveAndNext.Click
         Dim f As frmPOPaymentsX = TryCast(CallingForm, frmPOPaymentsX)
+        If f IsNot Nothing Then f._StayInAddMode = (Mode = DATA_FORM_MODE.ADD_MODE AndAlso Not f.LastAccountLine)
         SaveAllAndReturn()
+        If f IsNot Nothing Then f._StayInAddMode = False
         If _FormClosing AndAlso f IsNot Nothing AndAlso Not f.LastAccountLine Then
             f.CurrAccountLineNumber += 1
             f.SelectNextLine()

@@ -249,7 +249,7 @@ Public Class POPaymentTests
         End Try
     End Sub
 
-    ''' <summary>Save and Next on a PO's first line saves its payment and opens the add screen of the second line.</summary>
+    ''' <summary>Save and Next on a PO's first line saves its payment and opens the add screen of the second line, where the next payment is saved.</summary>
     <Fact>
     Public Sub PO_SaveAndNextFromTheFirstLine_OpensTheNextLinesAddScreen()
         Dim f = AppHarness.MainForm()
@@ -265,10 +265,16 @@ Public Class POPaymentTests
             Dim nextChg = PayablesTests.OpenForm(Of frmChangePOPaymentX)()
             Assert.NotSame(chg, nextChg)
             Assert.Equal({2, 1}, AppHarness.Run(Function() {frm.CurrAccountLineNumber, frm.qgPOPayments.CurrentCell.RowIndex}))
+            ' The next screen is an add screen: its payment is typed and saved.
+            Assert.Equal(TELTANORSystem.ConstantsAndStructures.TELTANOREnumerations.DATA_FORM_MODE.ADD_MODE, AppHarness.Run(Function() nextChg.Mode))
+            FillPayment(nextChg, "P", "J32 INV 780-NEXT2", "20.00")
+            AppHarness.Run(Sub() nextChg.tsbSaveAllAndReturn.PerformClick())
+            PayablesTests.Pump(1000)
+            Assert.Contains(Tuple.Create("0002", 20.0), ServerPayments("000780"))
         Finally
             AppHarness.DialogHandler = Nothing
             CloseForms()
-            AppHarness.Run(Sub() TELTANORSystem.Server.AppServer.Current.Table("PO_PAYMENT").RemoveAll(Function(l) l.StartsWith("05260007800001")))
+            AppHarness.Run(Sub() TELTANORSystem.Server.AppServer.Current.Table("PO_PAYMENT").RemoveAll(Function(l) l.Contains("J32 INV 780-NEXT")))
         End Try
     End Sub
 
