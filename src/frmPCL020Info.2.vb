@@ -219,7 +219,9 @@ Partial Public Class frmPCL020Info
                 Catch ex As Exception
                 End Try
             End If
-            _frmChangePCL020.DisplayData()
+            ' A reused dialog keeps the lists of the mode it was opened in, so its lists and balance are
+            ' read again for this line's mode before it is shown.
+            _frmChangePCL020.DisplayData(True)
 
             Try
                 ' The flag is set before ShowForm and stays set even if ShowForm throws.

@@ -13,6 +13,8 @@ Partial Public Class frmPCL020Info
         If ChangeMenuItem.Enabled Then
             DisplayStatus("")
             Me.Mode = TELTANORSystem.ConstantsAndStructures.TELTANOREnumerations.DATA_FORM_MODE.CHANGE_MODE
+            ' A line dialog already open (in Inspect) is opened again on its line in change mode.
+            If _ChangeFormShowing Then ShowEMPaymentMaintenanceScreen()
         End If
     End Sub
     Private Sub tsbInspect_Click(ByVal sender As Object, ByVal e As EventArgs) Handles tsbInspect.Click, InspectMenuItem.Click

@@ -260,6 +260,37 @@ Public Class PayablesTests
     End Sub
 
     <Fact>
+    Public Sub CL_LineOpenedInInspect_ThenChange_OffersThePaymentTypesAndSaves()
+        Dim f = AppHarness.MainForm()
+        CustomMessageBoxes.Install()
+        SelectNode(f, "CL")
+        SearchPayables(f, "000802")
+        OpenRow(f, 0)
+        Dim info As frmPCL020Info = OpenForm(Of frmPCL020Info)()
+        Try
+            ' A click on line 2 (a partial payment in open batch 0001) opens it in Inspect; Options > Change then turns that
+            ' open dialog to Change, with the payment types listed and the line's own selected.
+            AppHarness.Run(Sub()
+                               Dim r As Drawing.Rectangle = info.qgPV.GetCellDisplayRectangle(1, 1, False)
+                               GetType(Control).GetMethod("OnMouseClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).
+                                   Invoke(info.qgPV, New Object() {New MouseEventArgs(MouseButtons.Left, 1, r.X + 2, r.Y + 2, 0)})
+                           End Sub)
+            Pump()
+            Dim chg As frmChangePCL020 = OpenForm(Of frmChangePCL020)()
+            AppHarness.Run(Sub() UserClicks.Click(info.ChangeMenuItem))
+            Pump()
+            Assert.Equal("P", AppHarness.Run(Function() CStr(chg.qcbStatus.GetSelectedListItemTag)))
+            AppHarness.Run(Sub() chg.tsbSaveandStay.PerformClick())
+            Pump()
+            Assert.Equal("Payment Saved", LastShown("Change Payables Payments (CL)"))
+            AppHarness.Run(Sub() chg.Close())
+        Finally
+            AppHarness.Run(Sub() info.Close())
+            CustomMessageBoxes.Remove()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub CL_NewPayment_DiscountBoxStartsAsAPlainPercent()
         Dim f = AppHarness.MainForm()
         CustomMessageBoxes.Install()
