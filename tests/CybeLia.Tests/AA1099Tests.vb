@@ -72,6 +72,17 @@ Public Class AA1099Tests
         End Try
     End Sub
 
+    ''' <summary>The account column shows each line's account as its heading lays it out (FD-RESC-OBJT-STE), not as raw digits.</summary>
+    <Fact>
+    Public Sub AccountColumn_ShowsTheAccountsFormatted()
+        Dim frm = Retrieve("12390")
+        Try
+            Assert.Equal("01-0000-5800-001,01-0000-5800-001", AppHarness.Run(Function() String.Join(",", frm.grdMain.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(2).FormattedValue)))))
+        Finally
+            AppHarness.Run(Sub() frm.Close())
+        End Try
+    End Sub
+
     <Fact>
     Public Sub UnknownWarrant_SaysSoAndOpensNoForm()
         Dim before As Integer = AppHarness.Run(Function() Application.OpenForms.OfType(Of CybeLia.frmAAUpdate).Count)

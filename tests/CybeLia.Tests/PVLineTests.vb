@@ -38,4 +38,34 @@ Public Class PVLineTests
                        End Sub)
     End Sub
 
+    ''' <summary>
+    ''' A line typed into the row for adding of a voucher of 1099 vendor 000102 (1099 preset 7, use-tax default N) shows
+    ''' its number, the 1099 flag 7 and the use-tax default, and is saved with them: the grid presets the row for adding
+    ''' when the user adds the line before it.
+    ''' </summary>
+    <Fact>
+    Public Sub NewRow_OfA1099Vendor_CarriesAndSavesThe1099FlagAndUseTaxDefault()
+        Dim f = TCTests.Main()
+        AppHarness.Run(Sub()
+                           f.tvMain.SelectedNode = f.tvMain.Nodes.Find("PV", True)(0)
+                           f.tsbAdd.PerformClick()
+                           Dim frm = CybeLia.PayVoucherInfo._frmPVInfoX
+                           frm.VendorNumber = "000102"
+                           frm.qtbDescription.Text = "J1 LINE 1099"
+                           frm.qcbBatchNumber.SelectedIndex = frm.qcbBatchNumber.FindString("0001")
+                           Dim g = frm.qgPV
+                           g.Focus()
+                           For Each cell In {Tuple.Create(0, "colAcctNumber", "0100005800001"), Tuple.Create(0, "colPayment", "10.00"), Tuple.Create(1, "colAcctNumber", "0100004300001"), Tuple.Create(1, "colPayment", "20.00")}
+                               g.CurrentCell = g.Rows(cell.Item1).Cells(cell.Item2)
+                               g.BeginEdit(True)
+                               g.EditingControl.Text = cell.Item3
+                               g.EndEdit()
+                           Next
+                           Assert.Equal({"2", "7", "N"}, {CStr(g.Rows(1).HeaderCell.Value), CStr(g.Rows(1).Cells("col1099Flag").Value), Left(CStr(g.Rows(1).Cells("colUseTaxFlag").Value), 1)})
+                           frm.tsbSaveandStay.PerformClick()
+                           Dim saved = frm.CurrPVRecord.DetailRecords.Single(Function(d) d.Value.ApdtAmount = 20)
+                           Assert.Equal({"7", "N"}, {saved.Value.Apdt1099, saved.Value.ApdtUFlag})
+                       End Sub)
+    End Sub
+
 End Class

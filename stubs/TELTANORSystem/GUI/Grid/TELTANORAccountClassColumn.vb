@@ -51,6 +51,15 @@ Namespace TELTANORSystem.GUI.Controls
             MyBase.Paint(graphics, clipBounds, cellBounds, rowIndex, cellState, value, formattedValue, errorText, cellStyle, advancedBorderStyle, paintParts)
         End Sub
 
+        ''' <summary>The account shown with the delimiters of the account layout the form set up for the grid (its GlobalAccountClass); the value keeps the account as it was put.</summary>
+        Protected Overrides Function GetFormattedValue(ByVal value As Object, ByVal rowIndex As Integer, ByRef cellStyle As DataGridViewCellStyle, ByVal valueTypeConverter As ComponentModel.TypeConverter,
+                                                       ByVal formattedValueTypeConverter As ComponentModel.TypeConverter, ByVal context As DataGridViewDataErrorContexts) As Object
+            Dim shown As Object = MyBase.GetFormattedValue(value, rowIndex, cellStyle, valueTypeConverter, formattedValueTypeConverter, context)
+            Dim grid As TELTANORGridNET = TryCast(DataGridView, TELTANORGridNET)
+            If grid Is Nothing OrElse grid.GlobalAccountClass.FldCount = 0 OrElse Not TypeOf shown Is String OrElse CStr(shown).Trim = "" Then Return shown
+            Return grid.GlobalAccountClass.FormatAcct(CStr(shown))
+        End Function
+
         Public Overrides Sub InitializeEditingControl(ByVal rowIndex As Integer, ByVal initialFormattedValue As Object, ByVal dataGridViewCellStyle As DataGridViewCellStyle)
             ' Mono's text box cell puts an editing control of its own in place of this one, so there only the checks of DataGridViewCell are wanted
             If Type.GetType("Mono.Runtime") Is Nothing Then

@@ -599,8 +599,13 @@ Namespace TELTANORSystem.GUI.Controls
             Return MyBase.CommitEdit(DataGridViewDataErrorContexts.Commit)
         End Function
 
-        ''' <summary>Begins editing the current cell; its editor takes the focus, as the Windows grid gives it (Mono leaves the focus where it was).</summary>
+        ''' <summary>
+        ''' Begins editing the current cell; its editor takes the focus, as the Windows grid gives it (Mono leaves the focus where it was).
+        ''' In the RowsAdded raised for a row the user added the current cell is the row for adding, where the Windows grid still edits the
+        ''' user's cell: no edit is begun there (Mono would make the row for adding a row of the grid when the current cell leaves it).
+        ''' </summary>
         Public Overrides Function BeginEdit(ByVal selectAll As Boolean) As Boolean
+            If _raisingUserRowsAdded Then Return True
             If Not MyBase.BeginEdit(selectAll) Then Return False
             If EditingControl IsNot Nothing AndAlso Not EditingControl.Focused Then EditingControl.Focus()
             Return True
@@ -615,7 +620,26 @@ Namespace TELTANORSystem.GUI.Controls
             MyBase.OnCellFormatting(e)
         End Sub
 
+        Private _rowForAdding As DataGridViewRow
+        Private _raisingUserRowsAdded As Boolean
+
+        ''' <summary>
+        ''' Mono raises UserAddedRow with the row for adding each time the current cell comes into it, also when the user's edit
+        ''' of that row made it a row of the grid and a new row for adding came below, but never RowsAdded for the row the user
+        ''' added. It is raised here, as the Windows grid raises it: with the index of the new row for adding (one past the row
+        ''' added), while the user's cell is still being edited (see BeginEdit). Rows of a bound grid come from its list.
+        ''' </summary>
         Protected Overrides Sub OnUserAddedRow(ByVal e As DataGridViewRowEventArgs)
+            Dim added As Boolean = DataSource Is Nothing AndAlso _rowForAdding IsNot Nothing AndAlso _rowForAdding IsNot e.Row AndAlso _rowForAdding.DataGridView Is Me AndAlso Not _rowForAdding.IsNewRow
+            _rowForAdding = e.Row
+            If added Then
+                _raisingUserRowsAdded = True
+                Try
+                    OnRowsAdded(New DataGridViewRowsAddedEventArgs(e.Row.Index, 1))
+                Finally
+                    _raisingUserRowsAdded = False
+                End Try
+            End If
             MyBase.OnUserAddedRow(e)
             RaiseEvent Dirty("RowAdded")
         End Sub
