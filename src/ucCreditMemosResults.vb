@@ -281,6 +281,8 @@ Public Class ucCreditMemosResults
                             End If
                         End If
                     Next
+                    ' Putting the memo's own 1099 codes back is part of the load, not an edit.
+                    .ClearDirtyFlag()
                     CloseProgress()
                 End With
             Catch ex As Exception

@@ -765,8 +765,12 @@ Partial Public Class ucVendorDisplay
                 CurrVendorRecord.HoldMessage = ""
             End If
             ' A new search runs only when the cached search data belongs to another vendor. The
-            ' search key is built from UserDiNo, not from the DiNo property.
-            If _VendorData._SearchData.VendorNumber Is Nothing OrElse _VendorData._SearchData.VendorNumber <> CurrVendorRecord.Value.No Then DoVendorSearch(UserDiNo & CurrVendorRecord.Value.No)
+            ' search key is built from UserDiNo, not from the DiNo property. The search hands
+            ' VendorInfo's address back to the form, so it is given the address on screen first.
+            If _VendorData._SearchData.VendorNumber Is Nothing OrElse _VendorData._SearchData.VendorNumber <> CurrVendorRecord.Value.No Then
+                _VendorData.VendorAddress = VendorAddress
+                DoVendorSearch(UserDiNo & CurrVendorRecord.Value.No)
+            End If
             ' The EFT text is shown only when the search data now matches this vendor. Otherwise
             ' lblEftCode stays blank from the top of this method.
             If Not _VendorData._SearchData.VendorNumber Is Nothing AndAlso _VendorData._SearchData.VendorNumber = CurrVendorRecord.Value.No Then

@@ -164,13 +164,19 @@ Public Class CMTests
         CloseForm(frm)
     End Sub
 
+    ''' <summary>A memo only viewed closes without asking about changes, with lines of 1099 code N (450) or 7 (460, vendor 000102).</summary>
     <Fact>
     Public Sub MemoOnlyViewed_ClosesWithoutAskingAboutChanges()
         Reset()
-        Search("450", "450")
-        Dim frm = Open("000450")
-        AppHarness.Run(Sub() frm.ExitMenuItem.PerformClick())
-        Assert.False(AppHarness.Run(Function() frm.Visible))
+        Search("450", "460")
+        Dim codes As New List(Of String)
+        For Each cmNo As String In {"000450", "000460"}
+            Dim frm = Open(cmNo)
+            codes.Add(AppHarness.Run(Function() Convert.ToString(frm.qgCM.Rows(0).Cells("col1099").Value)))
+            AppHarness.Run(Sub() frm.ExitMenuItem.PerformClick())
+            Assert.False(AppHarness.Run(Function() frm.Visible))
+        Next
+        Assert.Equal({"N", "7"}, codes)
         Assert.DoesNotContain(AppHarness.Messages, Function(m) m.Contains("have not been saved"))
     End Sub
 

@@ -240,6 +240,46 @@ Public Class PVTests
         Assert.Equal({"DELTA TRAVEL SERVICES" & vbCrLf & "5 DELTA RD" & vbCrLf & "RIVERTON CA 95030", "DELTA TRAVEL - REMIT" & vbCrLf & "PO BOX 450" & vbCrLf & "RIVERTON CA 95031"}, shown)
     End Sub
 
+    ''' <summary>
+    ''' The vendor lookup, with another vendor in the box: vendor 000104 address 02 picked there stays selected, and the
+    ''' saved voucher carries address 02.
+    ''' </summary>
+    <Fact>
+    Public Sub VendorLookup_PickedAddressIsKeptAndSaved()
+        Search("", "")
+        Dim frm As CybeLia.frmPVInfoX = Nothing
+        Dim lookup As Form = AppHarness.Run(Function()
+                                                frm = FillNewVoucher("J2 LOOKUP ADDRESS", "0100005800001", "12.00")
+                                                frm.UcVendorDisplay1.qbtnVendorLookup.PerformClick()
+                                                Return Application.OpenForms.Cast(Of Form).First(Function(x) x.Text = "Vendor Lookup")
+                                            End Function)
+        AppHarness.Run(Sub()
+                           Dim g = AppHarness.AllControls(lookup).OfType(Of DataGridView).First
+                           g.CurrentCell = g.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells("Vendor").Value) = "000104" AndAlso CStr(r.Cells("Address").Value) = "02").Cells(0)
+                           lookup.AcceptButton.PerformClick()
+                       End Sub)
+        ' The lookup's worker hands the pick to the vendor box, which loads the vendor.
+        For i As Integer = 1 To 100
+            If AppHarness.Run(Function() frm.VendorNumber = "000104" AndAlso Not CybeLia.EntryPoint.__ServerCallInProgress AndAlso Not Environment.StackTrace.Contains("DoEvents")) Then Exit For
+            Threading.Thread.Sleep(100)
+        Next
+        Dim newNo As String = AppHarness.Run(Function()
+                                                 Assert.Equal("000104/02", frm.VendorNumber & "/" & frm.VendorAddress)
+                                                 frm.tsbSaveandStay.PerformClick()
+                                                 Dim no As String = frm.qtbPayvoucher.Text.Trim
+                                                 frm.Close()
+                                                 Return no
+                                             End Function)
+        Assert.Matches("^\d{6}$", newNo)
+        Search(newNo, newNo)
+        Assert.Equal("02", AppHarness.Run(Function()
+                                              Dim saved = Open(newNo)
+                                              Dim address As String = saved.VendorAddress
+                                              saved.Close()
+                                              Return address
+                                          End Function))
+    End Sub
+
     ''' <summary>Export writes the lines shown to the CSV file the user picks: one row per line with the PV, vendor, account and amount.</summary>
     <Fact>
     Public Sub Export_CsvHoldsTheLinesShown()
