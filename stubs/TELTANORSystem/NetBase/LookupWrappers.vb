@@ -158,11 +158,12 @@ Namespace TELTANORSystem.TELTANORNetBase
         Private Shared Sub Picked(ByVal r As DataRow)
             If DontReturnVendor Then Exit Sub
             _address = If(ReturnVendorAddress AndAlso CStr(r("Address")).Trim <> "", CStr(r("Address")).Trim, "0")
-            _vendor = CStr(r("Vendor")).Trim
+            ' Returned as district and vendor number, of which the callers keep characters 3 to 8.
+            _vendor = Right("00" & Trim(UserDI), 2) & CStr(r("Vendor")).Trim
             RaiseEvent ReturnVendor(_vendor, _address)
         End Sub
 
-        ''' <summary>The chosen vendor number, or "" while none has been chosen.</summary>
+        ''' <summary>The chosen district and vendor number (di2 vendor6), or "" while none has been chosen.</summary>
         Public Shared ReadOnly Property VendorReturned As String
             Get
                 Return _vendor
