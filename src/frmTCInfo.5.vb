@@ -754,6 +754,7 @@ Partial Public Class frmTCInfo
                 If qgTC.GetCellValue(5, Line) Is Nothing OrElse qgTC.GetCellValue(5, Line).Equals(DBNull.Value) Then
                     If AP_DETAIL(APDetailCount).ApdtUFlag = "Y" Then
                         MsgBox("UseTax value needed on line " & (Line + 1).ToString(), MsgBoxStyle.Exclamation, "Save")
+                        EndCancelledSave()
                         Exit Sub
                     Else
                         AP_DETAIL(APDetailCount).ApdtUAmount = 0
@@ -790,6 +791,7 @@ Partial Public Class frmTCInfo
                             If MsgBox("Vendor NOT set up for 1099s." & vbNewLine &
                             "Override Vendor?", MsgBoxStyle.YesNo Or MsgBoxStyle.Question, "1099 not set up") = MsgBoxResult.No Then
                                 DisplayStatus("Vendor NOT set up for 1099s.")
+                                EndCancelledSave()
                                 Exit Sub
                             Else
                                 booOverrided1099 = True
@@ -991,6 +993,17 @@ Partial Public Class frmTCInfo
             ClearDirtyFlag()
         End If
 
+    End Sub
+
+    ''' <summary>
+    ''' A save stopped after its header was sent lets go of the server call it started, as the end of the save
+    ''' does, so the next save does not wait for it.
+    ''' </summary>
+    Private Sub EndCancelledSave()
+        RemoveHandler EntryPoint._SCB.NotifyReceiveComplete, AddressOf ProcessTCInfo
+        RemoveHandler EntryPoint._SCB.NotifyServerTimeout, AddressOf HandleTimeout
+        _IsProcessing = False
+        EntryPoint.__ServerCallInProgress = False
     End Sub
 
 #End Region

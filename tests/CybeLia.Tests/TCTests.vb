@@ -227,6 +227,31 @@ Public Class TCTests
         Assert.DoesNotContain(Search("", ""), Function(r) r.EndsWith("|J2 OVERDRAWN CLAIM"))
     End Sub
 
+    ''' <summary>No to "Vendor NOT set up for 1099s" stops the save; the next save goes through (it waited for ever for the stopped one).</summary>
+    <Fact>
+    Public Sub SaveStoppedAtThe1099Question_NextSaveGoesThrough()
+        Reset()
+        Dim frm = StartAdd()
+        AppHarness.Answers.Enqueue(DialogResult.No)
+        AppHarness.Run(Sub()
+                           frm.qtbDescription.Text = "J2 CLAIM AFTER NO"
+                           frm.VendorNumber = "000101"
+                           TypeCell(frm.qgTC, 0, "colAcctNumber", "0100005200001")
+                           TypeCell(frm.qgTC, 0, "colPayment", "15.00")
+                           frm.qgTC.CurrentCell = frm.qgTC.Rows(0).Cells("colUseTax")
+                           ' The blank 1099 code the form gives a line of a vendor not set up for 1099s.
+                           frm.qgTC.Rows(0).Cells("col1099").Value = " "
+                           Click(frm.tsbSaveandStay)
+                       End Sub)
+        Assert.Contains("Vendor NOT set up for 1099s.", FormMessages())
+        AppHarness.Run(Sub()
+                           frm.qgTC.Rows(0).Cells("col1099").Value = "N"
+                           Click(frm.tsbSaveandReturn)
+                       End Sub)
+        Assert.Contains(AppHarness.Messages, Function(m) m.Contains("successfully added"))
+        Assert.Contains(Search("", ""), Function(r) r.EndsWith("|J2 CLAIM AFTER NO"))
+    End Sub
+
     <Fact>
     Public Sub ClaimWithoutInvoiceDate_IsRefusedWithTheFormsMessage()
         Reset()
