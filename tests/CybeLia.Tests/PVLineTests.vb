@@ -38,14 +38,38 @@ Public Class PVLineTests
                        End Sub)
     End Sub
 
+    ''' <summary>Types an account and an amount into line <paramref name="row"/> of the detail grid, as the user does.</summary>
+    Private Shared Sub TypeLine(ByVal g As DataGridView, ByVal row As Integer, ByVal account As String, ByVal amount As String)
+        g.Focus()
+        For Each cell In {Tuple.Create("colAcctNumber", account), Tuple.Create("colPayment", amount)}
+            g.CurrentCell = g.Rows(row).Cells(cell.Item1)
+            g.BeginEdit(True)
+            g.EditingControl.Text = cell.Item2
+            g.EndEdit()
+        Next
+    End Sub
+
+    ''' <summary>Searches PV <paramref name="no"/> from the main window and opens it from the results, as a double-click does.</summary>
+    Private Shared Function Open(ByVal f As CybeLia.frmMain, ByVal no As String) As CybeLia.frmPVInfoX
+        f.tvMain.SelectedNode = f.tvMain.Nodes.Find("PV", True)(0)
+        f.ucPayvoucher.PVLoNumber.Text = no
+        f.ucPayvoucher.PVHiNumber.Text = no
+        f.tsmRetrieveData.PerformClick()
+        f.ucPayVoucherResults.qgResults.CurrentCell = f.ucPayVoucherResults.qgResults.Rows(0).Cells("colPVNumber")
+        f.ucPayVoucherResults.ShowPVDetail()
+        Return CybeLia.PayVoucherInfo._frmPVInfoX
+    End Function
+
     ''' <summary>
     ''' A line typed into the row for adding of a voucher of 1099 vendor 000102 (1099 preset 7, use-tax default N) shows
     ''' its number, the 1099 flag 7 and the use-tax default, and is saved with them: the grid presets the row for adding
-    ''' when the user adds the line before it.
+    ''' when the user adds the line before it. The first line added in Change to the voucher opened again carries them too,
+    ''' saved and opened once more: the form presets the row for adding while it loads the lines, before it is shown.
     ''' </summary>
     <Fact>
     Public Sub NewRow_OfA1099Vendor_CarriesAndSavesThe1099FlagAndUseTaxDefault()
         Dim f = TCTests.Main()
+        Dim no As String = Nothing
         AppHarness.Run(Sub()
                            f.tvMain.SelectedNode = f.tvMain.Nodes.Find("PV", True)(0)
                            f.tsbAdd.PerformClick()
@@ -54,17 +78,22 @@ Public Class PVLineTests
                            frm.qtbDescription.Text = "J1 LINE 1099"
                            frm.qcbBatchNumber.SelectedIndex = frm.qcbBatchNumber.FindString("0001")
                            Dim g = frm.qgPV
-                           g.Focus()
-                           For Each cell In {Tuple.Create(0, "colAcctNumber", "0100005800001"), Tuple.Create(0, "colPayment", "10.00"), Tuple.Create(1, "colAcctNumber", "0100004300001"), Tuple.Create(1, "colPayment", "20.00")}
-                               g.CurrentCell = g.Rows(cell.Item1).Cells(cell.Item2)
-                               g.BeginEdit(True)
-                               g.EditingControl.Text = cell.Item3
-                               g.EndEdit()
-                           Next
+                           TypeLine(g, 0, "0100005800001", "10.00")
+                           TypeLine(g, 1, "0100004300001", "20.00")
                            Assert.Equal({"2", "7", "N"}, {CStr(g.Rows(1).HeaderCell.Value), CStr(g.Rows(1).Cells("col1099Flag").Value), Left(CStr(g.Rows(1).Cells("colUseTaxFlag").Value), 1)})
                            frm.tsbSaveandStay.PerformClick()
                            Dim saved = frm.CurrPVRecord.DetailRecords.Single(Function(d) d.Value.ApdtAmount = 20)
                            Assert.Equal({"7", "N"}, {saved.Value.Apdt1099, saved.Value.ApdtUFlag})
+                           no = frm.qtbPayvoucher.Text.Trim
+                           frm.Close()
+                       End Sub)
+        AppHarness.Run(Sub()
+                           Dim frm = Open(f, no)
+                           frm.tsbChange.PerformClick()
+                           TypeLine(frm.qgPV, 2, "0100004400001", "30.00")
+                           frm.tsbSaveandReturn.PerformClick()
+                           Dim line = Open(f, no).qgPV.Rows(2)
+                           Assert.Equal({"30.00", "7", "N"}, {CStr(line.Cells("colPayment").Value), CStr(line.Cells("col1099Flag").Value), Left(CStr(line.Cells("colUseTaxFlag").Value), 1)})
                        End Sub)
     End Sub
 

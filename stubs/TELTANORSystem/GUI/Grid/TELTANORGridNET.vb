@@ -351,6 +351,11 @@ Namespace TELTANORSystem.GUI.Controls
                 table.Rows.Clear()
             ElseIf DataSource Is Nothing Then
                 Rows.Clear()
+                ' Mono keeps its row for adding through Rows.Clear, values and all, and raises no RowsAdded; the Windows grid makes it anew and raises RowsAdded for it.
+                If RowForAdding() IsNot Nothing Then
+                    SetRowForAddingValues(Nothing)
+                    OnRowsAdded(New DataGridViewRowsAddedEventArgs(NewRowIndex, 1))
+                End If
             End If
         End Sub
 
@@ -642,6 +647,39 @@ Namespace TELTANORSystem.GUI.Controls
             End If
             MyBase.OnUserAddedRow(e)
             RaiseEvent Dirty("RowAdded")
+        End Sub
+
+        ''' <summary>
+        ''' The row for adding keeps the values a form puts on it (its RowsAdded presets) until the user makes it a row, as the Windows grid
+        ''' keeps them. Mono's grid binds again when its window is made or its binding context changes, and makes its row for adding anew,
+        ''' empty: the values are put back, with no CellValueChanged (nothing changed for the Windows grid).
+        ''' </summary>
+        Protected Overrides Sub OnHandleCreated(ByVal e As EventArgs)
+            KeepRowForAdding(AddressOf MyBase.OnHandleCreated, e)
+        End Sub
+
+        Protected Overrides Sub OnBindingContextChanged(ByVal e As EventArgs)
+            KeepRowForAdding(AddressOf MyBase.OnBindingContextChanged, e)
+        End Sub
+
+        Private Sub KeepRowForAdding(ByVal rebind As Action(Of EventArgs), ByVal e As EventArgs)
+            Dim row As DataGridViewRow = RowForAdding()
+            rebind(e)
+            If row IsNot Nothing AndAlso RowForAdding() IsNot Nothing AndAlso RowForAdding() IsNot row Then SetRowForAddingValues(row)
+        End Sub
+
+        ''' <summary>Mono's row for adding of an unbound grid; Nothing when there is none, and on Windows.</summary>
+        Private Function RowForAdding() As DataGridViewRow
+            If Type.GetType("Mono.Runtime") Is Nothing OrElse DataSource IsNot Nothing Then Return Nothing
+            Return CType(GetType(DataGridView).GetProperty("EditingRow", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(Me, Nothing), DataGridViewRow)
+        End Function
+
+        ''' <summary>Gives the cells of Mono's row for adding the values held by source's cells (none when source is Nothing); Mono reads them back as blank.</summary>
+        Private Sub SetRowForAddingValues(ByVal source As DataGridViewRow)
+            Dim held As Reflection.FieldInfo = GetType(DataGridViewCell).GetField("valuex", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+            For Each cell As DataGridViewCell In RowForAdding().Cells
+                held.SetValue(cell, If(source Is Nothing, Nothing, held.GetValue(source.Cells(cell.ColumnIndex))))
+            Next
         End Sub
 
         Protected Overrides Sub OnCellValidating(ByVal e As DataGridViewCellValidatingEventArgs)
