@@ -243,6 +243,8 @@ Partial Public Class frmCMInfo
             ' The combo items were just rebuilt, so each row is reset to "N", which is always in
             ' the list. A cell value that is missing from a combo column's items raises DataError.
             For j As Integer = 0 To qgCM.RowCount - 1
+                ' The row for adding is no line: entering it would make one (qgCM_CellEnter presets and commits it).
+                If qgCM.Rows(j).IsNewRow Then Exit For
                 qgCM.SetCellValue(qgCM.Columns.Item("colUseTax").Index, j, "N")
                 qgCM.GotoCell(j, qgCM.Columns("col1099").Index, False)
             Next

@@ -164,6 +164,29 @@ Public Class CMTests
         CloseForm(frm)
     End Sub
 
+    ''' <summary>Another vendor typed on a new memo adds no line: the memo keeps only the line typed and saves.</summary>
+    <Fact>
+    Public Sub PlainAdd_AnotherVendorTyped_AddsNoLineAndTheMemoSaves()
+        Reset()
+        Dim main = TCTests.Main()
+        Dim frm = AppHarness.Run(Function()
+                                     main.tvMain.SelectedNode = main.tvMain.Nodes.Find("CM", True)(0)
+                                     TCTests.Click(main.tsbAdd)
+                                     Return CybeLia.My.MyProject.Forms.frmCMInfo
+                                 End Function)
+        AppHarness.Run(Sub()
+                           frm.qtbDescription.Text = "J2 VENDOR CHANGED"
+                           frm.VendorNumber = "000102"
+                           frm.VendorNumber = "000101"
+                           TCTests.TypeCell(frm.qgCM, 0, "colAcctNumber", "0100004300001")
+                           TCTests.TypeCell(frm.qgCM, 0, "colPayment", "4.00")
+                           frm.qgCM.CurrentCell = frm.qgCM.Rows(0).Cells("colUseTax")
+                           Assert.Equal("01-0000-4300-001=4.00", Lines(frm))
+                           TCTests.Click(frm.tsbSaveandReturn)
+                       End Sub)
+        Assert.True(AppHarness.Messages.Any(Function(m) m.Contains("successfully added")), TCTests.State(frm, frm.qcbBatchNumber, frm.qtbBatchNumber, "Credit Memos"))
+    End Sub
+
     ''' <summary>A memo only viewed closes without asking about changes, with lines of 1099 code N (450) or 7 (460, vendor 000102).</summary>
     <Fact>
     Public Sub MemoOnlyViewed_ClosesWithoutAskingAboutChanges()
