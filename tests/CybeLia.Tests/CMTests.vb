@@ -63,6 +63,16 @@ Public Class CMTests
                               End Function)
     End Function
 
+    ''' <summary>Add on the main window's CM node: the new memo's form.</summary>
+    Private Shared Function StartAdd() As CybeLia.frmCMInfo
+        Dim main = TCTests.Main()
+        Return AppHarness.Run(Function()
+                                  main.tvMain.SelectedNode = main.tvMain.Nodes.Find("CM", True)(0)
+                                  TCTests.Click(main.tsbAdd)
+                                  Return CybeLia.My.MyProject.Forms.frmCMInfo
+                              End Function)
+    End Function
+
     Private Shared Sub CloseForm(ByVal frm As CybeLia.frmCMInfo)
         AppHarness.Run(Sub()
                            For Each m As Form In Application.OpenForms.OfType(Of CybeLia.frmMessage).ToArray
@@ -139,11 +149,7 @@ Public Class CMTests
     Public Sub PlainAdd_TypedLinesAreSavedAndTheNewNumberShowsInTheResults()
         Reset()
         Dim main = TCTests.Main()
-        Dim frm = AppHarness.Run(Function()
-                                     main.tvMain.SelectedNode = main.tvMain.Nodes.Find("CM", True)(0)
-                                     TCTests.Click(main.tsbAdd)
-                                     Return CybeLia.My.MyProject.Forms.frmCMInfo
-                                 End Function)
+        Dim frm = StartAdd()
         AppHarness.Run(Sub()
                            frm.qtbDescription.Text = "J2 TYPED CREDIT"
                            frm.VendorNumber = "000101"
@@ -168,12 +174,7 @@ Public Class CMTests
     <Fact>
     Public Sub PlainAdd_AnotherVendorTyped_AddsNoLineAndTheMemoSaves()
         Reset()
-        Dim main = TCTests.Main()
-        Dim frm = AppHarness.Run(Function()
-                                     main.tvMain.SelectedNode = main.tvMain.Nodes.Find("CM", True)(0)
-                                     TCTests.Click(main.tsbAdd)
-                                     Return CybeLia.My.MyProject.Forms.frmCMInfo
-                                 End Function)
+        Dim frm = StartAdd()
         AppHarness.Run(Sub()
                            frm.qtbDescription.Text = "J2 VENDOR CHANGED"
                            frm.VendorNumber = "000102"

@@ -54,6 +54,13 @@ Public Class PVImportTests
     End Sub
 
     ''' <summary>Error column of each grid line, in line order.</summary>
+    ''' <summary>The Import PV node's Import button: the import form (call on the UI thread).</summary>
+    Private Shared Function OpenImportForm(ByVal f As CybeLia.frmMain) As CybeLia.frmImportPV
+        f.tvMain.SelectedNode = f.tvMain.Nodes.Find("PVIMP", True)(0)
+        f.ucPVImport.btnImport.PerformClick()
+        Return CybeLia.My.MyProject.Forms.frmImportPV
+    End Function
+
     Private Shared Function Errors(ByVal frm As CybeLia.frmImportPV) As List(Of String)
         Return frm.qgPV.Rows.Cast(Of DataGridViewRow).Where(Function(r) Not r.IsNewRow).Select(Function(r) Convert.ToString(r.Cells("colError").Value).Trim).ToList
     End Function
@@ -72,9 +79,7 @@ Public Class PVImportTests
         _boxes.Clear()
         Dim f = AppHarness.MainForm()
         Dim added As String = AppHarness.Run(Function()
-                                                 f.tvMain.SelectedNode = f.tvMain.Nodes.Find("PVIMP", True)(0)
-                                                 f.ucPVImport.btnImport.PerformClick()
-                                                 Dim frm = CybeLia.My.MyProject.Forms.frmImportPV
+                                                 Dim frm = OpenImportForm(f)
                                                  Assert.True(frm.Visible)
                                                  frm.qcbBatchNumber.SelectedIndex = frm.qcbBatchNumber.FindString("0001")
                                                  frm.qtbHeaderDesc.Text = "J1 IMPORT"
@@ -128,9 +133,7 @@ Public Class PVImportTests
         _boxes.Clear()
         Dim f = AppHarness.MainForm()
         Dim shown As String = AppHarness.Run(Function()
-                                                 f.tvMain.SelectedNode = f.tvMain.Nodes.Find("PVIMP", True)(0)
-                                                 f.ucPVImport.btnImport.PerformClick()
-                                                 Dim frm = CybeLia.My.MyProject.Forms.frmImportPV
+                                                 Dim frm = OpenImportForm(f)
                                                  frm.qcbBatchNumber.SelectedIndex = frm.qcbBatchNumber.FindString("0001")
                                                  frm.qtbHeaderDesc.Text = "E2 HEADER DESC"
                                                  _pickFile = p
@@ -164,9 +167,7 @@ Public Class PVImportTests
         AppHarness.ClearMessages()
         Dim f = AppHarness.MainForm()
         Dim rows As Integer = AppHarness.Run(Function()
-                                                 f.tvMain.SelectedNode = f.tvMain.Nodes.Find("PVIMP", True)(0)
-                                                 f.ucPVImport.btnImport.PerformClick()
-                                                 Dim frm = CybeLia.My.MyProject.Forms.frmImportPV
+                                                 Dim frm = OpenImportForm(f)
                                                  frm.qcbBatchNumber.SelectedIndex = 0
                                                  _pickFile = one
                                                  frm.tsbImport.PerformClick()

@@ -93,6 +93,14 @@ Public Class PVTests
         g.EndEdit()
     End Sub
 
+    ''' <summary>Save and Stay, then closes the form; the voucher's number (call on the UI thread).</summary>
+    Private Shared Function SaveAndClose(ByVal frm As CybeLia.frmPVInfoX) As String
+        frm.tsbSaveandStay.PerformClick()
+        Dim no As String = frm.qtbPayvoucher.Text.Trim
+        frm.Close()
+        Return no
+    End Function
+
     ''' <summary>Main window Add: a new voucher of vendor 000102 in batch 0001 with one line; returns the form, not saved.</summary>
     Private Shared Function FillNewVoucher(ByVal description As String, ByVal account As String, ByVal amount As String) As CybeLia.frmPVInfoX
         Dim f = AppHarness.MainForm()
@@ -208,10 +216,7 @@ Public Class PVTests
                                         Dim copied = Lines(frm)
                                         frm.qtbDescription.Text = "J1 COPY OF 000101"
                                         frm.qcbBatchNumber.SelectedIndex = frm.qcbBatchNumber.FindString("0001")
-                                        frm.tsbSaveandStay.PerformClick()
-                                        Dim no = frm.qtbPayvoucher.Text.Trim
-                                        frm.Close()
-                                        Return Tuple.Create(no, copied)
+                                        Return Tuple.Create(SaveAndClose(frm), copied)
                                     End Function)
         Assert.Matches("^\d{6}$", result.Item1)
         Assert.NotEqual("000101", result.Item1)
@@ -265,10 +270,7 @@ Public Class PVTests
         Next
         Dim newNo As String = AppHarness.Run(Function()
                                                  Assert.Equal("000104/02", frm.VendorNumber & "/" & frm.VendorAddress)
-                                                 frm.tsbSaveandStay.PerformClick()
-                                                 Dim no As String = frm.qtbPayvoucher.Text.Trim
-                                                 frm.Close()
-                                                 Return no
+                                                 Return SaveAndClose(frm)
                                              End Function)
         Assert.Matches("^\d{6}$", newNo)
         Search(newNo, newNo)
@@ -349,10 +351,7 @@ Public Class PVTests
                                                  frm.qgPV.ImportFileLocation = import
                                                  frm.tsbImport.PerformClick()
                                                  Assert.Equal(shown.Concat(shown).Select(Function(l) l.Replace(",", "")), Lines(frm).Select(Function(l) l.Replace(",", "")))
-                                                 frm.tsbSaveandStay.PerformClick()
-                                                 Dim no As String = frm.qtbPayvoucher.Text.Trim
-                                                 frm.Close()
-                                                 Return no
+                                                 Return SaveAndClose(frm)
                                              End Function)
         Assert.Matches("^\d{6}$", newNo)
         Search(newNo, newNo)
@@ -373,10 +372,7 @@ Public Class PVTests
                                               Dim frm = FillNewVoucher("E3 LINE ORDER", "0100004300001", "10.00")
                                               TypeCell(frm.qgPV, 1, "colAcctNumber", "0100004400001")
                                               TypeCell(frm.qgPV, 1, "colPayment", "20.00")
-                                              frm.tsbSaveandStay.PerformClick()
-                                              Dim n As String = frm.qtbPayvoucher.Text.Trim
-                                              frm.Close()
-                                              Return n
+                                              Return SaveAndClose(frm)
                                           End Function)
         Search(no, no)
         AppHarness.Run(Sub()

@@ -41,6 +41,14 @@ Public Class PayablesTests
                        End Sub)
     End Sub
 
+    ''' <summary>Searches the CL node for payable <paramref name="no"/> and opens it: its payments form.</summary>
+    Private Shared Function OpenPayable(ByVal f As frmMain, ByVal no As String) As frmPCL020Info
+        SelectNode(f, "CL")
+        SearchPayables(f, no)
+        OpenRow(f, 0)
+        Return OpenForm(Of frmPCL020Info)()
+    End Function
+
     ''' <summary>The open form of type T shown last.</summary>
     Friend Shared Function OpenForm(Of T As Form)() As T
         Return AppHarness.Run(Function() Application.OpenForms.OfType(Of T).LastOrDefault)
@@ -263,10 +271,7 @@ Public Class PayablesTests
     Public Sub CL_LineOpenedInInspect_ThenChange_OffersThePaymentTypesAndSaves()
         Dim f = AppHarness.MainForm()
         CustomMessageBoxes.Install()
-        SelectNode(f, "CL")
-        SearchPayables(f, "000802")
-        OpenRow(f, 0)
-        Dim info As frmPCL020Info = OpenForm(Of frmPCL020Info)()
+        Dim info As frmPCL020Info = OpenPayable(f, "000802")
         Try
             ' A click on line 2 (a partial payment in open batch 0001) opens it in Inspect; Options > Change then turns that
             ' open dialog to Change, with the payment types listed and the line's own selected.
@@ -294,10 +299,7 @@ Public Class PayablesTests
     Public Sub CL_NewPayment_DiscountBoxStartsAsAPlainPercent()
         Dim f = AppHarness.MainForm()
         CustomMessageBoxes.Install()
-        SelectNode(f, "CL")
-        SearchPayables(f, "000801")
-        OpenRow(f, 0)
-        Dim info As frmPCL020Info = OpenForm(Of frmPCL020Info)()
+        Dim info As frmPCL020Info = OpenPayable(f, "000801")
         Try
             AppHarness.Run(Sub() info.tsbAdd.PerformClick())
             Pump()
@@ -313,10 +315,7 @@ Public Class PayablesTests
     <Fact>
     Public Sub CL_InspectAfterChange_OffersChangeAndAddAgain()
         Dim f = AppHarness.MainForm()
-        SelectNode(f, "CL")
-        SearchPayables(f, "000801")
-        OpenRow(f, 0)
-        Dim info As frmPCL020Info = OpenForm(Of frmPCL020Info)()
+        Dim info As frmPCL020Info = OpenPayable(f, "000801")
         Try
             ' Opened for display, Change and Add are offered; after Change, Inspect shows the payable read-only again and
             ' offers them again.
