@@ -183,9 +183,12 @@ Partial Public Class frmPCL020Info
             Dim rinvs As PCL020Manager.EMPaymentRecords = PCL020Manager.GetEMPaymentRecords(_MySocketProxy, invsparms)
 
             _mainForm.DisplayStatus("Loading EP Payment ...", "", False, False) ' Aug 15, 2013
-            ' Both records are stored before DisplayData so the grid shows the newly loaded claim.
+            ' Both records are stored before DisplayData so the grid shows the newly loaded claim,
+            ' and the previous claim's current line is let go, as on a freshly opened form.
             CurrPayablesRecord = Rtn
             CurrEMPaymentRecords = rinvs
+            CurrEMPaymentRecord = Nothing
+            CurrTransactionLineIdx = 0
 
             VendorNumber = Rtn.Value.VeNo
             DisplayData()

@@ -189,6 +189,26 @@ Public Class PayablesTests
         Pump(800)
     End Sub
 
+    ''' <summary>Makes line <paramref name="row"/> current and opens it with the grid's Change line: its payment form.</summary>
+    Private Shared Function OpenLine(ByVal info As frmPCL020Info, ByVal row As Integer) As frmChangePCL020
+        AppHarness.Run(Sub()
+                           info.qgPV.CurrentCell = info.qgPV.Rows(row).Cells(1)
+                           info.mnuChangeLine.PerformClick()
+                       End Sub)
+        Pump()
+        Return OpenForm(Of frmChangePCL020)()
+    End Function
+
+    ''' <summary>Deletes the last payment line of the payments form (confirmed).</summary>
+    Private Shared Sub DeleteLastLine(ByVal info As frmPCL020Info)
+        AppHarness.Run(Sub()
+                           info.qgPV.CurrentCell = Nothing
+                           info.qgPV.CurrentCell = info.qgPV.Rows(info.qgPV.RowCount - 1).Cells(1)
+                           info.tsbDelete.PerformClick()
+                       End Sub)
+        Pump()
+    End Sub
+
     <Fact>
     Public Sub CL_PaymentLowersTheOpenBalanceAndIsChangedAndDeleted()
         Dim f = AppHarness.MainForm()
@@ -232,12 +252,7 @@ Public Class PayablesTests
             Assert.Equal(1500.0, AppHarness.Run(Function() info.CurrBalance))
 
             ' Change the payment to 800.
-            AppHarness.Run(Sub()
-                               info.qgPV.CurrentCell = info.qgPV.Rows(0).Cells(1)
-                               info.mnuChangeLine.PerformClick()
-                           End Sub)
-            Pump()
-            chg = OpenForm(Of frmChangePCL020)()
+            chg = OpenLine(info, 0)
             AppHarness.Run(Sub()
                                chg.qtbPayment.Text = "800.00"
                                chg.qtbLiquidate.Text = "800.00"
@@ -253,12 +268,7 @@ Public Class PayablesTests
             ' Delete it: the payable is unpaid again.
             OpenRow(f, 0)
             info = OpenForm(Of frmPCL020Info)()
-            AppHarness.Run(Sub()
-                               info.qgPV.CurrentCell = Nothing
-                               info.qgPV.CurrentCell = info.qgPV.Rows(0).Cells(1)
-                               info.tsbDelete.PerformClick()
-                           End Sub)
-            Pump()
+            DeleteLastLine(info)
             AppHarness.Run(Sub() info.Close())
             SearchPayables(f, "000801")
             Assert.Equal("0.00", ResultRows(f)(0)(10))
@@ -326,6 +336,47 @@ Public Class PayablesTests
             Assert.Equal("True True False", AppHarness.Run(Function() $"{info.tsbChange.Enabled} {info.tsbAdd.Enabled} {info.tsbInspect.Enabled}"))
         Finally
             AppHarness.Run(Sub() info.Close())
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub CL_AddAfterNextCL_IsSavedOnTheNewPayable()
+        Dim f = AppHarness.MainForm()
+        CustomMessageBoxes.Install()
+        Dim info As frmPCL020Info = OpenPayable(f, "000801")
+        Try
+            ' A payment added on 000801, its line opened and then deleted.
+            AppHarness.Run(Sub() info.tsbAdd.PerformClick())
+            Pump()
+            Dim chg As frmChangePCL020 = OpenForm(Of frmChangePCL020)()
+            FillPayment(chg, "P", "100.00", "100.00", "J5 INV 801", "0001")
+            AppHarness.Run(Sub() chg.tsbSaveandStay.PerformClick())
+            Pump()
+            AppHarness.Run(Sub() chg.Close())
+            chg = OpenLine(info, 0)
+            AppHarness.Run(Sub() chg.Close())
+            DeleteLastLine(info)
+
+            ' Next CL 000802, then Add: an empty payment form whose save adds a third line to 000802.
+            AppHarness.Run(Sub()
+                               info.tstNextCL.Text = "802"
+                               info.tsbNextCLGet.PerformClick()
+                           End Sub)
+            AppHarness.Run(Sub() info.tsbAdd.PerformClick())
+            Pump()
+            chg = OpenForm(Of frmChangePCL020)()
+            Assert.Equal("", AppHarness.Run(Function() chg.qtbDescription.Text))
+            FillPayment(chg, "P", "100.00", "100.00", "J5 INV 802", "0001")
+            AppHarness.Run(Sub() chg.tsbSaveandStay.PerformClick())
+            Pump()
+            AppHarness.Run(Sub() chg.Close())
+            AppHarness.Run(Sub() info.Close())
+            info = OpenPayable(f, "000802")
+            Assert.Equal("J5 INV 802", AppHarness.Run(Function() info.CurrEMPaymentRecords.EMPayments(2).Value.InvNo.Trim))
+            DeleteLastLine(info)
+        Finally
+            AppHarness.Run(Sub() info.Close())
+            CustomMessageBoxes.Remove()
         End Try
     End Sub
 
