@@ -15,11 +15,12 @@ Public Module modGlobal
 
 
     ''' <summary>
-    ''' Case-insensitive, so "y" or "Y" gives True; anything else, including Nothing, gives False.
+    ''' Case-insensitive, so "y", "Y" or "True" (a ticked check-box cell's text) gives True; anything else, including
+    ''' Nothing, gives False.
     ''' </summary>
     Public Function HPYesNoToBoolean(ByVal JOYESNO As String) As Boolean
 
-        If String.Compare(JOYESNO, "Y", True) = 0 Then
+        If String.Compare(JOYESNO, "Y", True) = 0 OrElse String.Compare(JOYESNO, "True", True) = 0 Then
             Return True
         Else
             Return False

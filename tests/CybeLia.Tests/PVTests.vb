@@ -390,4 +390,35 @@ Public Class PVTests
                        End Sub)
     End Sub
 
+    ''' <summary>
+    ''' A line of 80.00 ticked for discount in Change, with Discount 2 in the header: its net payment and the net total
+    ''' become 78.40, it is saved with the discount flag Y, and it shows ticked when the voucher is opened again.
+    ''' </summary>
+    <Fact>
+    Public Sub Change_TickedDiscountLine_IsDiscountedAndSavedY()
+        Search("", "")
+        Dim no As String = AppHarness.Run(Function() SaveAndClose(FillNewVoucher("A1 LINE DISCOUNT", "0100004300001", "80.00")))
+        Search(no, no)
+        AppHarness.Run(Sub()
+                           Dim frm = Open(no)
+                           frm.tsbChange.PerformClick()
+                           frm.qtbDiscount.Focus()
+                           frm.qtbDiscount.Text = "2"
+                           Dim g = frm.qgPV
+                           g.Focus()
+                           g.CurrentCell = g.Rows(0).Cells("colDiscountFlag")
+                           g.BeginEdit(True)
+                           CType(g.CurrentCell, DataGridViewCheckBoxCell).EditingCellFormattedValue = True
+                           g.NotifyCurrentCellDirty(True)
+                           g.EndEdit()
+                           g.CurrentCell = g.Rows(0).Cells("colPayment")
+                           Assert.Equal({"78.40", "$78.40"}, {CStr(g.Rows(0).Cells("colNetPayment").Value), frm.txtTotalNetPayment.Text.Trim})
+                           frm.tsbSaveandStay.PerformClick()
+                           Assert.Equal("Y", frm.CurrPVRecord.DetailRecords(0).Value.ApdtDiscountFlag)
+                           frm.Close()
+                       End Sub)
+        Search(no, no)
+        Assert.True(AppHarness.Run(Function() CBool(Open(no).qgPV.Rows(0).Cells("colDiscountFlag").Value)))
+    End Sub
+
 End Class
