@@ -179,9 +179,7 @@ Public Class CMTests
                            frm.qtbDescription.Text = "J2 VENDOR CHANGED"
                            frm.VendorNumber = "000102"
                            frm.VendorNumber = "000101"
-                           TCTests.TypeCell(frm.qgCM, 0, "colAcctNumber", "0100004300001")
-                           TCTests.TypeCell(frm.qgCM, 0, "colPayment", "4.00")
-                           frm.qgCM.CurrentCell = frm.qgCM.Rows(0).Cells("colUseTax")
+                           TCTests.TypeLine(frm.qgCM, "0100004300001", "4.00")
                            Assert.Equal("01-0000-4300-001=4.00", Lines(frm))
                            TCTests.Click(frm.tsbSaveandReturn)
                        End Sub)

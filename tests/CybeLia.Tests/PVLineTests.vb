@@ -40,13 +40,8 @@ Public Class PVLineTests
 
     ''' <summary>Types an account and an amount into line <paramref name="row"/> of the detail grid, as the user does.</summary>
     Private Shared Sub TypeLine(ByVal g As DataGridView, ByVal row As Integer, ByVal account As String, ByVal amount As String)
-        g.Focus()
-        For Each cell In {Tuple.Create("colAcctNumber", account), Tuple.Create("colPayment", amount)}
-            g.CurrentCell = g.Rows(row).Cells(cell.Item1)
-            g.BeginEdit(True)
-            g.EditingControl.Text = cell.Item2
-            g.EndEdit()
-        Next
+        PVTests.TypeCell(g, row, "colAcctNumber", account)
+        PVTests.TypeCell(g, row, "colPayment", amount)
     End Sub
 
     ''' <summary>Searches PV <paramref name="no"/> from the main window and opens it from the results, as a double-click does.</summary>

@@ -85,7 +85,7 @@ Public Class PVTests
     End Function
 
     ''' <summary>Types <paramref name="text"/> into a cell of the detail grid, as the user does.</summary>
-    Private Shared Sub TypeCell(ByVal g As DataGridView, ByVal row As Integer, ByVal col As String, ByVal text As String)
+    Friend Shared Sub TypeCell(ByVal g As DataGridView, ByVal row As Integer, ByVal col As String, ByVal text As String)
         g.Focus()
         g.CurrentCell = g.Rows(row).Cells(col)
         g.BeginEdit(True)

@@ -189,6 +189,13 @@ Public Class PayablesTests
         Pump(800)
     End Sub
 
+    ''' <summary>Add on the payments form: its payment form, for a new line.</summary>
+    Private Shared Function StartAdd(ByVal info As frmPCL020Info) As frmChangePCL020
+        AppHarness.Run(Sub() info.tsbAdd.PerformClick())
+        Pump()
+        Return OpenForm(Of frmChangePCL020)()
+    End Function
+
     ''' <summary>Makes line <paramref name="row"/> current and opens it with the grid's Change line: its payment form.</summary>
     Private Shared Function OpenLine(ByVal info As frmPCL020Info, ByVal row As Integer) As frmChangePCL020
         AppHarness.Run(Sub()
@@ -226,9 +233,7 @@ Public Class PayablesTests
             Assert.Equal(2000.0, AppHarness.Run(Function() info.CurrBalance))
 
             ' Add a partial payment of 500 in open batch 0001.
-            AppHarness.Run(Sub() info.tsbAdd.PerformClick())
-            Pump()
-            Dim chg As frmChangePCL020 = OpenForm(Of frmChangePCL020)()
+            Dim chg As frmChangePCL020 = StartAdd(info)
             FillPayment(chg, "P", "500.00", "500.00", "J5 INV 1", "0001")
             AppHarness.Run(Sub() chg.tsbSaveandStay.PerformClick())
             Pump()
@@ -311,9 +316,7 @@ Public Class PayablesTests
         CustomMessageBoxes.Install()
         Dim info As frmPCL020Info = OpenPayable(f, "000801")
         Try
-            AppHarness.Run(Sub() info.tsbAdd.PerformClick())
-            Pump()
-            Dim chg As frmChangePCL020 = OpenForm(Of frmChangePCL020)()
+            Dim chg As frmChangePCL020 = StartAdd(info)
             Assert.Equal("0.00", AppHarness.Run(Function() chg.qtbDiscount.Text))
             AppHarness.Run(Sub() chg.Close())
         Finally
@@ -346,9 +349,7 @@ Public Class PayablesTests
         Dim info As frmPCL020Info = OpenPayable(f, "000801")
         Try
             ' A payment added on 000801, its line opened and then deleted.
-            AppHarness.Run(Sub() info.tsbAdd.PerformClick())
-            Pump()
-            Dim chg As frmChangePCL020 = OpenForm(Of frmChangePCL020)()
+            Dim chg As frmChangePCL020 = StartAdd(info)
             FillPayment(chg, "P", "100.00", "100.00", "J5 INV 801", "0001")
             AppHarness.Run(Sub() chg.tsbSaveandStay.PerformClick())
             Pump()
@@ -362,9 +363,7 @@ Public Class PayablesTests
                                info.tstNextCL.Text = "802"
                                info.tsbNextCLGet.PerformClick()
                            End Sub)
-            AppHarness.Run(Sub() info.tsbAdd.PerformClick())
-            Pump()
-            chg = OpenForm(Of frmChangePCL020)()
+            chg = StartAdd(info)
             Assert.Equal("", AppHarness.Run(Function() chg.qtbDescription.Text))
             FillPayment(chg, "P", "100.00", "100.00", "J5 INV 802", "0001")
             AppHarness.Run(Sub() chg.tsbSaveandStay.PerformClick())

@@ -155,11 +155,11 @@ Public Class TCTests
         grid.EditingControl.Text = text
     End Sub
 
-    ''' <summary>Types a claim's first line, account then payment, and moves on to its use-tax cell (which commits the payment).</summary>
-    Private Shared Sub TypeLine(ByVal frm As CybeLia.frmTCInfo, ByVal account As String, ByVal amount As String)
-        TypeCell(frm.qgTC, 0, "colAcctNumber", account)
-        TypeCell(frm.qgTC, 0, "colPayment", amount)
-        frm.qgTC.CurrentCell = frm.qgTC.Rows(0).Cells("colUseTax")
+    ''' <summary>Types the first line of a claim's or memo's grid, account then payment, and moves on to its use-tax cell (which commits the payment).</summary>
+    Friend Shared Sub TypeLine(ByVal grid As DataGridView, ByVal account As String, ByVal amount As String)
+        TypeCell(grid, 0, "colAcctNumber", account)
+        TypeCell(grid, 0, "colPayment", amount)
+        grid.CurrentCell = grid.Rows(0).Cells("colUseTax")
     End Sub
 
     ''' <summary>Add on the main window's TC node: the new claim's form.</summary>
@@ -179,7 +179,7 @@ Public Class TCTests
         AppHarness.Run(Sub()
                            frm.qtbDescription.Text = "J2 TYPED CLAIM"
                            frm.VendorNumber = "000101"
-                           TypeLine(frm, "0100005200001", "25.00")
+                           TypeLine(frm.qgTC, "0100005200001", "25.00")
                            Assert.Equal("01-0000-5200-001=25.00", Lines(frm))
                            Click(frm.tsbSaveandReturn)
                        End Sub)
@@ -199,7 +199,7 @@ Public Class TCTests
         Dim frm = StartAdd()
         Dim balance As String = AppHarness.Run(Function()
                                                    frm.VendorNumber = "000101"
-                                                   TypeLine(frm, "0100005210001", "25.00")
+                                                   TypeLine(frm.qgTC, "0100005210001", "25.00")
                                                    Return Convert.ToString(frm.qgTC.Rows(0).Cells("colBdgBal").Value)
                                                End Function)
         CloseForm(frm)
@@ -239,7 +239,7 @@ Public Class TCTests
         AppHarness.Run(Sub()
                            frm.qtbDescription.Text = "J2 CLAIM AFTER NO"
                            frm.VendorNumber = "000101"
-                           TypeLine(frm, "0100005200001", "15.00")
+                           TypeLine(frm.qgTC, "0100005200001", "15.00")
                            ' The blank 1099 code the form gives a line of a vendor not set up for 1099s.
                            frm.qgTC.Rows(0).Cells("col1099").Value = " "
                            Click(frm.tsbSaveandStay)
