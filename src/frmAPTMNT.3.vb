@@ -535,8 +535,8 @@ Partial Public Class frmAPTMNT
 
 
         If _TnxType = "PO" Then
-            If Not BlankStringValue(qgPV.GetCellValue(qgPV.Columns("colAcctNumber").Index, e.RowIndex).ToString) Then
-                qacAccount.Text = qgPV.GetCellValue(qgPV.Columns("colAcctNumber").Index, e.RowIndex).ToString
+            If Not BlankStringValue(Convert.ToString(qgPV.GetCellValue(qgPV.Columns("colAcctNumber").Index, e.RowIndex))) Then
+                qacAccount.Text = Convert.ToString(qgPV.GetCellValue(qgPV.Columns("colAcctNumber").Index, e.RowIndex))
                 If Not BlankStringValue(qacAccount.ClipText) Then
                     If intRowIndex <> e.RowIndex Then
                         ' The flag is raised only around this call, so ShowPOPayments can tell it

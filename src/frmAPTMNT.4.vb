@@ -80,10 +80,9 @@ Partial Public Class frmAPTMNT
                     Me.Cursor = Cursors.WaitCursor
                     RowIsBlocked = True
                     _BatchDesc = ""
-                    ' Item 0 is skipped. Items are read as a four-character batch number followed
-                    ' by the description from character 8, e.g. "0123 - Supplies" gives "0123" and
-                    ' "Supplies".
-                    For idx As Integer = 1 To qcbBatchNumber.Items.Count - 1
+                    ' Items are read as a four-character batch number followed by the description
+                    ' from character 8, e.g. "0123 - Supplies" gives "0123" and "Supplies".
+                    For idx As Integer = 0 To qcbBatchNumber.Items.Count - 1
                         If Mid(qcbBatchNumber.Items.Item(idx).ToString, 1, 4) = currBatchNumber Then
                             _BatchDesc = Mid(qcbBatchNumber.Items.Item(idx).ToString, 8)
                             Exit For
