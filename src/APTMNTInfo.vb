@@ -255,10 +255,14 @@ Public Class APTMNTInfo
                 _SearchData(cntr).WarrantNo = Mid(aryRecords(cntr), 35, 8)
                 _SearchData(cntr).Desc = Mid(aryRecords(cntr), 43, 30)
                 _SearchData(cntr).VendorNumber = Mid(aryRecords(cntr), 73, 6)
-                ' Command 11 (RC) records put the batch number at 79-82, ahead of the vendor
-                ' address and name. Other commands carry the address at 79-80, the name at 81-110
-                ' and the batch at 111-114. From position 115 on, both layouts agree.
+                ' Command 11 (RC) records carry paid at 19, warrant at 27-34 and the invoice date
+                ' at 35, and put the batch number at 79-82, ahead of the vendor address and name.
+                ' Other commands carry the address at 79-80, the name at 81-110 and the batch at
+                ' 111-114. From position 115 on, both layouts agree.
                 If MH.strCmd = "11" Then
+                    _SearchData(cntr).DatePaid = getDateFromCCYYMMDDString(Mid(aryRecords(cntr), 19, 8))
+                    _SearchData(cntr).WarrantNo = Mid(aryRecords(cntr), 27, 8)
+                    _SearchData(cntr).InvoiceDate = getDateFromCCYYMMDDString(Mid(aryRecords(cntr), 35, 8))
                     _SearchData(cntr).BatchNumber = Mid(aryRecords(cntr), 79, 4)
                     _SearchData(cntr).VendorAddr = Mid(aryRecords(cntr), 83, 2)
                     _SearchData(cntr).VendorName = Mid(aryRecords(cntr), 85, 30)
