@@ -33,7 +33,10 @@ Public Class MoveHoldTests
                               End Function)
     End Function
 
-    ''' <summary>Opens the listed item (as a double-click does) and puts its form in change mode.</summary>
+    ''' <summary>
+    ''' Opens the listed item (as a double-click does), activates its form as a window manager does (a PO form then shows
+    ''' the payments of its current line) and puts it in change mode.
+    ''' </summary>
     Private Shared Function Open(ByVal f As frmMain, ByVal type As String, ByVal no As String) As frmAPTMNT
         AppHarness.Run(Sub()
                            Dim r As ucTMMoveHoldPaymentsResults = f.ucTMMoveHoldPaymentsResults
@@ -42,8 +45,14 @@ Public Class MoveHoldTests
                        End Sub)
         PayablesTests.Pump()
         Dim frm As frmAPTMNT = AppHarness.Run(Function() _APTMNTData.APTMNTForm)
+        AppHarness.Run(Sub() GetType(Form).GetMethod("OnActivated", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(frm, New Object() {EventArgs.Empty}))
         AppHarness.Run(Sub() frm.tsbChange.PerformClick())
         Return frm
+    End Function
+
+    ''' <summary>Hold flag and batch of the first payment in a PO form's payments grid.</summary>
+    Private Shared Function PaymentHoldAndBatch(ByVal frm As frmAPTMNT) As String()
+        Return AppHarness.Run(Function() {"colPayHoldFlag", "colPayBatch"}.Select(Function(c) CStr(frm.qgPOPaymentDetail.GetCellValue(frm.qgPOPaymentDetail.Columns(c).Index, 0)).Trim).ToArray)
     End Function
 
     Private Shared Function Shown() As String
@@ -103,6 +112,31 @@ Public Class MoveHoldTests
         ' Reset its hold.
         AppHarness.Run(Sub() frm.tsbResetHoldFlag.PerformClick())
         Assert.Equal({"N", "0001"}, HoldAndBatch(f, "TC", "000370"))
+        AppHarness.Run(Sub() frm.Close())
+    End Sub
+
+    ''' <summary>
+    ''' PO 000502's one payment (line 1, sequence 1) is the third row of the payments table; held and moved to open batch
+    ''' 0005, it shows so when searched and opened again.
+    ''' </summary>
+    <Fact>
+    Public Sub HP_HoldAndMoveAPOPaymentThatIsNotTheFirstRow()
+        Dim f = AppHarness.MainForm()
+        PayablesTests.SelectNode(f, "HP")
+        Search(f, "PO", "000502")
+        Dim frm As frmAPTMNT = Open(f, "PO", "000502")
+        AppHarness.Run(Sub() UserClicks.Click(frm.tsbSetHoldFlag))
+        Assert.Equal("Update Successful", Shown())
+        Assert.Equal({"Y", "0001"}, PaymentHoldAndBatch(frm))
+        AppHarness.Run(Sub()
+                           modGlobal.SelectItemByString(frm.qcbBatchNumber, "0005", True, True, -1)
+                           UserClicks.Click(frm.tsbMoveToBatch)
+                       End Sub)
+        Assert.Equal({"N", "0005"}, PaymentHoldAndBatch(frm))
+        AppHarness.Run(Sub() frm.Close())
+        Search(f, "PO", "000502")
+        frm = Open(f, "PO", "000502")
+        Assert.Equal({"N", "0005"}, PaymentHoldAndBatch(frm))
         AppHarness.Run(Sub() frm.Close())
     End Sub
 

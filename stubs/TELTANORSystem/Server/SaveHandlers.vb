@@ -307,7 +307,8 @@ Namespace TELTANORSystem.Server
 
         ''' <summary>
         ''' Hold (P), unhold (U) or move to another batch (M) of one transaction: di2 fy2 type2 no6 line4 recNo9 option1
-        ''' origBatch4 newBatch4. PV/TC/CM/LB and RC change their header, PO and CL the payment with that record number.
+        ''' origBatch4 newBatch4. PV/TC/CM/LB and RC change their header, PO the payment with that line and sequence (recNo),
+        ''' CL the payment with that record number.
         ''' A move releases the hold (the program shows a moved item unheld).
         ''' </summary>
         Private Function HoldOrMove(ByVal r As ServerRequest) As List(Of ServerReply)
@@ -325,17 +326,18 @@ Namespace TELTANORSystem.Server
             Select Case type
                 Case "PO", "CL", "EP"
                     Dim tbl As List(Of String) = Table(If(type = "PO", "PO_PAYMENT", "EP_PAYMENT"))
-                    If recNo < 1 OrElse recNo > tbl.Count OrElse Not tbl(recNo - 1).StartsWith(dist & yr2 & no) Then Return Answer(r, "04", "Payment record " & recNo & " of " & type & " " & no & " not found")
+                    Dim i As Integer = If(type = "PO", tbl.FindIndex(Function(l) l.StartsWith(dist & yr2 & no & Z(r.Fld(13, 4), 4) & Z(r.Fld(17, 9), 4))), recNo - 1)
+                    If i < 0 OrElse i >= tbl.Count OrElse Not tbl(i).StartsWith(dist & yr2 & no) Then Return Answer(r, "04", "Payment record " & recNo & " of " & type & " " & no & " not found")
                     If type = "PO" Then
-                        Dim p As PO_PAYMENT = PO_PAYMENT.Parse(tbl(recNo - 1))
+                        Dim p As PO_PAYMENT = PO_PAYMENT.Parse(tbl(i))
                         If p.DatePaid.Year >= 1900 Then Return Answer(r, "04", "The payment is already paid")
                         p.Hold = hold : If opt = "M" Then p.Batch = newBatch
-                        tbl(recNo - 1) = p.AsString
+                        tbl(i) = p.AsString
                     Else
-                        Dim p As EP_PAYMENT = EP_PAYMENT.Parse(tbl(recNo - 1))
+                        Dim p As EP_PAYMENT = EP_PAYMENT.Parse(tbl(i))
                         If p.DatePaid.Year >= 1900 Then Return Answer(r, "04", "The payment is already paid")
                         p.Hold = hold : If opt = "M" Then p.Batch = newBatch
-                        tbl(recNo - 1) = p.AsString
+                        tbl(i) = p.AsString
                     End If
                 Case "RC"
                     Dim tbl As List(Of String) = Table("RC_HEADER")
