@@ -528,6 +528,11 @@ Partial Public Class frmAPTMNT
 
             End Try
 
+            ' Rows beyond the payments (left from a payable with more) are dropped.
+            Do While qgCLPmt.RowCount > If(CurrEMPaymentRecords Is Nothing OrElse CurrEMPaymentRecords.EMPayments Is Nothing, 0, CurrEMPaymentRecords.EMPayments.Length)
+                qgCLPmt.RemoveRow(qgCLPmt.RowCount - 1)
+            Loop
+
             ' Restores the previously selected payment row when it still exists, otherwise the
             ' first row.
             If qgCLPmt.RowCount > 0 Then

@@ -146,7 +146,10 @@ Partial Public Class frmAPTMNT
                     cur1YY = CStr(tmpFY).Substring(2)
                     StrYY = CStr(tmpPrevFY).Substring(2)
                     'Need to do this because Searchmanager uses the previous fiscal year so personal property data only has a single year if its previous years its moved to cash balance
+                    ' ShowEMDetail puts the form in add mode; the mode it had (Inspect on a move) is kept.
+                    Dim tmpMode As TELTANORSystem.ConstantsAndStructures.TELTANOREnumerations.DATA_FORM_MODE = Mode
                     _APTMNTData.ShowEMDetail(tmpEMNo, cur1YY, StrYY)
+                    Mode = tmpMode
                 End If
             Else
                 _APTMNTData.SearchParms.District = UserDiNo
@@ -308,9 +311,11 @@ Partial Public Class frmAPTMNT
                         tmpEMPayment.No = tmpItemNo
                         tmpEMPayment.ViVe = (tmpLastVe & "000000").Substring(0, 6)
                         ' For CL, a new payment record is built from the grid row and the search
-                        ' year rather than editing a header.
+                        ' year rather than editing a header, and the new payable starts at its
+                        ' first payment.
                         tmpEMPayment.YrNo = _mainForm.ucTMMoveHoldPaymentsResults.CLSearchYear
                         Me.CurrEMPaymentRecord = New PCL020Manager.EMPaymentRecord(tmpEMPayment)
+                        _currPaymentRow = -1
                     Else
                         _APTMNTData._APTMNTHeaderData.APTMNTHeader.AphdNo = tmpItemNo
                         _APTMNTData._APTMNTHeaderData.APTMNTHeader.AphdViVe = (tmpLastVe & "000000").Substring(0, 6)

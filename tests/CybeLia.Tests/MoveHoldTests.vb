@@ -127,4 +127,27 @@ Public Class MoveHoldTests
         Assert.Equal(0, AppHarness.Run(Function() f.ucTMMoveHoldPaymentsResults.qgResults.RowCount))
     End Sub
 
+    ''' <summary>
+    ''' A payables payment (CL) opened from the results can be changed: its second payment is held and reset where it
+    ''' stands, and Next Record from it to a payable with one payment shows that payment alone.
+    ''' </summary>
+    <Fact>
+    Public Sub HP_CL_HoldTheSecondPaymentThenNextRecordToAPayableWithOne()
+        Dim f = AppHarness.MainForm()
+        PayablesTests.SelectNode(f, "HP")
+        Search(f, "CL", "")
+        Dim frm As frmAPTMNT = Open(f, "CL", "000802")
+        Dim held = Function() AppHarness.Run(Function() CStr(frm.qgCLPaymentDetail.GetCellValue(frm.qgCLPaymentDetail.Columns("colCLHold").Index, 1)))
+        AppHarness.Run(Sub() frm.qgCLPaymentDetail.CurrentCell = frm.qgCLPaymentDetail.Rows(1).Cells(1))
+        AppHarness.Run(Sub() frm.tsbSetHoldFlag.PerformClick())
+        Assert.Equal("Y", held())
+        AppHarness.Run(Sub() frm.tsbResetHoldFlag.PerformClick())
+        Assert.Equal("N", held())
+
+        ' Next Record from that second payment: 000803 and its one payment.
+        AppHarness.Run(Sub() frm.tsbNext.PerformClick())
+        Assert.Equal("000803 1", AppHarness.Run(Function() $"{frm.qtbTNXNo.Text} {frm.qgCLPaymentDetail.RowCount}"))
+        AppHarness.Run(Sub() frm.Close())
+    End Sub
+
 End Class
