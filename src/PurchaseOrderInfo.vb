@@ -718,7 +718,7 @@ Public Class PurchaseOrderInfo
                 Dim Rtcds() As String = _SCB.Records
                 _RecordCount = 0
                 ' An empty cache leaves _SearchData with one default entry;
-                ' AddPOPaymentDetailToGrid stops at the first entry whose ju.Status is Nothing.
+                ' AddPOPaymentDetailToGrid stops at the first entry whose ju or ju.Status is Nothing.
                 If Rtcds(LBound(Rtcds)) Is Nothing Then
                     _mainForm.DisplayStatus("No records found", "", False, False)
                     ReDim _SearchData(0)
@@ -1101,7 +1101,7 @@ Public Class PurchaseOrderInfo
             dt.Columns.Add(dc)
 
             For i As Integer = 0 To UBound(_SearchData)
-                If _SearchData(i).ju.Status Is Nothing Then Exit For
+                If _SearchData(i).ju Is Nothing OrElse _SearchData(i).ju.Status Is Nothing Then Exit For
                 dr = dt.NewRow
                 dr("colPayStatus") = _SearchData(i).ju.Status
                 dr("colPayDate") = _SearchData(i).ju.InvDate

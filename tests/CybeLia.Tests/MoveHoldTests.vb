@@ -117,7 +117,7 @@ Public Class MoveHoldTests
 
     ''' <summary>
     ''' PO 000502's one payment (line 1, sequence 1) is the third row of the payments table; held and moved to open batch
-    ''' 0005, it shows so when searched and opened again.
+    ''' 0005, it shows so when searched and opened again; its line 0002, with no payments, then lists none.
     ''' </summary>
     <Fact>
     Public Sub HP_HoldAndMoveAPOPaymentThatIsNotTheFirstRow()
@@ -137,6 +137,9 @@ Public Class MoveHoldTests
         Search(f, "PO", "000502")
         frm = Open(f, "PO", "000502")
         Assert.Equal({"N", "0005"}, PaymentHoldAndBatch(frm))
+        ' Line 0002 has no payments: none are listed.
+        AppHarness.Run(Sub() frm.qgPV.CurrentCell = frm.qgPV.Rows(1).Cells(1))
+        Assert.Equal(0, AppHarness.Run(Function() frm.qgPOPaymentDetail.RowCount))
         AppHarness.Run(Sub() frm.Close())
     End Sub
 
