@@ -140,7 +140,7 @@ Partial Public Class frmAPTMNT
 
         ' Unlike the PO handler, this does not wait for _DidSplit.
         If (Not RowIsBlocked) AndAlso (_TnxType = "CL") Then
-            If (e.RowIndex >= 0) AndAlso (e.RowIndex <= qgCLPaymentDetail.GetTotalRows - 1) Then
+            If (e.RowIndex >= 0) AndAlso (e.RowIndex <= qgCLPaymentDetail.GetTotalRows - 1) AndAlso (CurrEMPaymentRecords.EMPayments IsNot Nothing AndAlso e.RowIndex < CurrEMPaymentRecords.EMPayments.Length) Then
                 If e.RowIndex >= 0 Then
                     RowIsBlocked = True
                     _currPaymentRow = e.RowIndex

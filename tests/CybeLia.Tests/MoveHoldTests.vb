@@ -163,10 +163,11 @@ Public Class MoveHoldTests
 
     ''' <summary>
     ''' A payables payment (CL) opened from the results can be changed: its second payment is held and reset where it
-    ''' stands, and Next Record from it to a payable with one payment shows that payment alone.
+    ''' stands; Next Record from it to a payable with one payment shows that payment alone, and Last Record from it to
+    ''' a payable with none shows no rows.
     ''' </summary>
     <Fact>
-    Public Sub HP_CL_HoldTheSecondPaymentThenNextRecordToAPayableWithOne()
+    Public Sub HP_CL_HoldTheSecondPaymentThenMoveToPayablesWithOneAndNone()
         Dim f = AppHarness.MainForm()
         PayablesTests.SelectNode(f, "HP")
         Search(f, "CL", "")
@@ -181,6 +182,13 @@ Public Class MoveHoldTests
         ' Next Record from that second payment: 000803 and its one payment.
         AppHarness.Run(Sub() frm.tsbNext.PerformClick())
         Assert.Equal("000803 1", AppHarness.Run(Function() $"{frm.qtbTNXNo.Text} {frm.qgCLPaymentDetail.RowCount}"))
+
+        ' Back to 000802's second payment, then Last Record to 000804, which has no payments: no rows and no error.
+        AppHarness.Run(Sub() frm.tsbPrevious.PerformClick())
+        Assert.Equal("000802 2", AppHarness.Run(Function() $"{frm.qtbTNXNo.Text} {frm.qgCLPaymentDetail.RowCount}"))
+        AppHarness.Run(Sub() frm.qgCLPaymentDetail.CurrentCell = frm.qgCLPaymentDetail.Rows(1).Cells(1))
+        AppHarness.Run(Sub() frm.tsbLast.PerformClick())
+        Assert.Equal("000804 0", AppHarness.Run(Function() $"{frm.qtbTNXNo.Text} {frm.qgCLPaymentDetail.RowCount}"))
         AppHarness.Run(Sub() frm.Close())
     End Sub
 
