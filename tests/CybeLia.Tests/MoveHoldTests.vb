@@ -176,7 +176,9 @@ Public Class MoveHoldTests
         Search(f, "CL", "")
         Dim frm As frmAPTMNT = Open(f, "CL", "000802")
         Dim held = Function() AppHarness.Run(Function() CStr(frm.qgCLPaymentDetail.GetCellValue(frm.qgCLPaymentDetail.Columns("colCLHold").Index, 1)))
-        AppHarness.Run(Sub() frm.qgCLPaymentDetail.CurrentCell = frm.qgCLPaymentDetail.Rows(1).Cells(1))
+        Dim numberAndRows = Function() AppHarness.Run(Function() $"{frm.qtbTNXNo.Text} {frm.qgCLPaymentDetail.RowCount}")
+        Dim selectSecondPayment = Sub() AppHarness.Run(Sub() frm.qgCLPaymentDetail.CurrentCell = frm.qgCLPaymentDetail.Rows(1).Cells(1))
+        selectSecondPayment()
         AppHarness.Run(Sub() frm.tsbSetHoldFlag.PerformClick())
         Assert.Equal("Y", held())
         AppHarness.Run(Sub() frm.tsbResetHoldFlag.PerformClick())
@@ -184,14 +186,14 @@ Public Class MoveHoldTests
 
         ' Next Record from that second payment: 000803 and its one payment.
         AppHarness.Run(Sub() frm.tsbNext.PerformClick())
-        Assert.Equal("000803 1", AppHarness.Run(Function() $"{frm.qtbTNXNo.Text} {frm.qgCLPaymentDetail.RowCount}"))
+        Assert.Equal("000803 1", numberAndRows())
 
         ' Back to 000802's second payment, then Last Record to 000804, which has no payments: no rows and no error.
         AppHarness.Run(Sub() frm.tsbPrevious.PerformClick())
-        Assert.Equal("000802 2", AppHarness.Run(Function() $"{frm.qtbTNXNo.Text} {frm.qgCLPaymentDetail.RowCount}"))
-        AppHarness.Run(Sub() frm.qgCLPaymentDetail.CurrentCell = frm.qgCLPaymentDetail.Rows(1).Cells(1))
+        Assert.Equal("000802 2", numberAndRows())
+        selectSecondPayment()
         AppHarness.Run(Sub() frm.tsbLast.PerformClick())
-        Assert.Equal("000804 0", AppHarness.Run(Function() $"{frm.qtbTNXNo.Text} {frm.qgCLPaymentDetail.RowCount}"))
+        Assert.Equal("000804 0", numberAndRows())
         AppHarness.Run(Sub() frm.Close())
     End Sub
 
