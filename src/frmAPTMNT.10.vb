@@ -447,11 +447,13 @@ Partial Public Class frmAPTMNT
                         Else
                             'No Payment
                             DisplayStatus("Account line has no payments")
+                            _currPaymentRow = -1
                         End If
 
                     Else
                         'No Record
                         DisplayStatus("Account line has no payments")
+                        _currPaymentRow = -1
                     End If
 
                     objPO = Nothing

@@ -117,7 +117,8 @@ Public Class MoveHoldTests
 
     ''' <summary>
     ''' PO 000502's one payment (line 1, sequence 1) is the third row of the payments table; held and moved to open batch
-    ''' 0005, it shows so when searched and opened again; its line 0002, with no payments, then lists none.
+    ''' 0005, it shows so when searched and opened again; its line 0002, with no payments, then lists none, and Set Hold and
+    ''' Change on it find no payment selected.
     ''' </summary>
     <Fact>
     Public Sub HP_HoldAndMoveAPOPaymentThatIsNotTheFirstRow()
@@ -137,9 +138,22 @@ Public Class MoveHoldTests
         Search(f, "PO", "000502")
         frm = Open(f, "PO", "000502")
         Assert.Equal({"N", "0005"}, PaymentHoldAndBatch(frm))
-        ' Line 0002 has no payments: none are listed.
-        AppHarness.Run(Sub() frm.qgPV.CurrentCell = frm.qgPV.Rows(1).Cells(1))
-        Assert.Equal(0, AppHarness.Run(Function() frm.qgPOPaymentDetail.RowCount))
+        ' Line 0002 has no payments: none are listed. Set Hold on it (in the change mode chosen on line 0001), and Change on
+        ' it (after Inspect, which shows line 0001 again), raise no error, and a hold finds no payment selected.
+        Dim selectLine2 = Sub()
+                              AppHarness.Run(Sub() frm.qgPV.CurrentCell = frm.qgPV.Rows(1).Cells(1))
+                              Assert.Equal(0, AppHarness.Run(Function() frm.qgPOPaymentDetail.RowCount))
+                          End Sub
+        selectLine2()
+        AppHarness.ClearMessages()
+        AppHarness.Run(Sub() UserClicks.Click(frm.tsbSetHoldFlag))
+        Assert.Equal("no payment selected", Shown())
+        AppHarness.Run(Sub() UserClicks.Click(frm.tsbInspect))
+        selectLine2()
+        AppHarness.Run(Sub() UserClicks.Click(frm.tsbChange))
+        AppHarness.Run(Sub() UserClicks.Click(frm.tsbSetHoldFlag))
+        Assert.Equal("no payment selected", Shown())
+        Assert.Equal("", AppHarness.LastMessage())
         AppHarness.Run(Sub() frm.Close())
     End Sub
 
