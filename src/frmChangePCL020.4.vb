@@ -518,7 +518,7 @@ ShowTheRecord:
 
 
             'display the recon object
-            Dim lLen As Integer = objDistrict.AcFieldLen(objDistrict.ObjectLoc)
+            Dim lLen As Integer = objDistrict.AcFieldLen(objDistrict.ObjectLoc - 1)
             ' The recon object sits right-aligned in the first 8 characters. For a field length of
             ' 5 this is Substring(3, 5), characters 4 to 8. A shorter string or a length over 8
             ' throws, and the catch then skips DisplayUseTaxAmount.

@@ -255,6 +255,8 @@ Public Class PayablesTests
             info = OpenForm(Of frmPCL020Info)()
             Assert.Equal(1, AppHarness.Run(Function() info.CurrEMPaymentRecords.EMPayments.Length))
             Assert.Equal(1500.0, AppHarness.Run(Function() info.CurrBalance))
+            Dim recon As String = AppHarness.Run(Function() info.CurrEMPaymentRecords.EMPayments(0).Value.ReconObject)
+            Assert.Equal("00009110", recon)
 
             ' Change the payment to 800.
             chg = OpenLine(info, 0)
@@ -273,6 +275,8 @@ Public Class PayablesTests
             ' Delete it: the payable is unpaid again.
             OpenRow(f, 0)
             info = OpenForm(Of frmPCL020Info)()
+            ' The change kept the payment's recon object.
+            Assert.Equal(recon, AppHarness.Run(Function() info.CurrEMPaymentRecords.EMPayments(0).Value.ReconObject))
             DeleteLastLine(info)
             AppHarness.Run(Sub() info.Close())
             SearchPayables(f, "000801")
