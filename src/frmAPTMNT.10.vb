@@ -448,12 +448,14 @@ Partial Public Class frmAPTMNT
                             'No Payment
                             DisplayStatus("Account line has no payments")
                             _currPaymentRow = -1
+                            SetEnabled(-1)
                         End If
 
                     Else
                         'No Record
                         DisplayStatus("Account line has no payments")
                         _currPaymentRow = -1
+                        SetEnabled(-1)
                     End If
 
                     objPO = Nothing

@@ -117,8 +117,8 @@ Public Class MoveHoldTests
 
     ''' <summary>
     ''' PO 000502's one payment (line 1, sequence 1) is the third row of the payments table; held and moved to open batch
-    ''' 0005, it shows so when searched and opened again; its line 0002, with no payments, then lists none, and Set Hold and
-    ''' Change on it find no payment selected.
+    ''' 0005, it shows so when searched and opened again; its line 0002, with no payments, then lists none, Set Hold and
+    ''' Change on it find no payment selected, and after a hold on line 0001 Move to Batch and Reset Hold on it do nothing.
     ''' </summary>
     <Fact>
     Public Sub HP_HoldAndMoveAPOPaymentThatIsNotTheFirstRow()
@@ -154,6 +154,22 @@ Public Class MoveHoldTests
         AppHarness.Run(Sub() UserClicks.Click(frm.tsbSetHoldFlag))
         Assert.Equal("no payment selected", Shown())
         Assert.Equal("", AppHarness.LastMessage())
+        ' Back on line 0001 its payment is held and batch 0001 picked; then on line 0002 Move to Batch and Reset Hold (a
+        ' click acts only where the item is enabled) raise no error and write nothing.
+        AppHarness.Run(Sub() frm.qgPV.CurrentCell = frm.qgPV.Rows(0).Cells(1))
+        AppHarness.Run(Sub() UserClicks.Click(frm.tsbSetHoldFlag))
+        Assert.Equal({"Y", "0005"}, PaymentHoldAndBatch(frm))
+        AppHarness.Run(Sub() modGlobal.SelectItemByString(frm.qcbBatchNumber, "0001", True, True, -1))
+        Dim stored = Function() AppHarness.Run(Function() String.Join(vbLf, TELTANORSystem.Server.AppServer.Current.Table("PO_PAYMENT")))
+        Dim before As String = stored()
+        selectLine2()
+        AppHarness.Run(Sub()
+                           For Each item As ToolStripItem In {frm.tsbMoveToBatch, frm.tsbResetHoldFlag}
+                               If item.Enabled Then item.PerformClick()
+                           Next
+                       End Sub)
+        Assert.Equal("", AppHarness.LastMessage())
+        Assert.Equal(before, stored())
         AppHarness.Run(Sub() frm.Close())
     End Sub
 
