@@ -277,6 +277,16 @@ Public Class PayablesTests
             info = OpenForm(Of frmPCL020Info)()
             ' The change kept the payment's recon object.
             Assert.Equal(recon, AppHarness.Run(Function() info.CurrEMPaymentRecords.EMPayments(0).Value.ReconObject))
+            ' A final (F) payment added after it liquidates the balance left, 1,200.00, and leaves 0.00; it is deleted first.
+            chg = StartAdd(info)
+            FillPayment(chg, "P", "200.00", "", "J5 INV 3", "0001")
+            AppHarness.Run(Sub() modGlobal.SelectItemByTag(chg.qcbStatus, "F"))
+            Assert.Equal("$1,200.00", AppHarness.Run(Function() chg.qtbLiquidate.Text))
+            AppHarness.Run(Sub() chg.tsbSaveandStay.PerformClick())
+            Pump()
+            Assert.Equal(0.0, AppHarness.Run(Function() info.CurrBalance))
+            AppHarness.Run(Sub() chg.Close())
+            DeleteLastLine(info)
             DeleteLastLine(info)
             AppHarness.Run(Sub() info.Close())
             SearchPayables(f, "000801")

@@ -110,6 +110,8 @@ Namespace TELTANORSystem.ConstantsAndStructures
             UnspecifiedAdd = 1
             ENTRY_MODE = 1
             EntryMode = 1
+            ' The CL payment dialog's add mode (its Next CL box, and the balance as the most a new payment liquidates).
+            FIND_MODE = 1
             ' 2: changing the record shown
             CHANGE_MODE = 2
             CHANGE = 2
@@ -152,7 +154,6 @@ Namespace TELTANORSystem.ConstantsAndStructures
             ' 5: searching / looking up
             SEARCH = 5
             SEARCH_MODE = 5
-            FIND_MODE = 5
             QUERY_MODE = 5
             LOOKUP_MODE = 5
             QSSDF_LOOKUP = 5
