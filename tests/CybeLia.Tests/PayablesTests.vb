@@ -105,7 +105,23 @@ Public Class PayablesTests
         AppHarness.Run(Sub() f.tsbAdd.PerformClick())
         Dim frm As frmSetupPayables = OpenForm(Of frmSetupPayables)()
         Assert.NotNull(frm)
-        FillPayable(frm, "J5 EP TEST PAYABLE", "000101", "0100004300001", "250")
+        ' A save without the vendor is refused; then a click opens the account cell's editor, and the line typed (account, Tab, amount, Tab) is the one saved.
+        FillPayable(frm, "J5 EP TEST PAYABLE", "", "0100004400001", "900")
+        AppHarness.Run(Sub() frm.tsbSaveandReturn.PerformClick())
+        Assert.Equal("No Vendor", AppHarness.FormStatus(frm))
+        AppHarness.Run(Sub()
+                           Dim g = frm.qgPV
+                           Dim tab = Sub() GetType(TELTANORSystem.GUI.Controls.TELTANORGridNET).GetMethod("ProcessDialogKey", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(g, New Object() {Keys.Tab})
+                           g.CurrentCell = g.Rows(0).Cells(1)
+                           g.BeginEdit(True)
+                           Assert.NotNull(g.EditingControl)
+                           g.EditingControl.Text = frm.qacAccount.FormatAcct("0100004300001")
+                           tab()
+                           g.EditingControl.Text = "250"
+                           tab()
+                           frm.VendorNumber = "000101"
+                       End Sub)
+        Pump()
         AppHarness.Run(Sub() frm.tsbSaveandReturn.PerformClick())
         Dim added As String = AppHarness.LastMessage()
         Assert.StartsWith("Added Payables No: ", added)
@@ -117,6 +133,7 @@ Public Class PayablesTests
         Assert.Single(rows)
         Assert.Equal(epNo, rows(0)(0))
         Assert.Equal("J5 EP TEST PAYABLE", rows(0)(1).Trim)
+        Assert.Equal("0100004300001", rows(0)(7).Trim)
         Assert.Equal("250.00", rows(0)(8))
 
         ' Open: shown read-only with Change and Delete offered; change the description and amount, save; reopening shows the change.

@@ -301,10 +301,15 @@ Namespace TELTANORSystem.GUI.Controls
             CurrentCell = Rows(row).Cells(c)
         End Sub
 
-        ''' <summary>Makes cell (column, row) current; with setFocus the grid takes the focus and starts editing it.</summary>
+        ''' <summary>
+        ''' Makes cell (column, row) current; with setFocus the grid takes the focus and starts editing it. Mono raises a form's Enter
+        ''' while an ending edit removes its editor (the cell no longer in edit, its editor still there): a GotoCell from there is done
+        ''' once that edit is over, as an edit begun there would lose its editor to the ending edit and leave its cell unable to take input.
+        ''' </summary>
         Public Sub GotoCell(ByVal row As Integer, ByVal column As Integer, Optional ByVal setFocus As Boolean = False)
             If row < 0 OrElse row >= RowCount OrElse column < 0 OrElse column >= ColumnCount Then Return
             If Not Columns(column).Visible Then Return
+            If EditingControl IsNot Nothing AndAlso Not IsCurrentCellInEditMode Then BeginInvoke(New Action(Sub() If Not IsDisposed Then GotoCell(row, column, setFocus))) : Return
             CurrentCell = Rows(row).Cells(column)
             If setFocus Then
                 Focus()
