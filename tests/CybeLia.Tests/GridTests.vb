@@ -4,7 +4,10 @@
 ''' </summary>
 Public Class GridTests
 
-    Private Shared ReadOnly Flags As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+    ''' <summary>Presses Tab in grid g as the keyboard gives it (the grid's ProcessDialogKey).</summary>
+    Friend Shared Sub PressTab(ByVal g As TELTANORSystem.GUI.Controls.TELTANORGridNET)
+        GetType(TELTANORSystem.GUI.Controls.TELTANORGridNET).GetMethod("ProcessDialogKey", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(g, New Object() {Keys.Tab})
+    End Sub
 
     <Fact>
     Public Sub LineTypedWithTabBetweenCells_KeepsEachValue()
@@ -17,18 +20,17 @@ Public Class GridTests
         Try
             Dim line As String = AppHarness.Run(Function()
                                                     Dim g = frm.qgPV
-                                                    Dim tab = Sub() GetType(TELTANORSystem.GUI.Controls.TELTANORGridNET).GetMethod("ProcessDialogKey", Flags).Invoke(g, New Object() {Keys.Tab})
                                                     frm.UcVendorDisplay1.VendorNumber = "000190"
                                                     frm.tsbAddRow.PerformClick()
                                                     ' account, Tab past the account lookup button to the vendor, the vendor's name, then the amount
                                                     g.EditingControl.Text = "0100004300001"
-                                                    tab()
-                                                    tab()
+                                                    PressTab(g)
+                                                    PressTab(g)
                                                     g.EditingControl.Text = "000104"
-                                                    tab()
-                                                    tab()
+                                                    PressTab(g)
+                                                    PressTab(g)
                                                     g.EditingControl.Text = "25.00"
-                                                    tab()
+                                                    PressTab(g)
                                                     Return Convert.ToString(g.GetCellValue("colAcctNumber", 0)) & "|" & Convert.ToString(g.GetCellValue("colVendorNumber", 0)) & "|" &
                                                         Convert.ToString(g.GetCellValue("colPayment", 0)) & "|" & g.CurrentCell.OwningColumn.Name
                                                 End Function)

@@ -111,14 +111,13 @@ Public Class PayablesTests
         Assert.Equal("No Vendor", AppHarness.FormStatus(frm))
         AppHarness.Run(Sub()
                            Dim g = frm.qgPV
-                           Dim tab = Sub() GetType(TELTANORSystem.GUI.Controls.TELTANORGridNET).GetMethod("ProcessDialogKey", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(g, New Object() {Keys.Tab})
                            g.CurrentCell = g.Rows(0).Cells(1)
                            g.BeginEdit(True)
                            Assert.NotNull(g.EditingControl)
                            g.EditingControl.Text = frm.qacAccount.FormatAcct("0100004300001")
-                           tab()
+                           GridTests.PressTab(g)
                            g.EditingControl.Text = "250"
-                           tab()
+                           GridTests.PressTab(g)
                            frm.VendorNumber = "000101"
                        End Sub)
         Pump()
