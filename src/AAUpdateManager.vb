@@ -9,14 +9,14 @@ Public Class AAUpdateManager
     ''' <summary>
     ''' Looks up one warrant by fiscal year and number and blocks, while still pumping the UI, until
     ''' the server finishes replying. Returns Nothing when another server call is running and
-    ''' DontWaitForServer is set.
+    ''' DontWaitForServer is set, or when this manager's own call is still waiting.
     ''' </summary>
     Protected Friend Shared Function SearchWarrants(ByRef SearchSocket As TELTANORSocketProxy, ByVal Warrant As String, ByVal FiscalYear As String) As WarrantSearchResult
         Const _FN As String = "AAUpdateManager.SearchWarrants GLD.AP.GENERAL.13.01.00"
         ' __ServerCallInProgress is a shared gate, so only one server call at a time uses _SCB.
         ' DoEvents keeps the form and the socket callbacks running while this call waits its turn.
         If __ServerCallInProgress Then
-            If DontWaitForServer Then
+            If DontWaitForServer OrElse _IsSearching OrElse _IsProcessing Then
                 Return Nothing
             End If
             ServerCallInProgressLogger(_FN & " waiting for an in-progress server call to complete", False, True)
@@ -70,6 +70,13 @@ Public Class AAUpdateManager
                 Application.DoEvents()
             Loop
         Catch ex As Exception
+            RemoveDBHandlers()
+            _IsSearching = False
+            _IsProcessing = False
+            UpdateSearchStatus()
+            _SearchWarrantResult = New WarrantSearchResult
+            _SearchWarrantResult.Initialize()
+            _SearchWarrantResult.WarrantError = ex.Message
         Finally
             ' Releasing the gate in Finally lets later calls proceed even if this one threw.
             __ServerCallInProgress = False
@@ -153,12 +160,12 @@ Public Class AAUpdateManager
     ''' <summary>
     ''' Sends the 1099 flag update and waits for the reply. Returns True only when status 03
     ''' arrives. It returns False on error, on an unknown status, on a timeout, or when the gate is
-    ''' busy and DontWaitForServer is set.
+    ''' busy and DontWaitForServer is set or this manager's own call is still waiting.
     ''' </summary>
     Protected Friend Shared Function UpdateWarrant(ByRef SearchSocket As TELTANORSocketProxy, ByVal parms As UpdateWarrantRequestBuffer) As Boolean
         Const _FN As String = "AAUpdateManager.UpdateWarrant GLD.AP.GENERAL.13.02.00"
         If __ServerCallInProgress Then
-            If DontWaitForServer Then
+            If DontWaitForServer OrElse _IsSearching OrElse _IsProcessing Then
                 Return False
             End If
             ServerCallInProgressLogger(_FN & " waiting for an in-progress server call to complete", False, True)
@@ -192,6 +199,11 @@ Public Class AAUpdateManager
                 Application.DoEvents()
             Loop
         Catch ex As Exception
+            RemoveDBHandlers()
+            _IsSearching = False
+            _IsProcessing = False
+            UpdateSearchStatus()
+            _mainForm.DisplayStatus(ex.Message, "", False, False)
         Finally
             __ServerCallInProgress = False
             ServerCallInProgressLogger(_FN, False, False)
@@ -262,6 +274,10 @@ Public Class AAUpdateManager
         End Try
         Try
             RemoveHandler _SCB.NotifyProgress, AddressOf ProcessWarrantUpdateProgress
+        Catch ex As Exception
+        End Try
+        Try
+            RemoveHandler _SCB.NotifyServerTimeout, AddressOf HandleTimeout
         Catch ex As Exception
         End Try
     End Sub
