@@ -66,12 +66,12 @@ Public Class APPTCDInfo
     Private Shared _CurrDistrict As String = TELTANORClass.UserDiNo
 
     ''' <summary>
-    ''' Every new instance reconfigures the shared account-class control for the signed-in user's
-    ''' district and year. This replaces any district set through CurrDistrict.
+    ''' Every new instance reconfigures the shared account-class control for the current district
+    ''' and the signed-in user's year.
     ''' </summary>
     Public Sub New()
         If Trim(_CurrDistrict) <> "" Then
-            SetUpAccountClass(_AcctClassCtl, GetDistrict(TELTANORClass.UserDiNo, TELTANORClass.UserYear), False)
+            SetUpAccountClass(_AcctClassCtl, GetDistrict(_CurrDistrict, TELTANORClass.UserYear), False)
         End If
     End Sub
 
@@ -763,6 +763,10 @@ Public Class APPTCDInfo
                 Application.DoEvents()
             End While
         Catch ex As Exception
+            _IsSearching = False
+            _IsProcessing = False
+            RemoveHandler _SCB.NotifyReceiveComplete, AddressOf ProcessAPPTCDSearch
+            RemoveHandler _SCB.NotifyServerTimeout, AddressOf HandleTimeout
         Finally
             ' Runs on every exit path, including exceptions, so the shared server-call flag is
             ' never left set.
@@ -812,8 +816,8 @@ Public Class APPTCDInfo
                             ' every slot pointing at the last record.
                             _GetAPTransactionsResult = New APTransaction
                             _GetAPTransactionsResult = _GetAPTransactionsResult.FromString(RecSplit(I))
-                            ' An exception from FromString ends the loop. Slots not yet filled
-                            ' stay Nothing, and _SearchData is not set.
+                            ' An exception from FromString ends the loop. The results are cleared,
+                            ' and _SearchData is not set.
                             _GetAPTransactionsResults(I) = _GetAPTransactionsResult
                         Next
                         ' Array assignment shares the array, so _SearchData and the shared results
@@ -827,6 +831,8 @@ Public Class APPTCDInfo
                         _RecordCount = 0
                 End Select
             Catch
+                _GetAPTransactionsResults = Nothing
+                _RecordCount = 0
             Finally
                 _IsProcessing = False
             End Try
