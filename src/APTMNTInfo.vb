@@ -122,7 +122,7 @@ Public Class APTMNTInfo
 
     ''' <summary>
     ''' Detaches every handler this class may have attached; removing one that is not attached does
-    ''' nothing. Clearing the flags releases the wait loops in Search.
+    ''' nothing. Clearing the flags releases the wait loops in Search and UpdateHeader.
     ''' </summary>
     Private Sub HandleTimeout(ByVal sender As Object)
         Try
@@ -146,6 +146,8 @@ Public Class APTMNTInfo
         End Try
         _IsSearching = False
         _IsProcessing = False
+        _IsUpdating = False
+        _UpdateSucceeded = False
         Console.WriteLine("HandleTimeout: _IsSearching = False")
         Console.WriteLine("HandleTimeout: _IsProcessing = False")
         UpdateSearchStatus()
@@ -1453,14 +1455,15 @@ Public Class APTMNTInfo
                 End While
             End Try
         Catch
+            _UpdateSucceeded = False
         Finally
             ' This runs on every path, including the early returns, so the shared flag is always
             ' released.
             __ServerCallInProgress = False
             ServerCallInProgressLogger(strTaskDescriptor, False, False)
         End Try
-        ' _UpdateSucceeded is set by ProcessHeaderUpdate for status 03 or 04 and cleared if
-        ' sending throws.
+        ' _UpdateSucceeded is set by ProcessHeaderUpdate for status 03 or 04 and cleared on a
+        ' timeout or when building or sending the update throws.
         Return _UpdateSucceeded
     End Function
     ''' <summary>
