@@ -24,7 +24,7 @@ Public Class APYUTX
             End If
         Catch ex As Exception
         Finally
-            If Not CoreRoutines.BlankStringValue(strValues) Then _switch = strValues
+            If Not CoreRoutines.BlankStringValue(strValues) Then _switch = strValues.Substring(0, 1)
         End Try
     End Sub
 
