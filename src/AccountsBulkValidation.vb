@@ -52,7 +52,9 @@ Public Class AccountsBulkValidation
   ''' line was checked; callers must read Errors to see whether lines failed.
   ''' </summary>
   Public Function GetMassValidations(ByRef sl As SortedList(Of String, ACSBALCHK_CONTROL_LineItem), budgetType As String) As Boolean
+    Dim origAmounts As New Dictionary(Of ACSBALCHK_CONTROL_LineItem, String)
     Try
+      AddValidationError("", "", "", True)
 
       If sl Is Nothing OrElse sl.Count = 0 Then
         Return False
@@ -71,8 +73,10 @@ Public Class AccountsBulkValidation
         Else
           ' Lines sharing an account class are summed into one request line, and unparseable
           ' amounts count as 0. For example, "10.50" and "4.25" give "14.75". The first line
-          ' object of the class is stored as is, so its Amount in sl also becomes the sum.
+          ' object of the class is stored as is, so its Amount in sl holds the sum until this
+          ' call ends, when its own value is put back.
           Dim t1, t2, t3 As Decimal
+          If Not origAmounts.ContainsKey(slCondense(kv.Value.AcctClass)) Then origAmounts.Add(slCondense(kv.Value.AcctClass), slCondense(kv.Value.AcctClass).Amount)
           Decimal.TryParse(slCondense(kv.Value.AcctClass).Amount, t1)
           Decimal.TryParse(kv.Value.Amount, t2)
           t3 = t1 + t2
@@ -191,6 +195,10 @@ Public Class AccountsBulkValidation
 
     Catch ex As Exception
       Return False
+    Finally
+      For Each kvAmt As KeyValuePair(Of ACSBALCHK_CONTROL_LineItem, String) In origAmounts
+        kvAmt.Key.Amount = kvAmt.Value
+      Next
     End Try
   End Function
 
@@ -267,6 +275,7 @@ Public Class AccountsBulkValidation
                               ' warnings.
                               RaiseEvent OverrideRequired(_IsOverrideMode)
                               If _IsOverrideMode = True Then
+                                AddValidationError("", "", "", True)
                                 Continue While
                               End If
                             Case DialogResult.Cancel
