@@ -247,6 +247,14 @@ Public Class AccountsValidator
             ' after this to merge in the non-account errors.
             colErrors = _AccountsBulkValidation.Errors
         Catch ex As Exception
+            bRet = False
+            colErrors = New Microsoft.VisualBasic.Collection
+            Dim vErr As New ValidationError
+            vErr.LineNo = ""
+            vErr.Msg = ex.Message
+            vErr.Title = ""
+            vErr.IsHardError = True
+            colErrors.Add(vErr)
         End Try
 
         Return bRet
