@@ -53,8 +53,9 @@ Public Class AttachmentsManager
             If Not Connected Then
                 Connecting = True
                 appToken = serviceWrapper.Connect(AppName)
+                If Err.Number <> 0 Then Connecting = False
 
-                ' Connecting is cleared only by ChannelOpened, and Disconnecting only by
+                ' Connecting is cleared by ChannelOpened or by a failed Connect, and Disconnecting only by
                 ' ChannelClosed. DoEvents keeps the message loop running while waiting for those
                 ' handlers.
                 While Connecting Or Disconnecting
@@ -165,6 +166,7 @@ Public Class AttachmentsManager
     Private Shared Sub serviceWrapper_ChannelClosed(sender As Object, e As EventArgs) Handles serviceWrapper.ChannelClosed
         Disconnected = True
         Disconnecting = False
+        Connected = False
     End Sub
 
     Private Shared Sub serviceWrapper_ChannelOpened(sender As Object, e As EventArgs) Handles serviceWrapper.ChannelOpened
