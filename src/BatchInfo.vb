@@ -199,8 +199,8 @@ Public Class BatchInfo
     Protected Friend Sub Search(strMsg As String, strCommand As String, strOption As String)
 
         ' This Static local hides the class field of the same name. Only the Finally block below
-        ' sets it, so after the first ENV request finishes, even by timeout or exception, later
-        ' ENV requests on this instance return at once.
+        ' sets it, once an ENV response has been parsed, so later ENV requests on this instance
+        ' return at once.
         Static booEnvironmentSet As Boolean
 
         If strOption = C_OPTION_ENV AndAlso booEnvironmentSet Then
@@ -208,6 +208,7 @@ Public Class BatchInfo
         End If
 
         Dim strLogMsg As String = "BatchInfo.Search" & " " & "GLD.AP.GENERAL." & strCommand & "." & strOption & ".00 " & strMsg
+        Dim booCallOwned As Boolean = False
 
         Try
             ' Only one server call runs at a time. With DontWaitForServer set, the request is
@@ -223,6 +224,7 @@ Public Class BatchInfo
                 ServerCallInProgressLogger(strLogMsg & " is OK to continue", False, True)
             End If
             __ServerCallInProgress = True
+            booCallOwned = True
             ServerCallInProgressLogger(strLogMsg, True, False)
             _SCB.Caching = MySocketCallBack.CACHING_MODE.CACHE_RECORDS
             _SCB.ResetRecords()
@@ -261,13 +263,15 @@ Public Class BatchInfo
         Catch ex As Exception
 
         Finally
-            If strOption = C_OPTION_ENV Then
+            If strOption = C_OPTION_ENV AndAlso _distBatchType IsNot Nothing Then
                 booEnvironmentSet = True
             End If
             ' Always runs, so a thrown exception or timeout still releases the server-call flag
-            ' for the next request.
-            __ServerCallInProgress = False
-            ServerCallInProgressLogger(strLogMsg, False, False)
+            ' this call set, for the next request.
+            If booCallOwned Then
+                __ServerCallInProgress = False
+                ServerCallInProgressLogger(strLogMsg, False, False)
+            End If
             UpdateSearchStatus()
         End Try
 
@@ -294,16 +298,15 @@ Public Class BatchInfo
             _IsSearching = False
             UpdateSearchStatus()
 
-            ' Status "04" returns before the handler is removed, so it stays subscribed for the
-            ' next response.
+            ' The handler is removed before status "04" returns.
+            RemoveHandler _SCB.NotifyReceiveComplete, New MySocketCallBack.NotifyReceiveCompleteEventHandler(AddressOf ProcessOpenBatchSearch)
+
             If MH.strStatus = "04" Then
                 'there are no more records left in the database after this response
                 _IsProcessing = False
                 UpdateSearchStatus()
                 Exit Sub
             End If
-
-            RemoveHandler _SCB.NotifyReceiveComplete, New MySocketCallBack.NotifyReceiveCompleteEventHandler(AddressOf ProcessOpenBatchSearch)
 
             '...parse the response
             Dim intSize As Integer = CInt(MH.strRec_Size)
@@ -340,12 +343,14 @@ Public Class BatchInfo
             System.Array.Sort(Of String)(_BatchSortData)
 
             'Save the sorted batch records
+            Dim booUsed(UBound(Batchs)) As Boolean
             For i As Integer = 0 To UBound(_BatchSortData)
                 ' The sort is by text, so "0100" sorts after "0012", but "12  " would sort after
-                ' "100 ". For duplicate batch numbers, every copy takes the first matching record.
+                ' "100 ". For duplicate batch numbers, each copy takes the next unused matching record.
                 _SearchData(i).BatchNo = _BatchSortData(i)
                 For j As Integer = 0 To UBound(Batchs)
-                    If _BatchSortData(i).ToString = Mid(Batchs(j), 5, 4).ToString() Then
+                    If Not booUsed(j) AndAlso _BatchSortData(i).ToString = Mid(Batchs(j), 5, 4).ToString() Then
+                        booUsed(j) = True
                         _SearchData(i).District = Mid(Batchs(j), 1, 2)
                         _SearchData(i).Year = Mid(Batchs(j), 3, 2)
                         _SearchData(i).Description = Mid(Batchs(j), 9, 30)
@@ -369,8 +374,8 @@ Public Class BatchInfo
     End Sub
 
     ''' <summary>
-    ''' Only the first record is read. A parse exception is swallowed and leaves the previous batch
-    ''' fields in place.
+    ''' Only the first record is read. A parse exception is swallowed and leaves the batch fields
+    ''' cleared.
     ''' </summary>
     Private Sub ProcessBatchSearch(sender As Object, ByRef MH As MessageHeaderNET, strInfo As String, ServerReqStatus As ServerRequestStatus)
 
@@ -394,6 +399,11 @@ Public Class BatchInfo
                 UpdateSearchStatus()
 
                 '...parse the response
+                _batchNo = ""
+                strBatchDesc = ""
+                _batchType = ""
+                _batchOpen = ""
+                _batchStatus = BatchStatus.UNKNOWN
                 Dim response() As String = _SCB.Records
                 Dim batchData As BATCH = New BATCH()
                 batchData = batchData.FromString(response(0), _MySocketProxy.ServerDataType)
