@@ -58,14 +58,15 @@ Public Class CMPYMT
     Protected Friend Sub LoadUserSecCM(ByVal strValues As String)
         Try
             ' Any character but "N" grants the first four flags, and only "Y" grants detail-line
-            ' changes. "N Y" gives access N, add Y and delete Y, then Substring throws, so change
-            ' and detail lines keep their prior values.
+            ' changes. "N Y" gives access N, add Y and delete Y, and the missing change and
+            ' detail-line flags are read as "N".
             If Not CoreRoutines.BlankStringValue(strValues) Then
-1:              _access_flagCM = IIf(strValues.Substring(0, 1) = "N", "N", "Y").ToString
-2:              _add_CM = IIf(strValues.Substring(1, 1) = "N", "N", "Y").ToString
-3:              _delete_CM = IIf(strValues.Substring(2, 1) = "N", "N", "Y").ToString
-4:              _change_CM = IIf(strValues.Substring(3, 1) = "N", "N", "Y").ToString
-5:              _change_detail_linesCM = IIf(strValues.Substring(4, 1) = "Y", "Y", "N").ToString
+                Dim strPadded As String = strValues.PadRight(5, "N"c)
+1:              _access_flagCM = IIf(strPadded.Substring(0, 1) = "N", "N", "Y").ToString
+2:              _add_CM = IIf(strPadded.Substring(1, 1) = "N", "N", "Y").ToString
+3:              _delete_CM = IIf(strPadded.Substring(2, 1) = "N", "N", "Y").ToString
+4:              _change_CM = IIf(strPadded.Substring(3, 1) = "N", "N", "Y").ToString
+5:              _change_detail_linesCM = IIf(strPadded.Substring(4, 1) = "Y", "Y", "N").ToString
             End If
         Catch ex As Exception
         Finally
