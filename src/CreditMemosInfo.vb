@@ -102,6 +102,7 @@ Public Class CreditMemosInfo
         Try
             RemoveHandler _SCB.NotifyReceiveComplete, AddressOf ProcessCMSearch
             RemoveHandler _SCB.NotifyReceiveComplete, AddressOf ProcessCMRecord
+            RemoveHandler _SCB.NotifyProgress, AddressOf ProcessCMSearchProgress
         Catch ex As Exception
         End Try
 
@@ -117,6 +118,8 @@ Public Class CreditMemosInfo
     End Sub
     Protected Friend Sub Search(ByRef SearchSocket As TELTANORSocketProxy, ByVal strCommand As String, ByVal strOption As String)
         Const MODULE_NAME As String = "CreditMemosInfo.Search GLD.AP.GENERAL.06.05.00"
+        Dim ownsServerCall As Boolean = False
+        Dim requestFailed As Boolean = False
 
         Try
 
@@ -136,6 +139,7 @@ Public Class CreditMemosInfo
                 ServerCallInProgressLogger(MODULE_NAME & " is OK to continue", False, True)
             End If
             __ServerCallInProgress = True
+            ownsServerCall = True
             ServerCallInProgressLogger(MODULE_NAME, True, False)
 
             ' Records are cached and cleared before any handler is attached, so a reply is parsed
@@ -185,19 +189,37 @@ Public Class CreditMemosInfo
                 Application.DoEvents()
             Loop
 
+            RemoveHandler _SCB.NotifyServerTimeout, AddressOf HandleTimeout
+
 
         Catch ex As Exception
+            Try
+                RemoveHandler _SCB.NotifyReceiveComplete, AddressOf ProcessCMSearch
+                RemoveHandler _SCB.NotifyReceiveComplete, AddressOf ProcessCMRecord
+                RemoveHandler _SCB.NotifyProgress, AddressOf ProcessCMSearchProgress
+                RemoveHandler _SCB.NotifyServerTimeout, AddressOf HandleTimeout
+            Catch removeEx As Exception
+            End Try
+            requestFailed = True
+            _IsSearching = False
+            _IsProcessing = False
+            _mainForm.DisplayStatus("Server request failed: " & ex.Message, "", False, False)
+            Call UpdateSearchStatus()
         Finally
             ' The flag is cleared in Finally so a failed send or parse cannot block later server
             ' calls.
-            __ServerCallInProgress = False
-            ServerCallInProgressLogger(MODULE_NAME, False, False)
+            If ownsServerCall Then
+                __ServerCallInProgress = False
+                ServerCallInProgressLogger(MODULE_NAME, False, False)
+            End If
         End Try
 
         Try
-            ' This runs after both search and record requests. Any error is ignored, and
-            ' AddDataToGrid sets the search dataset to Nothing when it fails.
-            Call AddDataToGrid()
+            ' This runs after both search and record requests unless the request failed. Any error
+            ' is ignored, and AddDataToGrid sets the search dataset to Nothing when it fails.
+            If Not requestFailed Then
+                Call AddDataToGrid()
+            End If
         Catch ex As Exception
         End Try
     End Sub
@@ -381,7 +403,7 @@ Public Class CreditMemosInfo
                         ReDim _SearchData(UBound(SingleBuf))
                     Else
                         If _SearchData Is Nothing Then
-                            ReDim _SearchData(0)
+                            ReDim _SearchData(UBound(SingleBuf))
                         Else
                             ReDim Preserve _SearchData(UBound(_SearchData) + SingleBuf.Length)
                         End If
@@ -393,7 +415,7 @@ Public Class CreditMemosInfo
                     Array.Sort(SingleBuf)
                     Application.DoEvents()
                     If _AppendAddedCM Then
-                        arrayIndex = UBound(_SearchData)
+                        arrayIndex = UBound(_SearchData) - UBound(SingleBuf)
                     End If
                     For indexCM As Integer = LBound(SingleBuf) To UBound(SingleBuf)
                         _mainForm.DisplayStatus("Processing " & (indexCM + 1).ToString & _
