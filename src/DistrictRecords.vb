@@ -57,9 +57,10 @@ Public Class DistrictRecords
       Try
          With holdRecs
             Dim holdDR As DataRow
-            ' An empty array (UBound -1) adds nothing. Any exception stops the loop, keeping the
-            ' rows already added.
+            ' An empty array (UBound -1) adds nothing. A record that throws is skipped and the
+            ' loop goes on with the next one.
             For ndx As Integer = 0 To UBound(holdRecs)
+               Try
                Dim holdObject As GLDSYS.DISTRICT = holdRecs(ndx)
                holdDR = glDistrictsDataSet.NewRow
                holdDR.Item("No") = holdRecs(ndx).No
@@ -69,6 +70,8 @@ Public Class DistrictRecords
                ' GetDistrictList treats as no access.
                If UserSecurityManager.USERSEC_CHGDIS.HasAccess(CInt(holdRecs(ndx).No)) Then holdDR.Item("Access") = "Y"
                glDistrictsDataSet.Rows.Add(holdDR)
+               Catch rowEx As Exception
+               End Try
             Next
          End With
 
