@@ -100,10 +100,18 @@ Public Class EndOfYearMassTransactionsManager
             Do While _IsProcessing
                 Application.DoEvents()
             Loop
+            If (_getYearEndMassTransactionsResult.POSearchResult Is Nothing) Then
+                _getYearEndMassTransactionsResult.ErrorOccurred = True
+            End If
         Catch ex As Exception
         Finally
             EntryPoint.__ServerCallInProgress = False
             ServerCallInProgressLogger(callName, False, False)
+            Try
+                RemoveHandler EntryPoint._SCB.NotifyReceiveComplete, AddressOf ProcessGetYearEndMassTransactions
+                RemoveHandler EntryPoint._SCB.NotifyServerTimeout, AddressOf HandleTimeout
+            Catch ex As Exception
+            End Try
         End Try
         ' Any exception is swallowed. The caller gets the result as far as it was built, so a
         ' missing POSearchResult must be expected.
@@ -133,6 +141,8 @@ Public Class EndOfYearMassTransactionsManager
                         _IsProcessing = False
                 End Select
             Catch ex As Exception
+                _getYearEndMassTransactionsResult.ErrorOccurred = True
+                _getYearEndMassTransactionsResult.ErrorMessage = ex.Message
             Finally
                 Try
                     RemoveHandler EntryPoint._SCB.NotifyReceiveComplete, AddressOf ProcessGetYearEndMassTransactions
@@ -444,9 +454,9 @@ Public Class EndOfYearMassTransactionsManager
             End If
             str = Trim(str)
             If (IsNumeric(str)) Then
-                ' With six digits, the two-digit YY value is passed to DateTime unchanged.
+                ' With six digits, the two-digit YY value is expanded to a four-digit year.
                 If (str.Length = 6) Then
-                    result = New DateTime(Integer.Parse(str.Substring(4, 2)), Integer.Parse(str.Substring(0, 2)), Integer.Parse(str.Substring(2, 2)))
+                    result = New DateTime(System.Globalization.CultureInfo.CurrentCulture.Calendar.ToFourDigitYear(Integer.Parse(str.Substring(4, 2))), Integer.Parse(str.Substring(0, 2)), Integer.Parse(str.Substring(2, 2)))
                 ElseIf (str.Length = 8) Then
                     result = New DateTime(Integer.Parse(str.Substring(4, 4)), Integer.Parse(str.Substring(0, 2)), Integer.Parse(str.Substring(2, 2)))
                 End If
@@ -655,7 +665,7 @@ Public Class EndOfYearMassTransactionsManager
             str = Trim(str)
             If (IsNumeric(str)) Then
                 If (str.Length = 6) Then
-                    result = New DateTime(Integer.Parse(str.Substring(4, 2)), Integer.Parse(str.Substring(0, 2)), Integer.Parse(str.Substring(2, 2)))
+                    result = New DateTime(System.Globalization.CultureInfo.CurrentCulture.Calendar.ToFourDigitYear(Integer.Parse(str.Substring(4, 2))), Integer.Parse(str.Substring(0, 2)), Integer.Parse(str.Substring(2, 2)))
                 ElseIf (str.Length = 8) Then
                     result = New DateTime(Integer.Parse(str.Substring(4, 4)), Integer.Parse(str.Substring(0, 2)), Integer.Parse(str.Substring(2, 2)))
                 End If
@@ -822,7 +832,7 @@ Public Class EndOfYearMassTransactionsManager
                     Exit Do
                 End If
                 ctr += 1
-                If (Not Integer.TryParse(str.Substring(offset, 4).Trim(), recordLength)) Then
+                If (Not Integer.TryParse(str.Substring(offset, 4).Trim(), recordLength) OrElse recordLength < 5) Then
                     Exit Do
                 End If
                 ' Throws if the stated length runs past the end of the data. The handler's Catch
@@ -1212,10 +1222,11 @@ Public Class EndOfYearMassTransactionsManager
         End Function
 
         ''' <summary>
-        ''' A value that fails to convert comes back as a bare Object instead of throwing.
+        ''' A value that fails to convert comes back as Nothing instead of throwing, and sorts
+        ''' before every other value.
         ''' </summary>
         Private Shared Overloads Function GetPropertyValue(descriptor As PropertyDescriptor, propertyType As Type, obj As Object) As Object
-            Dim result As Object = New Object()
+            Dim result As Object = Nothing
             Try
 
                 If (propertyType Is GetType(String)) Then
@@ -1312,6 +1323,9 @@ Public Class EndOfYearMassTransactionsManager
                 End Sub
             )
         Catch ex As Exception
+            If (Not _updateYearEndMassTransactionsResult Is Nothing) Then
+                _updateYearEndMassTransactionsResult.PORecordUpdateStatusList.Add(New PORecordUpdateStatus() With {.StatusMessage = ex.Message})
+            End If
         Finally
             EntryPoint.__ServerCallInProgress = False
             ServerCallInProgressLogger(callName, False, False)
@@ -1320,6 +1334,7 @@ Public Class EndOfYearMassTransactionsManager
         ' last reply.
         Try
             RemoveHandler EntryPoint._SCB.NotifyReceiveComplete, AddressOf ProcessUpdateYearEndMassTransactions
+            RemoveHandler EntryPoint._SCB.NotifyServerTimeout, AddressOf HandleTimeout
         Catch ex As Exception
         End Try
         Return _updateYearEndMassTransactionsResult
@@ -1339,9 +1354,11 @@ Public Class EndOfYearMassTransactionsManager
                         End If
                         ' Appends to the list built by earlier chunks; it does not replace it.
                         _updateYearEndMassTransactionsResult.Parse(recs)
-                    ' A chunk answered with "04" adds no statuses. Its lines are therefore absent
-                    ' from PORecordUpdateStatusList rather than listed as failed.
+                    ' A chunk answered with "04" adds one status carrying the server message and no
+                    ' payment record sequence number. Its lines are therefore absent from
+                    ' PORecordUpdateStatusList, and that status marks the batch as failed.
                     Case "04"
+                        _updateYearEndMassTransactionsResult.PORecordUpdateStatusList.Add(New PORecordUpdateStatus() With {.StatusMessage = Trim(strInfo)})
                         _IsProcessing = False
                 End Select
             Catch ex As Exception
