@@ -325,8 +325,8 @@ Module EntryPoint
         TELTANORGlobal.ShowProgress(TELTANORGlobal.ApplicationFriendlyName, "Waiting for Masterfiles ...", 97, True)
 
         ' Only _XDSCB_DoneGettingMF ends this wait. GetFieldMasterField1 also sets the flag, but
-        ' it runs after this loop. If the handler throws before its last step, the flag stays
-        ' False and this loop keeps spinning.
+        ' it runs after this loop. If the handler throws, it logs the error and still sets the
+        ' flag, so this loop ends.
         Do While _MasterfilesReceived = False
             Application.DoEvents()
         Loop
@@ -509,11 +509,11 @@ skipMFE:
         For n = 0 To UBound(A)
             If Not String.IsNullOrEmpty(A(n)) Then
                 x = 1
-                ' CInt rounds Length / L to the nearest even integer. Length 25, L 10 gives 2.5,
-                ' which rounds to 2 chunks, and the last 5 characters are not returned. Length 35,
+                ' Length / L is rounded up, so a partial last chunk is kept. Length 25, L 10 gives
+                ' 2.5, which rounds to 3 chunks, and the last chunk is 5 characters. Length 35,
                 ' L 10 gives 3.5, which rounds to 4 chunks, and the last chunk is 5 characters. L
                 ' = 0 makes CInt throw OverflowException.
-                For i = 0 To CInt(A(n).Length / L) - 1
+                For i = 0 To CInt(Math.Ceiling(A(n).Length / L)) - 1
                     c += 1
                     ReDim Preserve LR(c - 1)
                     Dim Y As String = Mid(A(n), x, L)
@@ -661,13 +661,14 @@ skipMFE:
             PctComp = CInt((MFCntr / NO_OF_MF) * 100)
             TELTANORGlobal.ShowProgress(TELTANORGlobal.ApplicationFriendlyName, "Received " + MFCntr.ToString + " of " + NO_OF_MF.ToString + " master files..", PctComp, True)
 
-            ' This is the flag that releases the wait in main. It is set only when both masterfile
-            ' loads above finish without throwing.
+            ' This is the flag that releases the wait in main. It is set here when both masterfile
+            ' loads above finish, or in the Catch block below when one of them throws.
             _MasterfilesReceived = True
             Application.DoEvents()
             TELTANORGlobal.ShowProgress(TELTANORGlobal.ApplicationFriendlyName, "Done getting Masterfiles. Launching application ...", 99, True)
         Catch ex As Exception
-
+            TELTANORExceptionManager.LogException(ex, False)
+            _MasterfilesReceived = True
         End Try
     End Sub
 
