@@ -490,13 +490,14 @@ Partial Public NotInheritable Class GlobalServerCalls
 
             EntryPoint.__ServerCallInProgress = True
             modGlobal.ServerCallInProgressLogger(callName, True, False)
+            Try
 
             ' The record cache is reset before any command is sent, so the reply is read into an
             ' empty cache.
             EntryPoint._SCB.Caching = MySocketCallBack.CACHING_MODE.CACHE_RECORDS
             EntryPoint._SCB.ResetRecords()
             ' Set before the commands go out. The wait below ends only when _IsProcessing turns
-            ' False, and nothing in this method does that.
+            ' False, which this method does only when a send fails.
             GlobalServerCalls._IsProcessing = True
 
             Dim socketProxy As TELTANORSocketProxy = EntryPoint._MySocketProxy
@@ -515,6 +516,12 @@ Partial Public NotInheritable Class GlobalServerCalls
             AddHandler EntryPoint._SCB.NotifyServerTimeout, AddressOf GlobalServerCalls.HandleTimeout
 
             socketProxy.SendCommand(taskInfo, New TELTANORDataStructures.ServerCommandInfo(taskInfo, "10", "08", "03", "N", ""))
+            Catch
+                GlobalServerCalls._IsProcessing = False
+                EntryPoint.__ServerCallInProgress = False
+                modGlobal.ServerCallInProgressLogger(callName, False, False)
+                Throw
+            End Try
 
             While GlobalServerCalls._IsProcessing
                 Application.DoEvents()
