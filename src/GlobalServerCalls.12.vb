@@ -228,13 +228,14 @@ Partial Public NotInheritable Class GlobalServerCalls
                 sb.Append(OT_E542ED_VE_CITY)
                 sb.Append(OT_E542ED_VE_STATE)
                 ' The telephone is trimmed before it is appended, and then two dash-only shapes
-                ' are rewritten. A lone "-" becomes nine spaces. A six-character value such as
-                ' "12345-" keeps its first five characters and gains five spaces, giving "12345
-                ' " at ten characters. Any other value, dashed or not, is appended trimmed.
+                ' are rewritten. A lone "-" becomes ten spaces, the whole telephone width. A
+                ' six-character value such as "12345-" keeps its first five characters and gains
+                ' five spaces, giving "12345     " at ten characters. Any other value, dashed or
+                ' not, is appended trimmed.
                 TempOT_E542ED_VE_TELEPHONE = Trim(OT_E542ED_VE_TELEPHONE)
                 If TempOT_E542ED_VE_TELEPHONE.Contains("-") Then
                     If TempOT_E542ED_VE_TELEPHONE.Length = 1 Then
-                        TempOT_E542ED_VE_TELEPHONE = Space(9)
+                        TempOT_E542ED_VE_TELEPHONE = Space(GlobalServerCalls.Index_3L_VE_TELEPHONE_LEN)
                     ElseIf TempOT_E542ED_VE_TELEPHONE.Length = 6 Then
                         TempOT_E542ED_VE_TELEPHONE = TempOT_E542ED_VE_TELEPHONE.Substring(0, 5) & Space(5)
                     End If
@@ -263,12 +264,12 @@ Partial Public NotInheritable Class GlobalServerCalls
                 sb.Append(OT_E542ED_VE_ADDR3)
                 sb.Append(OT_E542ED_VE_CITY)
                 sb.Append(OT_E542ED_VE_STATE)
-                ' Same telephone rewrite as in the QDBI branch. "-" becomes nine spaces, and
+                ' Same telephone rewrite as in the QDBI branch. "-" becomes ten spaces, and
                 ' "12345-" becomes "12345     ".
                 TempOT_E542ED_VE_TELEPHONE = Trim(OT_E542ED_VE_TELEPHONE)
                 If TempOT_E542ED_VE_TELEPHONE.Contains("-") Then
                     If TempOT_E542ED_VE_TELEPHONE.Length = 1 Then
-                        TempOT_E542ED_VE_TELEPHONE = Space(9)
+                        TempOT_E542ED_VE_TELEPHONE = Space(GlobalServerCalls.Index_3L_VE_TELEPHONE_LEN)
                     ElseIf TempOT_E542ED_VE_TELEPHONE.Length = 6 Then
                         TempOT_E542ED_VE_TELEPHONE = TempOT_E542ED_VE_TELEPHONE.Substring(0, 5) & Space(5)
                     End If
