@@ -342,7 +342,7 @@ Partial Public NotInheritable Class GlobalServerCalls
                         ' Amount holds whole cents, which GetBudgetCheckMessage divides by 100.
                         Amount = "+" & TELTANORNetBase.CoreRoutines.GetFixedLengthString(Convert.ToInt32(h), 15, "0", False)
                     Else
-                        Amount = "-" & TELTANORNetBase.CoreRoutines.GetFixedLengthString(Convert.ToInt32(h), 15, "0", False)
+                        Amount = "-" & TELTANORNetBase.CoreRoutines.GetFixedLengthString(Convert.ToInt32(Math.Abs(h)), 15, "0", False)
                     End If
                 Else
                     Amount = "+" & StrDup(15, "0")
