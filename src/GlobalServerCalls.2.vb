@@ -63,22 +63,27 @@ Partial Public NotInheritable Class GlobalServerCalls
         ' afterwards could undo a reply already handled and leave the loop spinning.
         _IsProcessing = True
         Dim objFTSTI As New ServerTaskInfo("GLD", "AP", "GENERAL")
-        SearchSocket.SendCommand(objFTSTI, New ServerCommandInfo(objFTSTI, "10", "05", "00", "N", strInfo))
+        Try
+            SearchSocket.SendCommand(objFTSTI, New ServerCommandInfo(objFTSTI, "10", "05", "00", "N", strInfo))
 
-        ' The loop ends only when _IsProcessing is cleared, normally by the reply handler's
-        ' Finally.
-        Do While _IsProcessing
-            Application.DoEvents()
-        Loop
+            ' The loop ends only when _IsProcessing is cleared, normally by the reply handler's
+            ' Finally.
+            Do While _IsProcessing
+                Application.DoEvents()
+            Loop
 
-        ' The tax ID is copied from the local vendor record, not from the reply. It is filled in
-        ' only when the server says it may be shown.
-        If _getTaxIDDisplayInfoResult IsNot Nothing AndAlso _getTaxIDDisplayInfoResult.ShowTaxID Then
-            _getTaxIDDisplayInfoResult.TaxID = Spec.VendorRecord.Value.IdNo
-        End If
+            ' The tax ID is copied from the local vendor record, not from the reply. It is filled in
+            ' only when the server says it may be shown.
+            If _getTaxIDDisplayInfoResult IsNot Nothing AndAlso _getTaxIDDisplayInfoResult.ShowTaxID Then
+                _getTaxIDDisplayInfoResult.TaxID = Spec.VendorRecord.Value.IdNo
+            End If
+        Finally
+            _IsProcessing = False
+            RemoveHandler _SCB.NotifyReceiveComplete, AddressOf ProcessGetTaxIDDisplayInfo
 
-        __ServerCallInProgress = False
-        ServerCallInProgressLogger(METHOD_NAME, False, False)
+            __ServerCallInProgress = False
+            ServerCallInProgressLogger(METHOD_NAME, False, False)
+        End Try
 
         Return _getTaxIDDisplayInfoResult
     End Function
@@ -122,14 +127,13 @@ Partial Public NotInheritable Class GlobalServerCalls
 
     Public Shared Function GetDefaultTaxRate_PXENCM(ByRef SearchSocket As TELTANORSocketProxy,
                                                     ByVal dist As String) As Double
-        ' This flag is set before the server is asked, so only the first call ever sends the
-        ' request. Later calls return the stored rate whatever dist they pass.
+        ' This flag is set once the server has been asked, so a later call with the same dist
+        ' returns the stored rate without asking again.
         Static Static_GetDefaultTaxRate_PXENCM_IsCompleted As Boolean = False
+        Static Static_GetDefaultTaxRate_PXENCM_Dist As String = Nothing
 
-        If Static_GetDefaultTaxRate_PXENCM_IsCompleted = True Then
+        If Static_GetDefaultTaxRate_PXENCM_IsCompleted = True AndAlso dist = Static_GetDefaultTaxRate_PXENCM_Dist Then
             Return _GetDefaultTaxRateResult_PXENCM
-        Else
-            Static_GetDefaultTaxRate_PXENCM_IsCompleted = True
         End If
 
 
@@ -168,6 +172,8 @@ Partial Public NotInheritable Class GlobalServerCalls
         Do While _IsProcessing
             Application.DoEvents()
         Loop
+        Static_GetDefaultTaxRate_PXENCM_IsCompleted = True
+        Static_GetDefaultTaxRate_PXENCM_Dist = dist
 
         __ServerCallInProgress = False
         ServerCallInProgressLogger(METHOD_NAME, False, False)
@@ -218,7 +224,7 @@ Partial Public NotInheritable Class GlobalServerCalls
 
                     ' A failed TryParse stores 0, so an unreadable or short record yields a rate
                     ' of 0 rather than keeping an earlier value.
-                    Double.TryParse(TaxRateStr, _GetDefaultTaxRateResult_PXENCM)
+                    Double.TryParse(TaxRateStr, Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture, _GetDefaultTaxRateResult_PXENCM)
                 Catch Ex As Exception
                     ' couldn't get default discount rate
                 End Try
@@ -232,14 +238,12 @@ Partial Public NotInheritable Class GlobalServerCalls
     End Sub
     Public Shared Function GetCSSFOptionRecord(ByRef SearchSocket As TELTANORSocketProxy) _
      As CSSFOptionRecord
-        ' This is a one-shot flag like the tax rate one. After the first call, the stored record
+        ' This is a one-shot flag. After the first call that asks the server, the stored record
         ' is returned without a server call, even if that record is Nothing.
         Static Static_GetCSSFOptionRecord_IsCompleted As Boolean = False
 
         If Static_GetCSSFOptionRecord_IsCompleted = True Then
             Return _getCSSFOptionRecordResult
-        Else
-            Static_GetCSSFOptionRecord_IsCompleted = True
         End If
 
 
@@ -275,6 +279,7 @@ Partial Public NotInheritable Class GlobalServerCalls
         Do While _IsProcessing
             Application.DoEvents()
         Loop
+        Static_GetCSSFOptionRecord_IsCompleted = True
 
         __ServerCallInProgress = False
         ServerCallInProgressLogger(METHOD_NAME, False, False)
