@@ -195,6 +195,7 @@ Partial Public NotInheritable Class GlobalServerCalls
             If MH.strCmd = "02" And MH.strOption = "08" Then
                 Try
                     RemoveHandler _SCB.NotifyReceiveComplete, AddressOf ProcessGetBatchEnvironments
+                    RemoveHandler _SCB.NotifyServerTimeout, AddressOf HandleTimeout
                     ' _IsProcessing is set before _IsSearching is cleared, so the caller's two
                     ' wait loops never see both flags false while parsing is still under way.
                     _IsProcessing = True
@@ -359,27 +360,34 @@ ByVal ServerReqStatus As TELTANORSystem.TELTANORNetBase.TELTANORSocketProxy.Serv
 
         _SCB.SuppressStatus = True
 
-        AddHandler _SCB.NotifyReceiveComplete, AddressOf ProcessGetOpenBatches
-        AddHandler _SCB.NotifyServerTimeout, AddressOf HandleTimeout
+        Try
+            AddHandler _SCB.NotifyReceiveComplete, AddressOf ProcessGetOpenBatches
+            AddHandler _SCB.NotifyServerTimeout, AddressOf HandleTimeout
 
-        _IsSearching = True
+            _IsSearching = True
 
-        _GetOpenBatchesResult = Nothing
+            _GetOpenBatchesResult = Nothing
 
-        Dim ServerInfo = New ServerTaskInfo("GLD", "AP", "GENERAL")
-        Dim ServerCommand = New ServerCommandInfo(ServerInfo, "02", "10", "00", "N", P)
-        SearchSocket.SendCommand(ServerInfo, ServerCommand)
+            Dim ServerInfo = New ServerTaskInfo("GLD", "AP", "GENERAL")
+            Dim ServerCommand = New ServerCommandInfo(ServerInfo, "02", "10", "00", "N", P)
+            SearchSocket.SendCommand(ServerInfo, ServerCommand)
 
-        While _IsSearching = True
-            Application.DoEvents()
-        End While
+            While _IsSearching = True
+                Application.DoEvents()
+            End While
 
-        While _IsProcessing = True
-            Application.DoEvents()
-        End While
+            While _IsProcessing = True
+                Application.DoEvents()
+            End While
 
-        __ServerCallInProgress = False                              '<--- unlock the server call flag
-        ServerCallInProgressLogger(MSG_FUNCTION_INFO_PART, False, False)
+        Finally
+            _IsSearching = False
+            _IsProcessing = False
+            RemoveHandler _SCB.NotifyReceiveComplete, AddressOf ProcessGetOpenBatches
+            RemoveHandler _SCB.NotifyServerTimeout, AddressOf HandleTimeout
+            __ServerCallInProgress = False                              '<--- unlock the server call flag
+            ServerCallInProgressLogger(MSG_FUNCTION_INFO_PART, False, False)
+        End Try
 
         Return _GetOpenBatchesResult
 
@@ -472,37 +480,44 @@ ByVal ServerReqStatus As TELTANORSystem.TELTANORNetBase.TELTANORSocketProxy.Serv
 
         _SCB.SuppressStatus = True    'if true, only the 1st call-back will occur
 
-        RemoveHandler _SCB.NotifyReceiveComplete, AddressOf ProcessGetXBatches       '<--change handler to trap for the terminator record
-        ' Removing before adding leaves exactly one subscription, even if an earlier call left the
-        ' handler attached. Without this, one reply would run the handler twice.
-        AddHandler _SCB.NotifyReceiveComplete, AddressOf ProcessGetXBatches          '<--change handler to trap for the terminator record
-        RemoveHandler _SCB.NotifyServerTimeout, AddressOf HandleTimeout
-        AddHandler _SCB.NotifyServerTimeout, AddressOf HandleTimeout
+        Try
+            RemoveHandler _SCB.NotifyReceiveComplete, AddressOf ProcessGetXBatches       '<--change handler to trap for the terminator record
+            ' Removing before adding leaves exactly one subscription, even if an earlier call left the
+            ' handler attached. Without this, one reply would run the handler twice.
+            AddHandler _SCB.NotifyReceiveComplete, AddressOf ProcessGetXBatches          '<--change handler to trap for the terminator record
+            RemoveHandler _SCB.NotifyServerTimeout, AddressOf HandleTimeout
+            AddHandler _SCB.NotifyServerTimeout, AddressOf HandleTimeout
 
-        _IsProcessing = False
-        _IsSearching = True
+            _IsProcessing = False
+            _IsSearching = True
 
-        'Clearing the return value
-        _GetXBatchesResult = Nothing
-        ' Cleared so a message from an earlier call is not reported for this one.
-        _GetXBatchesResultErrorMsg = ""
+            'Clearing the return value
+            _GetXBatchesResult = Nothing
+            ' Cleared so a message from an earlier call is not reported for this one.
+            _GetXBatchesResultErrorMsg = ""
 
-        _GetXBatchesResults = Nothing
+            _GetXBatchesResults = Nothing
 
-        Dim ServerInfo = New ServerTaskInfo("GLD", "AP", "GENERAL")
-        Dim ServerCommand = New ServerCommandInfo(ServerInfo, "02", "05", "00", "N", P)
-        SearchSocket.SendCommand(ServerInfo, ServerCommand)
+            Dim ServerInfo = New ServerTaskInfo("GLD", "AP", "GENERAL")
+            Dim ServerCommand = New ServerCommandInfo(ServerInfo, "02", "05", "00", "N", P)
+            SearchSocket.SendCommand(ServerInfo, ServerCommand)
 
-        While _IsSearching = True
-            Application.DoEvents()
-        End While
+            While _IsSearching = True
+                Application.DoEvents()
+            End While
 
-        While _IsProcessing = True
-            Application.DoEvents()
-        End While
+            While _IsProcessing = True
+                Application.DoEvents()
+            End While
 
-        __ServerCallInProgress = False                              '<--- unlock the server call flag
-        ServerCallInProgressLogger(MSG_FUNCTION_INFO_PART, False, False)
+        Finally
+            _IsSearching = False
+            _IsProcessing = False
+            RemoveHandler _SCB.NotifyReceiveComplete, AddressOf ProcessGetXBatches
+            RemoveHandler _SCB.NotifyServerTimeout, AddressOf HandleTimeout
+            __ServerCallInProgress = False                              '<--- unlock the server call flag
+            ServerCallInProgressLogger(MSG_FUNCTION_INFO_PART, False, False)
+        End Try
 
         Return _GetXBatchesResults
 
@@ -526,9 +541,9 @@ ByVal ServerReqStatus As TELTANORSystem.TELTANORNetBase.TELTANORSocketProxy.Serv
                     Dim i As Integer
                     Dim _Records() As String = _SCB.Records
 
-                    ' The empty check comes before the status, so with no records even a "04"
-                    ' reply stores this fixed message instead of strInfo.
-                    If _Records(0) Is Nothing Then
+                    ' With no records, a reply other than "04" stores this fixed message, and a
+                    ' "04" reply falls through so strInfo is stored.
+                    If _Records(0) Is Nothing AndAlso MH.strStatus <> "04" Then
                         _GetXBatchesResultErrorMsg = "no X batch records found"
                         ' Exit Sub inside Try still runs the Finally block, so _IsProcessing is
                         ' cleared and the caller is released.
@@ -584,82 +599,89 @@ ByVal ServerReqStatus As TELTANORSystem.TELTANORNetBase.TELTANORSocketProxy.Serv
         ServerCallInProgressLogger(MSG_FUNCTION_INFO_PART, True, False)
 
 
-        Dim OpType = "00"
-        Dim P = ""
+        Try
+            Dim OpType = "00"
+            Dim P = ""
 
-        ' Single-element arrays are used because SplitRecords takes an array of strings.
-        Dim RemoteAddRecordHeaders(0) As String
-        Dim RemoteAddRecord(0) As String
-        Dim APPTCDUpdateItem As APPTCDInfo.APPTCDUpdateItem
-        ' At least one item is required. Item 0 supplies both the APPTCD header text and the
-        ' record length used for every chunk.
-        APPTCDUpdateItem = APPTCDUpdateItems(0)
-        P = APPTCDUpdateItem.AsString(APPTCDInfo.APPTCDUpdateSections.APPTCD)
-        Dim RecLen As Integer = APPTCDUpdateItem.Length(APPTCDInfo.APPTCDUpdateSections.APPTTRAN)
-        ' Every item's APPTTRAN text must have the same length as item 0's. The capacity, the
-        ' chunk size and the row counts below all assume records of exactly RecLen characters.
-        Dim RemoteAddRecordBuilder As New System.Text.StringBuilder(APPTCDUpdateItems.Length * RecLen)
-        For Idx = 0 To APPTCDUpdateItems.Length - 1
-            APPTCDUpdateItem = APPTCDUpdateItems(Idx)
-            RemoteAddRecordBuilder.Append(APPTCDUpdateItem.AsString(APPTCDInfo.APPTCDUpdateSections.APPTTRAN))
-        Next
-        _SCB.Caching = MySocketCallBack.CACHING_MODE.CACHE_RECORDS
-        _SCB.ResetRecords()
-        _SCB.SuppressStatus = True
+            ' Single-element arrays are used because SplitRecords takes an array of strings.
+            Dim RemoteAddRecordHeaders(0) As String
+            Dim RemoteAddRecord(0) As String
+            Dim APPTCDUpdateItem As APPTCDInfo.APPTCDUpdateItem
+            ' At least one item is required. Item 0 supplies both the APPTCD header text and the
+            ' record length used for every chunk.
+            APPTCDUpdateItem = APPTCDUpdateItems(0)
+            P = APPTCDUpdateItem.AsString(APPTCDInfo.APPTCDUpdateSections.APPTCD)
+            Dim RecLen As Integer = APPTCDUpdateItem.Length(APPTCDInfo.APPTCDUpdateSections.APPTTRAN)
+            ' Every item's APPTTRAN text must have the same length as item 0's. The capacity, the
+            ' chunk size and the row counts below all assume records of exactly RecLen characters.
+            Dim RemoteAddRecordBuilder As New System.Text.StringBuilder(APPTCDUpdateItems.Length * RecLen)
+            For Idx = 0 To APPTCDUpdateItems.Length - 1
+                APPTCDUpdateItem = APPTCDUpdateItems(Idx)
+                RemoteAddRecordBuilder.Append(APPTCDUpdateItem.AsString(APPTCDInfo.APPTCDUpdateSections.APPTTRAN))
+            Next
+            _SCB.Caching = MySocketCallBack.CACHING_MODE.CACHE_RECORDS
+            _SCB.ResetRecords()
+            _SCB.SuppressStatus = True
 
-        RemoveHandler _SCB.NotifyReceiveComplete, AddressOf ProcessAPPTCDUpdate       '<--change handler to trap for the terminator record
-        AddHandler _SCB.NotifyReceiveComplete, AddressOf ProcessAPPTCDUpdate          '<--change handler to trap for the terminator record
-        RemoveHandler _SCB.NotifyServerTimeout, AddressOf HandleTimeout
-        AddHandler _SCB.NotifyServerTimeout, AddressOf HandleTimeout
+            RemoveHandler _SCB.NotifyReceiveComplete, AddressOf ProcessAPPTCDUpdate       '<--change handler to trap for the terminator record
+            AddHandler _SCB.NotifyReceiveComplete, AddressOf ProcessAPPTCDUpdate          '<--change handler to trap for the terminator record
+            RemoveHandler _SCB.NotifyServerTimeout, AddressOf HandleTimeout
+            AddHandler _SCB.NotifyServerTimeout, AddressOf HandleTimeout
 
-        _IsProcessing = False
-        _IsSearching = True
+            _IsProcessing = False
+            _IsSearching = True
 
-        _APPTCDUpdateResult = ""
-        _APPTCDUpdateResultErrorMsg = ""
+            _APPTCDUpdateResult = ""
+            _APPTCDUpdateResultErrorMsg = ""
 
-        Dim ServerInfo = New ServerTaskInfo("GLD", "AP", "GENERAL")
-        OpType = "01"
-        ' Three-step send: option "01" carries the APPTCD header, option "02" carries the APPTTRAN
-        ' records in chunks, and option "03" with "Done" ends the set. The order must stay as
-        ' written.
-        Dim ServerCommand = New ServerCommandInfo(ServerInfo, "14", "02", OpType, "N", P)
-        SearchSocket.SendCommand(ServerInfo, ServerCommand)
-        OpType = "02"
-        RemoteAddRecord(0) = RemoteAddRecordBuilder.ToString
-        ' Chunk size is the largest whole multiple of RecLen that fits in 8000 characters, so no
-        ' record is ever split across two sends. With RecLen 150, 8000 / 150 = 53.33, floored to
-        ' 53, and 53 * 150 = 7950.
-        Dim chunkSize As Integer = Math.Floor(8000 / RecLen) * RecLen
-        ' When the whole text fits in one chunk, it is sent as a single piece without splitting.
-        If RemoteAddRecord(0).Length > chunkSize Then RemoteAddRecordHeaders = SplitRecords(RemoteAddRecord, chunkSize, False) _
-            Else ReDim RemoteAddRecordHeaders(0) : RemoteAddRecordHeaders(0) = RemoteAddRecord(0)
-        For Idx = 0 To RemoteAddRecordHeaders.Length - 1
-            P = RemoteAddRecordHeaders(Idx)
-            ServerCommand = New ServerCommandInfo(ServerInfo, "14", "02", OpType, "N", P)
-            ' Rows in this chunk equal its length over RecLen. A 1200-character chunk with RecLen
-            ' 150 gives 8 rows, sent as "0008".
-            Dim NumRows = CInt(RemoteAddRecordHeaders(Idx).Length / RecLen)
-            ServerCommand.NumberOfRecords = Format(NumRows, "0000")
+            Dim ServerInfo = New ServerTaskInfo("GLD", "AP", "GENERAL")
+            OpType = "01"
+            ' Three-step send: option "01" carries the APPTCD header, option "02" carries the APPTTRAN
+            ' records in chunks, and option "03" with "Done" ends the set. The order must stay as
+            ' written.
+            Dim ServerCommand = New ServerCommandInfo(ServerInfo, "14", "02", OpType, "N", P)
             SearchSocket.SendCommand(ServerInfo, ServerCommand)
-        Next
-        OpType = "03"
-        P = "Done"
-        ServerCommand = New ServerCommandInfo(ServerInfo, "14", "02", OpType, "N", P)
-        SearchSocket.SendCommand(ServerInfo, ServerCommand)
+            OpType = "02"
+            RemoteAddRecord(0) = RemoteAddRecordBuilder.ToString
+            ' Chunk size is the largest whole multiple of RecLen that fits in 8000 characters, so no
+            ' record is ever split across two sends. With RecLen 150, 8000 / 150 = 53.33, floored to
+            ' 53, and 53 * 150 = 7950.
+            Dim chunkSize As Integer = Math.Floor(8000 / RecLen) * RecLen
+            ' When the whole text fits in one chunk, it is sent as a single piece without splitting.
+            If RemoteAddRecord(0).Length > chunkSize Then RemoteAddRecordHeaders = SplitRecords(RemoteAddRecord, chunkSize, False) _
+                Else ReDim RemoteAddRecordHeaders(0) : RemoteAddRecordHeaders(0) = RemoteAddRecord(0)
+            For Idx = 0 To RemoteAddRecordHeaders.Length - 1
+                P = RemoteAddRecordHeaders(Idx)
+                ServerCommand = New ServerCommandInfo(ServerInfo, "14", "02", OpType, "N", P)
+                ' Rows in this chunk equal its length over RecLen. A 1200-character chunk with RecLen
+                ' 150 gives 8 rows, sent as "0008".
+                Dim NumRows = CInt(RemoteAddRecordHeaders(Idx).Length / RecLen)
+                ServerCommand.NumberOfRecords = Format(NumRows, "0000")
+                SearchSocket.SendCommand(ServerInfo, ServerCommand)
+            Next
+            OpType = "03"
+            P = "Done"
+            ServerCommand = New ServerCommandInfo(ServerInfo, "14", "02", OpType, "N", P)
+            SearchSocket.SendCommand(ServerInfo, ServerCommand)
 
-        ' The wait starts only after the terminator is sent, so the reply for the whole sequence
-        ' is awaited once.
-        While _IsSearching = True
-            Application.DoEvents()
-        End While
+            ' The wait starts only after the terminator is sent, so the reply for the whole sequence
+            ' is awaited once.
+            While _IsSearching = True
+                Application.DoEvents()
+            End While
 
-        While _IsProcessing = True
-            Application.DoEvents()
-        End While
+            While _IsProcessing = True
+                Application.DoEvents()
+            End While
 
-        __ServerCallInProgress = False                              '<--- unlock the server call flag
-        ServerCallInProgressLogger(MSG_FUNCTION_INFO_PART, False, False)
+        Finally
+            _IsSearching = False
+            _IsProcessing = False
+            RemoveHandler _SCB.NotifyReceiveComplete, AddressOf ProcessAPPTCDUpdate
+            RemoveHandler _SCB.NotifyServerTimeout, AddressOf HandleTimeout
+            __ServerCallInProgress = False                              '<--- unlock the server call flag
+            ServerCallInProgressLogger(MSG_FUNCTION_INFO_PART, False, False)
+        End Try
 
         Return _APPTCDUpdateResult
 
