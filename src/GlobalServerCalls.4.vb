@@ -136,6 +136,7 @@ Partial Public NotInheritable Class GlobalServerCalls
 		Try
 
 			RemoveHandler EntryPoint._SCB.NotifyReceiveComplete, AddressOf ProcessCheckDuplicateInvoice
+			RemoveHandler EntryPoint._SCB.NotifyServerTimeout, AddressOf HandleTimeout
 
 			Select Case MH.strStatus
 
@@ -386,13 +387,12 @@ Partial Public NotInheritable Class GlobalServerCalls
 	Public Shared Function GetVendorHoldMessageInfo _
 	 (ByRef SearchSocket As TELTANORSocketProxy, ByVal Spec As VendorHoldMessageInfoRequestBuffer) As VendorHoldMessageInfo
 
-		' The first call latches rv before anything is sent, so every later call returns that
-		' first stored result, whatever Spec holds, and never contacts the server again. This
-		' includes a first call that returned early with Nothing.
-		Static rv As Boolean = False
-		If rv Then Return _GetVendorHoldMessageInfoResult
+		' A result that came back is kept with the request that produced it, and a later call
+		' with the same request returns it without contacting the server again.
+		Static rv As String = Nothing
+		If rv IsNot Nothing AndAlso rv = Spec.ToString Then Return _GetVendorHoldMessageInfoResult
 
-		rv = True
+		rv = Nothing
 
 		_GetVendorHoldMessageInfoResult = Nothing
 
@@ -433,6 +433,7 @@ Partial Public NotInheritable Class GlobalServerCalls
 		While _IsProcessing
 			Application.DoEvents()
 		End While
+		If _GetVendorHoldMessageInfoResult IsNot Nothing Then rv = ReqString
 
 		EntryPoint.__ServerCallInProgress = False
 		ServerCallInProgressLogger(CallerIdentification, False, False)
