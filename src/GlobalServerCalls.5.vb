@@ -132,6 +132,8 @@ Partial Public NotInheritable Class GlobalServerCalls
 
         __ServerCallInProgress = False
 
+        RemoveHandler EntryPoint._SCB.NotifyServerTimeout, AddressOf HandleTimeout
+
         ServerCallInProgressLogger(methodName, False, False)
 
         Return _CheckOdometerResult
@@ -235,6 +237,8 @@ Partial Public NotInheritable Class GlobalServerCalls
         End While
 
         __ServerCallInProgress = False
+
+        RemoveHandler EntryPoint._SCB.NotifyServerTimeout, AddressOf HandleTimeout
 
         ServerCallInProgressLogger(methodName, False, False)
 
@@ -373,6 +377,8 @@ Partial Public NotInheritable Class GlobalServerCalls
         End While
 
         __ServerCallInProgress = False
+
+        RemoveHandler EntryPoint._SCB.NotifyServerTimeout, AddressOf HandleTimeout
 
         ServerCallInProgressLogger(methodName, False, False)
 
@@ -791,6 +797,8 @@ Partial Public NotInheritable Class GlobalServerCalls
         End While
 
         __ServerCallInProgress = False
+
+        RemoveHandler EntryPoint._SCB.NotifyServerTimeout, AddressOf HandleTimeout
 
         ServerCallInProgressLogger(methodName, False, False)
 
