@@ -84,6 +84,7 @@ Partial Public NotInheritable Class GlobalServerCalls
         _SCB.Caching = MySocketCallBack.CACHING_MODE.CACHE_RECORDS
         _SCB.ResetRecords()
         _SCB.SuppressStatus = True
+        RemoveHandler _SCB.NotifyReceiveComplete, AddressOf ProcessGetGLDSYSDistrictsDictionary
         AddHandler _SCB.NotifyReceiveComplete, AddressOf ProcessGetGLDSYSDistrictsDictionary
 
         AddHandler _SCB.NotifyServerTimeout, AddressOf HandleTimeout
@@ -323,7 +324,7 @@ Partial Public NotInheritable Class GlobalServerCalls
                                         ' line number 5-8, special subtype 9-10 and text 21-120.
                                         ' For example, the second record starts at 121 and its
                                         ' text starts at 141.
-                                        For i = 0 To intNumRecs
+                                        For i = 0 To intNumRecs - 1
                                             _POQVRecordPointer += 1
                                             ReDim Preserve _POQuickViewText(_POQVRecordPointer)
                                             _POQuickViewText(_POQVRecordPointer).Type = Mid(strInfo, intPos, 2)
