@@ -150,9 +150,10 @@ Partial Public NotInheritable Class GlobalServerCalls
                     End Select
 
                 Catch ex As Exception
+                    _GetE542CFRecordResultErrorMsg = ex.Message
                 Finally
-                    ' Errors while parsing are dropped, but Finally still clears the flag so the
-                    ' caller's wait loop ends.
+                    ' Errors while parsing become the error message, and Finally still clears the
+                    ' flag so the caller's wait loop ends.
                     _IsProcessing = False
                 End Try
             End If
@@ -598,8 +599,8 @@ Partial Public NotInheritable Class GlobalServerCalls
                     Case "03"
                         Dim LineItemRecords() As String
                         ' Line items are cut at the record size given in the reply header; a
-                        ' non-numeric size makes CInt throw, and the exception is dropped before
-                        ' LineItems is touched.
+                        ' non-numeric size makes CInt throw, and the exception's message becomes
+                        ' the error message before LineItems is touched.
                         LineItemRecords = SplitRecords(records, CInt(MH.strRec_Size), False
                                                        )
                         Dim iLineItem As Integer
@@ -617,6 +618,7 @@ Partial Public NotInheritable Class GlobalServerCalls
                         _GetACSBALCHK_CONTROLResultErrorMsg = strInfo
                 End Select
             Catch ex As Exception
+                _GetACSBALCHK_CONTROLResultErrorMsg = ex.Message
             Finally
                 _IsProcessing = False
             End Try
