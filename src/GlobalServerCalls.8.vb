@@ -173,6 +173,10 @@ Partial Public NotInheritable Class GlobalServerCalls
             End While
 
         Catch ex As Exception
+            _IsSearching = False
+            _IsProcessing = False
+            RemoveHandler _SCB.NotifyReceiveComplete, AddressOf ProcessGetPVImport
+            RemoveHandler _SCB.NotifyServerTimeout, AddressOf HandleTimeout
         Finally
             ' Runs on every exit, including swallowed exceptions, so later server calls are not
             ' left spinning at their wait for __ServerCallInProgress.
@@ -330,6 +334,10 @@ Partial Public NotInheritable Class GlobalServerCalls
 
 
         Catch ex As Exception
+            _IsSearching = False
+            _IsProcessing = False
+            RemoveHandler _SCB.NotifyReceiveComplete, AddressOf ProcessUpdatePVImport
+            RemoveHandler _SCB.NotifyServerTimeout, AddressOf HandleTimeout
         Finally
             __ServerCallInProgress = False
             ServerCallInProgressLogger(ServerCallName, False, False)
