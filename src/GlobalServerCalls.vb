@@ -326,8 +326,8 @@ Partial Public NotInheritable Class GlobalServerCalls
 
         _SCB.Caching = MySocketCallBack.CACHING_MODE.CACHE_RECORDS
         _SCB.ResetRecords()
-        ' Only NotifyReceiveComplete is detached by the handler. NotifyServerTimeout stays
-        ' attached after this call returns.
+        ' Only NotifyReceiveComplete is detached by the handler. NotifyServerTimeout is detached
+        ' by this call once the wait ends.
         AddHandler _SCB.NotifyReceiveComplete, AddressOf ProcessGetResolvedAcctClassFromPseudoCode
         AddHandler _SCB.NotifyServerTimeout, AddressOf HandleTimeout
 
@@ -341,6 +341,7 @@ Partial Public NotInheritable Class GlobalServerCalls
             Application.DoEvents()
         End While
 
+        RemoveHandler _SCB.NotifyServerTimeout, AddressOf HandleTimeout
         __ServerCallInProgress = False
         ServerCallInProgressLogger(ProcMsg, False, False)
         Return _getResolvedAcctClassFromPseudoCodeResult
@@ -417,6 +418,7 @@ Partial Public NotInheritable Class GlobalServerCalls
         AddHandler _SCB.NotifyReceiveComplete, AddressOf ProcessGetDefaultReconObject
         AddHandler _SCB.NotifyServerTimeout, AddressOf HandleTimeout
 
+        _getDefaultReconObjectResult = Nothing
         _IsProcessing = True
 
         Dim Task As New ServerTaskInfo("GLD", "AP", "GENERAL")
@@ -426,6 +428,7 @@ Partial Public NotInheritable Class GlobalServerCalls
             Application.DoEvents()
         End While
 
+        RemoveHandler _SCB.NotifyServerTimeout, AddressOf HandleTimeout
         __ServerCallInProgress = False
         ServerCallInProgressLogger(ProcMsg, False, False)
         Return _getDefaultReconObjectResult
@@ -455,8 +458,7 @@ Partial Public NotInheritable Class GlobalServerCalls
             RemoveHandler _SCB.NotifyReceiveComplete, AddressOf ProcessGetDefaultReconObject
 
             ' Only status "03" sets the result, and an empty or missing first record gives "". Any
-            ' other status leaves _getDefaultReconObjectResult as the previous call set it,
-            ' because the request side never clears it.
+            ' other status leaves the Nothing assigned before the send.
             If MH.strStatus = "03" Then
                 If _Records.Length > 0 AndAlso _Records(0) IsNot Nothing Then
                     _getDefaultReconObjectResult = Trim(_Records(0))
@@ -711,6 +713,7 @@ Partial Public NotInheritable Class GlobalServerCalls
             Application.DoEvents()
         End While
 
+        RemoveHandler _SCB.NotifyServerTimeout, AddressOf HandleTimeout
         __ServerCallInProgress = False
         ServerCallInProgressLogger(ProcMsg, False, False)
         Return _getGoPercentResult
@@ -806,6 +809,7 @@ Partial Public NotInheritable Class GlobalServerCalls
         _SCB.ResetRecords()
         AddHandler _SCB.NotifyReceiveComplete, AddressOf ProcessGetGoDupInvCheck
         AddHandler _SCB.NotifyServerTimeout, AddressOf HandleTimeout
+        _getGoDupInvCheck = False
 
         _IsProcessing = True
 
@@ -818,6 +822,7 @@ Partial Public NotInheritable Class GlobalServerCalls
             Application.DoEvents()
         End While
 
+        RemoveHandler _SCB.NotifyServerTimeout, AddressOf HandleTimeout
         __ServerCallInProgress = False
         ServerCallInProgressLogger(ProcMsg, False, False)
         Return _getGoDupInvCheck
@@ -854,7 +859,7 @@ Partial Public NotInheritable Class GlobalServerCalls
                 _IsProcessing = False
                 Exit Sub
             End If
-            ' Without an option record, the previous _getGoDupInvCheck value is returned.
+            ' Without an option record, False is returned.
             If Recs(0) Is Nothing Then
                 _IsProcessing = False
                 Exit Sub
@@ -864,8 +869,7 @@ Partial Public NotInheritable Class GlobalServerCalls
                 Dim progOption As New PROGRAM_OPTION(CStr(Nothing))
                 progOption = progOption.FromString(Recs(0), _MySocketProxy.ServerDataType)
                 ' The byte number is 1-based: a value of 1 reads Data(0). A value below 1 or past
-                ' the end of Data throws inside the inner Try, so _getGoDupInvCheck keeps whatever
-                ' the previous call left there.
+                ' the end of Data throws inside the inner Try, so _getGoDupInvCheck stays False.
                 _getGoDupInvCheck = HPYesNoToBoolean(progOption.Data.Substring(_byteToCheckForCommand0904Command - 1, 1))
             Catch ex As Exception
             End Try
