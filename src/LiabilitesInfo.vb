@@ -95,12 +95,9 @@ Public Class LiabilitesInfo
         End Function
 
         Public Function CompareTo(ByVal other As PVSearchParms) As Integer Implements System.IComparable(Of PVSearchParms).CompareTo
-            If (Me.District = other.District) And _
-            (Me.FiscalYear = other.FiscalYear) Then
-                Return -1
-            Else
-                Return 0
-            End If
+            Dim intResult As Integer = String.CompareOrdinal(Me.District, other.District)
+            If intResult = 0 Then intResult = String.CompareOrdinal(Me.FiscalYear, other.FiscalYear)
+            Return intResult
         End Function
     End Structure
     ''' <summary>
@@ -421,6 +418,7 @@ Public Class LiabilitesInfo
 
             If strRecords(LBound(strRecords)) Is Nothing Then
                 _mainForm.DisplayStatus("No records found", "", False, False)
+                AddDataToGrid()
                 ' _IsProcessing must be cleared on this early exit, or the wait loop in Search
                 ' would never end.
                 _IsProcessing = False
@@ -775,7 +773,7 @@ Public Class LiabilitesInfo
                     Next
                     ' The first listed warrant number is selected so the DisplayExtraInfo call
                     ' below shows it.
-                    CType(frmLBInfo.qcbWarrantNo, ComboBox).SelectedIndex = 0
+                    If CType(frmLBInfo.qcbWarrantNo, ComboBox).Items.Count > 0 Then CType(frmLBInfo.qcbWarrantNo, ComboBox).SelectedIndex = 0
 
                     frmLBInfo.DisplayExtraInfo("not supplied", CType(frmLBInfo.qcbWarrantNo, ComboBox).Text, "not supplied", "not supplied")
                 End If
