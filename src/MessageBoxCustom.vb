@@ -117,7 +117,7 @@ Friend Class MessageBoxCustom
                     Me.Width = requiredWidth
                 End If
                 Cancel.Left = Me.Width - Cancel.Width - 30
-                Retry.Left = Cancel.Left - Retry.Width - 30
+                Retry.Left = Cancel.Left - Retry.Width - 10
                 Retry.Visible = True
                 Cancel.Visible = True
                 Select Case defaultButton
@@ -235,7 +235,10 @@ Friend Class MessageBoxCustom
         ' The text is measured as unwrapped lines in the message font, so TextBox1.Font must be
         ' set before this line. At this point requiredWidth still holds the width the button row
         ' needs.
-        Dim tar = TextBox1.CreateGraphics().MeasureString(TextBox1.Text, TextBox1.Font).ToSize
+        Dim tar As Size
+        Using g = TextBox1.CreateGraphics()
+            tar = g.MeasureString(TextBox1.Text, TextBox1.Font).ToSize
+        End Using
         Dim required_height = tar.Height
         If tar.Width + TextBox1.Padding.Horizontal > requiredWidth Then
             requiredWidth = tar.Width + TextBox1.Padding.Horizontal
