@@ -166,18 +166,19 @@ Public Class MySocketCallBack
 
                     _mainForm.DisplayStatus("Receiving " & _RecordsReceived.ToString & " record" & i & " ...")
 
-                ' When the user stopped the search, completion was already raised from the "02"
-                ' branch. Here the flags are only cleared, so it is not reported twice.
+                ' When the user stopped the search and completion was already raised from the "02"
+                ' branch, the flags are only cleared here, so it is not reported twice.
                 Case "03"
                     If Not SuppressStatus And Not __StopSearching Then _mainForm.DisplayStatus("Received all records. Notifying Delegate..")
                     lngReturnStat = 3
                     strServerReturnMsg = strInfo
                     _mainForm.DisplayStatus()
-                    If __StopSearching Then
+                    If __StopSearching And _SuppressStatus02 Then
                         __StopSearching = False
                         _SuppressStatus02 = False
                         Exit Sub
                     Else
+                        __StopSearching = False
                         RaiseEvent NotifyReceiveComplete(sender, MH, strInfo, ServerReqStatus)
                     End If
 
