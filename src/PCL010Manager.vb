@@ -60,6 +60,7 @@ Public Class PCL010Manager
         End If
         EntryPoint.__ServerCallInProgress = True
         ServerCallInProgressLogger(logTag, True, False)
+        Try
         EntryPoint._SCB.Caching = MySocketCallBack.CACHING_MODE.CACHE_RECORDS
         EntryPoint._SCB.ResetRecords()
         EntryPoint._SCB.SuppressStatus = True
@@ -82,8 +83,11 @@ Public Class PCL010Manager
         While _IsProcessing
             Application.DoEvents()
         End While
+        Finally
+        RemoveHandler EntryPoint._SCB.NotifyServerTimeout, AddressOf HandleTimeout
         EntryPoint.__ServerCallInProgress = False
         ServerCallInProgressLogger(logTag, False, False)
+        End Try
         Return _SearchPayablesResult
     End Function
 
@@ -184,6 +188,7 @@ Public Class PCL010Manager
             End While
         Catch ex As Exception
         Finally
+            RemoveHandler EntryPoint._SCB.NotifyServerTimeout, AddressOf HandleTimeout
             EntryPoint.__ServerCallInProgress = False
             ServerCallInProgressLogger(logTag, False, False)
         End Try
@@ -228,6 +233,7 @@ Public Class PCL010Manager
         End If
         EntryPoint.__ServerCallInProgress = True
         ServerCallInProgressLogger(logTag, True, False)
+        Try
         ' Add replies arrive through NotifyProcessCommand one status message at a time. So record
         ' caching is off, and the wait uses only _IsProcessing.
         EntryPoint._SCB.Caching = MySocketCallBack.CACHING_MODE.NO_CACHING
@@ -246,8 +252,11 @@ Public Class PCL010Manager
         While _IsProcessing
             Application.DoEvents()
         End While
+        Finally
+        RemoveHandler EntryPoint._SCB.NotifyServerTimeout, AddressOf HandleTimeout
         EntryPoint.__ServerCallInProgress = False
         ServerCallInProgressLogger(logTag, False, False)
+        End Try
         Return _AddPayablesRecordResult
     End Function
 
@@ -315,6 +324,7 @@ Public Class PCL010Manager
         End If
         EntryPoint.__ServerCallInProgress = True
         ServerCallInProgressLogger(logTag, True, False)
+        Try
         EntryPoint._SCB.Caching = MySocketCallBack.CACHING_MODE.NO_CACHING
         EntryPoint._SCB.ResetRecords()
         EntryPoint._SCB.SuppressStatus = True
@@ -328,8 +338,11 @@ Public Class PCL010Manager
         While _IsProcessing
             Application.DoEvents()
         End While
+        Finally
+        RemoveHandler EntryPoint._SCB.NotifyServerTimeout, AddressOf HandleTimeout
         EntryPoint.__ServerCallInProgress = False
         ServerCallInProgressLogger(logTag, False, False)
+        End Try
         Return _ChangePayablesRecordResult
     End Function
 
@@ -427,6 +440,7 @@ Public Class PCL010Manager
         End If
         EntryPoint.__ServerCallInProgress = True
         ServerCallInProgressLogger(logTag, True, False)
+        Try
         EntryPoint._SCB.Caching = MySocketCallBack.CACHING_MODE.NO_CACHING
         EntryPoint._SCB.ResetRecords()
         EntryPoint._SCB.SuppressStatus = True
@@ -440,8 +454,11 @@ Public Class PCL010Manager
         While _IsProcessing
             Application.DoEvents()
         End While
+        Finally
+        RemoveHandler EntryPoint._SCB.NotifyServerTimeout, AddressOf HandleTimeout
         EntryPoint.__ServerCallInProgress = False
         ServerCallInProgressLogger(logTag, False, False)
+        End Try
         Return _DeletePayablesRecordResult
     End Function
 
@@ -499,6 +516,22 @@ Public Class PCL010Manager
         End Try
         Try
             RemoveHandler EntryPoint._SCB.NotifyReceiveComplete, AddressOf ProcessGetPayablesDetail
+        Catch ex As Exception
+        End Try
+        Try
+            RemoveHandler EntryPoint._SCB.NotifyProgress, AddressOf ProcessPayablesSearchProgress
+        Catch ex As Exception
+        End Try
+        Try
+            RemoveHandler EntryPoint._SCB.NotifyProcessCommand, AddressOf AddPayablesRecordProcessCommand
+        Catch ex As Exception
+        End Try
+        Try
+            RemoveHandler EntryPoint._SCB.NotifyProcessCommand, AddressOf ChangePayablesRecordProcessCommand
+        Catch ex As Exception
+        End Try
+        Try
+            RemoveHandler EntryPoint._SCB.NotifyProcessCommand, AddressOf DeletePayablesRecordProcessCommand
         Catch ex As Exception
         End Try
         Try
@@ -1075,7 +1108,7 @@ Public Class PCL010Manager
         Public Sub Parse(ByVal str As String)
             Dim i = 0
             _info = AcctClassValidations.AccountInformationUninitialized
-            Integer.TryParse(str, i)
+            If Not Integer.TryParse(str, i) Then i = AcctClassValidations.AccountUnknownError
             Try
                 ' Converting an integer to the enum does not throw. A number outside the list is
                 ' kept as is, and ToString reports it as an unknown error.
@@ -1275,7 +1308,9 @@ Public Class PCL010Manager
                     End Try
                 Case AddPayablesResultCodes.UnInitialized
                     ToString = "Uninitialized"
-                ' UnknownError falls through to here and reads as "Uninitialized".
+                Case AddPayablesResultCodes.UnknownError
+                    ToString = "Unknown error occurred."
+                ' Any other code falls through to here and reads as "Uninitialized".
                 Case Else
                     ToString = "Uninitialized"
             End Select
