@@ -78,6 +78,7 @@ Public Class PCL020Manager
         __ServerCallInProgress = True
         ServerCallInProgressLogger(str, True, False)
 
+        Try
         Dim sb As New System.Text.StringBuilder(50)
         With sb
             .Append(dist)
@@ -137,10 +138,16 @@ Public Class PCL020Manager
         While _IsProcessing
             Application.DoEvents()
         End While
-        ' Cleared only after the reply or a timeout so calls waiting in their own loops can
-        ' proceed.
+        Catch ex As Exception
+            RemoveHandler _SCB.NotifyReceiveComplete, AddressOf ProcessAddEMRecords
+            RemoveHandler _SCB.NotifyServerTimeout, AddressOf HandleTimeout
+            Throw
+        Finally
+        ' Cleared after the reply, a timeout or a failed send so calls waiting in their own
+        ' loops can proceed.
         __ServerCallInProgress = False
         ServerCallInProgressLogger(str, False, False)
+        End Try
 
         Return _AddEMRecordsResult
     End Function
@@ -223,6 +230,9 @@ Public Class PCL020Manager
                 Application.DoEvents()
             End While
         Catch ex As Exception
+            RemoveHandler _SCB.NotifyReceiveComplete, AddressOf ProcessGetEMPaymentRecords
+            RemoveHandler _SCB.NotifyServerTimeout, AddressOf HandleTimeout
+            Throw
         Finally
             ' In Finally so the busy flag is cleared even if sending throws.
             __ServerCallInProgress = False
@@ -238,6 +248,7 @@ Public Class PCL020Manager
         If (Trim(MH.strTask_App) & "." & Trim(MH.strTask_Module) & "." & Trim(MH.strTask_Task) & "." & MH.strCmd & "." & MH.strOption = str) _
         AndAlso ((MH.strCmd = "08") And (MH.strOption = "01")) Then
             RemoveHandler _SCB.NotifyReceiveComplete, AddressOf ProcessGetEMPaymentRecords
+            RemoveHandler _SCB.NotifyServerTimeout, AddressOf HandleTimeout
             Try
                 Select Case MH.strStatus
                     Case "03" 'success
@@ -435,7 +446,7 @@ Public Class PCL020Manager
             'c = type
             'nn = # of records
             'records
-            Dim i As Integer = ln.Length / POManager.POPaymentRecord.SIZE
+            Dim i As Integer = ln.Length / EMPaymentRecord.SIZE
             serverCmd = New ServerCommandInfo(serverTask, "08", "04", "02", "N", ln)
             serverCmd.NumberOfRecords = GetFixedLengthString(i.ToString, 4, "0"c, False)
             _MySocketProxy.SendCommand(serverTask, serverCmd)
@@ -530,6 +541,7 @@ Public Class PCL020Manager
         If (Trim(MH.strTask_App) & "." & Trim(MH.strTask_Module) & "." & Trim(MH.strTask_Task) & "." & MH.strCmd & "." & MH.strOption = str) _
         AndAlso ((MH.strCmd = "09") And (MH.strOption = "04")) Then
             RemoveHandler _SCB.NotifyReceiveComplete, AddressOf ProcessBudgetCheckReqdCAFMACProgOption
+            RemoveHandler _SCB.NotifyServerTimeout, AddressOf HandleTimeout
 
             Dim lines() As String = _SCB.Records
             ' Reset before parsing so a missing or unreadable reply leaves both BudgetCheckReqd
