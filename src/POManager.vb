@@ -772,6 +772,7 @@ Public Class POManager
        MH.strOption _
        = NotificationString Then
       RemoveHandler _SCB.NotifyReceiveComplete, AddressOf ProcessGetPOPaymentRecord
+      RemoveHandler _SCB.NotifyServerTimeout, AddressOf HandleTimeout
       Try
 
         ' Status 03 carries payment records, and status 04 ends the read with no payments. Every
@@ -1414,10 +1415,11 @@ Public Class POManager
        (MH.strCmd = C_CMD_PO And
        MH.strOption = C_OPTION_SEARCH) Then
       RemoveHandler _SCB.NotifyReceiveComplete, AddressOf ProcessGetPOReqHeaderRecord
+      RemoveHandler _SCB.NotifyServerTimeout, AddressOf HandleTimeout
 
       Dim recordArray As String() = _SCB.Records
       ' An empty first record means no header was found, and the result stays Nothing.
-      If recordArray(LBound(recordArray)) Is Nothing Then
+      If recordArray Is Nothing OrElse recordArray(LBound(recordArray)) Is Nothing Then
         _IsProcessing = False
         Exit Sub
       End If
@@ -1436,6 +1438,9 @@ Public Class POManager
   Private Shared Sub HandleTimeout(ByVal sender As Object)
     Try : RemoveHandler _SCB.NotifyReceiveComplete, AddressOf ProcessGetPOReqHeaderRecord : Catch ex As Exception : End Try
     Try : RemoveHandler _SCB.NotifyReceiveComplete, AddressOf ProcessGetPOPaymentRecord : Catch ex As Exception : End Try
+    Try : RemoveHandler _SCB.NotifyReceiveComplete, AddressOf ProcessAddPORecord : Catch ex As Exception : End Try
+    Try : RemoveHandler _SCB.NotifyReceiveComplete, AddressOf ProcessChangePORecord : Catch ex As Exception : End Try
+    Try : RemoveHandler _SCB.NotifyReceiveComplete, AddressOf ProcessDeletePORecord : Catch ex As Exception : End Try
     Try : RemoveHandler _SCB.NotifyServerTimeout, AddressOf HandleTimeout : Catch ex As Exception : End Try
 
     _IsSearching = False
