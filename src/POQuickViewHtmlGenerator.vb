@@ -121,6 +121,11 @@ Public Class POQuickViewHtmlGenerator
                 .AppendLine($"font-size: {_template.Section3FontPct}%;")
                 .AppendLine("}")
 
+                .AppendLine(".qvtitle, .v1v2, .header, .section1, .section2, .section3 {")
+                .AppendLine("display: inline-block;")
+                .AppendLine("text-align: left;")
+                .AppendLine("}")
+
                 .AppendLine("</style>")
                 .AppendLine("</head>")
                 .AppendLine("<body>")
