@@ -20,13 +20,12 @@ Public Class PVManager
   Private Shared _DeletePVrecordResult As DeletePVRecordResult
 
   Private Shared _SeperateCheckNeeded As Boolean
+  Private Shared _SeperateCheckReceived As Boolean
   Public Shared Function IsSeparateCheckNeeded(ByRef SearchSocket As TELTANORSocketProxy) As Boolean
-    ' The flag is set before the busy check and before the server call, so after the first call
-    ' every later call returns the cached _SeperateCheckNeeded without contacting the server, even
-    ' if that first call returned early.
+    ' The flag is set only once a reply has been parsed, so from then on every later call returns
+    ' the cached _SeperateCheckNeeded without contacting the server.
     Static alreadyBeenHere As Boolean = False
     If alreadyBeenHere Then Return _SeperateCheckNeeded
-    alreadyBeenHere = True
 
     Dim EntryParms As String = ""
 
@@ -56,6 +55,7 @@ Public Class PVManager
 
     _IsProcessing = True
     _SeperateCheckNeeded = False
+    _SeperateCheckReceived = False
     Dim ServerTask As New ServerTaskInfo("GLD", "AP", "GENERAL")
     SearchSocket.SendCommand(ServerTask, New ServerCommandInfo(ServerTask, "03", C_OPTION_SEPARATECHECK, "00", "N", EntryParms))
 
@@ -68,6 +68,7 @@ Public Class PVManager
 
     __ServerCallInProgress = False
     ServerCallInProgressLogger(sFuncName, False, False)
+    alreadyBeenHere = _SeperateCheckReceived
     Return _SeperateCheckNeeded
   End Function
 
@@ -94,6 +95,7 @@ Public Class PVManager
             Exit Sub
           End If
           _SeperateCheckNeeded = HPYesNoToBoolean(Trim(records(0)))
+          _SeperateCheckReceived = True
           _IsProcessing = False
           Exit Sub
       End Select
@@ -112,14 +114,14 @@ Public Class PVManager
     If alreadyBeenHere Then Return _batchEnvironment
 
     Try
-      ' Only the first environment returned is kept. Any failure caches Nothing, and because the
-      ' flag is set after the Try, every later call also returns Nothing.
+      ' Only the first environment returned is kept. Any failure returns Nothing without setting
+      ' the flag, so a later call asks the server again.
       _batchEnvironment = GlobalServerCalls.GetBatchEnvironments(_MySocketProxy, New GlobalServerCalls.GetBatchEnvironmentParms(UserDiNo, UserYear, False))(0)
+      alreadyBeenHere = True
     Catch ex As Exception
       _batchEnvironment = Nothing
     End Try
 
-    alreadyBeenHere = True
     Return _batchEnvironment
   End Function
   ''' <summary>
@@ -129,6 +131,9 @@ Public Class PVManager
   Private Shared Sub HandleTimeout(ByVal sender As Object)
     Try : RemoveHandler _SCB.NotifyReceiveComplete, AddressOf ProcessIsSeparateCheckNeeded : Catch : End Try
     Try : RemoveHandler _SCB.NotifyReceiveComplete, AddressOf ProcessGetPVRecord : Catch : End Try
+    Try : RemoveHandler _SCB.NotifyReceiveComplete, AddressOf ProcessAddPVRecord : Catch : End Try
+    Try : RemoveHandler _SCB.NotifyReceiveComplete, AddressOf ProcessChangePVRecord : Catch : End Try
+    Try : RemoveHandler _SCB.NotifyReceiveComplete, AddressOf ProcessDeletePVRecord : Catch : End Try
     Try : RemoveHandler _SCB.NotifyServerTimeout, AddressOf HandleTimeout : Catch : End Try
     _IsSearching = False
     _IsProcessing = False
@@ -268,6 +273,7 @@ Public Class PVManager
 
     __ServerCallInProgress = True
     ServerCallInProgressLogger(sFuncName, True, False)
+    Try
 
     '===================================================================================================
     'The maximum allowed string size per server command is 8000
@@ -339,8 +345,10 @@ Public Class PVManager
       Application.DoEvents()
     End While
 
-    __ServerCallInProgress = False
-    ServerCallInProgressLogger(sFuncName, False, False)
+    Finally
+      __ServerCallInProgress = False
+      ServerCallInProgressLogger(sFuncName, False, False)
+    End Try
     Return _AddPVRecordResult
 
   End Function
@@ -562,6 +570,7 @@ Public Class PVManager
     If taskReceived = TaskID Then
       If MH.strCmd = C_CMD_PV And MH.strOption = C_OPTION_DELETE Then
         RemoveHandler _SCB.NotifyReceiveComplete, AddressOf ProcessDeletePVRecord
+        RemoveHandler _SCB.NotifyServerTimeout, AddressOf HandleTimeout
         ' "03" is success. "04" is failure, with the trimmed info text as the message. Any other
         ' status leaves the result Nothing but still ends the wait.
         Select Case MH.strStatus
@@ -768,7 +777,7 @@ Public Class PVManager
           sb.Append(" with warning(s)" & vbCrLf)
           ' _errors is set only when the reply had more than one entry; ToString runs this loop
           ' whenever the warning flag is set.
-          For K As Integer = 0 To Me._errors.Length - 1
+          For K As Integer = 0 To If(Me._errors Is Nothing, -1, Me._errors.Length - 1)
             Try
               sb.Append(_errors(K).ToString & vbCrLf)
             Catch ex As Exception
@@ -865,7 +874,7 @@ Public Class PVManager
         sb.Append(" changed successfully")
         If Me._IsAddedWithWarning Then
           sb.Append(" with warning(s)" & vbCrLf)
-          For K As Integer = 0 To Me._errors.Length - 1
+          For K As Integer = 0 To If(Me._errors Is Nothing, -1, Me._errors.Length - 1)
             Try
               sb.Append(_errors(K).ToString & vbCrLf)
             Catch ex As Exception
