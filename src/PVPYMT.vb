@@ -69,6 +69,7 @@ Public Class PVPYMT
     Protected Friend Sub LoadUserSec(ByVal strValues As String)
         Try
             If Not CoreRoutines.BlankStringValue(strValues) Then
+                strValues = strValues.PadRight(6)
                 ' The first four flags are granted unless the character is exactly "N". The last
                 ' two are granted only when it is exactly "Y". For example, "nN  yY" gives access
                 ' Y, add N, delete Y, change Y, detail lines N and the sixth flag Y.
