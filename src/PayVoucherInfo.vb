@@ -137,6 +137,7 @@ Public Class PayVoucherInfo
         Try
             RemoveHandler _SCB.NotifyReceiveComplete, AddressOf ProcessPVSearch
             RemoveHandler _SCB.NotifyReceiveComplete, AddressOf ProcessPVRecord
+            RemoveHandler _SCB.NotifyProgress, AddressOf ProcessPVSearchProgress
         Catch ex As Exception
             'MAY NOT BE THERE
         End Try
@@ -247,6 +248,7 @@ Public Class PayVoucherInfo
         Do While _IsProcessing = True
             Application.DoEvents()
         Loop
+        RemoveHandler _SCB.NotifyServerTimeout, AddressOf HandleTimeout
 
         ' This releases the call so the next waiting Search can proceed.
         __ServerCallInProgress = False
@@ -315,6 +317,8 @@ Public Class PayVoucherInfo
             _IsProcessing = False
             UpdateSearchStatus()
         Catch ex As Exception
+            _PVHeaderData = Nothing
+            _PVDetailData = Nothing
         Finally
             ' Whether parsing succeeds or throws, the flags are cleared here so the wait loops in
             ' Search can end.
@@ -384,7 +388,8 @@ Public Class PayVoucherInfo
         'comes back as a string
         If ra(LBound(ra)) Is Nothing Then
             ' If the first slot is Nothing, no data came back. _SearchData stays as Search left
-            ' it, which is Nothing unless appending, and the grid is not rebuilt.
+            ' it, which is Nothing unless appending, and the grid is rebuilt from it.
+            Call AddDataToGrid()
             _mainForm.DisplayStatus("No records found", "", False, False)
             _IsProcessing = False
             UpdateSearchStatus()
