@@ -95,7 +95,8 @@ Public Class PurchaseOrderInfo
 
     Private Sub HandleTimeout(ByVal sender As Object)
         Try
-            RemoveHandler _SCB.NotifyReceiveComplete, AddressOf ProcessPOReturn
+            RemoveHandler _SCB.NotifyProcessCommand, AddressOf ProcessPOReturn
+            RemoveHandler _SCB.NotifyProcessCommand, AddressOf ProcessPOPaymentBalances
             RemoveHandler _SCB.NotifyReceiveComplete, AddressOf ProcessPOPaymentDetailSearch
         Catch ex As Exception
             'suppress error on remove handler if handler doesnt exist
@@ -277,12 +278,11 @@ Public Class PurchaseOrderInfo
         End If
 
         'When line -1 which returns the total of all the item balances, start over
-        If strLineNumber.PadLeft(4, "0") = "0000" Then
+        If strLineNumber.PadLeft(4, "0") = "0000" OrElse strLineNumber = "00-1" Then
             _POPaymentBalance_Datatable.Rows.Clear()
         End If
 
-        ' Only the exact string "00-1" is remapped, and only after the clear check above, so it
-        ' does not empty the table itself.
+        ' Only the exact string "00-1" is remapped; the clear check above also covers it.
         If strLineNumber = "00-1" Then
             strLineNumber = "0000"
         End If
@@ -471,8 +471,10 @@ Public Class PurchaseOrderInfo
             Dim strTemp As String = "PurchaseOrderInfo.PurchaseOrder GLD.GLPXCM.GENERAL.04.01.00"
             If __ServerCallInProgress Then
                 If DontWaitForServer Then
-                    ' A skipped call returns Nothing, the same value as a successful lookup.
-                    Exit Function
+                    ' A skipped call returns a message, so it is not taken for a successful lookup.
+                    ReDim ErrMsg(0)
+                    ErrMsg(0) = "A server call is already in progress.  "
+                    Return ErrMsg
                 Else
                     Call ServerCallInProgressLogger(strTemp & " waiting for an in-progress server call to complete", False, True)
                     Do While __ServerCallInProgress = True
@@ -704,6 +706,7 @@ Public Class PurchaseOrderInfo
                 ' Detached first so a later NotifyReceiveComplete does not process the same search
                 ' again; remDatabaseEventHandles does not remove this handler.
                 RemoveHandler _SCB.NotifyReceiveComplete, AddressOf ProcessPOPaymentDetailSearch
+                RemoveHandler _SCB.NotifyServerTimeout, AddressOf HandleTimeout
 
                 _IsProcessing = True
                 ' Moves the caller's wait from the _IsSearching loop to the _IsProcessing loop.
