@@ -860,8 +860,8 @@ Public Class RCPYMTInfo
 #Region " Callback Handlers"
 
     ''' <summary>
-    ''' Runs when the server does not answer. It detaches the search, progress, record, add and
-    ''' delete reply handlers and then itself, because it cannot tell which request timed out.
+    ''' Runs when the server does not answer. It detaches the search, progress, record, add, update
+    ''' and delete reply handlers and then itself, because it cannot tell which request timed out.
     ''' Removing a handler that is not attached does nothing.
     ''' </summary>
     Private Sub HandleTimeout(ByVal sender As Object)
@@ -876,6 +876,8 @@ Public Class RCPYMTInfo
             System.Console.WriteLine("HandleTimeout: RemoveHandler ProcessRevCashAdd")
             RemoveHandler _SCB.NotifyReceiveComplete, AddressOf ProcessDeleteRevCash
             System.Console.WriteLine("HandleTimeout: RemoveHandler ProcessDeleteRevCash")
+            RemoveHandler _SCB.NotifyReceiveComplete, AddressOf ProcessRevCashUpdate
+            System.Console.WriteLine("HandleTimeout: RemoveHandler ProcessRevCashUpdate")
         Catch ex As Exception
             System.Console.WriteLine(ex.Message)
         End Try
@@ -885,11 +887,12 @@ Public Class RCPYMTInfo
         Catch ex As Exception
             System.Console.WriteLine(ex.Message)
         End Try
-        ' Clearing these flags ends the wait loops in Search, AddRCRecord and UpdateRCRecord, so
-        ' those calls return after a timeout.
+        ' Clearing these flags ends the wait loops in Search, AddRCRecord, UpdateRCRecord and
+        ' DeleteRC, so those calls return after a timeout.
         _IsSearching = False
         _IsProcessing = False
         _IsUpdating = False
+        _IsDeleting = False
         System.Console.WriteLine("HandleTimeout: _IsSearching = False")
         System.Console.WriteLine("HandleTimeout: _IsProcessing = False")
         System.Console.WriteLine("HandleTimeout: _IsUpdating = False")
@@ -1204,11 +1207,11 @@ Public Class RCPYMTInfo
             column.DataType = System.Type.GetType("System.DateTime")
             _data_table.Columns.Add(column)
 
-            ' Each row has its own Try, so a record that fails to convert is left out. The rows
-            ' after it then no longer line up with the _SearchData indices that UpdateDataRow
+            ' Each row has its own Try, so a record that fails to convert is left as a blank row.
+            ' The rows after it still line up with the _SearchData indices that UpdateDataRow
             ' uses.
             For Rec As Integer = 0 To _SearchData.Length - 1
-                If Not _SearchData(Rec).ItemNo Is Nothing Then
+                If Not _SearchData(Rec) Is Nothing AndAlso Not _SearchData(Rec).ItemNo Is Nothing Then
                     Try
                         _data_row = _data_table.NewRow
 
@@ -1243,6 +1246,8 @@ Public Class RCPYMTInfo
 
                         _data_table.Rows.Add(_data_row)
                     Catch ex As Exception
+                        System.Console.WriteLine("Problems loading rc payment row " & Rec.ToString & ": " & ex.Message)
+                        _data_table.Rows.Add(_data_table.NewRow)
                     End Try
                 End If
             Next Rec
@@ -1614,8 +1619,15 @@ Public Class RCPYMTInfo
         System.Console.WriteLine("DeleteRC: AddHandler ProcessDeleteRevCash")
         AddHandler _SCB.NotifyServerTimeout, AddressOf HandleTimeout
         System.Console.WriteLine("DeleteRC: AddHandler HandleTimeout")
-        SearchSocket.SendCommand(New ServerTaskInfo("GLD", "AP", "GENERAL"), _
-                New ServerCommandInfo(New ServerTaskInfo("GLD", "AP", "GENERAL"), C_CMD_RC, C_OPTION_DELETE, "00", "Y", SearchString))
+        Try
+            SearchSocket.SendCommand(New ServerTaskInfo("GLD", "AP", "GENERAL"), _
+                    New ServerCommandInfo(New ServerTaskInfo("GLD", "AP", "GENERAL"), C_CMD_RC, C_OPTION_DELETE, "00", "Y", SearchString))
+        Catch ex As Exception
+            RemoveHandler _SCB.NotifyReceiveComplete, AddressOf ProcessDeleteRevCash
+            RemoveHandler _SCB.NotifyServerTimeout, AddressOf HandleTimeout
+            _IsDeleting = False
+            System.Console.WriteLine("DeleteRC: _IsDeleting = False ex:" & ex.Message)
+        End Try
         ' Waits first for the reply to arrive and then for its handling to finish.
         While _IsDeleting
             Application.DoEvents()
@@ -1731,6 +1743,8 @@ Public Class RCPYMTInfo
         Try
             AddHandler _SCB.NotifyReceiveComplete, AddressOf ProcessRevCashAdd
             System.Console.WriteLine("AddRCRecord: AddHandler ProcessRevCashAdd")
+            AddHandler _SCB.NotifyServerTimeout, AddressOf HandleTimeout
+            System.Console.WriteLine("AddRCRecord: AddHandler HandleTimeout")
             ' RETAGS24132 Serv Call Error: AddRCRecord: _IsUpdating = True
             _IsUpdating = True
             System.Console.WriteLine("AddRCRecord: _IsUpdating = True")
@@ -1782,6 +1796,8 @@ Public Class RCPYMTInfo
 
 
         Catch ex As Exception
+            RemoveHandler _SCB.NotifyReceiveComplete, AddressOf ProcessRevCashAdd
+            RemoveHandler _SCB.NotifyServerTimeout, AddressOf HandleTimeout
             _IsUpdating = False
             System.Console.WriteLine("AddRCRecord: _IsUpdating = False ex:" & ex.Message)
             _AddSucceeded = False
@@ -1946,6 +1962,8 @@ Public Class RCPYMTInfo
         Try
             AddHandler _SCB.NotifyReceiveComplete, AddressOf ProcessRevCashUpdate
             System.Console.WriteLine("UpdateRCRecord: AddHandler ProcessRevCashUpdate")
+            AddHandler _SCB.NotifyServerTimeout, AddressOf HandleTimeout
+            System.Console.WriteLine("UpdateRCRecord: AddHandler HandleTimeout")
             _IsUpdating = True
             System.Console.WriteLine("UpdateRCRecord: _IsUpdating = True")
             _UpdateSucceeded = False
@@ -1987,6 +2005,8 @@ Public Class RCPYMTInfo
                                         New ServerCommandInfo(New ServerTaskInfo("GLD", "AP", "GENERAL"), C_CMD_RC, C_OPTION_CHANGE, C_OPTION_CHANGE, "Y", strSearchString))
 
         Catch ex As Exception
+            RemoveHandler _SCB.NotifyReceiveComplete, AddressOf ProcessRevCashUpdate
+            RemoveHandler _SCB.NotifyServerTimeout, AddressOf HandleTimeout
             _IsUpdating = False
             System.Console.WriteLine("UpdateRCRecord: _IsUpdating = False ex:" & ex.Message)
             _UpdateSucceeded = False
@@ -2111,7 +2131,7 @@ Public Class RCPYMTInfo
     ''' <summary>
     ''' Rewrites one grid row from _SearchData(RowIndex). RowIndex must be a valid index into
     ''' _SearchData; an index beyond the table's rows is ignored. Unlike AddDataToResultsGrid, text
-    ''' keeps its trailing spaces, and only the audit date is checked for a zero date.
+    ''' keeps its trailing spaces, and only the audit and payment-due dates are checked for a zero date.
     ''' </summary>
     Protected Friend Sub UpdateDataRow(ByVal RowIndex As Integer)
         If Not _SearchData_DataSet Is Nothing Then
@@ -2147,7 +2167,11 @@ Public Class RCPYMTInfo
                         If Not isZeroDate(_SearchData(RowIndex).AuditDate) Then _data_row("colAuditDate") = FormatTELTANORDateString(_SearchData(RowIndex).AuditDate)
                         _data_row("colAuditTime") = FormatTimeString(_SearchData(RowIndex).AuditTime)
                         _data_row("colTransType") = _SearchData(RowIndex).TransType
-                        _data_row("colPaymentDue") = _SearchData(RowIndex).PaymentDue
+                        If IsDate(_SearchData(RowIndex).PaymentDue) AndAlso Not isZeroDate(_SearchData(RowIndex).PaymentDue) Then
+                            _data_row("colPaymentDue") = FormatTELTANORDateString(_SearchData(RowIndex).PaymentDue)
+                        Else
+                            _data_row("colPaymentDue") = DBNull.Value
+                        End If
                         ' AcceptChanges clears the row's modified state, so the rewrite does not
                         ' show as a pending change.
                         _data_table.AcceptChanges()
