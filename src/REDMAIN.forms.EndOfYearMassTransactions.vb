@@ -15,8 +15,8 @@ Partial Public Class frmEMInfo
                 If EntryPoint._mainForm.ucEndOfYearTransactions.Visible Then
                     Me.Hide()
                     EntryPoint._mainForm.InvokeEMSearch(True)
-                    Me.Close()
                 End If
+                Me.Close()
 
             Catch ex As Exception
             End Try
