@@ -122,9 +122,9 @@ Public Class TCManager
                     .Append(Space(1))
                 End If
 
-                ' Appended without padding, so a value of any length other than one character
-                ' shifts every field after it.
-                .Append(_mileage)
+                ' Appended without padding: Nothing goes out as a space, and a value of any
+                ' length other than one character shifts every field after it.
+                .Append(If(_mileage, Space(1)))
 
                 If isZeroDate(_TCPaymentDueFrom) Then
                     .Append(Space(8))
@@ -569,7 +569,7 @@ Public Class TCManager
                     End If
                     ._auditID = theString.Substring(116, 4)
                     ._auditDate = getDateFromCCYYMMDDString(theString.Substring(120, 8))
-                    ._TCPaymentDue = getDateFromCCYYMMDDString(theString.Substring(129, 8))
+                    ._TCPaymentDue = getDateFromCCYYMMDDString(theString.Substring(128, 8))
                 End With
             Catch generatedExceptionName As Exception
             End Try
@@ -634,6 +634,7 @@ Public Class TCManager
             Application.DoEvents()
         End While
 
+        RemoveHandler _SCB.NotifyServerTimeout, AddressOf HandleTimeout
         ' Cleared only after both wait loops have ended, so a waiting caller cannot start and
         ' overwrite the shared result before it is returned.
         __ServerCallInProgress = False
@@ -1210,6 +1211,7 @@ Public Class TCManager
             Application.DoEvents()
         End While
 
+        RemoveHandler _SCB.NotifyServerTimeout, AddressOf HandleTimeout
         __ServerCallInProgress = False
         ServerCallInProgressLogger(calledBy, False, False)
 
@@ -1286,7 +1288,7 @@ Public Class TCManager
         Public Sub Parse(str As String)
             Dim numstr As Integer = 0
             _info = AcctClassValidations.AccountInformationUninitialized
-            Integer.TryParse(str, numstr)
+            If Not Integer.TryParse(str, numstr) Then Return
             Try
                 ' Casting an Integer to an enum does not check that the value is defined. An
                 ' unlisted code is stored as is, and ToString reports it through Case Else.
@@ -1526,6 +1528,7 @@ Public Class TCManager
             Application.DoEvents()
         End While
 
+        RemoveHandler _SCB.NotifyServerTimeout, AddressOf HandleTimeout
         __ServerCallInProgress = False
         ServerCallInProgressLogger(calledBy, False, False)
 
@@ -1581,6 +1584,7 @@ Public Class TCManager
             Application.DoEvents()
         End While
 
+        RemoveHandler _SCB.NotifyServerTimeout, AddressOf HandleTimeout
         __ServerCallInProgress = False
         ServerCallInProgressLogger(calledBy, False, False)
 
@@ -1635,6 +1639,8 @@ Public Class TCManager
             Application.DoEvents()
         End While
 
+        RemoveHandler _SCB.NotifyProcessCommand, AddressOf AddPayablesRecordProcessCommand
+        RemoveHandler _SCB.NotifyServerTimeout, AddressOf HandleTimeout
         __ServerCallInProgress = False
         ServerCallInProgressLogger(calledBy, False, False)
 
