@@ -71,6 +71,7 @@ Public Class TCPYMT
                 ' Same mapping as PVPYMT: a blank or unexpected character grants the first four
                 ' flags and denies the last two. "NYYYYY" gives access N and every other flag Y,
                 ' including PresetForMileageFlag.
+                strValues = strValues.PadRight(6)
                 _access_flagTC = IIf(strValues.Substring(0, 1) = "N", "N", "Y").ToString
                 _add_TC = IIf(strValues.Substring(1, 1) = "N", "N", "Y").ToString
                 _delete_TC = IIf(strValues.Substring(2, 1) = "N", "N", "Y").ToString
@@ -80,8 +81,8 @@ Public Class TCPYMT
             End If
         Catch ex As Exception
         Finally
-            ' The raw string is stored even when Substring threw on short input, so ToString may
-            ' not match the flags.
+            ' The string is stored as loaded, padded to six characters when shorter, so ToString
+            ' matches the flags.
             If Not CoreRoutines.BlankStringValue(strValues) Then _all_dataTC = strValues
         End Try
     End Sub
