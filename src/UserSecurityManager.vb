@@ -842,6 +842,7 @@ Public NotInheritable Class UserSecurityManager
                 holdBuffer = ProcessRequestForUSERSEC(holdID, 1, 70)
                 If String.IsNullOrEmpty(Trim(holdBuffer)) Then Exit For
                 If holdBuffer.Length < 28 Then Exit For
+                holdBuffer = holdBuffer.PadRight(36, " "c)
                 IsFound = True
 
                 ' Layout: positions 1-14 hold the high value, 15-28 the paid value, 29 the
