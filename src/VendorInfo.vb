@@ -126,6 +126,7 @@ Public Class VendorInfo
             _IsSearching = False             'allow the end of the search
             _IsProcessing = False
             _SearchIsDone = True
+            RemoveHandler _SCB.NotifyServerTimeout, AddressOf HandleTimeout
             __ServerCallInProgress = False
             ServerCallInProgressLogger(strCallType, False, False)
         End Try
@@ -324,6 +325,7 @@ Public Class VendorInfo
 
                     Catch ex As Exception
                         Console.WriteLine("VendorInfo.ProcessVendorSearch error: " & ex.Message)
+                        _SearchData = Nothing
                     Finally
                         _IsSearching = False             'allow the end of the search
                         _IsProcessing = False            'allow the end of processing 
@@ -357,6 +359,7 @@ Public Class VendorInfo
 
         __ServerCallInProgress = True
         ServerCallInProgressLogger(strCallType, True, False)
+        Try
         _SCB.Caching = MySocketCallBack.CACHING_MODE.CACHE_RECORDS
         _SCB.ResetRecords()
         AddHandler _SCB.NotifyReceiveComplete, AddressOf ProcessAddlAddressSearch
@@ -377,8 +380,13 @@ Public Class VendorInfo
             Application.DoEvents()
         End While
 
-        __ServerCallInProgress = False
-        ServerCallInProgressLogger(strCallType, False, False)
+        Finally
+            RemoveHandler _SCB.NotifyServerTimeout, AddressOf HandleTimeout
+            _IsSearching = False
+            _IsProcessing = False
+            __ServerCallInProgress = False
+            ServerCallInProgressLogger(strCallType, False, False)
+        End Try
 
     End Sub
 
@@ -515,6 +523,7 @@ Public Class VendorInfo
 
         __ServerCallInProgress = True
         ServerCallInProgressLogger(strCallType, True, False)
+        Try
         _SCB.Caching = MySocketCallBack.CACHING_MODE.CACHE_RECORDS
         _SCB.ResetRecords()
         AddHandler _SCB.NotifyReceiveComplete, AddressOf ProcessVendorSecurity
@@ -535,8 +544,13 @@ Public Class VendorInfo
             Application.DoEvents()
         End While
 
-        __ServerCallInProgress = False
-        ServerCallInProgressLogger(strCallType, False, False)
+        Finally
+            RemoveHandler _SCB.NotifyServerTimeout, AddressOf HandleTimeout
+            _IsSearching = False
+            _IsProcessing = False
+            __ServerCallInProgress = False
+            ServerCallInProgressLogger(strCallType, False, False)
+        End Try
     End Sub
 
     ''' <summary>
