@@ -1273,6 +1273,7 @@ Public Class frmAAUpdate
         If e.Control.GetType Is GetType(DataGridViewTextBoxEditingControl) Then
             ' Fires on every keystroke in change mode, so the save buttons enable as soon as
             ' typing starts, before the cell edit ends.
+            RemoveHandler CType(e.Control, DataGridViewTextBoxEditingControl).TextChanged, AddressOf GridTextBoxCellTextChanged
             AddHandler CType(e.Control, DataGridViewTextBoxEditingControl).TextChanged, AddressOf GridTextBoxCellTextChanged
         End If
     End Sub
