@@ -117,9 +117,9 @@ Partial Public Class frmAPTMNT
             strTitle.Append(strPad)
             strTitle.Append(saVendorName(0))
             ' The vendor name starts at column 8 and the remit name at column 48, which is 8 plus
-            ' a 40-character field. A vendor line longer than 40 characters makes Space throw on a
-            ' negative count, and the Catch then returns an empty header.
-            intPad = 40 - saVendorName(0).Length
+            ' a 40-character field. A vendor line longer than 40 characters gets no padding, so
+            ' the remit name follows it directly.
+            intPad = Math.Max(0, 40 - saVendorName(0).Length)
             strPad = Space(intPad)
             strTitle.Append(strPad)
             strTitle.Append(saVendorRemitName(0))
@@ -132,7 +132,7 @@ Partial Public Class frmAPTMNT
             End If
             If UBound(saVendorRemitName) >= 1 Then
                 If UBound(saVendorName) >= 1 Then
-                    intPad = 40 - saVendorName(1).Length
+                    intPad = Math.Max(0, 40 - saVendorName(1).Length)
                 Else
                     ' When there is no vendor line at this index, 48 spaces (8 indent plus 40
                     ' field) keep the remit text in its column.
@@ -151,7 +151,7 @@ Partial Public Class frmAPTMNT
             End If
             If UBound(saVendorRemitName) >= 2 Then
                 If UBound(saVendorName) >= 2 Then
-                    intPad = 40 - saVendorName(2).Length
+                    intPad = Math.Max(0, 40 - saVendorName(2).Length)
                 Else
                     intPad = 48
                 End If
@@ -168,7 +168,7 @@ Partial Public Class frmAPTMNT
             End If
             If UBound(saVendorRemitName) >= 3 Then
                 If UBound(saVendorName) >= 3 Then
-                    intPad = 40 - saVendorName(3).Length
+                    intPad = Math.Max(0, 40 - saVendorName(3).Length)
                 Else
                     intPad = 48
                 End If
@@ -185,7 +185,7 @@ Partial Public Class frmAPTMNT
             End If
             If UBound(saVendorRemitName) >= 4 Then
                 If UBound(saVendorName) >= 4 Then
-                    intPad = 40 - saVendorName(4).Length
+                    intPad = Math.Max(0, 40 - saVendorName(4).Length)
                 Else
                     intPad = 48
                 End If
@@ -313,6 +313,7 @@ Partial Public Class frmAPTMNT
         ' the header therefore replaces whatever that container showed before.
         ccPVLines.AddRow((CType(PVTable, System.Windows.Forms.Control)))
         ccPVLines.BackColor = System.Drawing.Color.FromArgb(184, 177, 163)
+        boldFont.Dispose()
         Return ccPVLines.ToString()
     End Function
 
@@ -414,7 +415,7 @@ Partial Public Class frmAPTMNT
         If qgPV.RowCount > 0 AndAlso RowIndex >= 0 Then
             ' Only rows that carry a PO account line have payment history to look up.
             If qgPV.GetCellValue(qgPV.Columns("colPOAcctLine").Index, RowIndex) IsNot Nothing Then
-                ' Any failure in the lookup is swallowed and the status message is left unchanged.
+                ' Any failure in the lookup clears the detail grid and is shown in the status message.
                 Try
 
                     objPO = PurchaseOrderRecord
@@ -465,6 +466,8 @@ Partial Public Class frmAPTMNT
                     ClearDirtyFlag()
 
                 Catch ex As Exception
+                    qgPOPaymentDetail.DataSource = Nothing
+                    DisplayStatus("Unable to load account line payments: " & ex.Message)
                 End Try
             End If
         End If
