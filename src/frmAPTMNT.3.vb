@@ -445,11 +445,11 @@ Partial Public Class frmAPTMNT
                             End Select
 
 
-                            ' Save stays disabled while any row's payment cell is red. Save was
+                            ' Save stays disabled while any row's overdrawn cell is red. Save was
                             ' re-enabled above on every cell entry, so this scan has to run after
                             ' each fund check.
                             For r = 0 To qgPV.RowCount - 1
-                                If qgPV.Rows(r).Cells(qgPV.Columns("colPayment").Index).Style.BackColor = Color.Red Then
+                                If qgPV.Rows(r).Cells(qgPV.Columns("colOverdrawnAmt").Index).Style.BackColor = Color.Red Then
                                     tsbSaveandReturn.Enabled = False
                                     tsbSaveandStay.Enabled = False
                                     Exit For
@@ -461,7 +461,7 @@ Partial Public Class frmAPTMNT
                             ' The same scan runs when reading a fund cell throws, for example on a
                             ' Nothing value, so a red row still blocks saving.
                             For r = 0 To qgPV.RowCount - 1
-                                If qgPV.Rows(r).Cells(qgPV.Columns("colPayment").Index).Style.BackColor = Color.Red Then
+                                If qgPV.Rows(r).Cells(qgPV.Columns("colOverdrawnAmt").Index).Style.BackColor = Color.Red Then
                                     tsbSaveandReturn.Enabled = False
                                     tsbSaveandStay.Enabled = False
                                     Exit For
