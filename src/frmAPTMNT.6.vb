@@ -175,7 +175,7 @@ Partial Public Class frmAPTMNT
         End If
 
 
-        ' Any failure is only written to the console, so the form can be left partly filled.
+        ' Any failure is written to the console and shown to the user; the form can be left partly filled.
         Try
             ' Clears what the previous transaction displayed before new values are loaded.
             ResetValues()
@@ -328,6 +328,7 @@ Partial Public Class frmAPTMNT
             End If
         Catch ex As Exception
             Console.WriteLine(ex.Message)
+            MessageBox.Show(ex.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
     End Sub
@@ -463,6 +464,7 @@ Partial Public Class frmAPTMNT
 
         Catch ex As Exception
             Console.WriteLine(ex.Message)
+            MessageBox.Show(ex.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
     End Sub
