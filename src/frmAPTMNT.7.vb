@@ -391,7 +391,7 @@ Partial Public Class frmAPTMNT
 
                         Dim dblPCT As Double = CDbl(qtbDiscount.Text)
 
-                        Dim dblDisc As Double = dblAMT * dblPCT
+                        Dim dblDisc As Double = (dblAMT * dblPCT) / 100
 
                         qgPV.SetCellValue(qgPV.Columns("colDiscount").Index, 0, "$" & Format$(dblDisc, "#,##0.00"))
 
@@ -536,7 +536,7 @@ Partial Public Class frmAPTMNT
             ' Restores the previously selected payment row when it still exists, otherwise the
             ' first row.
             If qgCLPmt.RowCount > 0 Then
-                If qgCLPmt.RowCount > _currPaymentRow Then
+                If _currPaymentRow >= 0 AndAlso qgCLPmt.RowCount > _currPaymentRow Then
                     qgCLPmt.GoToRow(_currPaymentRow)
                 Else
                     qgCLPmt.GoToRow(0)
