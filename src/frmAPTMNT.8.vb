@@ -248,8 +248,9 @@ Partial Public Class frmAPTMNT
             End If
 
         Catch exp As Exception
-            ' Errors are written only to the console, and no status is shown to the user.
+            ' Errors are written to the console and shown in the status bar.
             Console.WriteLine(exp.Message)
+            DisplayStatus(exp.Message)
         End Try
     End Sub
 #End Region
@@ -370,7 +371,7 @@ Partial Public Class frmAPTMNT
             End If
         Catch exp As Exception
             Console.WriteLine(exp.Message)
-            ' Unlike the move and reset handlers, this handler also shows the exception text in
+            ' Unlike the reset handler, this handler also shows the exception text in
             ' the status bar.
             DisplayStatus(exp.Message)
         End Try
@@ -385,10 +386,9 @@ Partial Public Class frmAPTMNT
 
         Try
             If Mode = TELTANOREnumerations.DATA_FORM_MODE.dfUpdate Then
-                ' This checks allow_held_transaction. SetEnabled enables the Reset Hold menu item
-                ' from allow_unhold_transaction, so a reset through this method needs both to be
-                ' true.
-                If _APTMNTUserSec.allow_held_transaction Then
+                ' This checks allow_unhold_transaction, the same permission SetEnabled uses to
+                ' enable the Reset Hold menu item.
+                If _APTMNTUserSec.allow_unhold_transaction Then
                     'Allow user to hold if they have permission set to
                     'true for their login id in table apsecurityaccponly.
                     'This field is set in Payment Processing Options.
