@@ -394,7 +394,7 @@ Partial Public Class frmAPTMNT
             tsbMoveToBatch.Enabled = SystemSecurityManager.IsApplicationWritable
         Else
             mnuOptions_SetHoldFlag.Enabled = True
-            mnuOptions_ResetHoldFlag.Enabled = SystemSecurityManager.IsApplicationWritable
+            mnuOptions_ResetHoldFlag.Enabled = False
             mnuOptions_MoveToBatch.Enabled = False
             tsbSetHoldFlag.Enabled = SystemSecurityManager.IsApplicationWritable
             tsbResetHoldFlag.Enabled = False
@@ -525,7 +525,6 @@ Partial Public Class frmAPTMNT
     End Function
 
     Private Function PVDetailString() As String
-        Dim StrInfStg As New StringBuilder
         Dim StrPVDetail As New StringBuilder
         Dim tmpFrontSpace As Integer = 0
         If qgPV.RowCount > 0 Then
@@ -534,10 +533,10 @@ Partial Public Class frmAPTMNT
             ' The 28-character message gives 46.5 - 14 = 32.5, which CInt rounds to the even value
             ' 32.
             tmpFrontSpace = CInt(46.5 - "***No Pay Voucher Records***".Length / 2)
-            StrPVDetail.AppendLine(CStr(tmpFrontSpace))
+            StrPVDetail.Append(Space(tmpFrontSpace))
             StrPVDetail.AppendLine("***No Pay Voucher Records***")
         End If
-        Return StrInfStg.ToString
+        Return StrPVDetail.ToString
     End Function
 
 End Class
