@@ -153,9 +153,11 @@ Public Class frmBrowser
             ' is clicked, so the order built here must match the history's own order.
             Array.Reverse(somePages) 'By dint of the fact this is also a stack, but one which cannot reduce in size, rearranging the order will always work. Why dump elements when their position can be easily tracked.
 
+            Dim pageIdx As Integer = -1
             For Each aPage In somePages
 
-                Dim anHTMLPage As HTMLPage = Nothing
+                pageIdx += 1
+                Dim anHTMLPage As HTMLPage = MyHistory.GetPage(pageIdx)
 
                 If anHTMLPage IsNot Nothing Then
                     Dim theText As String = anHTMLPage.Key
@@ -917,6 +919,7 @@ Public Class frmBrowser
 
                 'Add in the actual rows 
 
+                Dim rowIdx As Integer = -1
                 For j = 1 To lines.Length - 1
 
                     Dim fields2 = Split(lines(j), vbTab)
@@ -925,6 +928,7 @@ Public Class frmBrowser
                     If fields2 IsNot Nothing AndAlso Not String.IsNullOrEmpty(Trim(lines(j))) Then
 
                         .AddRow()
+                        rowIdx += 1
 
                         Dim k As Integer = 0
 
@@ -936,7 +940,7 @@ Public Class frmBrowser
                                 Exit For
                             End If
 
-                            .SetCellValue(k, j - 1, Trim(field))
+                            .SetCellValue(k, rowIdx, Trim(field))
 
                             k += 1
 
@@ -954,6 +958,7 @@ Public Class frmBrowser
         Catch ex As Exception
 
             'Type error - should not happen.
+            MsgBox("Unable to display grid output", MsgBoxStyle.Critical, Title:="Grid output")
 
         Finally
 
