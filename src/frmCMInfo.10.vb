@@ -58,6 +58,7 @@ Partial Public Class frmCMInfo
                         Else
                             qgCM.Rows(qgCM.GetCurrentRow).Cells(qgCM.GetCurrentColumn).Style.BackColor = qgCM.AlternatingRowsDefaultCellStyle.BackColor 'recolor cells
                         End If
+                        qgCM.Rows(qgCM.GetCurrentRow).Cells("colOverdrawnAmt").Style.BackColor = qgCM.Rows(qgCM.GetCurrentRow).Cells(qgCM.GetCurrentColumn).Style.BackColor
                     Case "BW"
                         qgCM.Rows(qgCM.GetCurrentRow).Cells("colOverdrawnAmt").Value = strOverdrawn
                         qgCM.Rows(qgCM.GetCurrentRow).Cells("colRemainBal").Value = strRemainBal
@@ -291,6 +292,7 @@ Partial Public Class frmCMInfo
                     ' Plus one because the record prefixes count rows from 1.
                     Dim iRowToCheck As Integer = row.Index + 1
                     If row.Index Mod 2 = 0 Then
+                        row.DefaultCellStyle.BackColor = qgCM.DefaultCellStyle.BackColor
                         For i = 0 To UBound(EntryPoint._Records)
                             ' The base color is reapplied on each pass, so red remains only when a
                             ' match ends the loop.
@@ -303,6 +305,7 @@ Partial Public Class frmCMInfo
                             End If
                         Next
                     Else
+                        row.DefaultCellStyle.BackColor = qgCM.AlternatingRowsDefaultCellStyle.BackColor
                         For i = 0 To UBound(EntryPoint._Records)
                             row.DefaultCellStyle.BackColor = qgCM.AlternatingRowsDefaultCellStyle.BackColor
                             If CInt(Microsoft.VisualBasic.Left(EntryPoint._Records(i), 4)) = iRowToCheck Then
