@@ -24,8 +24,8 @@ Partial Public Class frmCMInfo
 	''' so the new-row placeholder gives the user somewhere to type.
 	''' </summary>
 	Private Sub qgCM_RowsRemoved(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewRowsRemovedEventArgs) Handles qgCM.RowsRemoved
-		' Static keeps its value between calls on this form, so handled and skipped events
-		' alternate.
+		' Static keeps its value between calls on this form; it stays set only while a call is
+		' running, so only a nested call is skipped.
 		Static _ignoreRowCountChange As Boolean '- Used to fix endless loop with row count change
 		If _FormIsClosing Or Not _loadFormDone Then Exit Sub
 		If Not _loadFormDone Then Exit Sub
@@ -55,6 +55,7 @@ Partial Public Class frmCMInfo
 			End If
 		Catch ex As System.Exception
 		Finally
+			_ignoreRowCountChange = False
 		End Try
 	End Sub
 
@@ -341,6 +342,7 @@ Partial Public Class frmCMInfo
 			Exit Sub
 		End If
 		invNo = GetFixedLengthString(invNo, 6, "0"c, False)
+		Me.qtbInvoiceNo.Text = invNo
 	End Sub
 
 	Private Sub form_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
