@@ -110,7 +110,7 @@ Partial Public Class frmCMInfo
             ' dropped.
             colErrors = _AccountsBulkValidation.Errors
         Catch ex As Exception
-            'Do nothing
+            IsOK = False
         End Try
         Return IsOK
     End Function
@@ -411,7 +411,7 @@ Partial Public Class frmCMInfo
                 _attachmemtParms.DocRef = sCmtId
                 If Mid(_maxFile, 1, 6).Trim() <> "" Then
                     _attachmemtParms.DocSize = CInt(Mid(_maxFile, 1, 6).Trim())
-                Else
+                ElseIf Mid(_maxTotal, 1, 6).Trim() <> "" Then
                     _attachmemtParms.DocSize = CInt(Mid(_maxTotal, 1, 6).Trim())
                 End If
                 _lstFileShareAccess.Add(_attachmemtParms)
@@ -427,6 +427,7 @@ Partial Public Class frmCMInfo
             Dim _attachmentsForm As TELTANORSystem.frmAttachments = New TELTANORSystem.frmAttachments(TELTANORSystem.TELTANORNetBase.TELTANORClass.UserName, Convert.ToInt32(TELTANORSystem.TELTANORNetBase.TELTANORClass.UserDiNo), modGlobal.CurrentDistRecord.Name, Convert.ToInt32(TELTANORSystem.TELTANORNetBase.TELTANORClass.UserYear), _lstParams, "APY", Mid(strAtchAll, 1, 1) = "Y", True, _lstFileShareAccess)
 
             _attachmentsForm.ShowDialog()
+            _attachmentsForm.Dispose()
         Else
             LaunchAttachmentTool(AttachmentDocType.CM, sDiNo, strFY, sCmtId)
         End If
