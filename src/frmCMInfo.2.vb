@@ -260,15 +260,16 @@ Partial Public Class frmCMInfo
                                 End If
 
                             Catch ex As Exception
+                                MsgBox("The Credit Memo was saved, but the screen could not be fully updated: " + ex.Message, MsgBoxStyle.Exclamation, "Credit Memos")
                             End Try
                         End If
                 End Select
             End If
 
         Catch ex As Exception
-
+            MsgBox("An error occurred while processing the save result: " + ex.Message, MsgBoxStyle.Critical, "Error saving data")
         Finally
-            ' Runs whatever path the reply takes, including a swallowed exception.
+            ' Runs whatever path the reply takes, including one that raised an exception.
             _IsProcessing = False
         End Try
 
