@@ -296,7 +296,7 @@ Partial Public Class frmCMInfo
             ElseIf _BatchData._SearchData IsNot Nothing AndAlso _BatchData._batchStatus = BatchInfo.BatchStatus.CLOSED Then
                 try2delete = False
                 str = "Batch is closed"
-            ElseIf CInt(cmBatchNo) > 8999 AndAlso _BCUPDTUserSec.super_user_flag <> "Y" Then
+            ElseIf Not CoreRoutines.BlankStringValue(cmBatchNo.Trim) AndAlso CInt(cmBatchNo) > 8999 AndAlso _BCUPDTUserSec.super_user_flag <> "Y" Then
                 try2delete = False
                 str = "Cannot delete transactions using a batch in the 9000 range unless you are a 'SuperUser'"
             ElseIf Not CoreRoutines.BlankStringValue(cmBatchNo.Trim) Then
@@ -336,6 +336,8 @@ Partial Public Class frmCMInfo
             DeleteRecordMenuItem.Enabled = tsbDelete.Enabled
         Catch ex As Exception
             Console.WriteLine("CMDeleteButton error: " & ex.Message)
+            tsbDelete.Enabled = False
+            DeleteRecordMenuItem.Enabled = tsbDelete.Enabled
         End Try
     End Sub
 
@@ -395,7 +397,7 @@ Partial Public Class frmCMInfo
             ' grid rows and 3 detail lines (UBound 2) gives 3 > 2, so rows 0 to 2 are reformatted
             ' and row 3 is removed.
             If qgCM.RowCount - 2 > UBound(_CMData._PVDetailData) Then
-                For l As Integer = 0 To qgCM.RowCount - 2
+                For l As Integer = qgCM.RowCount - 2 To 0 Step -1
                     If l <= UBound(_CMData._PVDetailData) Then
                         qgCM.Rows(l).Cells("colAcctNumber").Value = qacAccount.FormatAcct(_CMData._PVDetailData(l).PVDetail.ApdtAcctclass)
                     Else
