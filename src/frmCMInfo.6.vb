@@ -37,8 +37,8 @@ Partial Public Class frmCMInfo
             ' In add mode, a duplicate credit memo number ends the check here, and the description
             ' check is not run.
             If checkForDuplicateNum() Then
-                DisplayStatus(strTNXTableTitle & " #" & String.Format("{0:000000}", qtbInvoiceNo.Text) & " already exists")
-                AddValidationError("", strTNXTableTitle & " #" & String.Format("{0:000000}", qtbInvoiceNo.Text) & " already exists", "Duplicate Invoice Number", False, True)
+                DisplayStatus(strTNXTableTitle & " #" & qtbInvoiceNo.Text.PadLeft(6, "0"c) & " already exists")
+                AddValidationError("", strTNXTableTitle & " #" & qtbInvoiceNo.Text.PadLeft(6, "0"c) & " already exists", "Duplicate Invoice Number", False, True)
                 Return True
             End If
         Else
@@ -167,9 +167,9 @@ Partial Public Class frmCMInfo
             thisContainer.Append("Description: ")
             thisContainer.Append(qtbDescription.Text)
 
-            ' This pads the description line to 69 columns. A description over 56 characters makes
-            ' the count negative and Space throws.
-            numConstantSpaces = 69 - thisContainer.ToString.Length
+            ' This pads the description line to 69 columns. A description over 56 characters gets
+            ' no padding.
+            numConstantSpaces = Math.Max(0, 69 - thisContainer.ToString.Length)
             strContainer = Space(numConstantSpaces)
             thisContainer.Append(strContainer)
             thisCCObj.AppendLine(thisContainer.ToString)
@@ -236,8 +236,8 @@ Partial Public Class frmCMInfo
             thisContainer.Append(vendorParts(0))
 
             ' Vendor lines start at column 8 and remit lines at column 48, which is 8 plus 40. A
-            ' vendor line longer than 40 characters gives Space a negative count, which throws.
-            numConstantSpaces = 40 - vendorParts(0).Length
+            ' vendor line longer than 40 characters gets no padding.
+            numConstantSpaces = Math.Max(0, 40 - vendorParts(0).Length)
             strContainer = Space(numConstantSpaces)
             thisContainer.Append(strContainer)
             thisContainer.Append(remitParts(0))
@@ -254,7 +254,7 @@ Partial Public Class frmCMInfo
             If UBound(remitParts) >= 1 Then
 
                 If UBound(vendorParts) >= 1 Then
-                    numConstantSpaces = 40 - vendorParts(1).Length
+                    numConstantSpaces = Math.Max(0, 40 - vendorParts(1).Length)
                 Else
                     ' With no vendor line at this depth, 48 spaces put the remit line in its usual
                     ' column.
@@ -278,7 +278,7 @@ Partial Public Class frmCMInfo
             If UBound(remitParts) >= 2 Then
 
                 If UBound(vendorParts) >= 2 Then
-                    numConstantSpaces = 40 - vendorParts(2).Length
+                    numConstantSpaces = Math.Max(0, 40 - vendorParts(2).Length)
                 Else
                     numConstantSpaces = 48
                 End If
@@ -300,7 +300,7 @@ Partial Public Class frmCMInfo
             If UBound(remitParts) >= 3 Then
 
                 If UBound(vendorParts) >= 3 Then
-                    numConstantSpaces = 40 - vendorParts(3).Length
+                    numConstantSpaces = Math.Max(0, 40 - vendorParts(3).Length)
                 Else
                     numConstantSpaces = 48
                 End If
@@ -322,7 +322,7 @@ Partial Public Class frmCMInfo
             If UBound(remitParts) >= 4 Then
 
                 If UBound(vendorParts) >= 4 Then
-                    numConstantSpaces = 40 - vendorParts(4).Length
+                    numConstantSpaces = Math.Max(0, 40 - vendorParts(4).Length)
                 Else
                     numConstantSpaces = 48
                 End If
@@ -388,12 +388,12 @@ Partial Public Class frmCMInfo
             thisContainer.Append(BuildPVTable)
         Else
             numConstantSpaces = CInt(46.5 - ("***No Credit Memo Records***".Length / 2))
-            thisContainer.AppendLine(CType(numConstantSpaces, String))
+            thisContainer.Append(Space(numConstantSpaces))
             thisContainer.AppendLine("***No Credit Memo Records***")
 
         End If
 
-        Return thisCCObj.ToString
+        Return thisContainer.ToString
 
     End Function
 
