@@ -259,6 +259,7 @@ Partial Public Class frmCMInfo
             End If
         Catch ex As Exception
             Console.WriteLine(ex.Message)
+            DisplayStatus("Error loading vendor tax information: " & ex.Message)
         End Try
 
     End Sub
@@ -371,7 +372,8 @@ Partial Public Class frmCMInfo
             Return
         End If
 
-        Dim ldepamt As Decimal = CType(qgCM.Rows(RowIndex).Cells.Item(qgCM.Columns.Item("colPayment").Index).Value, Decimal)
+        Dim ldepamt As Decimal = 0
+        Decimal.TryParse(Convert.ToString(qgCM.Rows(RowIndex).Cells.Item(qgCM.Columns.Item("colPayment").Index).Value), ldepamt)
 
         If Not qgCM.Rows(RowIndex).Cells.Item(qgCM.Columns.Item("colUseTax").Index).Value Is DBNull.Value Then
             GetUseTax()
@@ -381,7 +383,7 @@ Partial Public Class frmCMInfo
                 ' The first character of the combo text is the flag: "N", "Y", "1" or "2",
                 ' matching the items built in DisplayVendorData.
                 udtl.ApdtUFlag = qgCM.Rows(RowIndex).Cells.Item(qgCM.Columns.Item("colUseTax").Index).Value.ToString.Substring(0, 1)
-                If qgCM.Rows(RowIndex).Cells.Item(qgCM.Columns.Item("colPayment").Index).Value Is Nothing Then
+                If qgCM.Rows(RowIndex).Cells.Item(qgCM.Columns.Item("colPayment").Index).Value Is Nothing OrElse qgCM.Rows(RowIndex).Cells.Item(qgCM.Columns.Item("colPayment").Index).Value Is DBNull.Value Then
                     udtl.ApdtAmount = 0
                 Else
                     udtl.ApdtAmount = CType(qgCM.Rows(RowIndex).Cells.Item(qgCM.Columns.Item("colPayment").Index).Value, Double)
@@ -391,7 +393,8 @@ Partial Public Class frmCMInfo
                 _uTrate = udtl.ApdtUTrate
                 qgCM.Rows(RowIndex).Cells.Item(qgCM.Columns.Item("colUseTaxAmt").Index).Value = String.Format("{0:##0.00}", _uAmount)
             Catch ex As Exception
-
+                qgCM.Rows(RowIndex).Cells.Item(qgCM.Columns.Item("colUseTaxAmt").Index).Value = String.Empty
+                DisplayStatus("Error calculating use tax: " & ex.Message)
             End Try
 
         End If
