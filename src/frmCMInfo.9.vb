@@ -122,11 +122,11 @@ Partial Public Class frmCMInfo
                                         End If
                                     End If
 
-                                    ' Any row whose payment cell is red disables both save
+                                    ' Any row whose payment or overdrawn cell is red disables both save
                                     ' buttons. The same scan runs in the Catch, so a failed status
                                     ' read still applies it.
                                     For L As Integer = 0 To qgCM.RowCount - 1
-                                        If qgCM.Rows(L).Cells(qgCM.Columns("colPayment").Index).Style.BackColor = Color.Red Then
+                                        If qgCM.Rows(L).Cells(qgCM.Columns("colPayment").Index).Style.BackColor = Color.Red OrElse qgCM.Rows(L).Cells(qgCM.Columns("colOverdrawnAmt").Index).Style.BackColor = Color.Red Then
                                             tsbSaveandReturn.Enabled = False
                                             tsbSaveandStay.Enabled = False
                                             Exit For
@@ -134,7 +134,7 @@ Partial Public Class frmCMInfo
                                     Next
                                 Catch
                                     For L As Integer = 0 To qgCM.RowCount - 1
-                                        If qgCM.Rows(L).Cells(qgCM.Columns("colPayment").Index).Style.BackColor = Color.Red Then
+                                        If qgCM.Rows(L).Cells(qgCM.Columns("colPayment").Index).Style.BackColor = Color.Red OrElse qgCM.Rows(L).Cells(qgCM.Columns("colOverdrawnAmt").Index).Style.BackColor = Color.Red Then
                                             tsbSaveandReturn.Enabled = False
                                             tsbSaveandStay.Enabled = False
                                             Exit For
@@ -273,6 +273,7 @@ Partial Public Class frmCMInfo
             If oAcctCell Is Nothing OrElse Not oAcctCell.IsPseudoMode Then
                 sAcctNum = ""
                 If Not ValidateAccount(i, sAcctNum) Then
+                    booAcctError = True
                     If sMsg <> "" Then sMsg += ".  "
                     sMsg += sAcctNum
                 Else
@@ -281,10 +282,10 @@ Partial Public Class frmCMInfo
             End If
         Next
 
-        ' The result is False only when no row validated. With three rows where one passes and two
-        ' fail, it returns True and the two failure texts are still shown. An empty grid gives "No
-        ' account lines" and False.
-        booAcctError = iCountAcct = 0
+        ' The result is False when any row fails or no row validated. With three rows where one
+        ' passes and two fail, it returns False and the two failure texts are shown. An empty grid
+        ' gives "No account lines" and False.
+        booAcctError = booAcctError OrElse iCountAcct = 0
         ' Called even with an empty message, so a successful check clears earlier status text.
         DisplayStatus(sMsg)
         Return Not booAcctError
@@ -327,6 +328,7 @@ Partial Public Class frmCMInfo
         Catch ex As Exception
             qgCM.Rows(RowIndex).ErrorText = "The amount must be between -99,999,999.99 to 99,999,999.99"
             MsgBox(qgCM.Rows(RowIndex).ErrorText, MsgBoxStyle.OkOnly, "Check value entered")
+            Return False
         End Try
 
         Return True
@@ -420,6 +422,7 @@ Partial Public Class frmCMInfo
 
     'Socket received "StartProgress"
     Private Sub UpdateProgressinStatusBar(ByVal sender As Object, ByVal progress As Integer, ByVal MSG As String)
+        RemoveHandler EntryPoint._SSCB.CloseProgress, AddressOf CloseProgressInStatusBar
         AddHandler EntryPoint._SSCB.CloseProgress, AddressOf CloseProgressInStatusBar
         _SSManager.setProgress(progress)
     End Sub
@@ -437,6 +440,7 @@ Partial Public Class frmCMInfo
     Private Sub CloseProgressInStatusBar(ByVal sender As Object)
         ' Re-arms StartProgress so the next server job shows progress again.
         RemoveHandler EntryPoint._SSCB.Progress, AddressOf UpdateProgressinStatusBar
+        RemoveHandler EntryPoint._SSCB.CloseProgress, AddressOf CloseProgressInStatusBar
         AddHandler EntryPoint._SSCB.StartProgress, AddressOf StartProgressInStatusBar
         _SSManager.ProgressbarPanel.Visible = False
     End Sub
