@@ -169,7 +169,7 @@ Partial Public Class frmChangePCL020
 
         Dim runningBalance As Double = CurrBalance
         Dim decreasedLiqCnt As Integer = 0
-        Dim increasedLiqLoc As Integer = 0
+        Dim increasedLiqLoc As Integer = -1
         Dim increasedLiqStatus As String = ""
 
         For idx As Integer = CurrTransactionLineIdx To CurrEMPaymentRecords.EMPayments.Length - 1
@@ -211,7 +211,7 @@ Partial Public Class frmChangePCL020
             MsgBox("Liquidate has been decreased on " & pmtWord & " following the current payment to keep the balance non-negative.", MsgBoxStyle.Information, "Change PO Payment")
         End If
 
-        If increasedLiqLoc > 0 Then
+        If increasedLiqLoc >= 0 Then
             ' The index is zero-based, so one is added to match the line number shown in
             ' qlLineNum.
             MsgBox("Liquidate has been increased for the '" & increasedLiqStatus & "' payment on line " & (increasedLiqLoc + 1).ToString & " to make the balance zero.", MsgBoxStyle.Information, "Change PO Payment")
@@ -437,6 +437,9 @@ Partial Public Class frmChangePCL020
 
                     ' A brand new line leaves here, so the fields keep the values set by
                     ' ClearForm.
+                    If _PrefReuseInvoiceDate AndAlso Not isZeroDate(ReuseInvoiceDate) Then
+                        Me.qdpInvoiceDate.Value = ReuseInvoiceDate
+                    End If
                     Exit Sub
                 End If
             ElseIf Me.Mode = TELTANORDataFormModeEdit Then
