@@ -379,7 +379,7 @@ Partial Public Class frmChangePCL020
                 ElseIf CurrEMPaymentRecords.EMPayments Is Nothing Then
                     ReDim CurrEMPaymentRecords.EMPayments(0)
                     CurrEMPaymentRecords.EMPayments(0) = NewEMRecord
-                    DirectCast(CallingForm, frmPCL020Info).CurrEMPaymentRecords = CurrEMPaymentRecords
+                    If CallingForm IsNot Nothing Then DirectCast(CallingForm, frmPCL020Info).CurrEMPaymentRecords = CurrEMPaymentRecords
                 Else
                     ' Growing to the old length adds one slot. With 3 lines the upper bound
                     ' becomes 3, and the new line lands at index 3.
@@ -423,6 +423,7 @@ Partial Public Class frmChangePCL020
             Return True
 
         Catch ex As Exception
+            Return False
         Finally
             ' Runs on every exit path, including an early return after failed validation.
             Me.Enabled = True
@@ -500,6 +501,7 @@ Partial Public Class frmChangePCL020
             End If
 
         Catch ex As Exception
+            Throw
         End Try
 
     End Sub
