@@ -63,14 +63,14 @@ Partial Public Class frmChangePCL020
                                 "Continue", "Yes", "No", "Cancel", "Abort", "Retry", "Ignore", 0, Nothing, HorizontalAlignment.Left, False, "OK", 0)
             End If
         ElseIf _mode = TELTANOREnumerations.DATA_FORM_MODE.Editing Then
-            ' The AndAlso order guards the index. The array is only read at MAX_PAYMENT_LINES once
-            ' numTrans equals MAX_PAYMENT_LINES_PLUS_ONE, which makes that index the last
-            ' zero-based element. The status tested is the one already stored on that line.
+            ' When numTrans equals MAX_PAYMENT_LINES_PLUS_ONE, index MAX_PAYMENT_LINES is the last
+            ' zero-based element. The status tested is the new payment type being saved on
+            ' that line.
             If numTrans = MAX_PAYMENT_LINES_PLUS_ONE AndAlso
                 _currTransactionLineIdx = MAX_PAYMENT_LINES AndAlso
-                CurrEMPaymentRecords.EMPayments(MAX_PAYMENT_LINES).Value.Status <> "C" AndAlso
-                CurrEMPaymentRecords.EMPayments(MAX_PAYMENT_LINES).Value.Status <> "F" AndAlso
-                CurrEMPaymentRecords.EMPayments(MAX_PAYMENT_LINES).Value.Status <> "L" Then
+                paymentType <> "C" AndAlso
+                paymentType <> "F" AndAlso
+                paymentType <> "L" Then
                 MessageBox.Show("Cannot add transaction. The One Thousandth payment can only be " &
                                 "'C'lose, 'F'inal, or 'L'iquidate.",
                                 "Save", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1,
@@ -320,9 +320,10 @@ Partial Public Class frmChangePCL020
                 ' back Amount minus Liq. A P line with Amount 500 and Liq 400 adds 100 to the
                 ' budget amount.
                 For Each emPayment In CurrEMPaymentRecords.EMPayments
+                    encumbPayment = 0
                     If emPayment.Value.Status = "O" Then
                         encumbPayment = emPayment.Value.Liq
-                    ElseIf "FPCLR".Contains(emPayment.Value.Status) Then
+                    ElseIf emPayment.Value.Status IsNot Nothing AndAlso "FPCLR".Contains(emPayment.Value.Status) Then
                         encumbPayment = CDec(emPayment.Value.Amount) - CDec(emPayment.Value.Liq)
                     End If
                     If encumbPayment <> 0 Then encumbBuffer += encumbPayment
@@ -334,8 +335,8 @@ Partial Public Class frmChangePCL020
                 ' outside the Try below.
                 _IsOverrideMode = DirectCast(CallingForm, frmPCL020Info).IsOverrideMode
             End If
-            ' An exception anywhere in the budget check is caught, and validation continues as
-            ' though the check had passed.
+            ' An exception anywhere in the budget check is caught, and validation stops as
+            ' though the check had failed.
             Try
                 EntryPoint._mainForm.BudgetCheckPostingType = _BudCheckFlag & "PVPYMT"
                 Dim budgetCheckInput = New GlobalServerCalls.BudgetCheckRequestBuffer(CurrFY, UserDiNo, CurrAccountRecord.Value.Acctclass, budCheckAmt, _BudgetTypeFlagCL, "PCL020")
@@ -375,7 +376,8 @@ Partial Public Class frmChangePCL020
                     End Select
                 End If
             Catch ex As Exception
-                'we don't have to do anything here
+                DisplayStatus("Budget check could not be performed")
+                Return False
             End Try
         End If
 
