@@ -149,6 +149,7 @@ Partial Public Class frmChangePCL020
 							DisplayStatus("Save failed")
 						End If
 					Catch ex As Exception
+						DisplayStatus("Save failed: " & ex.Message)
 					End Try
 					frmPCL020._StayInAddMode = False
 
@@ -258,20 +259,21 @@ Partial Public Class frmChangePCL020
 	Private Sub DisplayDiscNet()
 		Try
 			Dim DiscRate As Double
-			' A failed parse leaves the rate or amount at 0. The payment text has only "$"
+			' A failed parse leaves the rate or amount at 0. Both texts have only "$"
 			' removed; thousands separators are accepted by the parse. For example, $1,000.00 at a
 			' rate of 2 gives discount $20.00 and net $980.00.
-			Double.TryParse(qtbDiscount.Text, DiscRate)
+			Double.TryParse(Replace(qtbDiscount.Text, "$", ""), DiscRate)
 			Dim PmtAmt As Double
 			Double.TryParse(Replace(qtbPayment.Text, "$", ""), PmtAmt)
 			If qcbDiscountFlag.Checked Then
 				If DiscRate = 0 Then
 					qlDiscountAmount.Text = ""
 					qlNetAmount.Text = qtbPayment.Text
+				Else
+					Dim da As Double = PmtAmt * (DiscRate / 100)
+					qlDiscountAmount.Text = FormatNumericString(da, "$#,##0.00")
+					qlNetAmount.Text = FormatNumericString(PmtAmt - da, "$#,##0.00")
 				End If
-				Dim da As Double = PmtAmt * (DiscRate / 100)
-				qlDiscountAmount.Text = FormatNumericString(da, "$#,##0.00")
-				qlNetAmount.Text = FormatNumericString(PmtAmt - da, "$#,##0.00")
 			Else
 				qlDiscountAmount.Text = ""
 				qlNetAmount.Text = qtbPayment.Text
