@@ -611,7 +611,7 @@ Partial Public Class frmChangePCL020
         ' The horizontal swing is sin(3 * step degrees), from 0 at step 0 to a peak of 1 at step
         ' 30 and back near 0 at step 60. At the peak picGreen sits 5 + 40 = 45 px right of the
         ' box.
-        xarate = Math.Sin((moveStep * 3) * (3.14259 / 180))
+        xarate = Math.Sin((moveStep * 3) * (Math.PI / 180))
 
         endleft = beginleft + 5 + (xarate * 40)
 
