@@ -9,10 +9,11 @@ Public Class frmChangePOPayment
   Private _FormCaption As String = "Inspect PO Payment "
   Private Sub cmdCentral(ByVal strCommand As String)
     ' Re-entrancy guard. While a command runs, any nested toolbar command is ignored. The flag is
-    ' cleared only after the Select finishes.
+    ' cleared when the Select finishes, also when a command throws.
     Static EnteredAlready As Boolean
     If EnteredAlready Then Exit Sub
     EnteredAlready = True
+    Try
     Select Case strCommand
       Case "Return"
         Call cmdAdd("Return")
@@ -24,9 +25,12 @@ Public Class frmChangePOPayment
         ClearFields()
       Case "Instaprint"
     End Select
-    EnteredAlready = False
+    Finally
+      EnteredAlready = False
+    End Try
   End Sub
   Private Sub cmdAdd(ByVal strOption As String)
+    If Not IsNumeric(VB.Left(qcbBatchNumber.Text, 4)) OrElse Not IsNumeric(qtbPayment.Text) OrElse Not IsNumeric(qtbLiquidate.Text) Then Exit Sub
     'Intialize the search data so that it can be redimensioned
     ReDim Preserve _POData._SearchData(UBound(_POData._SearchData, 1) + 1)
 
@@ -37,7 +41,7 @@ Public Class frmChangePOPayment
     _POData._SearchData(UBound(_POData._SearchData, 1)).ju.PaymentDueDate = CDate(qdpPaymentDue.ValueOnScreen)
     _POData._SearchData(UBound(_POData._SearchData, 1)).ju.PaymentDueDate = CDate(qdpPaymentDue.ValueOnScreen)
     ' The first four characters of the batch text are the batch number, e.g. "0012 - Desc" gives
-    ' 12. CInt throws if they are not numeric.
+    ' 12. Text that is not numeric there ends cmdAdd at its start.
     _POData._SearchData(UBound(_POData._SearchData, 1)).ju.Batch = CInt(VB.Left(qcbBatchNumber.Text, 4))
     _POData._SearchData(UBound(_POData._SearchData, 1)).ju.Flag = VB.Left(qcbUseTax.Text, 1)
     If Len(qcbUseTax.Text) = 1 Then
