@@ -518,7 +518,7 @@ Partial Public Class frmChangePOPaymentX
                     .SelectedIndex = -1
                     .SelectedIndex = 0
                 End If
-                qlAddressCount.Text = "1 Address"
+                qlAddressCount.Text = If(.ListCount > 0, "1 Address", "No Addresses")
 
 
             Else
