@@ -361,7 +361,7 @@ Partial Public Class frmChangePOPaymentX
         Dim pmnt As New GLDSYS.PO_PAYMENT
         Dim liqavail As Double = CurrBalance
         Dim adjlinescnt As Integer = 0
-        Dim rwdnlnnum As Integer = 0
+        Dim rwdnlnnum As Integer = -1
         Dim desc As String = ""
         Dim adjlines() As Integer = Nothing
 
@@ -394,7 +394,7 @@ Partial Public Class frmChangePOPaymentX
                 End If
 
                 ' An empty status also matches, because Contains("") is true.
-                If "CF".Contains(ppayprec.Value.Status) Then
+                If Not ppayprec.Value.Status Is Nothing AndAlso "CF".Contains(ppayprec.Value.Status) Then
                     If ppayprec.Value.Liq < liqavail Then
 
                         pmnt = pmnt.FromString(ppayprec.Value.AsString(EntryPoint._MySocketProxy.ServerDataType), EntryPoint._MySocketProxy.ServerDataType)
@@ -433,7 +433,7 @@ Partial Public Class frmChangePOPaymentX
 
             ' A raise message overwrites any decrease message built above, so only one of the two
             ' is returned.
-            If rwdnlnnum > 0 Then
+            If rwdnlnnum >= 0 Then
                 adjliqmsg = "Liquidate can be increased on payment line " &
                     (rwdnlnnum + 1).ToString & " (" & desc & ") to make the balance zero."
             End If
@@ -457,7 +457,7 @@ Partial Public Class frmChangePOPaymentX
 
                 End If
 
-                If "CF".Contains(ppayprec.Value.Status) Then
+                If Not ppayprec.Value.Status Is Nothing AndAlso "CF".Contains(ppayprec.Value.Status) Then
                     If ppayprec.Value.Liq < liqavail Then
                         pmnt = pmnt.FromString(ppayprec.Value.AsString(EntryPoint._MySocketProxy.ServerDataType), EntryPoint._MySocketProxy.ServerDataType)
                         pmnt.Liq = liqavail
@@ -495,7 +495,7 @@ Partial Public Class frmChangePOPaymentX
                     " following payment line " & (CurrTransactionLineIdx + 1).ToString & " to keep the balance non-negative." & linescol
             End If
 
-            If rwdnlnnum > 0 Then
+            If rwdnlnnum >= 0 Then
                 adjliqmsg = "Liquidate has been increased on payment line " &
                     (rwdnlnnum + 1).ToString & " (" & desc & ") to make the balance zero."
             End If
