@@ -440,7 +440,7 @@ Partial Public Class frmChangePOPaymentX
             qdpInvoiceDate.Value = dt
         End If
 
-        qlAccountClosed.Visible = CurrAccountRecord IsNot Nothing AndAlso CurrAccountRecord.Value.Status = "C"
+        qlAccountClosed.Visible = CurrAccountRecord Is Nothing OrElse CurrAccountRecord.Value.Status = "C"
 
 
         dt = CurrPOPaymentRecord.Value.PaymentDueDate
