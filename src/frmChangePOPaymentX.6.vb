@@ -108,7 +108,7 @@ Partial Public Class frmChangePOPaymentX
                         CurrPOPaymentRecords.POPayments = New POManager.POPaymentRecord(1) {}
                         CurrPOPaymentRecords.POPayments(0) = newPOPaymentRec
                         CurrPOPaymentRecords.POPayments(1) = newPOPaymentRecClosed
-                        CType(CallingForm, frmPOPaymentsX).CurrPOPaymentRecords = CurrPOPaymentRecords
+                        If TryCast(CallingForm, frmPOPaymentsX) IsNot Nothing Then CType(CallingForm, frmPOPaymentsX).CurrPOPaymentRecords = CurrPOPaymentRecords
                     Else
                         Dim oldcount = CurrPOPaymentRecords.POPayments.Length
                         ' ReDim sets the upper bound, not the length, so the array grows by two.
@@ -129,7 +129,7 @@ Partial Public Class frmChangePOPaymentX
                     If CurrPOPaymentRecords.POPayments Is Nothing Then
                         CurrPOPaymentRecords.POPayments = New POManager.POPaymentRecord(0) {}
                         CurrPOPaymentRecords.POPayments(0) = NewPOPaymentRecord
-                        CType(CallingForm, frmPOPaymentsX).CurrPOPaymentRecords = CurrPOPaymentRecords
+                        If TryCast(CallingForm, frmPOPaymentsX) IsNot Nothing Then CType(CallingForm, frmPOPaymentsX).CurrPOPaymentRecords = CurrPOPaymentRecords
                     Else
                         Dim oldcount = CurrPOPaymentRecords.POPayments.Length
                         ' With no current record, no tag or an index of -1, the new record is
@@ -147,7 +147,7 @@ Partial Public Class frmChangePOPaymentX
                             Next
                         End If
                         CurrPOPaymentRecords.POPayments(oldcount) = NewPOPaymentRecord
-                        CType(CallingForm, frmPOPaymentsX).CurrPOPaymentRecords = CurrPOPaymentRecords
+                        If TryCast(CallingForm, frmPOPaymentsX) IsNot Nothing Then CType(CallingForm, frmPOPaymentsX).CurrPOPaymentRecords = CurrPOPaymentRecords
                         ' The index is reset so that the next add appends instead of overwriting
                         ' the same slot.
                         _currTransactionLineIdx = -1
@@ -210,7 +210,7 @@ Partial Public Class frmChangePOPaymentX
             System.Windows.Forms.Application.DoEvents()
             Return True
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1, "OK", "Yes", "No", "Cancel", "Abort", "Retry", "Ignore", 0, Nothing, HorizontalAlignment.Left, False, "OK", 0)
         Finally
             ' This runs on every return, including early returns and exceptions, so the flags
             ' never stay set.
@@ -248,6 +248,7 @@ Partial Public Class frmChangePOPaymentX
     End Sub
 
     Public Sub SetFormMode(mode As DATA_FORM_MODE) Implements IDataForm.SetFormMode
+        _mode = mode
         DisplayMode(Me.Mode, "")
         Select Case Me.Mode
             Case DATA_FORM_MODE.ADD_RECORD_MODE
@@ -306,6 +307,7 @@ Partial Public Class frmChangePOPaymentX
                 qtbDiscount.Enabled = True
                 qtbPayment.Enabled = (qcbStatus.SelectedIndex >= 0)
                 qtbLiquidate.Enabled = (qcbStatus.SelectedIndex >= 0)
+                qtbRemitName.Enabled = True
             Case DATA_FORM_MODE.VIEW_RECORD_MODE
                 _FormCaption = "Inspect PO Payment "
                 btnVALookup.Visible = False
