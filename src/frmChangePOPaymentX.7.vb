@@ -89,8 +89,8 @@ Partial Public Class frmChangePOPaymentX
             If _mode = TELTANOREnumerations.DATA_FORM_MODE.EDIT_MODE Then
                 If CountOfTransactions = MAX_PAYMENT_LINES_PLUS_ONE AndAlso
                          _currTransactionLineIdx = MAX_PAYMENT_LINES Then
-                    If CurrPOPaymentRecords.POPayments(MAX_PAYMENT_LINES).Value.Status = "C" OrElse
-                             CurrPOPaymentRecords.POPayments(MAX_PAYMENT_LINES).Value.Status = "F" Then
+                    If statusCode = "C" OrElse
+                             statusCode = "F" Then
                         '... it's OK
                     Else
                         MessageBox.Show("Cannot add transaction." & " The " & MAX_PAYMENT_LINES_PLUS_ONE_ORDINAL & " payment can only be 'C'lose or 'F'inal.", "Save",
@@ -327,6 +327,7 @@ Partial Public Class frmChangePOPaymentX
             If (Not CurrPOPaymentRecords.POPayments Is Nothing) Then
 
                 For Each paymentRecord As POManager.POPaymentRecord In CurrPOPaymentRecords.POPayments
+                    newBuffer = 0
                     If (Not paymentRecord.Value.Tag Is Nothing) Then
                         If paymentRecord.Value.Tag.ToString = "A" OrElse
                             paymentRecord.Value.Tag.ToString = "D" Then
@@ -417,7 +418,9 @@ Partial Public Class frmChangePOPaymentX
                     End With
                 Loop
             Catch ex As Exception
-                'Ignore any budget check errors.
+                'Do not save when the budget check cannot be completed.
+                Call DisplayStatus("Budget check could not be completed: " & ex.Message)
+                Return False
             End Try
 
         End If
