@@ -1094,7 +1094,13 @@ Partial Public Class frmChangePOPaymentX
         If IsNumeric(strNextPO) Then
             ' The PO number is zero-padded to 6 digits, for example "123" becomes "000123". The
             ' line is padded to 2 digits, for example "5" becomes "05".
-            strNextPO = GetFixedLengthString(CInt(strNextPO), 6, "0"c, False)
+            Dim intNextPO As Integer
+            Try
+                intNextPO = CInt(strNextPO)
+            Catch ex As OverflowException
+                Exit Sub
+            End Try
+            strNextPO = GetFixedLengthString(intNextPO, 6, "0"c, False)
             With tstNextPO
                 .Text = strNextPO
                 .SelectAll()
