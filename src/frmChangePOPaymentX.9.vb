@@ -15,8 +15,9 @@ Partial Public Class frmChangePOPaymentX
 			' address.
 			_VALookupForm = New frmVendorAddresses(CurrVendorRecord.Value.No, Split(qcbVendorAddress.Text, " ")(0))
 			_VALookupForm.ShowDialog()
-			btnVALookup.Enabled = True
 		Catch pEx As Exception
+		Finally
+			btnVALookup.Enabled = True
 		End Try
 	End Sub
 
@@ -36,6 +37,7 @@ Partial Public Class frmChangePOPaymentX
 		' and each frame is rotated from it.
 		Static iGreen As Bitmap = Nothing
 		Static iCount As Integer
+		Static lastRotated As Image = Nothing
 		Dim AngleToUse As Double
 		Dim SineOffset As Double
 		Dim ImageX As Integer
@@ -59,6 +61,8 @@ Partial Public Class frmChangePOPaymentX
 		' Subtracting 6 per count turns the green icon through one full turn, from 360 at count 0
 		' to 0 at count 60.
 		picGreen.Image = RotateBitmap(iGreen, 360 - (iCount * 6))
+		If lastRotated IsNot Nothing AndAlso lastRotated IsNot iGreen Then lastRotated.Dispose()
+		lastRotated = picGreen.Image
 		picGreen.BackColor = Color.PaleGreen
 		Application.DoEvents()
 		iCount = iCount + 1
@@ -67,6 +71,8 @@ Partial Public Class frmChangePOPaymentX
 		' start.
 		If iCount = 61 Then
 			picGreen.Image = iGreen
+			If lastRotated IsNot Nothing AndAlso lastRotated IsNot iGreen Then lastRotated.Dispose()
+			lastRotated = Nothing
 			picGreen.Location = New Point(ImageLeft, ImageY)
 			picBlue.Location = New Point(ImageLeft, ImageTop)
 			iCount = 0
@@ -137,6 +143,11 @@ Partial Public Class frmChangePOPaymentX
 			mnuPONote.Font = New Font("Tahoma", 8.25!, FontStyle.Regular, GraphicsUnit.Point, CType(0, Byte))
 			mnuRQNote.Font = New Font("Tahoma", 8.25!, FontStyle.Regular, GraphicsUnit.Point, CType(0, Byte))
 			mnuPMNote.Font = New Font("Tahoma", 8.25!, FontStyle.Regular, GraphicsUnit.Point, CType(0, Byte))
+			tsbNotes.Font = New Font("Tahoma", 8.25!, FontStyle.Regular, GraphicsUnit.Point, CType(0, Byte))
+			tsmNotes.Font = New Font("Tahoma", 8.25!, FontStyle.Regular, GraphicsUnit.Point, CType(0, Byte))
+			mnuPONote.ToolTipText = ""
+			mnuRQNote.ToolTipText = ""
+			mnuPMNote.ToolTipText = ""
 
 			mnuPMNote.Enabled = (_USERSEC_GLNOTEPM.NoteMode <> UserSecurityManager.Note_Mode.Disabled)
 			mnuPONote.Enabled = (_USERSEC_GLNOTEPO.NoteMode <> UserSecurityManager.Note_Mode.Disabled)
@@ -253,6 +264,8 @@ Partial Public Class frmChangePOPaymentX
 			Try
 				_frmNotes.ShowDialog(Me)
 			Catch pEx As Exception
+			Finally
+				_frmNotes.Dispose()
 			End Try
 
 			' Only Enabled mode refreshes the markers and raises NotesWereViewed. A view-only
@@ -297,6 +310,8 @@ Partial Public Class frmChangePOPaymentX
 			Try
 				_frmNotes.ShowDialog(Me)
 			Catch pEx As Exception
+			Finally
+				_frmNotes.Dispose()
 			End Try
 
 			If _USERSEC_GLNOTERQ.NoteMode = UserSecurityManager.Note_Mode.Enabled Then
@@ -336,6 +351,8 @@ Partial Public Class frmChangePOPaymentX
 			Try
 				_frmNotes.ShowDialog(Me)
 			Catch pEx As Exception
+			Finally
+				_frmNotes.Dispose()
 			End Try
 
 
