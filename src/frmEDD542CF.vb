@@ -389,11 +389,12 @@ Public Class frmEDD542CF
                 End If
             End With
         Catch ex As Exception
-
+            Me.DisplayStatus("Save failed: " & ex.Message)
+            MessageBox.Show(ex.Message, "Save failed", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1, "OK", "Yes", "No", "Cancel", "Abort", "Retry", "Ignore", 0, Nothing, HorizontalAlignment.Left, False, "OK", 0)
         End Try
 
-        ' Any exception from GetData or the server call ends here as a failed save, with no
-        ' message box.
+        ' Any exception from GetData or the server call ends here as a failed save, after its
+        ' message is shown.
         Return False
 
     End Function
