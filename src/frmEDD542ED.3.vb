@@ -34,8 +34,8 @@ Partial Public Class frmEDD542ED
         ClearForm()
         If (Not (CurrVendorRecord Is Nothing)) Then
             If Not _WS_E542ED_OUTPUT_BUFFER Is Nothing Then
-                ' Any exception here is swallowed. Fields not yet filled keep their cleared
-                ' values.
+                ' Any exception here is reported to the user. Fields not yet filled keep their
+                ' cleared values.
                 Try
                     qlVendorTIN.Text = "Vendor TIN: " & CurrVendorRecord.Value.IdNo
                     Dim totalPaidDblValue As Double
@@ -99,6 +99,8 @@ Partial Public Class frmEDD542ED
                         qlAuditTime.Text = Mid(_WS_E542ED_OUTPUT_BUFFER.OT_E542ED_AUDIT_DATE, 9, 2) & ":" & Mid(_WS_E542ED_OUTPUT_BUFFER.OT_E542ED_AUDIT_DATE, 11, 2) & ":" & Mid(_WS_E542ED_OUTPUT_BUFFER.OT_E542ED_AUDIT_DATE, 13, 2)
                     End If
                 Catch ex As Exception
+                    DisplayStatus("Display failed: " & ex.Message)
+                    MessageBox.Show("Not all data could be displayed: " & ex.Message, "Display", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
                 End Try
             End If
         End If
@@ -297,7 +299,7 @@ Partial Public Class frmEDD542ED
             .E542ED_VE_ADDR = WS_E542ED_OUTPUT_BUFFER.OT_E542ED_VE_ADDR1 & WS_E542ED_OUTPUT_BUFFER.OT_E542ED_VE_ADDR2 & WS_E542ED_OUTPUT_BUFFER.OT_E542ED_VE_ADDR3 & WS_E542ED_OUTPUT_BUFFER.OT_E542ED_VE_CITY & WS_E542ED_OUTPUT_BUFFER.OT_E542ED_VE_STATE & WS_E542ED_OUTPUT_BUFFER(True)
             .E542ED_VE_CONTRACT_END_DATE = WS_E542ED_OUTPUT_BUFFER.OT_E542ED_CONTRACT_END_DATE
             .E542ED_VE_CONTRACT_START_DATE = WS_E542ED_OUTPUT_BUFFER.OT_E542ED_CONTRACT_START_DATE
-            .E542ED_VE_DI_NO = CurrVendorRecord.Value.DiNo
+            If Not _EDD542EDUserSec.CanChangeDistrict Then .E542ED_VE_DI_NO = CurrVendorRecord.Value.DiNo
             .E542ED_VE_NAME = WS_E542ED_OUTPUT_BUFFER.OT_E542ED_VEN_NAME
             .E542ED_VE_NAME_FIRST = WS_E542ED_OUTPUT_BUFFER.OT_E542ED_VE_NAME_FIRST
             .E542ED_VE_NAME_LAST = WS_E542ED_OUTPUT_BUFFER.OT_E542ED_VE_NAME_LAST
