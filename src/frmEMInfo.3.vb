@@ -44,7 +44,7 @@ Partial Public Class frmEMInfo
         If Not Application.OpenForms.Cast(Of Form).Any(Function(f) f.Name = "frmEMInfo") Then
             _emForm = New frmEMInfo With {._model = model} : _emForm.Show()
         Else
-            _emForm._model = model : _emForm.Activate()
+            _emForm._model = model : _emForm.ApplySorting() : _emForm.Activate()
         End If
     End Sub
 
