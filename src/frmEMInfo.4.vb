@@ -341,6 +341,7 @@ REQ:
                 End If
 
             Catch excError As Exception
+                MessageBox.Show(excError.Message, "View Attachments", MessageBoxButtons.OK, MessageBoxIcon.Error)
             End Try
         Else
             Dim pa As POAccountRecord = CType(qgRecords.CurrentRow.DataBoundItem, POAccountRecord)
@@ -382,12 +383,11 @@ REQ:
                     pai.DocType = "PM"
                     pai.DocRef = pa.PONo
                     ' The size comes from the first six characters of ATTFSPM, or from ATTCHFS
-                    ' when those are blank. If both are blank, CInt throws, and this branch has no
-                    ' handler.
+                    ' when those are blank. A value that is not numeric leaves DocSize unset.
                     If Mid(atchfs_pm, 1, 6).Trim() <> "" Then
-                        pai.DocSize = CInt(Mid(atchfs_pm, 1, 6).Trim())
+                        If IsNumeric(Mid(atchfs_pm, 1, 6).Trim()) Then pai.DocSize = CInt(Mid(atchfs_pm, 1, 6).Trim())
                     Else
-                        pai.DocSize = CInt(Mid(atchfs_default, 1, 6).Trim())
+                        If IsNumeric(Mid(atchfs_default, 1, 6).Trim()) Then pai.DocSize = CInt(Mid(atchfs_default, 1, 6).Trim())
                     End If
                     atchsSum.Add(pai)
                 End If
