@@ -65,15 +65,15 @@ Partial Public Class frmEMInfo
     ''' </summary>
     Private Shared ReadOnly CurrentAttachmentInfo As New EndOfYearMassTransactionsManager.POAttachmentInfo()
     ''' <summary>
-    ''' Four three-month spans in list order Jul–Sep, Oct–Dec, Jan–Mar, Apr–Jun, all built from the
-    ''' same year currFY. For example, the third entry runs from January 1 to March 31 of currFY,
-    ''' which is earlier in that year than the first entry. End dates have no time part, so a value
+    ''' Four three-month spans in list order Jul–Sep, Oct–Dec, Jan–Mar, Apr–Jun of fiscal year
+    ''' currFY, which runs from July 1 of the year before to June 30 of currFY. For example, the
+    ''' first entry runs from July 1 to September 30 of currFY - 1. End dates have no time part, so a value
     ''' later in the day on the last date is greater than the end date if the two are compared
     ''' directly.
     ''' </summary>
     Private Shared DateRanges As Tuple(Of Date, Date)() = {
-        New Tuple(Of Date, Date)(New Date(currFY, 07, 01), New Date(currFY, 09, 30)),
-        New Tuple(Of Date, Date)(New Date(currFY, 10, 01), New Date(currFY, 12, 31)),
+        New Tuple(Of Date, Date)(New Date(currFY - 1, 07, 01), New Date(currFY - 1, 09, 30)),
+        New Tuple(Of Date, Date)(New Date(currFY - 1, 10, 01), New Date(currFY - 1, 12, 31)),
         New Tuple(Of Date, Date)(New Date(currFY, 01, 01), New Date(currFY, 03, 31)),
         New Tuple(Of Date, Date)(New Date(currFY, 04, 01), New Date(currFY, 06, 30))
     }
