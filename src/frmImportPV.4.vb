@@ -88,6 +88,7 @@ Partial Public Class frmImportPV
             End If
 
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "Save Failed", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
             ' The cursor is restored even when the save throws.
             Me.Cursor = Cursors.Default
