@@ -147,8 +147,8 @@ Partial Public Class frmImportPV
                         ' validation error.
                         pv.LineNum = myRow
                         ' A row is skipped when colPV and colAmt are empty or "0" and every other
-                        ' column among the first COL_COUNT is empty. Skipped rows get no grid row
-                        ' and no _pvdic entry.
+                        ' column among the first COL_COUNT is empty. Skipped rows get no _pvdic
+                        ' entry; a later row adds blank grid rows so its grid row stays myRow.
                         Dim canCheckforEmptyLine As Boolean = True
                         validLine = True
                         For myCol As Integer = 0 To .ImportColumns - 1
@@ -171,7 +171,9 @@ Partial Public Class frmImportPV
                         Next
 
                         If Not canCheckforEmptyLine Then
-                            .AddRow()
+                            Do While .Rows.Count <= myRow
+                                .AddRow()
+                            Loop
                             ' colLine shows the one-based row number, so it is always LineNum + 1.
                             .Rows(myRow).Cells("colLine").Value = (myRow + 1).ToString
 
@@ -294,7 +296,10 @@ Partial Public Class frmImportPV
                     Next
 
                 Catch ex As Exception
-
+                    msg = "Import failed: " & ex.Message
+                    DisplayStatus(msg)
+                    MessageBox.Show(msg, "Import", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1, "OK", "Yes", "No", "Cancel", "Abort", "Retry", "Ignore", 0, Nothing, HorizontalAlignment.Left, False, "OK", 0)
+                    Return
                 End Try
 #End Region
 
@@ -536,7 +541,10 @@ Partial Public Class frmImportPV
                         End If
                     Next
                 Catch ex As Exception
-
+                    msg = "Checking records failed: " & ex.Message
+                    DisplayStatus(msg)
+                    MessageBox.Show(msg, "Import", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1, "OK", "Yes", "No", "Cancel", "Abort", "Retry", "Ignore", 0, Nothing, HorizontalAlignment.Left, False, "OK", 0)
+                    Return
                 End Try
 
             End With
