@@ -533,7 +533,7 @@ Resetting_Form:
                     ' separator by default, so "1,234.50" reads back as 1234.50.
                     Decimal.TryParse(row.Cells("colAmt").Value.ToString().ToString(), decAmt)
                     recPv.Amount = decAmt.ToString()
-                    recPv.Date_Posted = row.Cells("colInvDate").Value.ToString()
+                    recPv.Date_Posted = Convert.ToString(row.Cells("colInvDate").Value)
                     recPv.Description = row.Cells("colDescription").Value.ToString()
                     recPv.Description2 = row.Cells("colDescription2").Value.ToString()
                     ' LineNum is the 0-based row index, so reloading these records makes FillGrid
