@@ -394,6 +394,7 @@ Partial Public Class frmImportPV
                 FillGrid(pvra)
 
             Catch ex As Exception
+                retval = False
 
 
             End Try
@@ -419,8 +420,8 @@ Partial Public Class frmImportPV
     ''' <summary>
     ''' Brings pvrec.Acctclass to the district's account class length. An over-long value goes
     ''' through the account control's ClipText. A shorter value is treated as a pseudocode and
-    ''' resolved on the server. Returns False only when the format is wrong or the pseudocode is not
-    ''' found.
+    ''' resolved on the server. Returns False when the format is wrong, the pseudocode is not found
+    ''' or resolving fails.
     ''' </summary>
     Private Function ResolveAccount(ByRef pvrec As PVImport, ByRef errmsgOUT As String) As Boolean
         Dim retval As Boolean = True
@@ -494,6 +495,8 @@ Partial Public Class frmImportPV
             End If
 
         Catch ex As Exception
+            retval = False
+            errmsgOUT = "Account could not be resolved: " & ex.Message
 
         End Try
 
@@ -622,8 +625,7 @@ Partial Public Class frmImportPV
         Dim errorCount As Integer
 
         Try
-            If Not colErrors Is Nothing AndAlso colErrors.Count > 0 Then
-                DisplayStatus("")
+            If colErrors Is Nothing OrElse colErrors.Count = 0 Then
                 Exit Try
             End If
 
@@ -637,6 +639,10 @@ Partial Public Class frmImportPV
                     End If
                 End If
             Next
+
+            If errorCount > 0 OrElse warningCount > 0 Then
+                DisplayStatus("Errors: " & errorCount.ToString & "  Warnings: " & warningCount.ToString)
+            End If
 
         Catch ex As Exception
 
