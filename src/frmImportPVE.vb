@@ -357,7 +357,7 @@ Partial Public Class frmImportPV
         Dim retval As Boolean
         Try
 
-            If _currBatchEnvironment.BatchType <> GlobalServerCalls.BatchEnvironment.BatchTypes.NoBatching Then
+            If _currBatchEnvironment IsNot Nothing AndAlso _currBatchEnvironment.BatchType <> GlobalServerCalls.BatchEnvironment.BatchTypes.NoBatching Then
                 If qcbBatchNumber.Visible Then
                     'check if user selected the Batch Number from the list
                     If qcbBatchNumber.SelectedIndex <= 0 Then
@@ -394,7 +394,7 @@ Partial Public Class frmImportPV
                     If BlankStringValue(Me.qtbBatchNumber.Text) Then
                         _ValidationFailedMsg &= "Batch number cannot be blank.  "
                         AddValidationError("", "Batch number cannot be blank", "", False, True)
-                        _ControlToFocus = qcbBatchNumber
+                        _ControlToFocus = qtbBatchNumber
                     End If
 
                 End If
