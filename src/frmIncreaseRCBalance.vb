@@ -23,8 +23,8 @@ Public Class frmIncreaseRCBalance
     Private _SkipValidation As Boolean
 
     Protected Overrides Sub WndProc(ByRef m As System.Windows.Forms.Message)
-        ' Once a close message has arrived, SetDirtyFlag stops marking the form dirty. Nothing in
-        ' this class resets the flag afterwards.
+        ' Once a close message has arrived, SetDirtyFlag stops marking the form dirty, until the
+        ' user declines the close in FormClosing.
         If m.Msg = WM_CLOSE Then
             _SkipValidation = True
         End If
@@ -543,6 +543,7 @@ Public Class frmIncreaseRCBalance
     Private Sub frmIncreaseRCBalance_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         If _IsDirty Then
             If Not ConfirmClose("Increase RC Balance") Then
+                _SkipValidation = False
                 e.Cancel = True
                 Return
             End If
@@ -1227,11 +1228,11 @@ Public Class frmIncreaseRCBalance
         ' The flag is reset so that the next lookup starts from a cleared state.
         _IsAcctLookupDone = False
         If Not retAcct.Trim.Length > 0 Then
-            DisplayStatus("Account Lookup cancelled")
+            Me.BeginInvoke(New Action(Of String)(AddressOf DisplayStatus), "Account Lookup cancelled")
             Exit Sub
         End If
 
-        DisplayStatus("")
+        Me.BeginInvoke(New Action(Of String)(AddressOf DisplayStatus), "")
         UpdateAccountClass(retAcct)
     End Sub
 
