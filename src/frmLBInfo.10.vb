@@ -4,6 +4,8 @@ Imports TELTANORSystem.TELTANORNetBase
 Partial Public Class frmLBInfo
     Inherits System.Windows.Forms.Form
 
+    Private _acctEditorFont As Font
+
     Private Sub qgLB_EditingControlShowing(ByVal sender As Object, _
        ByVal e As DataGridViewEditingControlShowingEventArgs) Handles qgLB.EditingControlShowing
 
@@ -40,7 +42,11 @@ Partial Public Class frmLBInfo
                     Try
                         ' Gives the editor the account column's font name and size, so the text
                         ' does not change look when the cell enters edit mode.
-                        AcctCtrl.Font = New Font(qgLB.Columns("colAcctNumber").DefaultCellStyle.Font.Name, qgLB.Columns("colAcctNumber").DefaultCellStyle.Font.SizeInPoints)
+                        Dim colFont As Font = qgLB.Columns("colAcctNumber").DefaultCellStyle.Font
+                        If _acctEditorFont Is Nothing OrElse _acctEditorFont.Name <> colFont.Name OrElse _acctEditorFont.SizeInPoints <> colFont.SizeInPoints Then
+                            _acctEditorFont = New Font(colFont.Name, colFont.SizeInPoints)
+                        End If
+                        AcctCtrl.Font = _acctEditorFont
 
                         ' Only update the list values if we have any
                         With AcctCtrl
@@ -160,7 +166,7 @@ Partial Public Class frmLBInfo
                 Try
                     Dim strValidationMsg As String = ""
                     ' Conduct a general sanity check on this row's account
-                    Dim newAcctClass As String = sAcct
+                    Dim newAcctClass As String = If(String.IsNullOrEmpty(sAcct), acctEditor.GetAccountText(TELTANORSystem.GUI.Controls.TELTANORAccountClass.AcctLayout.WithoutMask), sAcct)
                     ' A failed validation only shows the message and keeps the row for refocus.
                     ' Exceptions from validation are swallowed, and the cell keeps its new value.
                     If Not ValidateAccountClass(TELTANORNetBase.TELTANORClass.UserDiNo, TELTANORNetBase.TELTANORClass.UserYear, "LB", newAcctClass,
