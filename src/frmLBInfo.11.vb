@@ -217,7 +217,6 @@ Partial Public Class frmLBInfo
         Handles qdpInvoiceDate.Validating
         ' Both Validating and ValueChanged record the date, so typed and picked dates are both
         ' carried over.
-        SetDirtyFlag()
         ChangeReuseValues(ReuseChoices.InvoiceDate)
     End Sub
 
