@@ -360,29 +360,29 @@ Partial Public Class frmLBInfo
                 MoveCursor("First")
                 Mode() = TELTANORSystem.ConstantsAndStructures.TELTANOREnumerations.DATA_FORM_MODE.INSPECT_MODE
                 ' Mode stays unchanged when the user declines to discard changes, so the
-                ' delete-button refresh and cursor reset are skipped.
-                If Mode <> TELTANORSystem.ConstantsAndStructures.TELTANOREnumerations.DATA_FORM_MODE.INSPECT_MODE Then Exit Sub
+                ' delete-button refresh is skipped.
+                If Mode <> TELTANORSystem.ConstantsAndStructures.TELTANOREnumerations.DATA_FORM_MODE.INSPECT_MODE Then Me.Cursor = Cursors.Default : Exit Select
                 EnableDelete()
                 Me.Cursor = Cursors.Default
             Case "Previous"
                 Me.Cursor = Cursors.WaitCursor
                 MoveCursor("Prev")
                 Mode() = TELTANORSystem.ConstantsAndStructures.TELTANOREnumerations.DATA_FORM_MODE.INSPECT_MODE
-                If Mode <> TELTANORSystem.ConstantsAndStructures.TELTANOREnumerations.DATA_FORM_MODE.INSPECT_MODE Then Exit Sub
+                If Mode <> TELTANORSystem.ConstantsAndStructures.TELTANOREnumerations.DATA_FORM_MODE.INSPECT_MODE Then Me.Cursor = Cursors.Default : Exit Select
                 EnableDelete()
                 Me.Cursor = Cursors.Default
             Case "Next"
                 Me.Cursor = Cursors.WaitCursor
                 MoveCursor("Next")
                 Mode() = TELTANORSystem.ConstantsAndStructures.TELTANOREnumerations.DATA_FORM_MODE.INSPECT_MODE
-                If Mode <> TELTANORSystem.ConstantsAndStructures.TELTANOREnumerations.DATA_FORM_MODE.INSPECT_MODE Then Exit Sub
+                If Mode <> TELTANORSystem.ConstantsAndStructures.TELTANOREnumerations.DATA_FORM_MODE.INSPECT_MODE Then Me.Cursor = Cursors.Default : Exit Select
                 EnableDelete()
                 Me.Cursor = Cursors.Default
             Case "Last"
                 Me.Cursor = Cursors.WaitCursor
                 MoveCursor("Last")
                 Mode() = TELTANORSystem.ConstantsAndStructures.TELTANOREnumerations.DATA_FORM_MODE.INSPECT_MODE
-                If Mode <> TELTANORSystem.ConstantsAndStructures.TELTANOREnumerations.DATA_FORM_MODE.INSPECT_MODE Then Exit Sub
+                If Mode <> TELTANORSystem.ConstantsAndStructures.TELTANOREnumerations.DATA_FORM_MODE.INSPECT_MODE Then Me.Cursor = Cursors.Default : Exit Select
                 EnableDelete()
                 Me.Cursor = Cursors.Default
             Case "Inspect"
