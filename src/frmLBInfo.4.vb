@@ -217,7 +217,7 @@ Partial Public Class frmLBInfo
 #Region "Enable Delete (LB HOLD)"
     ''' <summary>
     ''' The checks run in order and the first one that fails supplies the reason. If anything
-    ''' throws, the Catch leaves tsbDelete and the menu item as they were.
+    ''' throws, the Catch disables tsbDelete and the menu item.
     ''' </summary>
     Private Sub EnableDelete()
         Dim canBeChanged As Boolean
@@ -289,7 +289,7 @@ Partial Public Class frmLBInfo
 
                 ' Batch numbers of 9000 and above need super_user_flag "Y". For example, "9000" is
                 ' blocked and "8999" passes. A non-numeric BatchNumber makes CInt throw, and the
-                ' Catch below then leaves the delete button unchanged.
+                ' Catch below then disables the delete button.
                 canBeChanged = False
                 nReason = "You do not have permission to delete from batch " + _LBData._SearchData(dataPVindex).BatchNumber
             Else
@@ -338,6 +338,8 @@ Partial Public Class frmLBInfo
 
         Catch ex As Exception
             System.Console.WriteLine("LBDeleteButton error: " + ex.Message)
+            tsbDelete.Enabled = False
+            DeleteRecordMenuItem.Enabled = False
         End Try
 
     End Sub
@@ -432,7 +434,7 @@ Partial Public Class frmLBInfo
                 ' never filled or removed. Example: RowCount 5 with 3 detail lines (UBound 2)
                 ' checks rows 0 to 3, fills rows 0 to 2 and removes row 3.
                 If qgLB.RowCount - 2 > UBound(_LBData._PVDetailData) Then
-                    For tcount = 0 To qgLB.RowCount - 2
+                    For tcount = qgLB.RowCount - 2 To 0 Step -1
                         If tcount <= UBound(_LBData._PVDetailData) Then
                             qgLB.Rows(tcount).Cells("colAcctNumber").Value = qacAccount.FormatAcct(_LBData._PVDetailData(tcount).PVDetail.ApdtAcctclass)
                         Else
