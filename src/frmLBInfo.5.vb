@@ -234,6 +234,15 @@ Partial Public Class frmLBInfo
 
         End If
 
+        For intRowCount As Integer = 0 To (qgLB.RowCount - CheckValue)
+            If Not qgLB.GetCellValue(qgLB.Columns("colUseTax").Index, intRowCount) Is DBNull.Value AndAlso _
+               Microsoft.VisualBasic.Left(CStr(qgLB.GetCellValue(qgLB.Columns("colUseTax").Index, intRowCount)), 1) = "Y" AndAlso _
+               qgLB.GetCellValue(qgLB.Columns("colUseTaxAmt").Index, intRowCount).Equals(DBNull.Value) Then
+                MsgBox("UseTax value needed on line " & (intRowCount + 1).ToString, MsgBoxStyle.Exclamation, "Save")
+                Exit Sub
+            End If
+        Next
+
         'save the original batch index
         qgLB.EndEdit()
         ' Captured just before the server call, after all validation has passed.
@@ -425,8 +434,8 @@ Partial Public Class frmLBInfo
                     objD_AP_Detail(lngProcessCounter).ApdtUFlag = Microsoft.VisualBasic.Left(CStr(qgLB.GetCellValue(qgLB.Columns("colUseTax").Index, intRowCount)), 1)
 
                     If qgLB.GetCellValue(qgLB.Columns("colUseTaxAmt").Index, intRowCount).Equals(DBNull.Value) Then
-                        ' A missing use tax amount with flag Y stops the save here. By then the
-                        ' header and any full batches have already been sent. Finally still clears
+                        ' A missing use tax amount with flag Y is already caught before the
+                        ' header is sent. Finally still clears
                         ' the server flag.
                         If objD_AP_Detail(lngProcessCounter).ApdtUFlag = "Y" Then
                             MsgBox("UseTax value needed on line " & (intRowCount + 1).ToString, MsgBoxStyle.Exclamation, "Save")
@@ -545,7 +554,9 @@ Partial Public Class frmLBInfo
             While _IsProcessing
                 Application.DoEvents()
             End While
-        Catch
+        Catch ex As Exception
+            DisplayStatus("The record was not saved: " & ex.Message)
+            Exit Sub
         Finally
             __ServerCallInProgress = False
             ServerCallInProgressLogger(strCurrentMethod, False, False)
