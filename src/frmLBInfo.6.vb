@@ -335,11 +335,11 @@ Partial Public Class frmLBInfo
             sbLine.Append(BuildPVTable())
         Else
             intNumSpaces = CInt(46.5 - ("***No Liability Records***".Length / 2))
-            sbLine.AppendLine(CStr(intNumSpaces))
+            sbLine.Append(Space(intNumSpaces))
             sbLine.AppendLine("***No Liability Records***")
         End If
 
-        Return sbReturnValue.ToString
+        Return sbLine.ToString
     End Function
 
     Private Function BuildPVTable() As String
