@@ -262,10 +262,14 @@ Partial Public Class frmLBInfo
                     _PVDetailBindingSource.DataSource = _LBData.PVInfoAsDataset
                 Else
                     _loadFormDone = False
-                    _PVDetailBindingSource.DataSource = _LBData.PVInfoAsDataset
-                    _loadFormDone = True
+                    Try
+                        _PVDetailBindingSource.DataSource = _LBData.PVInfoAsDataset
+                    Finally
+                        _loadFormDone = True
+                    End Try
                 End If
             Catch ex As Exception
+                MsgBox(ex.Message, MsgBoxStyle.Exclamation)
             End Try
             _PVDetailBindingSource.DataMember = "Table1"
 
@@ -324,6 +328,7 @@ Partial Public Class frmLBInfo
             Next
 
         Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation)
         End Try
 
     End Sub
