@@ -12,7 +12,8 @@ Partial Public Class frmLBInfo
 
     Private Sub CalculateUseTaxAmt()
         Dim ldecTemp As Decimal, lintRowPointer As Integer, loApdtRecord As D_AP_DETAIL
-        Dim ldPayment As Decimal = qgLB.Rows(qgLB.CurrentRow.Index).Cells(qgLB.Columns("colPayment").Index).Value
+        Dim ldPayment As Decimal = 0
+        If qgLB.Rows(qgLB.CurrentRow.Index).Cells(qgLB.Columns("colPayment").Index).Value IsNot DBNull.Value Then ldPayment = qgLB.Rows(qgLB.CurrentRow.Index).Cells(qgLB.Columns("colPayment").Index).Value
 
         ' A null use-tax cell leaves the tax-amount cell as it is.
         If qgLB.Rows(qgLB.CurrentRow.Index).Cells(qgLB.Columns("colUseTax").Index).Value Is DBNull.Value Then Exit Sub
@@ -23,7 +24,7 @@ Partial Public Class frmLBInfo
                 ' Only the first character of the combo text is kept, e.g. "1 - 2.5" gives "1".
                 ' This must match the flags ComputeUTax tests and the text CellEnter writes.
                 .ApdtUFlag = qgLB.Rows(lintRowPointer).Cells(qgLB.Columns("colUseTax").Index).Value.ToString.Substring(0, 1)
-                If qgLB.Rows(lintRowPointer).Cells(qgLB.Columns("colPayment").Index).Value Is Nothing Then ' ARE YOU SURE?
+                If qgLB.Rows(lintRowPointer).Cells(qgLB.Columns("colPayment").Index).Value Is Nothing OrElse qgLB.Rows(lintRowPointer).Cells(qgLB.Columns("colPayment").Index).Value Is DBNull.Value Then ' ARE YOU SURE?
                     .ApdtAmount = 0
                 Else
                     .ApdtAmount = CType(qgLB.Rows(lintRowPointer).Cells(qgLB.Columns("colPayment").Index).Value, Double)
@@ -36,6 +37,8 @@ Partial Public Class frmLBInfo
                     String.Format("{0:##0.00}", _uAmount)
             End With
         Catch ex As Exception
+            qgLB.Rows(lintRowPointer).Cells(qgLB.Columns("colUseTaxAmt").Index).Value = DBNull.Value
+            DisplayStatus(ex.Message)
         End Try
     End Sub
 
@@ -496,6 +499,7 @@ ByVal e As System.Windows.Forms.DataGridViewRowPostPaintEventArgs) Handles qgLB.
     End Sub
 
     Private Sub UpdateProgressinStatusBar(ByVal sender As System.Object, ByVal progress As Integer, ByVal MSG As String)
+        RemoveHandler _SSCB.CloseProgress, AddressOf CloseProgressInStatusBar
         AddHandler _SSCB.CloseProgress, AddressOf CloseProgressInStatusBar
         _SSManager.setProgress(progress)
     End Sub
@@ -508,6 +512,7 @@ ByVal e As System.Windows.Forms.DataGridViewRowPostPaintEventArgs) Handles qgLB.
         _SSManager.ProgressbarPanel.Visible = True
     End Sub
     Private Sub CloseProgressInStatusBar(ByVal sender As Object)
+        RemoveHandler _SSCB.CloseProgress, AddressOf CloseProgressInStatusBar
         RemoveHandler _SSCB.Progress, AddressOf UpdateProgressinStatusBar
         AddHandler _SSCB.StartProgress, AddressOf StartProgressInStatusBar
         _SSManager.ProgressbarPanel.Visible = False
@@ -516,7 +521,7 @@ ByVal e As System.Windows.Forms.DataGridViewRowPostPaintEventArgs) Handles qgLB.
 
     Private Sub qtbDiscount_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles qtbDiscount.Validating
         ' The message is shown and focus goes back to the box, but validation is not cancelled.
-        If Not CoreRoutines.BlankStringValue(qtbDiscount.Text) AndAlso CDbl(Me.qtbDiscount.Text) > 100 Then
+        If Not CoreRoutines.BlankStringValue(qtbDiscount.Text) AndAlso IsNumeric(Me.qtbDiscount.Text) AndAlso CDbl(Me.qtbDiscount.Text) > 100 Then
             MessageBox.Show("Discount Rate can not be greater than 100", "", MessageBoxButtons.OK, MessageBoxIcon.None, MessageBoxDefaultButton.Button1, "OK", "Yes", "No", "Cancel", "Abort", "Retry", "Ignore", 0, Nothing, HorizontalAlignment.Left, False, "OK", 0)
             qtbDiscount.Focus()
         End If
