@@ -390,6 +390,7 @@ Public Class frmMessage
             ElseIf IsNumeric(e.CellValue2) Then
                 e.SortResult = -1
             End If
+            e.Handled = IsNumeric(e.CellValue1) Or IsNumeric(e.CellValue2)
         End If
     End Sub
 #End Region
