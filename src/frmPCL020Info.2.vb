@@ -101,8 +101,8 @@ Partial Public Class frmPCL020Info
     ''' <summary>
     ''' In change mode this refuses to open the dialog when the batch is not open, when the batch
     ''' number is over 8999 without rights, or when the X batch due-date status forbids it. In
-    ''' delete mode a deleted vendor only gives a warning. Any exception is swallowed, so a failure
-    ''' just leaves the dialog unshown.
+    ''' delete mode a deleted vendor only gives a warning. Any exception is reported in the status
+    ''' line and leaves the dialog unshown.
     ''' </summary>
     Private Sub ShowEMPaymentMaintenanceScreen()
 
@@ -115,6 +115,11 @@ Partial Public Class frmPCL020Info
 
             If Mode = DATA_FORM_MODE.CHANGE_MODE Then
 
+                If CurrBatchEnvironment Is Nothing Then
+                    DisplayStatus("Can't change transaction line since the batch environment could not be read")
+                    Exit Sub
+                End If
+
                 If CurrBatchEnvironment.BatchType <> BATCH_TYPE.NONE Then
 
                     If CurrEMPaymentRecord IsNot Nothing Then
@@ -123,7 +128,7 @@ Partial Public Class frmPCL020Info
                         CurrEMPaymentRecord.Batch = GlobalServerCalls.GetBatchRecord(_MySocketProxy, New GlobalServerCalls.GetBatchRecordParms(TELTANORClass.UserDiNo, CurrFY, CurrEMPaymentRecord.Value.Batch.ToString))
                     End If
 
-                    If CurrEMPaymentRecord.Batch Is Nothing Then
+                    If CurrEMPaymentRecord Is Nothing OrElse CurrEMPaymentRecord.Batch Is Nothing Then
                     Else
 
                         Dim bolException As Boolean = False
@@ -187,6 +192,7 @@ Partial Public Class frmPCL020Info
                         CurrEMPaymentRecord, CurrVendorRecord, CurrVendorAddtlAddresses, CurrAccountRecord, CurrBalance, CurrFY,
                         LastFY, qacAccount.FormattedText, UcVendorDisplay1.VendorHoldMessage, VendorNumber)
                 Catch ex As Exception
+                    Throw
                 End Try
 
             ElseIf _frmChangePCL020.IsDisposed Then
@@ -195,6 +201,7 @@ Partial Public Class frmPCL020Info
                         CurrEMPaymentRecord, CurrVendorRecord, CurrVendorAddtlAddresses, CurrAccountRecord, CurrBalance, CurrFY,
                         LastFY, qacAccount.FormattedText, UcVendorDisplay1.VendorHoldMessage, VendorNumber)
                 Catch ex As Exception
+                    Throw
                 End Try
             Else
                 ' A reused dialog gets the current records through its properties, so DisplayData
@@ -232,7 +239,7 @@ Partial Public Class frmPCL020Info
             End Try
 
         Catch ex As Exception
-
+            DisplayStatus(ex.Message)
         End Try
 
     End Sub
