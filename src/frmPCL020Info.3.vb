@@ -120,7 +120,7 @@ Partial Public Class frmPCL020Info
                             ' This is a substring test. A one-character flag of Y, 1 or 2 fills
                             ' the utility amount and rate columns, and other flags leave them
                             ' blank.
-                            If "Y12".Contains(CurrPayRecW.Value.Flag) Then
+                            If CurrPayRecW.Value.Flag <> "" AndAlso "Y12".Contains(CurrPayRecW.Value.Flag) Then
                                 LiqString = "$" & Format(CurrPayRecW.Value.UAmount, "#0.00")
                                 .SetCellValue(coluamount.Index, CurrRow, LiqString)
                                 .SetCellValue(colutrate.Index, CurrRow, CurrPayRecW.Value.UTrate)
@@ -243,7 +243,8 @@ Partial Public Class frmPCL020Info
                                                                                 CurrFY,
                                                                                 sAcctClass))
             Catch ex As Exception
-                'Ignore - leave CurAccountRecord as is
+                'Lookup failed - treat the account as not on file
+                CurrAccountRecord = Nothing
             End Try
             If CurrAccountRecord Is Nothing Then
                 qlAccountClosed.Text = "Account not on file"
@@ -497,7 +498,7 @@ Partial Public Class frmPCL020Info
         End Try
         StrLiq = Nothing
         Try
-            StrLiq = Trim(CStr(qgPV.GetCellValue(2, 0)))
+            StrLiq = Trim(CStr(qgPV.GetCellValue(colPayment.Index, 0)))
 
         Catch ex As Exception
 
@@ -506,7 +507,7 @@ Partial Public Class frmPCL020Info
         ' An empty or unreadable cell is left unchanged.
         If Not String.IsNullOrEmpty(StrLiq) Then
             Try
-                qgPV.SetCellValue(colInvoiceDesc.Index, 0, GetFormattedNumericValue(StrLiq, 2, 9))
+                qgPV.SetCellValue(colPayment.Index, 0, GetFormattedNumericValue(StrLiq, 2, 9))
             Catch ex As Exception
 
             End Try
