@@ -438,8 +438,7 @@ Partial Public Class frmPCL020Info
     End Function
 
     Public Function DeleteData(ByVal data As Object) As Boolean Implements IDataForm.DeleteData
-        DeleteData()
-        Return Nothing
+        Return DeleteData()
     End Function
 
     ''' <summary>
