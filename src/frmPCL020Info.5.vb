@@ -107,6 +107,8 @@ Partial Public Class frmPCL020Info
                 End If
 
             Catch ex As Exception
+                _mainForm.DisplayStatus("", "", False, False)
+                MsgBox(ex.Message, MsgBoxStyle.Exclamation, "Get Next CL")
 
             End Try
         End If
@@ -296,7 +298,9 @@ Partial Public Class frmPCL020Info
             With qdd
                 ' The width is measured from the associated label's text, using the box's own
                 ' font.
-                sz = .CreateGraphics().MeasureString(New String((.AssociateLabel.Text).ToCharArray()), .Font)
+                Using g As Graphics = .CreateGraphics()
+                    sz = g.MeasureString(New String((.AssociateLabel.Text).ToCharArray()), .Font)
+                End Using
                 ' The box only grows. MinimumSize keeps it from shrinking later, and the height is
                 ' fixed at 25. For example, text 130.4 wide plus 20 gives a width of 151.
                 If (sz.Width + border > .Width) Then
@@ -394,6 +398,7 @@ Partial Public Class frmPCL020Info
                             Convert.ToInt32(useryear),
                             l, "APY", (Mid(sb, 1, 1) = "Y"), True, at)
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
     Private Delegate Sub UpdateAcctClassClipText(clipText As String)
