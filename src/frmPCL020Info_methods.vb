@@ -70,6 +70,9 @@ Partial Public Class frmPCL020Info
 
                 Dim Idx As Integer
                 For Idx = 0 To Me.CurrEMPaymentRecords.EMPayments.Length - 2
+                    If Idx >= RowIDX Then
+                        Me.CurrEMPaymentRecords.EMPayments(Idx) = Me.CurrEMPaymentRecords.EMPayments(Idx + 1)
+                    End If
                 Next
 
                 ReDim Preserve Me.CurrEMPaymentRecords.EMPayments(Me.CurrEMPaymentRecords.EMPayments.Length - 2)
