@@ -234,6 +234,7 @@ Partial Public Class frmPOInfo
             Exit Sub
         End If
         txPrt = True
+        Try
         Dim StrDir As String
         ' Toolbar clicks pass the item's Text as the command, so changing a button's Text changes
         ' which case it reaches.
@@ -258,7 +259,9 @@ Partial Public Class frmPOInfo
             Case "PrintScreen"
                 PrintForm(Me)
         End Select
-        txPrt = False
+        Finally
+            txPrt = False
+        End Try
     End Sub
     Private Sub qgPOPayments_CellDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles qgPOPayments.CellDoubleClick
         ' A row index of -1 is the header row. Only a cell with a non-empty value opens the
