@@ -41,10 +41,9 @@ Public Class frmPOPaymentsImport
     End Property
 
     ''' <summary>
-    ''' Shared, so every open instance of this form uses one value, and each new instance's
-    ''' constructor overwrites it.
+    ''' Held per instance of this form, and set by that instance's constructor.
     ''' </summary>
-    Private Shared _currBatchEnvironment As BatchEnvironment
+    Private _currBatchEnvironment As BatchEnvironment
     Private _IsProcessing As Boolean = False
     Private _RecordData_DataSet As System.Data.DataSet = New System.Data.DataSet()
     Private _CanSaveRecords As Boolean = False
@@ -113,6 +112,11 @@ Public Class frmPOPaymentsImport
         ' The columns must exist before any data is bound, which happens only after Import or
         ' Verify.
         FormatMainGrid()
+        If _currBatchEnvironment Is Nothing Then
+            MsgBox("The batch environment could not be loaded.")
+            Me.BeginInvoke(New MethodInvoker(AddressOf Me.Close))
+            Exit Sub
+        End If
         PopulateBatchesDropDown()
         ' Runs after the combo is filled and hides it when batching is off.
         EnforceBatchEnvironment()
@@ -137,12 +141,13 @@ Public Class frmPOPaymentsImport
     Private Sub tsbSave_Click(sender As Object, e As EventArgs) Handles tsbSave.Click, mnuSave.Click
         ' Stops a second Save from starting while the first is still running, for instance while
         ' ValidData's message box is pumping messages. The flag is cleared even when SaveData
-        ' throws, because the catch absorbs the exception.
+        ' throws, because the catch reports the exception.
         If Not _SavedClicked Then
             Try
                 _SavedClicked = True
                 SaveData()
             Catch ex As Exception
+                MsgBox(ex.Message)
             End Try
             _SavedClicked = False
         End If
@@ -187,7 +192,7 @@ Public Class frmPOPaymentsImport
 
     Private Sub tsbVerify_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles tsbVerify.Click, tsmVerify.Click
         ' The inner Try keeps a status display failure from stopping verification. The outer
-        ' Finally always restores the cursor, and any exception from VerifyData is absorbed.
+        ' Finally always restores the cursor, and any exception from VerifyData is reported.
         Try
             Try
                 Me.Cursor = Cursors.WaitCursor
@@ -198,6 +203,7 @@ Public Class frmPOPaymentsImport
             VerifyData()
 
         Catch ex As Exception
+            MsgBox(ex.Message)
         Finally
             Me.Cursor = Cursors.Default
         End Try
@@ -861,7 +867,7 @@ Public Class frmPOPaymentsImport
             Else
                 ' ValidData does not check the batch, so this is the first parse on the save path.
                 ' Text shorter than four characters or not numeric throws here, and the Save
-                ' handler absorbs it.
+                ' handler reports it.
                 BatchNo = Convert.ToInt32(qcbBatchNumber.Text.Substring(0, 4))
                 .BatchNo = BatchNo
 
@@ -958,6 +964,7 @@ Public Class frmPOPaymentsImport
 
                     If .ImportRows = 0 Then
                         DisplayStatus("no records imported")
+                        Me.Cursor = Cursors.Default
                         Exit Sub
                     End If
 
@@ -1168,7 +1175,7 @@ Public Class frmPOPaymentsImport
                                         ' A non-numeric PO number leaves this cell null.
                                         ' VerifyData later passes the null's empty text to
                                         ' Convert.ToInt32, which throws. The Verify handler
-                                        ' absorbs that, so no request is sent.
+                                        ' reports that, and no request is sent.
                                         If IsNumeric(ColValue) Then NewRow("gPONumber") = CInt(ColValue)
                                     Case "AcctLine"
                                         If IsNumeric(ColValue) Then NewRow("gAcctLine") = CDec(ColValue)
@@ -1210,14 +1217,14 @@ Public Class frmPOPaymentsImport
                                         End Try
 
                                     Case "PaymentAmount"
-                                        ' There is no numeric test here, unlike for PONumber. A
-                                        ' blank or non-numeric amount makes CDec throw, and the
+                                        ' A blank amount is stored as zero. A non-numeric amount
+                                        ' makes CDec throw, and the
                                         ' catch at the end of the outer Try ends the import. Rows
                                         ' after it are not read, and the new table is never bound
                                         ' to the grid.
-                                        NewRow("gPaymentAmount") = CDec(ColValue)
+                                        If ColValue <> "" Then NewRow("gPaymentAmount") = CDec(ColValue) Else NewRow("gPaymentAmount") = 0
                                     Case "LiquidateAmount"
-                                        NewRow("gLiquidateAmount") = CDec(ColValue)
+                                        If ColValue <> "" Then NewRow("gLiquidateAmount") = CDec(ColValue) Else NewRow("gLiquidateAmount") = 0
                                     Case "UseTax"
                                         NewRow("gUseTax") = ColValue
                                     Case "Flag1099"
@@ -1557,7 +1564,7 @@ Public Class frmPOPaymentsImport
 
         Catch ex As Exception
             ' On failure the DataSet is Nothing, but the callers still bind it. A later Verify or
-            ' Save then fails when it reads Tables("Table1"), and its click handler absorbs the
+            ' Save then fails when it reads Tables("Table1"), and its click handler reports the
             ' exception.
             _RecordData_DataSet = Nothing
         End Try
