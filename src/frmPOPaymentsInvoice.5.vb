@@ -197,7 +197,7 @@ Partial Public Class frmPOPaymentsInvoice
         If _booSaveSuccessful Then
             'Add in the seperation of the check if the rules are met. During setup.
 
-            UpdateSeparateCheck()
+            Dim booSeparateCheckSaved As Boolean = UpdateSeparateCheck()
 
             Dim APYAudit As Boolean = UserSecurityManager.USERSEC_APYAUDIT.APYAuditActivated
 
@@ -253,7 +253,12 @@ Partial Public Class frmPOPaymentsInvoice
 
             AddAccountInfoToGrid()
             _isDirty = False
-            DisplayStatus("Update Complete")
+            If booSeparateCheckSaved Then
+                DisplayStatus("Update Complete")
+            Else
+                DisplayStatus("Update Complete, but the separate check could not be saved")
+                MsgBox("The payments were saved, but the separate check could not be saved.", MsgBoxStyle.Exclamation, "Separate Check")
+            End If
 
             'Update the calling form if necessary
             If CallingForm IsNot Nothing Then
@@ -374,7 +379,7 @@ Partial Public Class frmPOPaymentsInvoice
     Public Sub SetFormMode(ByVal mode As TELTANORSystem.ConstantsAndStructures.TELTANOREnumerations.DATA_FORM_MODE) Implements IDataForm.SetFormMode
         'The functionality is absolutely identical for this form on New and Update
         'because any field that can not now be updated, will never be.
-        DisplayMode(Me.Mode, "")
+        DisplayMode(mode, "")
 
         _FormCaption = "Add PO Invoice Payments"
         Me.btnVALookup.Visible = True
