@@ -293,7 +293,7 @@ Partial Public Class frmPOPaymentsInvoice
                 qcbVendorAddress.SelectedIndex = 0
             End If
 
-            qlAddressCount.Text = "1 Address"
+            qlAddressCount.Text = If(qcbVendorAddress.ListCount > 0, "1 Address", "No Addresses")
 
             Exit Sub
         End If
