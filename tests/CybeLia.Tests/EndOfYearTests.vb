@@ -91,6 +91,24 @@ Public Class EndOfYearTests
         End Try
     End Sub
 
+    ''' <summary>The Jul 1 - Sep 30 range is the first quarter of fiscal year 26: it lists PO 000880 of 08/01/2025.</summary>
+    <Fact>
+    Public Sub TheFirstQuarterRange_ListsThePOsOfJulyToSeptemberOfTheFiscalYear()
+        Search()
+        Dim f = AppHarness.MainForm()
+        Dim em = AppHarness.Run(Function()
+                                    UserClicks.Click(f.ucEndOfYearTransactionsResults.tsbAddItem)
+                                    Application.DoEvents()
+                                    Return Application.OpenForms.OfType(Of CybeLia.frmEMInfo).Single
+                                End Function)
+        Try
+            AppHarness.Run(Sub() em.cmbDateRangeType.SelectedIndex = 1)
+            Assert.Equal(2, AppHarness.Run(Function() em.qgRecords.Rows.Count))
+        Finally
+            AppHarness.Run(Sub() If Not em.IsDisposed Then em.Close())
+        End Try
+    End Sub
+
     <Fact>
     Public Sub AmountsAboveTheBalance_AreRefusedAndNothingIsPosted()
         Dim before As String = Search()
