@@ -133,10 +133,10 @@ Public Class POImportTests
 
     <Fact>
     Public Sub OnlyTheRowsThatPassTheVerifyAreSaved()
-        ' PO 000560 line 3 holds 200.00: the second line liquidates more than the first leaves open.
+        ' PO 000560 line 3 holds 200.00: the second line liquidates more than the first leaves open; the third leaves its amounts blank.
         Dim file As String = ImportFile("000560,3,F,09/20/2025,J4B IMP OVER A,10/20/2025,150.00,150.00,N,N,N,0,1,N",
                                         "000560,3,F,09/21/2025,J4B IMP OVER B,10/21/2025,60.00,60.00,N,N,N,0,1,N",
-                                        "000560,3,X,,J4B IMP OVER C,10/21/2025,0,0,Q,N,N,0,1,N")
+                                        "000560,3,X,,J4B IMP OVER C,10/21/2025,,,Q,N,N,0,1,N")
         Dim verified As List(Of String) = Nothing
         Dim saved As List(Of String) = Nothing
         Dim saveStatus As String = ""
