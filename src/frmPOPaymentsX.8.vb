@@ -192,9 +192,7 @@ Partial Public Class frmPOPaymentsX
                         ' instead.
                         If Mid(pmfs, 1, 6).Trim <> "" Then
                             attachparms.DocSize = CInt(Mid(pmfs, 1, 6).Trim)
-                        Else
-                            ' If both settings are blank, CInt("") throws. The catch then ends the
-                            ' click and no attachment form opens.
+                        ElseIf IsNumeric(Mid(vendfs, 1, 6).Trim) Then
                             attachparms.DocSize = CInt(Mid(vendfs, 1, 6).Trim)
                         End If
 
@@ -386,7 +384,7 @@ Partial Public Class frmPOPaymentsX
                         attachparms.DocRef = qtbPONumber.Text.Trim
                         If Mid(pmfs, 1, 6).Trim <> "" Then
                             attachparms.DocSize = CInt(Mid(pmfs, 1, 6).Trim)
-                        Else
+                        ElseIf IsNumeric(Mid(vendfs, 1, 6).Trim) Then
                             attachparms.DocSize = CInt(Mid(vendfs, 1, 6).Trim)
                         End If
 
