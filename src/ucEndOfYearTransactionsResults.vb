@@ -518,7 +518,7 @@ Public Class ucEndOfYearTransactionsResults
                         tmpparm.DocRef = ponum.Trim
                         If Mid(tmpstr2, 1, 6).Trim() <> "" Then
                             tmpparm.DocSize = Mid(tmpstr2, 1, 6).Trim()
-                        Else
+                        ElseIf IsNumeric(Mid(tmpstr, 1, 6).Trim()) Then
                             tmpparm.DocSize = Mid(tmpstr, 1, 6).Trim()
                         End If
                         tmpparms2.Add(tmpparm)
@@ -791,7 +791,7 @@ ShowSelectedAttachments:
                     tmpparm.DocRef = ar.PONo
                     If Mid(tmpstr2, 1, 6).Trim() <> "" Then
                         tmpparm.DocSize = Mid(tmpstr2, 1, 6).Trim()
-                    Else
+                    ElseIf IsNumeric(Mid(tmpstr, 1, 6).Trim()) Then
                         tmpparm.DocSize = Mid(tmpstr, 1, 6).Trim()
                     End If
                     tmpparms2.Add(tmpparm)
