@@ -557,7 +557,7 @@ Partial Public Class frmPOPaymentsInvoice
                     attcList.DocRef = CurrPurchaseOrderRecord._PurchaseOrder.POHeaderRec.PohxNo
                     If Mid(usrPrefData2, 1, 6).Trim <> "" Then
                         attcList.DocSize = CInt(Mid(usrPrefData2, 1, 6).Trim)
-                    Else
+                    ElseIf IsNumeric(Mid(usrPrefData1, 1, 6).Trim) Then
                         attcList.DocSize = CInt(Mid(usrPrefData1, 1, 6).Trim)
                     End If
                     secListAttachInfo.Add(attcList)
