@@ -214,7 +214,7 @@ HandleREQ:
                             'Base DocSize
                             If Mid(USERSEC_ATTFSPH, 1, 6).Trim <> "" Then
                                 parms.DocSize = CType(Mid(USERSEC_ATTFSPH, 1, 6).Trim, Integer)
-                            Else
+                            ElseIf IsNumeric(Mid(USERSEC_ATCHFS, 1, 6).Trim) Then
                                 parms.DocSize = CType(Mid(USERSEC_ATCHFS, 1, 6).Trim, Integer)
                             End If
 
