@@ -84,7 +84,7 @@ Partial Class frmPVInfoX
             ' general attachment size limit applies.
             If Mid(strATTCHFSPV, 1, 6).Trim <> "" Then
                 attParms.DocSize = CInt(Mid(strATTCHFSPV, 1, 6).Trim)
-            Else
+            ElseIf IsNumeric(Mid(strATTCHFS, 1, 6).Trim) Then
                 attParms.DocSize = CInt(Mid(strATTCHFS, 1, 6).Trim)
             End If
 
