@@ -599,7 +599,7 @@ Partial Public Class frmTCInfo
                 'TFS 20956
                 If Mid(ATTFSTC, 1, 6).Trim <> "" Then
                     attachments.DocSize = CInt(Mid(ATTFSTC, 1, 6).Trim)
-                Else
+                ElseIf IsNumeric(Mid(ATTCHFS, 1, 6).Trim) Then
                     attachments.DocSize = CInt(Mid(ATTCHFS, 1, 6).Trim)
                 End If
 
