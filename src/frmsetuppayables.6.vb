@@ -521,7 +521,7 @@ Partial Public Class frmSetupPayables
             ' only when those are blank.
             If Mid(ATTFSEP_String, 1, 6).Trim <> "" Then
                 parms.DocSize = CInt(Mid(ATTFSEP_String, 1, 6).Trim)
-            Else
+            ElseIf IsNumeric(Mid(ATTSUBSET_String, 1, 6).Trim) Then
                 parms.DocSize = CInt(Mid(ATTSUBSET_String, 1, 6).Trim)
             End If
             attachmentSizesList.Add(parms)
