@@ -123,7 +123,7 @@ Partial Public Class frmRevCash
                 ' value falls back to ATTCHFS.
                 If Mid(strFSRstPerX70, 1, 6).Trim <> "" Then   'use user specific if less than max file size
                     parms1.DocSize = Mid(strFSRstPerX70, 1, 6).Trim
-                Else
+                ElseIf IsNumeric(Mid(strFSRstX70, 1, 6).Trim) Then
                     parms1.DocSize = Mid(strFSRstX70, 1, 6).Trim
                 End If
                 existing.Add(parms1)
