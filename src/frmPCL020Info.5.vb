@@ -381,7 +381,7 @@ Partial Public Class frmPCL020Info
             ' general one is used only when it is blank.
             If Mid(sg, 1, 6).Trim() <> "" Then
                 ap.DocSize = CInt(Mid(sg, 1, 6).Trim())
-            Else
+            ElseIf IsNumeric(Mid(sa, 1, 6).Trim()) Then
                 ap.DocSize = CInt(Mid(sa, 1, 6).Trim())
             End If
             at.Add(ap)
