@@ -255,7 +255,8 @@ Partial Public Class frmEMInfo
             Try
                 _frmNotes.ShowDialog(Me)
             Catch ex As Exception
-
+            Finally
+                _frmNotes.Dispose()
             End Try
             ' Notes are rechecked only when the user's note mode is Enabled.
             If _USERSEC_GLNOTEPO.NoteMode = UserSecurityManager.Note_Mode.Enabled Then CheckForNotes()
