@@ -435,6 +435,8 @@ Partial Public Class frmPOPaymentsInvoice
             Try
                 _frmNotes.ShowDialog(Me)
             Catch ex As Exception
+            Finally
+                _frmNotes.Dispose()
             End Try
             ' Note state is re-read and NotesWereViewed raised only in Enabled mode. After a
             ' view-only session nothing is refreshed.
@@ -465,6 +467,8 @@ Partial Public Class frmPOPaymentsInvoice
             Try
                 _frmNotes.ShowDialog(Me)
             Catch ex As Exception
+            Finally
+                _frmNotes.Dispose()
             End Try
             If _USERSEC_GLNOTERQ.NoteMode = UserSecurityManager.Note_Mode.Enabled Then
                 Call CheckForNotes()
@@ -489,6 +493,8 @@ Partial Public Class frmPOPaymentsInvoice
             Try
                 _frmNotes.ShowDialog(Me)
             Catch ex As Exception
+            Finally
+                _frmNotes.Dispose()
             End Try
             If _USERSEC_GLNOTEPM.NoteMode = UserSecurityManager.Note_Mode.Enabled Then
                 Call CheckForNotes()
