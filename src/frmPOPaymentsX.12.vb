@@ -333,6 +333,8 @@ Partial Public Class frmPOPaymentsX
             Try
                 _frmNotes.ShowDialog(Me)
             Catch ex As Exception
+            Finally
+                _frmNotes.Dispose()
             End Try
             ' Indicators are re-queried only in Enabled mode. In view-only mode no note could have
             ' been added.
@@ -364,6 +366,8 @@ Partial Public Class frmPOPaymentsX
         Try
             _frmNotes.ShowDialog(Me)
         Catch ex As Exception
+        Finally
+            _frmNotes.Dispose()
         End Try
         If _USERSEC_GLNOTERQ.NoteMode = UserSecurityManager.Note_Mode.Enabled Then CheckForNotes()
     End Sub
@@ -382,6 +386,8 @@ Partial Public Class frmPOPaymentsX
             Try
                 _frmNotes.ShowDialog(Me)
             Catch ex As Exception
+            Finally
+                _frmNotes.Dispose()
             End Try
             If _USERSEC_GLNOTEPM.NoteMode = UserSecurityManager.Note_Mode.Enabled Then CheckForNotes()
         End With
