@@ -104,6 +104,8 @@ Public Class ucPOXREFResults
             Try
                 _frmNotes.ShowDialog(Me)
             Catch ex As Exception
+            Finally
+                _frmNotes.Dispose()
             End Try
             If _USERSEC_GLNOTEPO.NoteMode = UserSecurityManager.Note_Mode.Enabled Then
                 CheckForNotes()
