@@ -400,6 +400,7 @@ REQ:
             Cursor.Current = Cursors.WaitCursor
             Dim frm As New TELTANORSystem.frmAttachments(TELTANORSystem.TELTANORNetBase.TELTANORClass.UserName, Convert.ToInt32(TELTANORSystem.TELTANORNetBase.TELTANORClass.UserDiNo), CurrentDistRecord.Name, Convert.ToInt32(TELTANORSystem.TELTANORNetBase.TELTANORClass.UserYear), Atchs, "APY", Mid(atchSU, 1, 1) = "Y", True, atchsSum)
             frm.ShowDialog()
+            frm.Dispose()
 
         End If
 
