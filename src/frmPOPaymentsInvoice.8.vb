@@ -569,6 +569,7 @@ Partial Public Class frmPOPaymentsInvoice
             Dim attForm As New TELTANORSystem.frmAttachments(UserName, Convert.ToInt32(UserDiNo), CurrentDistRecord.Name, Convert.ToInt32(UserYear),
                                                         secList, "APY", Mid(sysoptData1, 1, 1) = "Y", True, secListAttachInfo)
             attForm.ShowDialog()
+            attForm.Dispose()
 
         End If
 
