@@ -231,6 +231,7 @@ HandleREQ:
                                                  "APY",
                                                  ((Mid(Ability, 1, 1) = "Y")), True, attachrights)
                     cf.ShowDialog()
+                    cf.Dispose()
 
                 End If
 
