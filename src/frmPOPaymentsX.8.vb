@@ -212,6 +212,7 @@ Partial Public Class frmPOPaymentsX
                 Dim f As New frmAttachments(UserName, Convert.ToInt32(UserDiNo), CurrentDistRecord.Name, Convert.ToInt32(UserYear), parms, "APY", Mid(FullAttachmentAccess, 1, 1) = "Y", , PMparms)
 
                 f.ShowDialog()
+                f.Dispose()
             Catch ex As Exception
 
             End Try
@@ -400,6 +401,7 @@ Partial Public Class frmPOPaymentsX
                 Dim f As New frmAttachments(UserName, Convert.ToInt32(UserDiNo), CurrentDistRecord.Name, Convert.ToInt32(UserYear), parms, "APY", Mid(FullAttachmentAccess, 1, 1) = "Y", , PMparms)
 
                 f.ShowDialog()
+                f.Dispose()
             Catch ex As Exception
 
             End Try
