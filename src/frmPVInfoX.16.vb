@@ -106,6 +106,7 @@ Partial Class frmPVInfoX
                                           lstParms, "APY",
                                           bolAttchSu, True, attParms2)
             frm.ShowDialog()
+            frm.Dispose()
         Else
             ' Without API attachment rights, the older attachment tool opens for the same PV.
             AttachmentsManager.LaunchAttachmentTool(AttachmentDocType.APInvoice, strDINo, strYrNo, strPVNo)
