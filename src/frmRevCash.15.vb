@@ -136,6 +136,7 @@ Partial Public Class frmRevCash
             ' starts with "Y".
             Dim formattachments As New TELTANORSystem.frmAttachments(TELTANORClass.UserName, Convert.ToInt32(diNo), CurrentDistRecord.Name, Convert.ToInt32(year), parmsfs, "APY", CBool(Mid(strSUX70, 1, 1) = "Y"), True, existing)
             formattachments.ShowDialog()
+            formattachments.Dispose()
 
         End If
 
