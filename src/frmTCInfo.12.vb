@@ -617,6 +617,7 @@ Partial Public Class frmTCInfo
 
 
             dlg.ShowDialog()
+            dlg.Dispose()
         End If
 
 
