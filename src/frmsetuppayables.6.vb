@@ -534,6 +534,7 @@ Partial Public Class frmSetupPayables
         'open frmAttachments
         Dim frmAttach As New frmAttachments(TELTANORSystem.TELTANORNetBase.TELTANORClass.UserName, Convert.ToInt32(attachDI), CurrentDistRecord.Name, Convert.ToInt32(attachYR), attachmentParamList, "APY", Mid(USER_SEC_1, 1, 1) = "Y", True, attachmentSizesList)
         frmAttach.ShowDialog()
+        frmAttach.Dispose()
     End Sub
 
 End Class
