@@ -807,6 +807,7 @@ ShowSelectedAttachments:
             Dim tmpfrm As New frmAttachments(TELTANORClass.UserName, Convert.ToInt32(TELTANORClass.UserDiNo), CurrentDistRecord.Name, Convert.ToInt32(TELTANORClass.UserYear), tmpparms, "APY", (Mid(xxx, 1, 1) = "Y"), True, tmpparms2)
 
             tmpfrm.ShowDialog()
+            tmpfrm.Dispose()
         End If
     End Sub
 
