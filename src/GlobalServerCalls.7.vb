@@ -588,9 +588,10 @@ Partial Public NotInheritable Class GlobalServerCalls
                 RemoveHandler EntryPoint._SCB.NotifyReceiveComplete, AddressOf ProcessGetACSBALCHK_CONTROL
                 RemoveHandler EntryPoint._SCB.NotifyServerTimeout, AddressOf HandleTimeout
                 Dim records() As String = EntryPoint._SCB.Records
-                ' An empty reply sets an error message and leaves; Exit Sub inside Try still runs
-                ' Finally, so _IsProcessing is cleared.
-                If records(0) Is Nothing Then
+                ' An empty reply other than "04" sets an error message and leaves; Exit Sub inside
+                ' Try still runs Finally, so _IsProcessing is cleared. A "04" reply falls through so
+                ' strInfo is stored.
+                If records(0) Is Nothing AndAlso MH.strStatus <> "04" Then
                     _GetACSBALCHK_CONTROLResultErrorMsg = "No records returned from server"
                     Exit Sub
                 End If
