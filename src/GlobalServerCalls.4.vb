@@ -225,6 +225,7 @@ Partial Public NotInheritable Class GlobalServerCalls
 		Try
 
 			RemoveHandler EntryPoint._SCB.NotifyReceiveComplete, AddressOf ProcessGetVendorRecord
+			RemoveHandler EntryPoint._SCB.NotifyServerTimeout, AddressOf HandleTimeout
 
 			' _IsProcessing must be set before _IsSearching is cleared. Otherwise the caller could
 			' leave both wait loops before the record has been parsed.
@@ -454,6 +455,7 @@ Partial Public NotInheritable Class GlobalServerCalls
 		Try
 
 			RemoveHandler EntryPoint._SCB.NotifyReceiveComplete, AddressOf ProcessGetVendorHoldMessageInfo
+			RemoveHandler EntryPoint._SCB.NotifyServerTimeout, AddressOf HandleTimeout
 
 			Select Case MH.strStatus
 
@@ -548,6 +550,7 @@ Partial Public NotInheritable Class GlobalServerCalls
 		Try
 
 			RemoveHandler EntryPoint._SCB.NotifyReceiveComplete, AddressOf ProcessGetVendorAddtlAddressRecords
+			RemoveHandler EntryPoint._SCB.NotifyServerTimeout, AddressOf HandleTimeout
 
 			_IsProcessing = True
 			_IsSearching = False
