@@ -27,6 +27,7 @@ Partial Public NotInheritable Class GlobalServerCalls
                 Try
 
                     RemoveHandler EntryPoint._SCB.NotifyReceiveComplete, AddressOf ProcessGetSoftwareDate
+                    RemoveHandler EntryPoint._SCB.NotifyServerTimeout, AddressOf HandleTimeout
 
                     Dim Response As String
 
@@ -445,6 +446,7 @@ Partial Public NotInheritable Class GlobalServerCalls
                 Try
 
                     RemoveHandler EntryPoint._SCB.NotifyReceiveComplete, AddressOf ProcessGetBalance
+                    RemoveHandler EntryPoint._SCB.NotifyServerTimeout, AddressOf HandleTimeout
 
                     Dim RtnStatus As String
 
