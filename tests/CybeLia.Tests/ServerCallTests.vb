@@ -41,4 +41,13 @@ Public Class ServerCallTests
         Assert.False(fresh.IsDuplicateInvoice)
     End Sub
 
+    <Fact>
+    Public Sub GetVendorHoldMessageInfo_AnswersForTheYearAsked()
+        Dim thisYear As VendorHoldMessageInfo = AppHarness.Run(Function() GetVendorHoldMessageInfo(EntryPoint._MySocketProxy, New VendorHoldMessageInfoRequestBuffer("05", "26")))
+        Assert.NotNull(thisYear)
+        ' The tests' data has hold messages for 2026 only.
+        Dim lastYear As VendorHoldMessageInfo = AppHarness.Run(Function() GetVendorHoldMessageInfo(EntryPoint._MySocketProxy, New VendorHoldMessageInfoRequestBuffer("05", "25")))
+        Assert.Null(lastYear)
+    End Sub
+
 End Class
