@@ -681,9 +681,9 @@ Partial Public NotInheritable Class GlobalServerCalls
         Dim ProcMsg As String = "GlobalServerCalls.GetGoPercent GLD.GLD.GENERAL.09.04.00"
         If __ServerCallInProgress Then
 
-            ' This early return happens after the static flag is set, so later calls return the
-            ' cached 0.0 without asking the server.
+            ' The static flag is cleared on this early return, so a later call asks the server.
             If DontWaitForServer Then
+                alreadyRetrieved = False
                 Return 0.0
             End If
 
