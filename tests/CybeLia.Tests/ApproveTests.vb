@@ -134,12 +134,16 @@ Public Class ApproveTests
                                                      seen &= "," & b.CurrHTMLPage.Key
                                                      UserClicks.Click(b.tsbViewFirst)
                                                      seen &= "," & b.CurrHTMLPage.Key
+                                                     ' The Views menu lists each page after its eight fixed items; picking one shows it.
+                                                     Dim history = b.mnuViews.DropDownItems.Cast(Of ToolStripItem).Skip(8).ToList
+                                                     seen &= "|" & String.Join("/", history.Select(Function(i) i.Text))
+                                                     If history.Count = 2 Then UserClicks.Click(history(1)) : seen &= "," & b.CurrHTMLPage.Key
                                                      Return seen
                                                  Finally
                                                      b.Close()
                                                  End Try
                                              End Function)
-        Assert.Equal("two,one,two,one", pages)
+        Assert.Equal("two,one,two,one|one/two,two", pages)
     End Sub
 
 End Class
