@@ -208,17 +208,16 @@ Partial Public Class frmPVInfoX
     End Function
 
     Private Function PVDetailString() As String
-        Dim result As New StringBuilder
         Dim sb As New StringBuilder
         Dim padding As Integer = 0
         If qgPV.RowCount > 0 Then
             sb.Append(BuildPVTable())
         Else
             padding = CInt(46.5 - "***No Pay Voucher Records***".Length / 2)
-            sb.AppendLine(CStr(padding))
+            sb.Append(Space(padding))
             sb.AppendLine("***No Pay Voucher Records***")
         End If
-        Return result.ToString()
+        Return sb.ToString()
     End Function
 
     Private Function PVHeaderString() As String
