@@ -313,8 +313,6 @@ Partial Public Class frmRevCash
     End Function
 
     Private Function PVDetailString() As String
-        Dim strBuildString As New StringBuilder
-
         Dim Buildpvtable As New StringBuilder
         Dim intAddSpace As Integer = 0
 
@@ -324,12 +322,12 @@ Partial Public Class frmRevCash
         Else
             ' Centers the none
             intAddSpace = CInt((46.5 - CDbl("***No Pay Voucher Records***".Length) / 2))
-            Buildpvtable.AppendLine(intAddSpace)
+            Buildpvtable.Append(Space(intAddSpace))
             Buildpvtable.AppendLine("***No Pay Voucher Records***")
         End If
 
 
-        Return strBuildString.ToString
+        Return Buildpvtable.ToString
     End Function
 
     Private Function PVHeaderString() As String
