@@ -412,17 +412,16 @@ Partial Public Class frmSetupPayables
 
     Private Function PVDetailString() As String
 
-        Dim outerPV As New System.Text.StringBuilder
         Dim buildPV As New System.Text.StringBuilder
         Dim startingPoint As Integer = 0
         If qgPV.RowCount > 0 Then
             buildPV.Append(BuildPVTable())
         Else
             startingPoint = CInt(46.5 - ("***No Pay Voucher Records***").Length / 2)
-            buildPV.AppendLine(startingPoint)
+            buildPV.Append(Space(startingPoint))
             buildPV.AppendLine("***No Pay Voucher Records***")
         End If
-        Return outerPV.ToString
+        Return buildPV.ToString
     End Function
 
     ''' <summary>
