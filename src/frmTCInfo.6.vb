@@ -315,7 +315,6 @@ Partial Public Class frmTCInfo
     End Function
 
     Private Function PVDetailString() As String
-        Dim sLine As New System.Text.StringBuilder()
         Dim sDetailString As New System.Text.StringBuilder()
         Dim iSpace As Integer = 0
 
@@ -323,11 +322,11 @@ Partial Public Class frmTCInfo
             sDetailString.Append(BuildPVTable())
         Else
             iSpace = 46.5 - ("***No Travel Claim Records***".Length / 2)
-            sDetailString.AppendLine(iSpace)
+            sDetailString.Append(Space(iSpace))
             sDetailString.AppendLine("***No Travel Claim Records***")
         End If
 
-        Return sLine.ToString
+        Return sDetailString.ToString
 
     End Function
 
