@@ -315,8 +315,8 @@ Partial Public Class frmPVInfoX
             line.Append(spaces)
             line.Append(vendorLines(0))
             ' The remit column starts at column 48 (8 indent + 40). A vendor line longer than 40
-            ' chars makes Space throw, and the whole header is returned as "".
-            padding = 40 - vendorLines(0).Length
+            ' chars gets no padding, so the remit line follows it directly.
+            padding = Math.Max(0, 40 - vendorLines(0).Length)
             spaces = Space(padding)
             line.Append(spaces)
             line.Append(remitLines(0))
@@ -329,7 +329,7 @@ Partial Public Class frmPVInfoX
             End If
             If UBound(remitLines) >= 1 Then
                 If UBound(vendorLines) >= 1 Then
-                    padding = 40 - vendorLines(1).Length
+                    padding = Math.Max(0, 40 - vendorLines(1).Length)
                 Else
                     ' When there is no matching vendor line, 48 spaces keep the remit text in the
                     ' same column.
@@ -348,7 +348,7 @@ Partial Public Class frmPVInfoX
             End If
             If UBound(remitLines) >= 2 Then
                 If UBound(vendorLines) >= 2 Then
-                    padding = 40 - vendorLines(2).Length
+                    padding = Math.Max(0, 40 - vendorLines(2).Length)
                 Else
                     padding = 48
                 End If
@@ -365,7 +365,7 @@ Partial Public Class frmPVInfoX
             End If
             If UBound(remitLines) >= 3 Then
                 If UBound(vendorLines) >= 3 Then
-                    padding = 40 - vendorLines(3).Length
+                    padding = Math.Max(0, 40 - vendorLines(3).Length)
                 Else
                     padding = 48
                 End If
@@ -382,7 +382,7 @@ Partial Public Class frmPVInfoX
             End If
             If UBound(remitLines) >= 4 Then
                 If UBound(vendorLines) >= 4 Then
-                    padding = 40 - vendorLines(4).Length
+                    padding = Math.Max(0, 40 - vendorLines(4).Length)
                 Else
                     padding = 48
                 End If
