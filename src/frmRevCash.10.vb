@@ -424,8 +424,8 @@ Partial Public Class frmRevCash
             strBuildLIne.Append(paddingstring)
             strBuildLIne.Append(strVendorlines(0))
             ' The remit column starts at column 48 (8 + 40). A vendor line longer than 40
-            ' characters makes Space() throw, which turns the whole header into "".
-            paddssing = 40 - strVendorlines(0).Length
+            ' characters gets no padding, so the remit line follows it directly.
+            paddssing = Math.Max(0, 40 - strVendorlines(0).Length)
             paddingstring = Space(paddssing)
             strBuildLIne.Append(paddingstring)
             strBuildLIne.Append(strRemitlines(0))
@@ -443,7 +443,7 @@ Partial Public Class frmRevCash
 
             If UBound(strRemitlines) >= 1 Then
                 If UBound(strVendorlines) >= 1 Then
-                    paddssing = 40 - strVendorlines(1).Length
+                    paddssing = Math.Max(0, 40 - strVendorlines(1).Length)
                 Else
                     ' When the vendor has no line at this position, 48 spaces put the remit
                     ' line in the same column 48.
@@ -469,7 +469,7 @@ Partial Public Class frmRevCash
 
             If UBound(strRemitlines) >= 2 Then
                 If UBound(strVendorlines) >= 2 Then
-                    paddssing = 40 - strVendorlines(2).Length
+                    paddssing = Math.Max(0, 40 - strVendorlines(2).Length)
                 Else
                     paddssing = 48
                 End If
@@ -493,7 +493,7 @@ Partial Public Class frmRevCash
 
             If UBound(strRemitlines) >= 3 Then
                 If UBound(strVendorlines) >= 3 Then
-                    paddssing = 40 - strVendorlines(3).Length
+                    paddssing = Math.Max(0, 40 - strVendorlines(3).Length)
                 Else
                     paddssing = 48
                 End If
@@ -518,7 +518,7 @@ Partial Public Class frmRevCash
 
             If UBound(strRemitlines) >= 4 Then
                 If UBound(strVendorlines) >= 4 Then
-                    paddssing = 40 - strVendorlines(4).Length
+                    paddssing = Math.Max(0, 40 - strVendorlines(4).Length)
                 Else
                     paddssing = 48
                 End If
