@@ -229,9 +229,9 @@ Partial Public Class frmSetupPayables
             build_string_HD.Append(strNumSpaces)
             build_string_HD.Append(strVNameArry(0))
             ' The vendor column starts at column 8 and is padded to 40 characters, so the remit
-            ' column always starts at column 48. A name line longer than 40 characters makes Space
-            ' throw, and the catch turns the whole header into an empty string.
-            intStartingPoint = 40 - (strVNameArry(0).Length)
+            ' column starts at column 48. A name line longer than 40 characters gets no padding,
+            ' so the remit line follows it directly.
+            intStartingPoint = Math.Max(0, 40 - (strVNameArry(0).Length))
             strNumSpaces = Space(intStartingPoint)
             build_string_HD.Append(strNumSpaces)
             build_string_HD.Append(strVAddressArry(0))
@@ -245,7 +245,7 @@ Partial Public Class frmSetupPayables
             End If
             If UBound(strVAddressArry) >= 1 Then
                 If UBound(strVNameArry) >= 1 Then
-                    intStartingPoint = 40 - (strVNameArry(1).Length)
+                    intStartingPoint = Math.Max(0, 40 - (strVNameArry(1).Length))
                 Else
                     ' With no vendor line on this row, 48 spaces still put the remit text at
                     ' column 48.
@@ -265,7 +265,7 @@ Partial Public Class frmSetupPayables
             End If
             If UBound(strVAddressArry) >= 2 Then
                 If UBound(strVNameArry) >= 2 Then
-                    intStartingPoint = 40 - (strVNameArry(2).Length)
+                    intStartingPoint = Math.Max(0, 40 - (strVNameArry(2).Length))
                 Else
                     intStartingPoint = 48
                 End If
@@ -283,7 +283,7 @@ Partial Public Class frmSetupPayables
             End If
             If UBound(strVAddressArry) >= 3 Then
                 If UBound(strVNameArry) >= 3 Then
-                    intStartingPoint = 40 - (strVNameArry(3).Length)
+                    intStartingPoint = Math.Max(0, 40 - (strVNameArry(3).Length))
                 Else
                     intStartingPoint = 48
                 End If
@@ -301,7 +301,7 @@ Partial Public Class frmSetupPayables
             End If
             If UBound(strVAddressArry) >= 4 Then
                 If UBound(strVNameArry) >= 4 Then
-                    intStartingPoint = 40 - (strVNameArry(4).Length)
+                    intStartingPoint = Math.Max(0, 40 - (strVNameArry(4).Length))
                 Else
                     intStartingPoint = 48
                 End If
