@@ -208,8 +208,8 @@ Partial Public Class frmTCInfo
             sLine.Append(sSpace)
             sLine.Append(sVendorName(0))
             ' The remit column starts at 8 + 40 = 48. A vendor line longer than 40 characters
-            ' makes the count negative and ends the summary.
-            iSpace = 40 - sVendorName(0).Length
+            ' gets no padding, so the remit line follows it directly.
+            iSpace = Math.Max(0, 40 - sVendorName(0).Length)
             sSpace = Space(iSpace)
             sLine.Append(sSpace)
             sLine.Append(sRemitName(0))
@@ -223,7 +223,7 @@ Partial Public Class frmTCInfo
             End If
             If UBound(sRemitName) >= 1 Then
                 If UBound(sVendorName) >= 1 Then
-                    iSpace = 40 - sVendorName(1).Length
+                    iSpace = Math.Max(0, 40 - sVendorName(1).Length)
                 Else
                     ' With no vendor line here, 48 spaces keep the remit text in the same column
                     ' as on the lines above.
@@ -243,7 +243,7 @@ Partial Public Class frmTCInfo
             End If
             If UBound(sRemitName) >= 2 Then
                 If UBound(sVendorName) >= 2 Then
-                    iSpace = 40 - sVendorName(2).Length
+                    iSpace = Math.Max(0, 40 - sVendorName(2).Length)
                 Else
                     iSpace = 48
                 End If
@@ -261,7 +261,7 @@ Partial Public Class frmTCInfo
             End If
             If UBound(sRemitName) >= 3 Then
                 If UBound(sVendorName) >= 3 Then
-                    iSpace = 40 - sVendorName(3).Length
+                    iSpace = Math.Max(0, 40 - sVendorName(3).Length)
                 Else
                     iSpace = 48
                 End If
@@ -279,7 +279,7 @@ Partial Public Class frmTCInfo
             End If
             If UBound(sRemitName) >= 4 Then
                 If UBound(sVendorName) >= 4 Then
-                    iSpace = 40 - sVendorName(4).Length
+                    iSpace = Math.Max(0, 40 - sVendorName(4).Length)
                 Else
                     iSpace = 48
                 End If
