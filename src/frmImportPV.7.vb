@@ -31,7 +31,7 @@ Partial Public Class frmImportPV
             AddValidationError("", "", "", True, False)
 
             '~~ check for batch selection
-            If _currBatchEnvironment.BatchType <> BatchTypeEnum.UnBatched Then
+            If _currBatchEnvironment IsNot Nothing AndAlso _currBatchEnvironment.BatchType <> BatchTypeEnum.UnBatched Then
                 SelectBatchFromText()
                 ' Index 0 counts as no selection, the same as -1, so the first list entry is never
                 ' accepted as a batch.
@@ -82,7 +82,7 @@ Partial Public Class frmImportPV
                 Exit Try
             End If
 
-            If _currBatchEnvironment.BatchType <> BatchTypeEnum.UnBatched Then
+            If _currBatchEnvironment IsNot Nothing AndAlso _currBatchEnvironment.BatchType <> BatchTypeEnum.UnBatched Then
                 If Not IsNumeric(batchNumber) Then
                     retval = False
                     ErrorMsg = "Please select a batch"
