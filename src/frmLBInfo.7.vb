@@ -430,6 +430,8 @@ Partial Public Class frmLBInfo
         ' If the user declines to discard changes, the close is cancelled and none of the closing
         ' flags below are set.
         If _isDirty AndAlso Not ConfirmClose("Liability (LB)") Then
+            _SkipValidation = False
+            _FormIsClosing = False
             e.Cancel = True
             Exit Sub
         End If
