@@ -209,6 +209,7 @@ Partial Class frmTCInfo
    End Sub
 
    Private Sub UpdateProgressinStatusBar(ByVal sender As Object, ByVal progress As Integer, ByVal MSG As String)
+      RemoveHandler EntryPoint._SSCB.CloseProgress, AddressOf CloseProgressInStatusBar
       AddHandler EntryPoint._SSCB.CloseProgress, AddressOf CloseProgressInStatusBar
       _SSManager.setProgress(progress)
 
@@ -223,6 +224,7 @@ Partial Class frmTCInfo
    End Sub
 
    Private Sub CloseProgressInStatusBar(ByVal sender As Object)
+      RemoveHandler EntryPoint._SSCB.CloseProgress, AddressOf CloseProgressInStatusBar
       RemoveHandler EntryPoint._SSCB.Progress, AddressOf UpdateProgressinStatusBar
       AddHandler EntryPoint._SSCB.StartProgress, AddressOf StartProgressInStatusBar
       _SSManager.ProgressbarPanel.Visible = False
