@@ -401,6 +401,8 @@ Partial Public Class frmCMInfo
         ' Closing is cancelled only when there are unsaved changes and the user declines the
         ' confirmation.
         If _isDirty AndAlso Not ConfirmClose("Credit Memo (CM)") Then
+            _SkipValidation = False
+            _FormIsClosing = False
             e.Cancel = True
         Else
             Me.Visible = False
