@@ -24,6 +24,8 @@ Partial Public Class frmPVInfoX
         If _isDirty Then
             ' Cancelling here exits before layout is saved or the closing event is raised.
             If Not ConfirmClose("Pay Voucher (PV)") Then
+                _SkipValidation = False
+                _formClosing = False
                 e.Cancel = True
                 Exit Sub
             End If
