@@ -196,6 +196,7 @@ Partial Public Class frmTCInfo
         ' Closing is cancelled only when there are unsaved edits and the user declines. Otherwise
         ' the closing flags make the row events and validation stand down during teardown.
         If _isDirty AndAlso Not ConfirmClose("Travel Claim (TC)") Then
+            _SkipValidation = False
             e.Cancel = True
             _FormIsClosing = False
         Else
