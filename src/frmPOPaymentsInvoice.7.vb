@@ -398,6 +398,7 @@ Partial Public Class frmPOPaymentsInvoice
         ' Declining the prompt cancels the close before anything is torn down, and DataFormClosing
         ' is then not raised.
         If _isDirty AndAlso Not ConfirmClose("PO Payment (PO)") Then
+            _SkipValidation = False
             e.Cancel = True
             Exit Sub
         End If
