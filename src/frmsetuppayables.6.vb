@@ -207,6 +207,7 @@ Partial Public Class frmSetupPayables
         ' the closing event nor the layout save runs.
         If _isDirty Then
             If Not ConfirmClose("Setup Payables (EP)") Then
+                _SkipValidation = False
                 e.Cancel = True
                 Exit Sub
             End If
