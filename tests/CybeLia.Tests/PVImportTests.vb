@@ -37,10 +37,13 @@ Public Class PVImportTests
         Return AppHarness.AnswerFileDialog(f, "Open", _pickFile)
     End Function
 
-    ''' <summary>A file of PV lines (blank PV number, vendor, description, account, amount), one per vendor given.</summary>
+    ''' <summary>
+    ''' A file of PV lines (blank PV number, vendor, description, account, amount), one per vendor given; Nothing gives a line
+    ''' that holds only a zero amount, which the import skips.
+    ''' </summary>
     Private Shared Function MakeFile(ByVal name As String, ByVal ParamArray lines As String()()) As String
         Dim p As String = Path.Combine(Path.GetTempPath(), "j1-" & Process.GetCurrentProcess().Id & "-" & name & ".csv")
-        File.WriteAllLines(p, lines.Select(Function(l) "," & l(0) & ",00," & l(1) & ",,N,N," & l(2) & ",20250915," & l(3) & ",,N,,N"))
+        File.WriteAllLines(p, lines.Select(Function(l) If(l Is Nothing, ",,,,,,,,,0.00,,,,", "," & l(0) & ",00," & l(1) & ",,N,N," & l(2) & ",20250915," & l(3) & ",,N,,N")))
         Return p
     End Function
 
@@ -67,14 +70,15 @@ Public Class PVImportTests
 
     ''' <summary>
     ''' The job: a file of three lines with one unknown vendor verifies with exactly that line flagged; with the vendor
-    ''' corrected the file verifies clean, the save creates the pay vouchers and a PV search finds them with their amounts.
+    ''' corrected (and a skipped zero line before the last) the file verifies clean with all three lines, the save creates
+    ''' the pay vouchers and a PV search finds them with their amounts.
     ''' </summary>
     <Fact>
     Public Sub Import_UnknownVendorFlaggedThenSaveCreatesVouchers()
         Dim bad = MakeFile("bad", {"000101", "J1 IMPORT ONE", "0100004300001", "100.00"}, {"000999", "J1 IMPORT BAD", "0100004300001", "200.00"},
                            {"000102", "J1 IMPORT TWO", "0100004400001", "300.00"})
         Dim good = MakeFile("good", {"000101", "J1 IMPORT ONE", "0100004300001", "100.00"}, {"000104", "J1 IMPORT FIXED", "0100004300001", "200.00"},
-                            {"000102", "J1 IMPORT TWO", "0100004400001", "300.00"})
+                            Nothing, {"000102", "J1 IMPORT TWO", "0100004400001", "300.00"})
         WaitReady()
         _boxes.Clear()
         Dim f = AppHarness.MainForm()
