@@ -114,10 +114,23 @@ Public Class LBTests
                            Click(frm.tsbChange)
                            frm.qtbDescription.Text = "LB J3 CHANGED"
                        End Sub)
+        ' Closing with the change unsaved asks first; No keeps the form open.
+        AppHarness.ClearMessages()
+        AppHarness.Answers.Enqueue(DialogResult.No)
+        AppHarness.Run(Sub() frm.Close())
+        Assert.Contains("have not been saved", AppHarness.LastMessage())
+        Assert.True(AppHarness.Run(Function() Not frm.IsDisposed AndAlso frm.Visible))
         AppHarness.ClearMessages()
         AppHarness.Run(Sub() Click(frm.tsbSaveandStay))
         Assert.Equal("Liability " & no & " successfully updated", AppHarness.LastMessage())
-        AppHarness.Run(Sub() frm.Close())
+        ' An edit after that save is unsaved again: closing asks again, and Yes drops it.
+        AppHarness.ClearMessages()
+        AppHarness.Run(Sub()
+                           Click(frm.tsbChange)
+                           frm.qtbDescription.Text = "LB J3 NOT KEPT"
+                           frm.Close()
+                       End Sub)
+        Assert.Contains("have not been saved", AppHarness.LastMessage())
 
         frm = Open(no)
         Assert.Equal("LB J3 CHANGED", AppHarness.Run(Function() frm.qtbDescription.Text))
