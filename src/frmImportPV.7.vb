@@ -395,11 +395,14 @@ Partial Public Class frmImportPV
 
             Catch ex As Exception
                 retval = False
+                MessageBox.Show(ex.Message, "Import", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1, "OK", "Yes", "No", "Cancel", "Abort", "Retry", "Ignore", 0, Nothing, HorizontalAlignment.Left, False, "OK", 0)
 
 
             End Try
 
         Catch ex As Exception
+            retval = False
+            MessageBox.Show(ex.Message, "Import", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1, "OK", "Yes", "No", "Cancel", "Abort", "Retry", "Ignore", 0, Nothing, HorizontalAlignment.Left, False, "OK", 0)
 
         Finally
             ' Only progress messages are cleared. Error text such as "Please select a batch" stays
