@@ -75,11 +75,11 @@ Partial Public Class frmRevCash
 
         If (clipText.Trim.Length > 0) Then
             'User has selected an account from the lookup list. 
-            DisplayStatus("")
+            Me.BeginInvoke(New Action(Of String)(AddressOf DisplayStatus), "")
             UpdateAccountClass(clipText)
         Else
             'User has canceled the account lookup
-            DisplayStatus("Account Lookup cancelled")
+            Me.BeginInvoke(New Action(Of String)(AddressOf DisplayStatus), "Account Lookup cancelled")
         End If
     End Sub
 
