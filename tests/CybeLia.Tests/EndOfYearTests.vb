@@ -4,7 +4,7 @@
 Public Class EndOfYearTests
     Implements IDisposable
 
-    ''' <summary>The rows of the update results dialog, as "po line type amount message" each.</summary>
+    ''' <summary>The rows of the update results dialog, as "po line type amount date message" each.</summary>
     Private ReadOnly _results As New List(Of String)
 
     Public Sub New()
@@ -13,7 +13,7 @@ Public Class EndOfYearTests
                                         Dim dlg = TryCast(f, CybeLia.frmEndOfYearMassTransactionsUpdateResults)
                                         If dlg Is Nothing OrElse dlg.SaveResult Is Nothing Then Return False
                                         For Each st In dlg.SaveResult.PORecordUpdateStatusList
-                                            _results.Add(Trim(st.PONo) & " " & Trim(st.LineNo) & " " & st.TransactionType & " " & Trim(st.AmountPosted) & " " & Trim(st.StatusMessage))
+                                            _results.Add(Trim(st.PONo) & " " & Trim(st.LineNo) & " " & st.TransactionType & " " & Trim(st.AmountPosted) & " " & Trim(st.InvoiceDate) & " " & Trim(st.StatusMessage))
                                         Next
                                         dlg.SaveResult = Nothing
                                         UserClicks.Click(dlg.btnOK)
@@ -56,7 +56,7 @@ Public Class EndOfYearTests
         Return String.Join(",", recs.Select(Function(r) CInt(r.LineNo) & " " & Trim(r.AccountLiabilityPostedAmount) & " " & Trim(r.AccountLiabilityUnPostedAmount) & " " & Trim(r.AccountToRollAmount)))
     End Function
 
-    ''' <summary>Opens the results in frmEMInfo (Add Item) and enters a liquidation and a roll amount per line.</summary>
+    ''' <summary>Opens the results in frmEMInfo (Add Item) and enters a liquidation and a roll amount per line, each dated 063026 (six digits).</summary>
     Private Shared Function Enter(ByVal liq1 As String, ByVal roll2 As String) As CybeLia.frmEMInfo
         Dim f = AppHarness.MainForm()
         Return AppHarness.Run(Function()
@@ -65,8 +65,8 @@ Public Class EndOfYearTests
                                   Dim em = Application.OpenForms.OfType(Of CybeLia.frmEMInfo).Single
                                   For Each r As DataGridViewRow In em.qgRecords.Rows
                                       Dim rec = CType(r.DataBoundItem, CybeLia.EndOfYearMassTransactionsManager.POAccountRecord)
-                                      If CInt(rec.LineNo) = 1 Then rec.LiabilityAmount = liq1
-                                      If CInt(rec.LineNo) = 2 Then rec.RollAmount = roll2
+                                      If CInt(rec.LineNo) = 1 Then rec.LiabilityAmount = liq1 : rec.InvoiceDateStrL = "063026"
+                                      If CInt(rec.LineNo) = 2 Then rec.RollAmount = roll2 : rec.InvoiceDateStrR = "063026"
                                   Next
                                   Return em
                               End Function)
@@ -79,8 +79,8 @@ Public Class EndOfYearTests
         Try
             AppHarness.Run(Sub() UserClicks.Click(em.tsbSaveAndReturn))
             Assert.Equal(2, _results.Count)
-            Assert.Contains("000880 0001 L 100.00 LIABILITY POSTED", _results)
-            Assert.Contains("000880 0002 R 50.00 ROLLED", _results)
+            Assert.Contains("000880 0001 L 100.00 06/30/2026 LIABILITY POSTED", _results)
+            Assert.Contains("000880 0002 R 50.00 06/30/2026 ROLLED", _results)
             ' Save and return searched again.
             Assert.Equal("1 300.00,2 250.00", AppHarness.Run(Function() Lines(AppHarness.MainForm().ucEndOfYearTransactionsResults.qgResults)))
             ' The posted liquidation and the roll are on file against their lines.
@@ -107,6 +107,15 @@ Public Class EndOfYearTests
         Finally
             AppHarness.Run(Sub() If Not em.IsDisposed Then em.Close())
         End Try
+    End Sub
+
+    <Fact>
+    Public Sub SortingByLiability_PutsLinesWithoutOneLast()
+        Dim recs As New List(Of CybeLia.EndOfYearMassTransactionsManager.POAccountRecord) From {
+            New CybeLia.EndOfYearMassTransactionsManager.POAccountRecord() With {.LineNo = "1", .LiabilityAmount = ""},
+            New CybeLia.EndOfYearMassTransactionsManager.POAccountRecord() With {.LineNo = "2", .LiabilityAmount = "25.00"}}
+        Dim sorted = CybeLia.EndOfYearMassTransactionsManager.POAccountRecordsViewModel.ApplySorting(recs, "LiabilityAmount", GetType(Decimal), True)
+        Assert.Equal("2,1", String.Join(",", sorted.Select(Function(r) r.LineNo)))
     End Sub
 
     <Fact>
