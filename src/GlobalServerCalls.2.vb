@@ -168,15 +168,18 @@ Partial Public NotInheritable Class GlobalServerCalls
         AddHandler _SCB.NotifyServerTimeout, AddressOf HandleTimeout
         _IsProcessing = True
         Dim objFTSTI As New ServerTaskInfo("GLD", "GLD", "GENERAL")
-        SearchSocket.SendCommand(objFTSTI, New ServerCommandInfo(objFTSTI, "09", "04", "00", "N", strInfo))
-        Do While _IsProcessing
-            Application.DoEvents()
-        Loop
-        Static_GetDefaultTaxRate_PXENCM_IsCompleted = True
-        Static_GetDefaultTaxRate_PXENCM_Dist = dist
-
-        __ServerCallInProgress = False
-        ServerCallInProgressLogger(METHOD_NAME, False, False)
+        Try
+            SearchSocket.SendCommand(objFTSTI, New ServerCommandInfo(objFTSTI, "09", "04", "00", "N", strInfo))
+            Do While _IsProcessing
+                Application.DoEvents()
+            Loop
+            Static_GetDefaultTaxRate_PXENCM_IsCompleted = True
+            Static_GetDefaultTaxRate_PXENCM_Dist = dist
+        Finally
+            _IsProcessing = False
+            __ServerCallInProgress = False
+            ServerCallInProgressLogger(METHOD_NAME, False, False)
+        End Try
         Return _GetDefaultTaxRateResult_PXENCM
     End Function
     Private Shared Sub ProcessGetDefaultDiscountPercentage(ByVal sender As Object,
@@ -275,14 +278,17 @@ Partial Public NotInheritable Class GlobalServerCalls
         _getCSSFOptionRecordResult = Nothing
         'Call CSSF option
         Dim objFTSTI As New ServerTaskInfo("GLD", "AP", "GENERAL")
-        SearchSocket.SendCommand(objFTSTI, New ServerCommandInfo(objFTSTI, "10", "03", "00", "N", strInfo))
-        Do While _IsProcessing
-            Application.DoEvents()
-        Loop
-        Static_GetCSSFOptionRecord_IsCompleted = True
-
-        __ServerCallInProgress = False
-        ServerCallInProgressLogger(METHOD_NAME, False, False)
+        Try
+            SearchSocket.SendCommand(objFTSTI, New ServerCommandInfo(objFTSTI, "10", "03", "00", "N", strInfo))
+            Do While _IsProcessing
+                Application.DoEvents()
+            Loop
+            Static_GetCSSFOptionRecord_IsCompleted = True
+        Finally
+            _IsProcessing = False
+            __ServerCallInProgress = False
+            ServerCallInProgressLogger(METHOD_NAME, False, False)
+        End Try
         Return _getCSSFOptionRecordResult
     End Function
     Private Shared Sub ProcessGetCSSFOptionRecord(ByVal sender As Object,
@@ -466,14 +472,17 @@ Partial Public NotInheritable Class GlobalServerCalls
         _GetWarrantsResult.Clear()
 
         Dim objFTSTI As New ServerTaskInfo("GLD", "AP", "GENERAL")
-        SearchSocket.SendCommand(objFTSTI, New ServerCommandInfo(objFTSTI, "10", "07", "00", "N", strInfo))
+        Try
+            SearchSocket.SendCommand(objFTSTI, New ServerCommandInfo(objFTSTI, "10", "07", "00", "N", strInfo))
 
-        Do While _IsProcessing
-            Application.DoEvents()
-        Loop
-
-        __ServerCallInProgress = False
-        ServerCallInProgressLogger(METHOD_NAME, False, False)
+            Do While _IsProcessing
+                Application.DoEvents()
+            Loop
+        Finally
+            _IsProcessing = False
+            __ServerCallInProgress = False
+            ServerCallInProgressLogger(METHOD_NAME, False, False)
+        End Try
 
         Return _GetWarrantsResult
     End Function
@@ -568,20 +577,24 @@ Partial Public NotInheritable Class GlobalServerCalls
 
         Dim objFTSTI As New ServerTaskInfo("GLD", "GLPXCM", "GENERAL")
         Dim objFTSCI As New ServerCommandInfo(objFTSTI, "02", "01", "00", "N", strInfo)
-        SearchSocket.SendCommand(objFTSTI, objFTSCI)
+        Try
+            SearchSocket.SendCommand(objFTSTI, objFTSCI)
 
-        ' The method waits for the search flag to clear first, then for any processing the reply
-        ' started.
-        Do While _IsSearching
-            Application.DoEvents()
-        Loop
+            ' The method waits for the search flag to clear first, then for any processing the reply
+            ' started.
+            Do While _IsSearching
+                Application.DoEvents()
+            Loop
 
-        Do While _IsProcessing
-            Application.DoEvents()
-        Loop
-
-        __ServerCallInProgress = False
-        ServerCallInProgressLogger(METHOD_NAME, False, False)
+            Do While _IsProcessing
+                Application.DoEvents()
+            Loop
+        Finally
+            _IsSearching = False
+            _IsProcessing = False
+            __ServerCallInProgress = False
+            ServerCallInProgressLogger(METHOD_NAME, False, False)
+        End Try
         Return _GetPOSearchLayoutResults
     End Function
 
