@@ -321,6 +321,7 @@ Partial Public Class frmTCInfo
                         Else
                             qgTC.Rows(qgTC.GetCurrentRow).Cells(qgTC.GetCurrentColumn).Style.BackColor = qgTC.AlternatingRowsDefaultCellStyle.BackColor
                         End If
+                        qgTC.Rows(qgTC.GetCurrentRow).Cells(9).Style.BackColor = qgTC.Rows(qgTC.GetCurrentRow).Cells(qgTC.GetCurrentColumn).Style.BackColor
 
                 Case "BW"
                         qgTC.Rows(qgTC.GetCurrentRow).Cells(9).Value = strTransAmount
