@@ -213,10 +213,11 @@ Partial Public Class frmTCInfo
 
 
                                     End If
-                                    ' Saving is blocked when any row's payment cell (column 2) is
-                                    ' red. Nothing in this handler turns the save buttons back on.
+                                    ' Saving is blocked when any row's payment cell (column 2) or
+                                    ' overdrawn cell (column 9) is red. Nothing in this handler turns
+                                    ' the save buttons back on.
                                     For i As Integer = 0 To qgTC.RowCount - 1
-                                        If qgTC.Rows(i).Cells(2).Style.BackColor = Color.Red Then
+                                        If qgTC.Rows(i).Cells(2).Style.BackColor = Color.Red OrElse qgTC.Rows(i).Cells(9).Style.BackColor = Color.Red Then
                                             tsbSaveandReturn.Enabled = False
                                             tsbSaveandStay.Enabled = False
                                             Exit For
@@ -226,7 +227,7 @@ Partial Public Class frmTCInfo
                                     ' The same scan runs on failure, so an error while reading the
                                     ' budget status still leaves saving blocked.
                                     For i As Integer = 0 To qgTC.RowCount - 1
-                                        If qgTC.Rows(i).Cells(2).Style.BackColor = Color.Red Then
+                                        If qgTC.Rows(i).Cells(2).Style.BackColor = Color.Red OrElse qgTC.Rows(i).Cells(9).Style.BackColor = Color.Red Then
                                             tsbSaveandReturn.Enabled = False
                                             tsbSaveandStay.Enabled = False
                                             Exit For
