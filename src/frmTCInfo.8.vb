@@ -163,13 +163,13 @@ Partial Public Class frmTCInfo
         'Checks for nulls in second part of the If statement since the grid row count was not being reset properly after a warrant change on the Detail form
         Try
             If qgTC.RowCount > 0 Then
-                ' With no records the method leaves before touching colours, so earlier colours
-                ' stay.
-                If _Records Is Nothing OrElse _Records.Length = 0 OrElse _Records(0) Is Nothing Then Exit Sub
-                Dim RecordsArray() As String = SplitRecords(_Records, 86, False)
+                ' With no records every row gets its plain or alternating colour back.
+                Dim RecordsArray() As String = {}
+                If Not (_Records Is Nothing OrElse _Records.Length = 0 OrElse _Records(0) Is Nothing) Then RecordsArray = SplitRecords(_Records, 86, False)
                 For Each row As DataGridViewRow In qgTC.Rows
                     Dim n As Integer
                     If row.Index Mod 2 = 0 Then
+                        row.DefaultCellStyle.BackColor = qgTC.DefaultCellStyle.BackColor
                         For n = 0 To UBound(RecordsArray)
                             row.DefaultCellStyle.BackColor = qgTC.DefaultCellStyle.BackColor
                             If CInt(Microsoft.VisualBasic.Left(RecordsArray(n), 4)) = row.Index + 1 Then
@@ -178,6 +178,7 @@ Partial Public Class frmTCInfo
                             End If
                         Next n
                     Else
+                        row.DefaultCellStyle.BackColor = qgTC.AlternatingRowsDefaultCellStyle.BackColor
                         For n = 0 To UBound(RecordsArray)
                             row.DefaultCellStyle.BackColor = qgTC.AlternatingRowsDefaultCellStyle.BackColor
                             If CInt(Microsoft.VisualBasic.Left(RecordsArray(n), 4)) = row.Index + 1 Then
