@@ -278,6 +278,7 @@ Partial Public Class frmRevCash
             ' colErrors is replaced with the validator's own error collection, not merged with it.
             colErrors = _AccountsBulkValidation.Errors
         Catch ex As Exception
+            GetMassValidations = False
         End Try
     End Function
 
