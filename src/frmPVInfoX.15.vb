@@ -120,7 +120,7 @@ Partial Public Class frmPVInfoX
                 colErrors = _AccountsBulkValidation.Errors
             End If
         Catch ex As Exception
-            'ignore error, errors handled with the returned errors.
+            SuccessValue = False
         End Try
         Return SuccessValue
     End Function
