@@ -186,6 +186,23 @@ Public Class CMTests
         Assert.True(AppHarness.Messages.Any(Function(m) m.Contains("successfully added")), TCTests.State(frm, frm.qcbBatchNumber, frm.qtbBatchNumber, "Credit Memos"))
     End Sub
 
+    ''' <summary>A use tax picked on a line whose amount was emptied gives a use tax of 0.00, and the memo form goes on.</summary>
+    <Fact>
+    Public Sub UseTaxPickedOnALineWithoutAnAmount_GivesNoTax()
+        Reset()
+        Dim frm = StartAdd()
+        Dim tax As String = AppHarness.Run(Function()
+                                               frm.VendorNumber = "000101"
+                                               TCTests.TypeLine(frm.qgCM, "0100004300001", "4.00")
+                                               frm.qgCM.Rows(0).Cells("colPayment").Value = DBNull.Value
+                                               TCTests.TypeCell(frm.qgCM, 0, "colUseTax", "1 - 7.25")
+                                               frm.qgCM.CurrentCell = frm.qgCM.Rows(0).Cells("col1099")
+                                               Return Convert.ToString(frm.qgCM.Rows(0).Cells("colUseTaxAmt").Value)
+                                           End Function)
+        CloseForm(frm)
+        Assert.Equal("0.00", tax)
+    End Sub
+
     ''' <summary>A memo only viewed closes without asking about changes, with lines of 1099 code N (450) or 7 (460, vendor 000102).</summary>
     <Fact>
     Public Sub MemoOnlyViewed_ClosesWithoutAskingAboutChanges()
