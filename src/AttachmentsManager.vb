@@ -80,6 +80,7 @@ Public Class AttachmentsManager
             If Not Connected Then
                 Connecting = True
                 appToken = serviceWrapper.Connect(AppName)
+                If Err.Number <> 0 Then Connecting = False
 
                 While Connecting Or Disconnecting
                     Application.DoEvents()
@@ -101,6 +102,7 @@ Public Class AttachmentsManager
             If Not Connected Then
                 Connecting = True
                 appToken = serviceWrapper.Connect(AppName)
+                If Err.Number <> 0 Then Connecting = False
 
                 While Connecting Or Disconnecting
                     Application.DoEvents()
@@ -117,6 +119,7 @@ Public Class AttachmentsManager
             If Not Connected Then
                 Connecting = True
                 appToken = serviceWrapper.Connect(AppName)
+                If Err.Number <> 0 Then Connecting = False
 
                 While Connecting Or Disconnecting
                     Application.DoEvents()
