@@ -12,8 +12,11 @@ Public Class AA1099Tests
         CustomMessageBoxes.Remove()
     End Sub
 
-    ''' <summary>Selects node AA, types the warrant number and presses Enter, as the user does; returns the 1099 form it opened, if any.</summary>
-    Private Shared Function Retrieve(ByVal warrant As String) As CybeLia.frmAAUpdate
+    ''' <summary>
+    ''' Selects node AA, types the warrant number and presses Enter, as the user does; returns the 1099 form it opened, if any.
+    ''' With <paramref name="twice"/> the user presses Enter again before the first retrieve has its answer.
+    ''' </summary>
+    Private Shared Function Retrieve(ByVal warrant As String, Optional ByVal twice As Boolean = False) As CybeLia.frmAAUpdate
         Dim f = AppHarness.MainForm()
         ' The main window may still be building its tree (its Load waits on the server) when it first shows.
         Dim until As Date = Date.Now.AddSeconds(60)
@@ -24,8 +27,10 @@ Public Class AA1099Tests
                                   f.tvMain.SelectedNode = f.tvMain.Nodes.Find("AA", True)(0)
                                   f.ucAAUpdate.WarrantNumber.Text = warrant
                                   f.ucAAUpdate.WarrantNumber.Focus()
-                                  f.ucAAUpdate.WarrantNumber.GetType.GetMethod("OnKeyUp", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).
+                                  Dim enter As Action = Sub() f.ucAAUpdate.WarrantNumber.GetType.GetMethod("OnKeyUp", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).
                                       Invoke(f.ucAAUpdate.WarrantNumber, New Object() {New KeyEventArgs(Keys.Enter)})
+                                  If twice Then f.BeginInvoke(enter)
+                                  enter()
                                   Return Application.OpenForms.OfType(Of CybeLia.frmAAUpdate).LastOrDefault
                               End Function)
     End Function
@@ -63,9 +68,10 @@ Public Class AA1099Tests
         Finally
             AppHarness.Run(Sub() If Not frm.IsDisposed Then frm.Close())
         End Try
-        Dim again = Retrieve("12390")
+        Dim again = Retrieve("12390", twice:=True)
         Try
             Assert.NotSame(frm, again)
+            Assert.Equal(1, AppHarness.Run(Function() Application.OpenForms.OfType(Of CybeLia.frmAAUpdate).Count))
             Assert.Equal("1,E", AppHarness.Run(Function() Flags(again)))
         Finally
             AppHarness.Run(Sub() again.Close())
