@@ -126,10 +126,11 @@ Public Class CreditMemosInfo
             Dim strCreditMemoParms As String = " "
 
             ' Only one server call may run at a time across callers sharing
-            ' __ServerCallInProgress. With DontWaitForServer set, the request is dropped without
-            ' being sent. Otherwise the UI keeps pumping messages until the other call finishes.
+            ' __ServerCallInProgress. With DontWaitForServer set, or when this instance's own request
+            ' is the one running, the request is dropped without being sent. Otherwise the UI keeps
+            ' pumping messages until the other call finishes.
             If __ServerCallInProgress Then
-                If DontWaitForServer Then
+                If DontWaitForServer OrElse _IsSearching OrElse _IsProcessing Then
                     Exit Sub
                 End If
                 ServerCallInProgressLogger(MODULE_NAME & " waiting for an in-progress server call to complete", False, True)
