@@ -691,8 +691,9 @@ Public Class APPTCDInfo
             Exit Function
         End If
         If __ServerCallInProgress Then
-            ' With DontWaitForServer set, the search returns Nothing instead of waiting.
-            If DontWaitForServer Then
+            ' With DontWaitForServer set, or when this instance's own search is the one running,
+            ' the search returns Nothing instead of waiting.
+            If DontWaitForServer OrElse _IsSearching OrElse _IsProcessing Then
                 Exit Function
             End If
             ServerCallInProgressLogger(callingFunctionString & " waiting for an in-progress server call to complete", False, True)
