@@ -919,10 +919,11 @@ Public Class APTMNTInfo
         ' arrays set on this class, so no server request is sent for them here.
         If strTypeId = "PO" Or strTypeId = "CL" Then Exit Sub
         ' Only one server call runs at a time, and __ServerCallInProgress is shared with other
-        ' callers. With DontWaitForServer set, the search is dropped without notice; otherwise
-        ' this spins on DoEvents until the other call finishes.
+        ' callers. With DontWaitForServer set, or when this instance's own call is the one running,
+        ' the search is dropped without notice; otherwise this spins on DoEvents until the other
+        ' call finishes.
         If __ServerCallInProgress Then
-            If DontWaitForServer Then
+            If DontWaitForServer OrElse _IsSearching OrElse _IsUpdating OrElse _IsProcessing Then
                 Exit Sub
             End If
             ServerCallInProgressLogger(strTaskDescriptor & " waiting for an in-progress server call to complete", False, True)
@@ -1344,10 +1345,11 @@ Public Class APTMNTInfo
         Dim strOption As String = C_OPTION_RECORD      '01
         Dim strTaskDescriptor As String = "APTMNTnfo.UpdateHeader GLD.AP.GENERAL.12.01.00"
 
-        ' Only one server call runs at a time. With DontWaitForServer set, this returns False
-        ' without sending; otherwise it waits for the other call to finish.
+        ' Only one server call runs at a time. With DontWaitForServer set, or when this instance's
+        ' own call is the one running, this returns False without sending; otherwise it waits for
+        ' the other call to finish.
         If __ServerCallInProgress Then
-            If DontWaitForServer Then
+            If DontWaitForServer OrElse _IsSearching OrElse _IsUpdating OrElse _IsProcessing Then
                 Return False
             End If
             ServerCallInProgressLogger(strTaskDescriptor & " waiting for an in-progress server call to complete", False, True)
