@@ -211,10 +211,10 @@ Public Class BatchInfo
         Dim booCallOwned As Boolean = False
 
         Try
-            ' Only one server call runs at a time. With DontWaitForServer set, the request is
-            ' dropped rather than queued.
+            ' Only one server call runs at a time. With DontWaitForServer set, or when this
+            ' instance's own request is the one running, the request is dropped rather than queued.
             If __ServerCallInProgress Then
-                If DontWaitForServer Then
+                If DontWaitForServer OrElse _IsSearching OrElse _IsProcessing Then
                     Exit Sub
                 End If
                 ServerCallInProgressLogger(strLogMsg & " waiting for an in-progress server call to complete", False, True)
