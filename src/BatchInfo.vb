@@ -269,6 +269,7 @@ Public Class BatchInfo
             ' Always runs, so a thrown exception or timeout still releases the server-call flag
             ' this call set, for the next request.
             If booCallOwned Then
+                RemoveHandler _SCB.NotifyServerTimeout, New MySocketCallBack.NotifyServerTimeoutEventHandler(AddressOf HandleTimeout)
                 __ServerCallInProgress = False
                 ServerCallInProgressLogger(strLogMsg, False, False)
             End If
