@@ -5,13 +5,17 @@
 Public Class CMTests
     Inherits BeforeBatchEnvironment
 
-    ''' <summary>Selects node CM, searches numbers lo to hi and returns the results' rows as "CM#|description".</summary>
-    Private Shared Function Search(ByVal lo As String, ByVal hi As String) As List(Of String)
+    ''' <summary>
+    ''' Selects node CM, searches numbers lo to hi and returns the results' rows as "CM#|description". With
+    ''' <paramref name="twice"/> the user clicks Search again before the first search has its answer.
+    ''' </summary>
+    Private Shared Function Search(ByVal lo As String, ByVal hi As String, Optional ByVal twice As Boolean = False) As List(Of String)
         Dim f = TCTests.Main()
         Return AppHarness.Run(Function()
                                   f.tvMain.SelectedNode = f.tvMain.Nodes.Find("CM", True)(0)
                                   f.ucCreditmemos.CMLoNumber.Text = lo
                                   f.ucCreditmemos.CMHiNumber.Text = hi
+                                  If twice Then f.BeginInvoke(New Action(Sub() f.tsbSearch.PerformClick()))
                                   f.tsbSearch.PerformClick()
                                   Return f.ucCreditMemosResults.qgResults.Rows.Cast(Of DataGridViewRow).
                                       Select(Function(r) CStr(r.Cells("colPVNumber").Value) & "|" & Trim(CStr(r.Cells("colDesc").Value))).ToList
@@ -85,7 +89,7 @@ Public Class CMTests
     <Fact>
     Public Sub SearchOpenChangeAddFromAndDelete_AsTheUserDoes()
         Reset()
-        Assert.Equal({"000450|J2 CREDIT RETURN", "000451|J2 CREDIT TO DELETE"}, Search("450", "451"))
+        Assert.Equal({"000450|J2 CREDIT RETURN", "000451|J2 CREDIT TO DELETE"}, Search("450", "451", twice:=True))
 
         ' Open 450, Change, new description, Save and Return; the search and the reopened memo show it.
         Dim frm = Open("000450")
