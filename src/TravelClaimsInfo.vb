@@ -241,10 +241,10 @@ Public Class TravelClaimsInfo
       End If
 
       ' Only one server call runs at a time across the program. When DontWaitForServer is set,
-      ' the request is dropped without being sent. Otherwise the UI keeps pumping messages
-      ' until the other call ends.
+      ' or when this instance's own request is the one running, the request is dropped without
+      ' being sent. Otherwise the UI keeps pumping messages until the other call ends.
       If __ServerCallInProgress Then
-         If DontWaitForServer Then
+         If DontWaitForServer OrElse _IsSearching OrElse _IsProcessing Then
             Exit Sub
          Else
             ServerCallInProgressLogger(CallingFunction & " waiting for an in-progress server call to complete", False, True)
