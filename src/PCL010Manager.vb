@@ -1509,6 +1509,8 @@ Public Class PCL010Manager
                     End Try
                 Case ChangePayablesResultCodes.UnInitialized
                     ToString = "Uninitialized"
+                Case ChangePayablesResultCodes.UnknownError
+                    ToString = "Unknown error occurred."
                 Case Else
                     ToString = "Uninitialized"
             End Select
@@ -1693,6 +1695,8 @@ Public Class PCL010Manager
                     End Try
                 Case DeletePayablesResultCodes.UnInitialized
                     ToString = "Uninitialized"
+                Case DeletePayablesResultCodes.UnknownError
+                    ToString = "Unknown error occurred."
                 Case Else
                     ToString = "Uninitialized"
             End Select
