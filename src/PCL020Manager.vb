@@ -309,6 +309,7 @@ Public Class PCL020Manager
         End If
         __ServerCallInProgress = True
         ServerCallInProgressLogger(str, True, False)
+        Try
 
         Dim sb As New System.Text.StringBuilder(50)
         With sb
@@ -356,8 +357,10 @@ Public Class PCL020Manager
         While _IsProcessing
             Application.DoEvents()
         End While
+        Finally
         __ServerCallInProgress = False
         ServerCallInProgressLogger(str, False, False)
+        End Try
 
         Return _ChangeEMRecordsResult
     End Function
@@ -415,6 +418,7 @@ Public Class PCL020Manager
         End If
         __ServerCallInProgress = True
         ServerCallInProgressLogger(str, True, False)
+        Try
 
         Dim sb As New System.Text.StringBuilder(50)
         With sb
@@ -463,8 +467,10 @@ Public Class PCL020Manager
         While _IsProcessing
             Application.DoEvents()
         End While
+        Finally
         __ServerCallInProgress = False
         ServerCallInProgressLogger(str, False, False)
+        End Try
 
         Return _DeleteEMRecordResult
     End Function
