@@ -675,7 +675,7 @@ Public Class POManager
   Private Shared _batchEnvironment As BatchEnvironment
   ''' <summary>
   ''' The environment is fetched only once per process. The first call fixes the district and year
-  ''' used, and a failure is remembered as Nothing and never retried. Only the first returned
+  ''' used; a failure returns Nothing and a later call asks again. Only the first returned
   ''' environment is kept.
   ''' </summary>
   Public Shared Function GetBatchEnvironment() As GlobalServerCalls.BatchEnvironment
@@ -687,11 +687,10 @@ Public Class POManager
                                                                    New GlobalServerCalls.GetBatchEnvironmentParms(TELTANORNetBase.TELTANORClass.UserDiNo, _
                                                                                                            TELTANORNetBase.TELTANORClass.UserYear, _
                                                                                                            False))(0)
+        HaveDone = True
       Catch ex As Exception
         _batchEnvironment = Nothing
       End Try
-
-      HaveDone = True
     End If
 
     Return _batchEnvironment
