@@ -47,6 +47,7 @@ Public Class PVManager
 
     __ServerCallInProgress = True
     ServerCallInProgressLogger(sFuncName, True, False)
+    Try
     _SCB.Caching = MySocketCallBack.CACHING_MODE.CACHE_RECORDS
     _SCB.ResetRecords()
     _SCB.SuppressStatus = True
@@ -66,8 +67,10 @@ Public Class PVManager
       Application.DoEvents()
     End While
 
-    __ServerCallInProgress = False
-    ServerCallInProgressLogger(sFuncName, False, False)
+    Finally
+      __ServerCallInProgress = False
+      ServerCallInProgressLogger(sFuncName, False, False)
+    End Try
     alreadyBeenHere = _SeperateCheckReceived
     Return _SeperateCheckNeeded
   End Function
@@ -159,6 +162,7 @@ Public Class PVManager
 
     __ServerCallInProgress = True
     ServerCallInProgressLogger(sFuncName, True, False)
+    Try
     _SCB.Caching = MySocketCallBack.CACHING_MODE.CACHE_RECORDS
     _SCB.ResetRecords()
     _SCB.SuppressStatus = True
@@ -178,8 +182,10 @@ Public Class PVManager
       Application.DoEvents()
     End While
 
-    __ServerCallInProgress = False
-    ServerCallInProgressLogger(sFuncName, False, False)
+    Finally
+      __ServerCallInProgress = False
+      ServerCallInProgressLogger(sFuncName, False, False)
+    End Try
     Return _GetPVRecordResult
 
   End Function
@@ -414,6 +420,7 @@ Public Class PVManager
 
     __ServerCallInProgress = True
     ServerCallInProgressLogger(sFuncName, True, False)
+    Try
 
     '===================================================================================================
     'The maximum allowed string size per server command is 8000
@@ -473,8 +480,10 @@ Public Class PVManager
       Application.DoEvents()
     End While
 
-    __ServerCallInProgress = False
-    ServerCallInProgressLogger(sFuncName, False, False)
+    Finally
+      __ServerCallInProgress = False
+      ServerCallInProgressLogger(sFuncName, False, False)
+    End Try
     Return _ChangePVRecordResult
 
   End Function
@@ -539,6 +548,7 @@ Public Class PVManager
 
     __ServerCallInProgress = True
     ServerCallInProgressLogger(sFuncName, True, False)
+    Try
     _SCB.Caching = MySocketCallBack.CACHING_MODE.CACHE_RECORDS
     _SCB.ResetRecords()
     _SCB.SuppressStatus = True
@@ -556,8 +566,10 @@ Public Class PVManager
       Application.DoEvents()
     End While
 
-    __ServerCallInProgress = False
-    ServerCallInProgressLogger(sFuncName, False, False)
+    Finally
+      __ServerCallInProgress = False
+      ServerCallInProgressLogger(sFuncName, False, False)
+    End Try
     Return _DeletePVrecordResult
   End Function
   Private Shared Sub ProcessDeletePVRecord(ByVal sender As Object,
