@@ -923,15 +923,13 @@ Public Class PayVoucherInfo
         End Function
 
         ''' <summary>
-        ''' Only District and FiscalYear are compared, returning -1 when both match and 0 otherwise.
+        ''' Only District and then FiscalYear are compared, so equal keys return 0.
         ''' </summary>
         Public Function CompareTo(ByVal other As PVSearchParms) As Integer Implements System.IComparable(Of PVSearchParms).CompareTo
 
-            If Me.District = other.District And Me.FiscalYear = other.FiscalYear Then
-                Return -1
-            Else
-                Return 0
-            End If
+            Dim intResult As Integer = String.CompareOrdinal(Me.District, other.District)
+            If intResult = 0 Then intResult = String.CompareOrdinal(Me.FiscalYear, other.FiscalYear)
+            Return intResult
 
         End Function
     End Structure
