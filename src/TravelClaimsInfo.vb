@@ -109,13 +109,9 @@ Public Class TravelClaimsInfo
 
       Public Function CompareTo(ByVal other As PVSearchParms) As Integer Implements IComparable(Of PVSearchParms).CompareTo
          'verify dist and FY
-         If Me.District = other.District And Me.FiscalYear = other.FiscalYear Then
-            'everything is equal
-            Return -1
-         Else
-            'something is different
-            Return 0
-         End If
+         Dim intResult As Integer = String.CompareOrdinal(Me.District, other.District)
+         If intResult = 0 Then intResult = String.CompareOrdinal(Me.FiscalYear, other.FiscalYear)
+         Return intResult
 
       End Function
 
