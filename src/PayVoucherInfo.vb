@@ -826,7 +826,7 @@ Public Class PayVoucherInfo
 
                     ' After loading, the first warrant is selected and the extra info is refreshed
                     ' with it.
-                    _PVData(TELTANOREnumerations.DATA_FORM_MODE.dfmSelect, Nothing).qcbWarrantNo.SelectedIndex = 0
+                    If _PVData(TELTANOREnumerations.DATA_FORM_MODE.dfmSelect, Nothing).qcbWarrantNo.Items.Count > 0 Then _PVData(TELTANOREnumerations.DATA_FORM_MODE.dfmSelect, Nothing).qcbWarrantNo.SelectedIndex = 0
                     _PVData(TELTANOREnumerations.DATA_FORM_MODE.dfmSelect, Nothing).DisplayExtraInfo("not supplied", _PVData(TELTANOREnumerations.DATA_FORM_MODE.dfmSelect, Nothing).qcbWarrantNo.Text, "not supplied", "not supplied")
 
                 End If
