@@ -825,7 +825,7 @@ Public Class TravelClaimsInfo
 
             ' Selecting the first warrant after the loop shows its details. The call before the
             ' loop shows the cleared combo's text.
-            TCForm.qcbWarrantNo.SelectedIndex = 0
+            If TCForm.qcbWarrantNo.Items.Count > 0 Then TCForm.qcbWarrantNo.SelectedIndex = 0
             TCForm.DisplayExtraInfo("not supplied", TCForm.qcbWarrantNo.Text, "not supplied", "not supplied")
 
          End If
