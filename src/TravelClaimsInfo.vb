@@ -427,10 +427,11 @@ Public Class TravelClaimsInfo
             Dim SearchResults() As String = _SCB.Records
             _RecordCount = 0
 
-            ' An empty reply returns before AddDataToGrid is called, so the previous search
-            ' table stays in SearchDataAsDataset.
+            ' An empty reply rebuilds the grid from _SearchData as Search left it, so the
+            ' previous search's table does not stay in SearchDataAsDataset.
             If SearchResults(LBound(SearchResults)) Is Nothing Then
                _mainForm.DisplayStatus("No records found", "", False, False)
+               AddDataToGrid()
                _IsProcessing = False
                UpdateSearchStatus()
                Exit Sub
