@@ -202,6 +202,11 @@ Public Class PVTests
                                   End Function)
         Assert.Equal(before.Count, rows)
         Assert.Contains("000102", Search("000102", "000102"))
+
+        ' A voucher with a detail line that failed to parse is not sent, and the server is free again for the next call.
+        Dim unparsed As New CybeLia.PVManager.PVRecord With {.DetailRecords = New CybeLia.PVManager.PVDetailRecord() {Nothing}}
+        Assert.ThrowsAny(Of Exception)(Sub() AppHarness.Run(Sub() CybeLia.PVManager.AddPVRecord(unparsed, Space(1), False)))
+        Assert.False(CybeLia.EntryPoint.__ServerCallInProgress, "the server stays busy")
     End Sub
 
     ''' <summary>Add From fills a new voucher from the selected one: saved, it gets a new number and the same lines.</summary>
