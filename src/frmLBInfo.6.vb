@@ -210,8 +210,9 @@ Partial Public Class frmLBInfo
             sbLine.Append(strSpaceString)
             sbLine.Append(strVendorName(0))
             ' The remit column starts at 48, which is the 8-space indent plus a 40-char vendor
-            ' column. A vendor line over 40 chars throws and empties the header.
-            intNumSpaces = 40 - strVendorName(0).Length
+            ' column. A vendor line over 40 chars gets no padding, so the remit line follows it
+            ' directly.
+            intNumSpaces = Math.Max(0, 40 - strVendorName(0).Length)
             strSpaceString = Space(intNumSpaces)
             sbLine.Append(strSpaceString)
             sbLine.Append(strRemitAddress(0))
@@ -230,7 +231,7 @@ Partial Public Class frmLBInfo
             'Add the remit address if there is one
             If strRemitAddress.GetUpperBound(0) >= 1 Then
                 If strVendorName.GetUpperBound(0) >= 1 Then
-                    intNumSpaces = 40 - strVendorName(1).Length
+                    intNumSpaces = Math.Max(0, 40 - strVendorName(1).Length)
                 Else
                     ' With no vendor line on this row, 48 spaces keep the remit line in the same
                     ' column as the rows above.
@@ -251,7 +252,7 @@ Partial Public Class frmLBInfo
 
             If strRemitAddress.GetUpperBound(0) >= 2 Then
                 If strVendorName.GetUpperBound(0) >= 2 Then
-                    intNumSpaces = 40 - strVendorName(2).Length
+                    intNumSpaces = Math.Max(0, 40 - strVendorName(2).Length)
                 Else
                     intNumSpaces = 48
                 End If
@@ -270,7 +271,7 @@ Partial Public Class frmLBInfo
 
             If strRemitAddress.GetUpperBound(0) >= 3 Then
                 If strVendorName.GetUpperBound(0) >= 3 Then
-                    intNumSpaces = 40 - strVendorName(3).Length
+                    intNumSpaces = Math.Max(0, 40 - strVendorName(3).Length)
                 Else
                     intNumSpaces = 48
                 End If
@@ -289,7 +290,7 @@ Partial Public Class frmLBInfo
 
             If strRemitAddress.GetUpperBound(0) >= 4 Then
                 If strVendorName.GetUpperBound(0) >= 4 Then
-                    intNumSpaces = 40 - strVendorName(4).Length
+                    intNumSpaces = Math.Max(0, 40 - strVendorName(4).Length)
                 Else
                     intNumSpaces = 48
                 End If
