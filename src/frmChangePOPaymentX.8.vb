@@ -848,6 +848,7 @@ Partial Public Class frmChangePOPaymentX
     Private Sub frmChangePOPaymentX_FormClosing(ByVal sender As Object, ByVal e As FormClosingEventArgs) Handles Me.FormClosing
         ' Unsaved entries are confirmed unless a save is closing the form.
         If IsDirty AndAlso Not _FormClosing AndAlso Mode <> DATA_FORM_MODE.VIEW_RECORD_MODE AndAlso Not ConfirmClose("PO Payment (PO)") Then
+            _SkipValidation = False
             e.Cancel = True
             Exit Sub
         End If
