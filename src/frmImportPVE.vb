@@ -637,6 +637,7 @@ ExitFunction:
                 colErrors.Add(ve)
             Next
         Catch ex As Exception
+            mpGood = False
         End Try
         Return mpGood
     End Function
