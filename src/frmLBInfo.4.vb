@@ -284,12 +284,13 @@ Partial Public Class frmLBInfo
                 ' nothing after it.
                 canBeChanged = False
 
-            ElseIf CInt(_LBData._SearchData(dataPVindex).BatchNumber) > 8999 And _
+            ElseIf Not String.IsNullOrEmpty(_LBData._SearchData(dataPVindex).BatchNumber.Trim) AndAlso CInt(_LBData._SearchData(dataPVindex).BatchNumber) > 8999 And _
             _BCUPDTUserSec.super_user_flag <> "Y" Then
 
                 ' Batch numbers of 9000 and above need super_user_flag "Y". For example, "9000" is
-                ' blocked and "8999" passes. A non-numeric BatchNumber makes CInt throw, and the
-                ' Catch below then disables the delete button.
+                ' blocked and "8999" passes. A blank BatchNumber skips this check; any other
+                ' non-numeric one makes CInt throw, and the Catch below then disables the delete
+                ' button.
                 canBeChanged = False
                 nReason = "You do not have permission to delete from batch " + _LBData._SearchData(dataPVindex).BatchNumber
             Else
