@@ -231,11 +231,16 @@ Partial Public Class frmPCL020Info
             _frmChangePCL020.DisplayData(True)
 
             Try
-                ' The flag is set before ShowForm and stays set even if ShowForm throws.
+                ' The flag is set before ShowForm. If ShowForm throws, it stays set only while the
+                ' dialog is visible, and the error is shown in the status line.
                 _ChangeFormShowing = True
                 _frmChangePCL020.ShowForm(Me)
             Catch exp1 As InvalidOperationException
+                _ChangeFormShowing = _frmChangePCL020.Visible
+                DisplayStatus(exp1.Message)
             Catch ex1 As Exception
+                _ChangeFormShowing = _frmChangePCL020.Visible
+                DisplayStatus(ex1.Message)
             End Try
 
         Catch ex As Exception
