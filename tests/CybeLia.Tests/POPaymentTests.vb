@@ -129,13 +129,25 @@ Public Class POPaymentTests
             PayablesTests.Pump(600)
             chg = PayablesTests.OpenForm(Of frmChangePOPaymentX)()
             Assert.Equal("$100.00", AppHarness.Run(Function() chg.qtbPayment.Text))
+            ' Closing with the change unsaved asks first; No keeps the form open, and Save and Stay saves it.
+            AppHarness.ClearMessages()
+            AppHarness.Answers.Enqueue(DialogResult.No)
             AppHarness.Run(Sub()
                                chg.qtbPayment.Text = "150.00"
                                chg.qtbLiquidate.Text = "150.00"
-                               chg.tsbSaveAllAndReturn.PerformClick()
+                               chg.Close()
                            End Sub)
+            Assert.Contains("have not been saved", AppHarness.LastMessage())
+            AppHarness.Run(Sub() chg.tsbSaveandStay.PerformClick())
             PayablesTests.Pump(1000)
             Assert.Equal({Tuple.Create("0001", 150.0)}, ServerPayments("000778").ToArray)
+            ' An edit after that save is unsaved again: closing asks again, and Yes drops it.
+            AppHarness.ClearMessages()
+            AppHarness.Run(Sub()
+                               chg.qtbDescription.Text = "J4 NOT KEPT"
+                               chg.Close()
+                           End Sub)
+            Assert.Contains("have not been saved", AppHarness.LastMessage())
             CloseForms()
 
             ' Reopened, the PO shows the changed payment; then it is deleted.
