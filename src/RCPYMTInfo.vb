@@ -1311,11 +1311,11 @@ Public Class RCPYMTInfo
         System.Console.WriteLine("Search")
         Dim strSearchString As String = " "
         Dim FullCallText As String = "RevCashInfo.Search GLD.AP.GENERAL." & strCommand & "." & strOption & ".00"
-        ' __ServerCallInProgress allows one server call at a time. With DontWaitForServer set, the
-        ' request is dropped; otherwise the message loop runs until the other call clears the
-        ' flag.
+        ' __ServerCallInProgress allows one server call at a time. With DontWaitForServer set, or
+        ' when this instance's own call is the one running, the request is dropped; otherwise the
+        ' message loop runs until the other call clears the flag.
         If __ServerCallInProgress Then
-            If DontWaitForServer Then
+            If DontWaitForServer OrElse _IsSearching OrElse _IsProcessing OrElse _IsUpdating OrElse _IsDeleting Then
                 Exit Sub
             End If
             ServerCallInProgressLogger(FullCallText & " waiting for an in-progress server call to complete", False, True)
@@ -1599,7 +1599,7 @@ Public Class RCPYMTInfo
         Const FullCallText As String = "RevCashInfo.DeleteRC GLD.AP.GENERAL." & C_CMD_RC & "." & C_OPTION_DELETE & ".00"
         If __ServerCallInProgress Then
 
-            If DontWaitForServer Then
+            If DontWaitForServer OrElse _IsSearching OrElse _IsProcessing OrElse _IsUpdating OrElse _IsDeleting Then
                 Return False
             End If
             ServerCallInProgressLogger(FullCallText & " waiting for an in-progress server call to complete", False, True)
