@@ -73,6 +73,9 @@ Public Class VendorInfo
     Protected Friend Sub Search(strMsg As String, strCommand As String, strOption As String)
 
         Dim strCallType As String = "VendorInfo.Search GLD.GLD.GENERAL." & strCommand & "." & strOption & ".00 " & strMsg
+        ' A search started while this instance's own call waits returns at once, before the Try,
+        ' whose Finally would clear that call's flags.
+        If __ServerCallInProgress AndAlso (_IsSearching OrElse _IsProcessing) Then Exit Sub
         Try
             ' Only one server call may run at a time. If DontWaitForServer is set, return without
             ' sending. Otherwise pump messages until the running call clears the flag; the pumping
@@ -347,7 +350,7 @@ Public Class VendorInfo
 
         Dim strCallType As String = "VendorInfo.SearchAddlAddresses GLD.GLD.GENERAL." & C_CMD_ADDLADDR & "." & C_OPTION_ADDLADDR & ".00"
         If __ServerCallInProgress Then
-            If DontWaitForServer Then
+            If DontWaitForServer OrElse _IsSearching OrElse _IsProcessing Then
                 Exit Sub
             End If
             ServerCallInProgressLogger(strCallType & " waiting for an in-progress server call to complete", False, True)
