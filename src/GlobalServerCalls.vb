@@ -77,11 +77,11 @@ Partial Public NotInheritable Class GlobalServerCalls
 
         Dim spec_str As String = Spec.ToString
         ' __ServerCallInProgress is one plain Boolean shared by every server call in this class,
-        ' so requests are serialized. With DontWaitForServer set, the call gives up at once and
-        ' returns Nothing instead of waiting.
+        ' so requests are serialized. With DontWaitForServer set, or while a call of this class
+        ' waits, the call gives up at once and returns Nothing instead of waiting.
         If __ServerCallInProgress Then
 
-            If DontWaitForServer Then
+            If DontWaitForServer OrElse _IsSearching OrElse _IsProcessing Then
                 Return Nothing
             End If
 
@@ -296,7 +296,7 @@ Partial Public NotInheritable Class GlobalServerCalls
         Dim ProcMsg As String = "GlobalServerCalls.GetResolvedAcctClassFromPseudoCode GLD.GLD.GENERAL.18.03.00"
         If __ServerCallInProgress Then
 
-            If DontWaitForServer Then
+            If DontWaitForServer OrElse _IsSearching OrElse _IsProcessing Then
                 Return Nothing
             End If
 
@@ -395,7 +395,7 @@ Partial Public NotInheritable Class GlobalServerCalls
         Dim ProcMsg As String = "GlobalServerCalls.GetDefaultReconObject GLD.AP.GENERAL.10.04.00"
         If __ServerCallInProgress Then
 
-            If DontWaitForServer Then
+            If DontWaitForServer OrElse _IsSearching OrElse _IsProcessing Then
                 Return Nothing
             End If
 
@@ -682,7 +682,7 @@ Partial Public NotInheritable Class GlobalServerCalls
         If __ServerCallInProgress Then
 
             ' The static flag is cleared on this early return, so a later call asks the server.
-            If DontWaitForServer Then
+            If DontWaitForServer OrElse _IsSearching OrElse _IsProcessing Then
                 alreadyRetrieved = False
                 Return 0.0
             End If
@@ -787,7 +787,7 @@ Partial Public NotInheritable Class GlobalServerCalls
         Dim ProcMsg As String = "GlobalServerCalls.GetGoDupInvCheck GLD.GLD.GENERAL.09.04.00"
         If __ServerCallInProgress Then
 
-            If DontWaitForServer Then
+            If DontWaitForServer OrElse _IsSearching OrElse _IsProcessing Then
                 Return False
             End If
 
