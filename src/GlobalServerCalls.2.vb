@@ -30,7 +30,7 @@ Partial Public NotInheritable Class GlobalServerCalls
         ' until it finishes. DoEvents lets that call's socket events run on this thread.
         If __ServerCallInProgress Then
             ' If already waiting for system response, exit
-            If DontWaitForServer Then
+            If DontWaitForServer OrElse _IsSearching OrElse _IsProcessing Then
 
                 Return Nothing
             Else
@@ -141,7 +141,7 @@ Partial Public NotInheritable Class GlobalServerCalls
 
         If __ServerCallInProgress Then
             ' If already waiting for system response, exit
-            If DontWaitForServer Then
+            If DontWaitForServer OrElse _IsSearching OrElse _IsProcessing Then
 
                 ' Nothing in a Double function comes back as 0, so callers cannot tell "busy" from
                 ' a zero rate.
@@ -254,7 +254,7 @@ Partial Public NotInheritable Class GlobalServerCalls
 
         If __ServerCallInProgress Then
             ' If already waiting for system response, exit
-            If DontWaitForServer Then
+            If DontWaitForServer OrElse _IsSearching OrElse _IsProcessing Then
                 Return Nothing
             Else
                 ServerCallInProgressLogger(METHOD_NAME & " waiting for an in-progress server call to complete", False, True)
@@ -340,7 +340,7 @@ Partial Public NotInheritable Class GlobalServerCalls
 
         If __ServerCallInProgress Then
             ' If already waiting for system response, exit
-            If DontWaitForServer Then
+            If DontWaitForServer OrElse _IsSearching OrElse _IsProcessing Then
 
                 Return Nothing
             Else
@@ -445,7 +445,7 @@ Partial Public NotInheritable Class GlobalServerCalls
 
         If __ServerCallInProgress Then
             ' If already waiting for system response, exit
-            If DontWaitForServer Then
+            If DontWaitForServer OrElse _IsSearching OrElse _IsProcessing Then
 
                 Return Nothing
             Else
