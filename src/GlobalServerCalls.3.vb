@@ -128,9 +128,9 @@ Partial Public NotInheritable Class GlobalServerCalls
             Dim Env_adjusted As String = Spec.ToString()      'adjust pkey for Testing/Production
 
             ' Application.DoEvents keeps the form responsive while waiting. A second call started
-            ' from the UI sees this flag and waits here too.
+            ' from the UI while a call of this class waits returns Nothing at once.
             If __ServerCallInProgress = True Then
-                If DontWaitForServer Then Return Nothing
+                If DontWaitForServer OrElse _IsSearching OrElse _IsProcessing Then Return Nothing
                 ServerCallInProgressLogger(MSG_FUNCTION_INFO_PART & " waiting for an in-progress server call to complete", False, True)
                 While __ServerCallInProgress = True
                     Application.DoEvents()
@@ -243,7 +243,7 @@ Partial Public NotInheritable Class GlobalServerCalls
         Const MSG_FUNCTION_INFO_PART As String = "GlobalServerCalls.GetBatchRecord GLD.AP.GENERAL.02.01.00"
 
         If __ServerCallInProgress = True Then
-            If DontWaitForServer Then Return Nothing
+            If DontWaitForServer OrElse _IsSearching OrElse _IsProcessing Then Return Nothing
             ServerCallInProgressLogger(MSG_FUNCTION_INFO_PART & " waiting for an in-progress server call to complete", False, True)
             While __ServerCallInProgress = True
                 Application.DoEvents()
@@ -344,7 +344,7 @@ ByVal ServerReqStatus As TELTANORSystem.TELTANORNetBase.TELTANORSocketProxy.Serv
         Const MSG_FUNCTION_INFO_PART As String = "GlobalServerCalls.GetOpenBatches GLD.AP.GENERAL.02.10.00"
 
         If __ServerCallInProgress = True Then
-            If DontWaitForServer Then Return Nothing
+            If DontWaitForServer OrElse _IsSearching OrElse _IsProcessing Then Return Nothing
             ServerCallInProgressLogger(MSG_FUNCTION_INFO_PART & " waiting for an in-progress server call to complete", False, True)
             While __ServerCallInProgress = True
                 Application.DoEvents()
@@ -464,7 +464,7 @@ ByVal ServerReqStatus As TELTANORSystem.TELTANORNetBase.TELTANORSocketProxy.Serv
         Const MSG_FUNCTION_INFO_PART As String = "GlobalServerCalls.GetXBatches GLD.AP.GENERAL.02.05.00"
 
         If __ServerCallInProgress = True Then
-            If DontWaitForServer Then Return Nothing
+            If DontWaitForServer OrElse _IsSearching OrElse _IsProcessing Then Return Nothing
             ServerCallInProgressLogger(MSG_FUNCTION_INFO_PART & " waiting for an in-progress server call to complete", False, True)
             While __ServerCallInProgress = True
                 Application.DoEvents()
@@ -587,7 +587,7 @@ ByVal ServerReqStatus As TELTANORSystem.TELTANORNetBase.TELTANORSocketProxy.Serv
         Const MSG_FUNCTION_INFO_PART As String = "GlobalServerCalls.APPTCDUpdate GLD.AP.GENERAL.14.02.00"
 
         If __ServerCallInProgress = True Then
-            If DontWaitForServer Then Return Nothing
+            If DontWaitForServer OrElse _IsSearching OrElse _IsProcessing Then Return Nothing
             ServerCallInProgressLogger(MSG_FUNCTION_INFO_PART & " waiting for an in-progress server call to complete", False, True)
             While __ServerCallInProgress = True
                 Application.DoEvents()
