@@ -68,11 +68,11 @@ Partial Public NotInheritable Class GlobalServerCalls
 		Dim _
 		 CallerIdentification As String = "GlobalServerCalls.CheckDuplicateInvoice" _
 		  & " GLD.AP.GENERAL.10.02.00"
-		' Only one server call may use EntryPoint._SCB at a time. With DontWaitForServer the call
-		' gives up at once; otherwise DoEvents keeps the UI and socket callbacks running while it
-		' waits, which can re-enter other code.
+		' Only one server call may use EntryPoint._SCB at a time. With DontWaitForServer, or while a
+		' call of this class waits, the call gives up at once; otherwise DoEvents keeps the UI and
+		' socket callbacks running while it waits, which can re-enter other code.
 		If EntryPoint.__ServerCallInProgress Then
-			If DontWaitForServer Then
+			If DontWaitForServer OrElse _IsSearching OrElse _IsProcessing Then
 				Return Nothing
 			Else
 				ServerCallInProgressLogger(CallerIdentification & " waiting for an in-progress server call to complete",
@@ -167,7 +167,7 @@ Partial Public NotInheritable Class GlobalServerCalls
 		 CallerIdentification As String = "GlobalServerCalls.GetVendorRecord" _
 		  & " GLD.GLD.GENERAL.50.21.00"
 		If EntryPoint.__ServerCallInProgress Then
-			If DontWaitForServer Then
+			If DontWaitForServer OrElse _IsSearching OrElse _IsProcessing Then
 				Return Nothing
 			Else
 				ServerCallInProgressLogger(CallerIdentification & " waiting for an in-progress server call to complete",
@@ -404,7 +404,7 @@ Partial Public NotInheritable Class GlobalServerCalls
 		 CallerIdentification As String =
 		  "GlobalServerCalls.GetVendorHoldMessageInfo" & " GLD.GLD.GENERAL.52.11.00"
 		If EntryPoint.__ServerCallInProgress Then
-			If DontWaitForServer Then
+			If DontWaitForServer OrElse _IsSearching OrElse _IsProcessing Then
 				Return Nothing
 			Else
 				ServerCallInProgressLogger(CallerIdentification & " waiting for an in-progress server call to complete",
@@ -492,7 +492,7 @@ Partial Public NotInheritable Class GlobalServerCalls
 		 CallerIdentification As String = "GlobalServerCalls.GetVendorAddtlAddressRecords" _
 		  & " GLD.GLD.GENERAL.50.04.00"
 		If EntryPoint.__ServerCallInProgress Then
-			If DontWaitForServer Then
+			If DontWaitForServer OrElse _IsSearching OrElse _IsProcessing Then
 				Return Nothing
 			Else
 				ServerCallInProgressLogger(CallerIdentification & " waiting for an in-progress server call to complete",
@@ -633,7 +633,7 @@ Partial Public NotInheritable Class GlobalServerCalls
 		 CallerIdentification As String = "GlobalServerCalls.GetSoftwareDate" _
 		  & " GLD.GLD.GENERAL.36.01.00"
 		If EntryPoint.__ServerCallInProgress Then
-			If DontWaitForServer Then
+			If DontWaitForServer OrElse _IsSearching OrElse _IsProcessing Then
 				' Nothing converts to the default Date here, and nothing is cached for FY.
 				Return Nothing
 			Else
