@@ -57,14 +57,15 @@ Partial Public NotInheritable Class GlobalServerCalls
     End Sub
 
     ''' <summary>
-    ''' Returns Nothing only when another call is in progress and DontWaitForServer is set.
+    ''' Returns Nothing only when another call is in progress and DontWaitForServer is set, or when
+    ''' that call is one of this class's own, still waiting.
     ''' Otherwise it returns a dictionary, which is empty when there are no records, on an error or
     ''' on a timeout.
     ''' </summary>
     Public Shared Function GetGLDSYSDistrictsDictionary(ByRef SearchSocket As TELTANORSocketProxy) As Dictionary(Of String, GlobalServerCalls.GLDSYSDistrict)
         Dim APPLY_MODE_CMDID As String = "GlobalServerCalls.GetGLDSYSDistrictsDictionary GLD.WARR.GENERAL.10.05.00"
         If __ServerCallInProgress = True Then
-            If DontWaitForServer Then
+            If DontWaitForServer OrElse _IsSearching OrElse _IsProcessing Then
                 Return Nothing
             Else
                 ServerCallInProgressLogger(APPLY_MODE_CMDID & " waiting for an in-progress server call to complete", False, True)
@@ -164,7 +165,7 @@ Partial Public NotInheritable Class GlobalServerCalls
     Public Shared Function GetProgramOption(ByVal Dino As String, ByVal strProgramOpt As String) As PROGRAM_OPTION
         Dim CMDID_GET_PROGRAM_OPTION As String = "GlobalServerCalls.GetProgramOption GLD.GLD.GENERAL.09.04.00"
         If __ServerCallInProgress Then
-            If DontWaitForServer Then Return Nothing
+            If DontWaitForServer OrElse _IsSearching OrElse _IsProcessing Then Return Nothing
             ServerCallInProgressLogger(CMDID_GET_PROGRAM_OPTION & " waiting for an in-progress server call to complete", False, True)
             While __ServerCallInProgress
                 Application.DoEvents()
@@ -219,8 +220,10 @@ Partial Public NotInheritable Class GlobalServerCalls
 
     Friend Shared Function GetPOQuickViewData(SearchSocket As TELTANORSocketProxy, PONumber As String, POSelectedDist As String, _
                                               POSelectedFY As String, REQNumber As String, ByRef msgOut As String) As String
-        ' This first waits for any handler still processing, then for the shared call-in-progress
+        ' A call made while another call of this class is waiting returns Nothing at once. Otherwise
+        ' this first waits for any handler still processing, then for the shared call-in-progress
         ' flag.
+        If __ServerCallInProgress AndAlso (_IsSearching OrElse _IsProcessing) Then Return Nothing
         While _IsProcessing = True
             Application.DoEvents()
         End While
