@@ -5,13 +5,17 @@
 ''' </summary>
 Public Class RCTests
 
-    ''' <summary>Node RC, number range lo..hi, Retrieve; "number/type" of each row listed.</summary>
-    Private Shared Function Search(ByVal lo As String, ByVal hi As String) As List(Of String)
+    ''' <summary>
+    ''' Node RC, number range lo..hi, Retrieve; "number/type" of each row listed. With <paramref name="twice"/> the user
+    ''' retrieves again before the first search has its answer.
+    ''' </summary>
+    Private Shared Function Search(ByVal lo As String, ByVal hi As String, Optional ByVal twice As Boolean = False) As List(Of String)
         Dim f = AppHarness.MainForm()
         LBTests.SelectNode("RC")
         Return AppHarness.Run(Function()
                                   f.ucRevCashPayments.TNXLoNumber.Text = lo
                                   f.ucRevCashPayments.TNXHiNumber.Text = hi
+                                  If twice Then f.BeginInvoke(New Action(Sub() f.tsmRetrieveData.PerformClick()))
                                   f.tsmRetrieveData.PerformClick()
                                   Return f.ucRevCashPaymentsResults.qgResults.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("colItemNo").Value) & "/" & CStr(r.Cells("colTransType").Value)).ToList
                               End Function)
@@ -108,7 +112,7 @@ Public Class RCTests
 
     <Fact>
     Public Sub OpeningAPayment_ShowsItsVendorAndLines()
-        Assert.Equal({"000601/ "}, Search("000601", "000601").ToArray)
+        Assert.Equal({"000601/ "}, Search("000601", "000601", twice:=True).ToArray)
         Dim frm = OpenFirstResult()
         Dim shown As String = AppHarness.Run(Function()
                                                  Dim text As String = frm.qtbTNXNo.Text & "|" & frm.qtbDescription.Text & "|" & frm.qgPV.RowCount
