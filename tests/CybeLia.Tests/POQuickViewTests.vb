@@ -27,9 +27,10 @@ Public Class POQuickViewTests
 
     ''' <summary>
     ''' Clicks the results' Quick View menu for <paramref name="po"/> and returns the text of the quick view window
-    ''' (closed at once), or Nothing when no window came up.
+    ''' (closed at once), or Nothing when no window came up. With <paramref name="twice"/> the user clicks Quick View
+    ''' again before the first has its answer.
     ''' </summary>
-    Friend Shared Function QuickViewText(ByVal po As String) As String
+    Friend Shared Function QuickViewText(ByVal po As String, Optional ByVal twice As Boolean = False) As String
         Dim f = MainFormWithTree()
         Dim shown As String = Nothing
         AppHarness.DialogHandler = Function(dlg As Form)
@@ -42,6 +43,7 @@ Public Class POQuickViewTests
         Try
             AppHarness.Run(Sub()
                                SelectPO(f, po, po, po)
+                               If twice Then f.BeginInvoke(New Action(Sub() f.ucPurchaseOrderResults.mnuPOQuickView.PerformClick()))
                                f.ucPurchaseOrderResults.mnuPOQuickView.PerformClick()
                            End Sub)
         Finally
@@ -52,7 +54,7 @@ Public Class POQuickViewTests
 
     <Fact>
     Public Sub QuickViewShowsEachPOsOwnData()
-        Dim first As String = QuickViewText("000501")
+        Dim first As String = QuickViewText("000501", twice:=True)
         Dim second As String = QuickViewText("000502")
         Console.WriteLine(first)
         Console.WriteLine(second)
