@@ -81,10 +81,10 @@ Partial Public NotInheritable Class GlobalServerCalls
         Dim methodName = "GlobalServerCalls.CheckOdometer GLD.GLD.GENERAL.11.15.00"
 
         ' Calls are serialized through __ServerCallInProgress because all of them share
-        ' _IsProcessing and the single EntryPoint._SCB callback. With DontWaitForServer set, a
-        ' busy client gets Nothing instead of waiting.
+        ' _IsProcessing and the single EntryPoint._SCB callback. With DontWaitForServer set, or
+        ' while a call of this class waits, a busy client gets Nothing instead of waiting.
         If __ServerCallInProgress = True Then
-            If DontWaitForServer = True Then
+            If DontWaitForServer = True OrElse _IsSearching OrElse _IsProcessing Then
 
                 Return Nothing
             Else
@@ -196,7 +196,7 @@ Partial Public NotInheritable Class GlobalServerCalls
         Dim methodName = "GlobalServerCalls.CheckAutonumberAllowed GLD.GLD.GENERAL.09.04.00"
 
         If __ServerCallInProgress = True Then
-            If DontWaitForServer = True Then
+            If DontWaitForServer = True OrElse _IsSearching OrElse _IsProcessing Then
 
                 Return Nothing
             Else
@@ -331,7 +331,7 @@ Partial Public NotInheritable Class GlobalServerCalls
         Dim methodName = "GlobalServerCalls.PerformBudgetCheck GLD.GLD.GENERAL.32.03.03"
 
         If __ServerCallInProgress = True Then
-            If DontWaitForServer = True Then
+            If DontWaitForServer = True OrElse _IsSearching OrElse _IsProcessing Then
 
                 Return Nothing
             Else
@@ -552,7 +552,7 @@ Partial Public NotInheritable Class GlobalServerCalls
         Dim methodName = "GlobalServerCalls.CheckTNXDoesNotExist GLD.AP.GENERAL.10.09.00"
 
         If __ServerCallInProgress = True Then
-            If DontWaitForServer = True Then
+            If DontWaitForServer = True OrElse _IsSearching OrElse _IsProcessing Then
 
                 ' When busy and not waiting, this returns False with InfoOut left unchanged.
                 Return False
@@ -746,7 +746,7 @@ Partial Public NotInheritable Class GlobalServerCalls
         Dim methodName = "GlobalServerCalls.CallForDistrictRecord GLD.GLD.GENERAL.04.06.00"
 
         If __ServerCallInProgress = True Then
-            If DontWaitForServer = True Then
+            If DontWaitForServer = True OrElse _IsSearching OrElse _IsProcessing Then
 
                 ' When busy and not waiting, this returns Nothing rather than an empty record.
                 Return Nothing
