@@ -472,11 +472,11 @@ Partial Public NotInheritable Class GlobalServerCalls
             Next
 
             Dim callName As String = "GlobalServerCalls.GetBalance GLD.AP.GENERAL.10.08.01"
-            ' Only one server call may run at a time. With DontWaitForServer set, the call gives
-            ' up at once and returns Nothing. Otherwise it pumps Windows messages until the
-            ' running call clears the flag.
+            ' Only one server call may run at a time. With DontWaitForServer set, or while a call
+            ' of this class waits, the call gives up at once and returns Nothing. Otherwise it pumps
+            ' Windows messages until the running call clears the flag.
             If EntryPoint.__ServerCallInProgress Then
-                If modGlobal.DontWaitForServer Then
+                If modGlobal.DontWaitForServer OrElse _IsSearching OrElse _IsProcessing Then
                     Return Nothing
                 End If
                 modGlobal.ServerCallInProgressLogger(callName & " waiting for an in-progress server call to complete", False, True)
