@@ -860,18 +860,14 @@ S1:
         End Function
 
         ''' <summary>
-        ''' Only district and fiscal year are looked at. A match returns -1 and anything else
-        ''' returns 0.
+        ''' Only district and then fiscal year are looked at, so equal keys return 0.
         ''' </summary>
         Public Function CompareTo(ByVal other As PVSearchParms) As Integer Implements IComparable(Of PVSearchParms).CompareTo
 
             ' don't need to compare everything, just some key fields
-            If Me.District = other.District And _
-                Me.FiscalYear = other.FiscalYear Then
-                Return -1
-            Else
-                Return 0
-            End If
+            Dim intResult As Integer = String.CompareOrdinal(Me.District, other.District)
+            If intResult = 0 Then intResult = String.CompareOrdinal(Me.FiscalYear, other.FiscalYear)
+            Return intResult
         End Function
 
     End Structure
