@@ -76,8 +76,8 @@ Public Class CreditMemosInfo
     End Property
 
     ''' <summary>
-    ''' The Static flag makes the server lookup happen once per process. A failed lookup stores
-    ''' Nothing and is never retried.
+    ''' The Static flag makes the server lookup happen once per process. A failed lookup returns
+    ''' Nothing and a later call asks again.
     ''' </summary>
     Public Shared Function GetBatchEnvironment() As GlobalServerCalls.BatchEnvironment
         Static batchEnvironmentLoaded As Boolean = False
@@ -85,10 +85,10 @@ Public Class CreditMemosInfo
             Try
                 _batchEnvironment = GlobalServerCalls.GetBatchEnvironments(_MySocketProxy, _
                     New GlobalServerCalls.GetBatchEnvironmentParms(TELTANORSystem.TELTANORNetBase.TELTANORClass.UserDiNo, TELTANORSystem.TELTANORNetBase.TELTANORClass.UserYear, False))(0)
+                batchEnvironmentLoaded = True
             Catch ex As Exception
                 _batchEnvironment = Nothing
             End Try
-            batchEnvironmentLoaded = True
         End If
 
         Return _batchEnvironment
