@@ -168,10 +168,10 @@ Public Class PayVoucherInfo
         End If
 
         ' Only one server call runs at a time. If one is in progress and DontWaitForServer is
-        ' False, this spins on DoEvents until it clears. Otherwise it returns without sending
-        ' anything.
+        ' False, this spins on DoEvents until it clears. Otherwise, or when this instance's own
+        ' search is the one running, it returns without sending anything.
         If __ServerCallInProgress Then
-            If DontWaitForServer = False Then
+            If DontWaitForServer = False AndAlso Not _IsSearching AndAlso Not _IsProcessing Then
                 ServerCallInProgressLogger(ApName & " waiting for an in-progress server call to complete", False, True)
                 Do
                     Application.DoEvents()
