@@ -252,11 +252,11 @@ Public Class LiabilitesInfo
         Dim _strParms As String = " "
         Dim strAPPCD As String = "LiabilitesInfo.Search GLD.AP.GENERAL." & strCommand & "." & strOption & ".00"
 
-        ' Only one server call runs at a time. With DontWaitForServer set, a second caller returns
-        ' without sending anything. Otherwise it pumps messages until the running call clears the
-        ' flag.
+        ' Only one server call runs at a time. With DontWaitForServer set, or when this instance's
+        ' own request is the one running, a second caller returns without sending anything.
+        ' Otherwise it pumps messages until the running call clears the flag.
         If __ServerCallInProgress Then
-            If DontWaitForServer Then Exit Sub
+            If DontWaitForServer OrElse _IsSearching OrElse _IsProcessing Then Exit Sub
             ServerCallInProgressLogger(strAPPCD & " waiting for an in-progress server call to complete", False, True)
             Do Until __ServerCallInProgress = False
                 Application.DoEvents()
