@@ -46,10 +46,10 @@ Public Class PCL010Manager
         Dim requestText As String = Spec.ToString()
         Dim logTag As String = "frmTCInfo.cmdSaveTCInfo GLD.AP.GENERAL.09.05.00"
         ' Only one server call may run at a time across the program. When DontWaitForServer is
-        ' set, a busy server makes this return Nothing at once. Otherwise the loop pumps messages
-        ' until the other call clears the flag.
+        ' set, or this manager's own call is the one running, a busy server makes this return
+        ' Nothing at once. Otherwise the loop pumps messages until the other call clears the flag.
         If EntryPoint.__ServerCallInProgress Then
-            If DontWaitForServer Then
+            If DontWaitForServer OrElse _IsSearching OrElse _IsProcessing Then
                 Return Nothing
             End If
             ServerCallInProgressLogger(logTag & " waiting for an in-progress server call to complete", False, True)
@@ -152,8 +152,9 @@ Public Class PCL010Manager
 #Region "Detail"
     Protected Friend Shared Function GetPayablesDetail(ByRef SearchSocket As TELTANORSocketProxy, ByVal Spec As GetPayablesDetailParms) As PayablesDetail
         Dim logTag As String = "PCL010Manager.GetPayablesDetail GLD.AP.GENERAL.09.01.00"
+        ' As in SearchPayables, a call started while this manager's own call waits returns Nothing.
         If EntryPoint.__ServerCallInProgress Then
-            If DontWaitForServer Then
+            If DontWaitForServer OrElse _IsSearching OrElse _IsProcessing Then
                 Return Nothing
             End If
             ServerCallInProgressLogger(logTag & " waiting for an in-progress server call to complete", False, True)
