@@ -146,10 +146,10 @@ Public Class PVManager
 
     Dim EntryParms As String = Spec.ToString
 
-    'exit if previous server call still in progress
+    'exit if previous server call still in progress, or if this manager's own call is the one running
     Dim sFuncName As String = "PVManager.GetPVRecord GLD.AP.GENERAL.03.01.00"
     If __ServerCallInProgress Then
-      If DontWaitForServer Then
+      If DontWaitForServer OrElse _IsSearching OrElse _IsProcessing Then
         Return Nothing
       Else
         ServerCallInProgressLogger(sFuncName & " waiting for an in-progress server call to complete", False, True)
