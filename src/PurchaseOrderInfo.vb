@@ -185,11 +185,11 @@ Public Class PurchaseOrderInfo
 
         Dim strTemp As String = "PurchaseOrderInfo.SearchPOPayment GLD.AP.GENERAL.07.01.00"
 
-        ' Only one server call runs at a time. With DontWaitForServer set, the call is skipped;
-        ' otherwise DoEvents keeps the UI and server callbacks running until the current call
-        ' clears the flag.
+        ' Only one server call runs at a time. With DontWaitForServer set, or when this instance's
+        ' own call is the one running, the call is skipped; otherwise DoEvents keeps the UI and
+        ' server callbacks running until the current call clears the flag.
         If __ServerCallInProgress Then
-            If DontWaitForServer Then
+            If DontWaitForServer OrElse _IsSearching OrElse _IsProcessing Then
                 Exit Sub
             Else
                 Call ServerCallInProgressLogger(strTemp & " waiting for an in-progress server call to complete", False, True)
@@ -470,7 +470,9 @@ Public Class PurchaseOrderInfo
 
             Dim strTemp As String = "PurchaseOrderInfo.PurchaseOrder GLD.GLPXCM.GENERAL.04.01.00"
             If __ServerCallInProgress Then
-                If DontWaitForServer Then
+                ' A call started while this instance's own call waits is skipped too; waiting for
+                ' it would never end.
+                If DontWaitForServer OrElse _IsSearching OrElse _IsProcessing Then
                     ' A skipped call returns a message, so it is not taken for a successful lookup.
                     ReDim ErrMsg(0)
                     ErrMsg(0) = "A server call is already in progress.  "
