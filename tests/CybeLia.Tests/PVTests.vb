@@ -46,8 +46,11 @@ Public Class PVTests
         Return AppHarness.AnswerFileDialog(f, "Save", _saveAs)
     End Function
 
-    ''' <summary>Selects node PV, sets the number range and searches, as the user does; returns the PV numbers listed.</summary>
-    Private Shared Function Search(ByVal lo As String, ByVal hi As String) As List(Of String)
+    ''' <summary>
+    ''' Selects node PV, sets the number range and searches, as the user does; returns the PV numbers listed. With
+    ''' <paramref name="twice"/> the user clicks Search again before the first search has its answer.
+    ''' </summary>
+    Private Shared Function Search(ByVal lo As String, ByVal hi As String, Optional ByVal twice As Boolean = False) As List(Of String)
         Dim f = AppHarness.MainForm()
         '' The main window may show before its tree is built, and while a start-up server call is still waiting for its answer
         ' (a step run inside that wait would wait for it in turn).
@@ -59,6 +62,7 @@ Public Class PVTests
                                   f.tvMain.SelectedNode = f.tvMain.Nodes.Find("PV", True)(0)
                                   f.ucPayvoucher.PVLoNumber.Text = lo
                                   f.ucPayvoucher.PVHiNumber.Text = hi
+                                  If twice Then f.BeginInvoke(New Action(Sub() f.tsmRetrieveData.PerformClick()))
                                   f.tsmRetrieveData.PerformClick()
                                   Return f.ucPayVoucherResults.qgResults.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("colPVNumber").Value)).ToList
                               End Function)
@@ -133,7 +137,7 @@ Public Class PVTests
                                                  Return no
                                              End Function)
         Assert.Matches("^\d{6}$", newNo)
-        Assert.Equal({newNo}.ToList, Search(newNo, newNo))
+        Assert.Equal({newNo}.ToList, Search(newNo, newNo, twice:=True))
         AppHarness.Run(Sub()
                            Dim frm = Open(newNo)
                            Assert.Equal("J1 OFFICE CHAIRS", frm.qtbDescription.Text.Trim)
