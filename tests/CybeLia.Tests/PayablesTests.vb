@@ -14,12 +14,16 @@ Public Class PayablesTests
         Assert.Equal(key, frmMain.SelectNode)
     End Sub
 
-    ''' <summary>Fills the payables criteria (number range, description) and runs the node's search.</summary>
-    Friend Shared Sub SearchPayables(ByVal f As frmMain, ByVal numberFrom As String, Optional ByVal numberTo As String = "", Optional ByVal description As String = "")
+    ''' <summary>
+    ''' Fills the payables criteria (number range, description) and runs the node's search. With <paramref name="twice"/>
+    ''' the user clicks Search again before the first search has its answer.
+    ''' </summary>
+    Friend Shared Sub SearchPayables(ByVal f As frmMain, ByVal numberFrom As String, Optional ByVal numberTo As String = "", Optional ByVal description As String = "", Optional ByVal twice As Boolean = False)
         AppHarness.Run(Sub()
                            f.pCriteria.Controls.Find("txtEPFrom", True)(0).Text = numberFrom
                            f.pCriteria.Controls.Find("txtEPTo", True)(0).Text = numberTo
                            f.pCriteria.Controls.Find("txtEPDescription", True)(0).Text = description
+                           If twice Then f.BeginInvoke(New Action(Sub() f.tsbSearch.PerformClick()))
                            f.tsbSearch.PerformClick()
                        End Sub)
     End Sub
@@ -126,8 +130,8 @@ Public Class PayablesTests
         Assert.StartsWith("Added Payables No: ", added)
         Dim epNo As String = added.Split(" "c)(3)
 
-        ' A later search finds it.
-        SearchPayables(f, epNo)
+        ' A later search finds it, also when the user clicks Search a second time while the first one waits.
+        SearchPayables(f, epNo, twice:=True)
         Dim rows = ResultRows(f)
         Assert.Single(rows)
         Assert.Equal(epNo, rows(0)(0))
