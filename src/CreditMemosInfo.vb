@@ -76,8 +76,8 @@ Public Class CreditMemosInfo
     End Property
 
     ''' <summary>
-    ''' The Static flag makes the server lookup happen once per process. A failed lookup stores
-    ''' Nothing and is never retried.
+    ''' The Static flag makes the server lookup happen once per process. A failed lookup returns
+    ''' Nothing and a later call asks again.
     ''' </summary>
     Public Shared Function GetBatchEnvironment() As GlobalServerCalls.BatchEnvironment
         Static batchEnvironmentLoaded As Boolean = False
@@ -85,10 +85,10 @@ Public Class CreditMemosInfo
             Try
                 _batchEnvironment = GlobalServerCalls.GetBatchEnvironments(_MySocketProxy, _
                     New GlobalServerCalls.GetBatchEnvironmentParms(TELTANORSystem.TELTANORNetBase.TELTANORClass.UserDiNo, TELTANORSystem.TELTANORNetBase.TELTANORClass.UserYear, False))(0)
+                batchEnvironmentLoaded = True
             Catch ex As Exception
                 _batchEnvironment = Nothing
             End Try
-            batchEnvironmentLoaded = True
         End If
 
         Return _batchEnvironment
@@ -102,6 +102,7 @@ Public Class CreditMemosInfo
         Try
             RemoveHandler _SCB.NotifyReceiveComplete, AddressOf ProcessCMSearch
             RemoveHandler _SCB.NotifyReceiveComplete, AddressOf ProcessCMRecord
+            RemoveHandler _SCB.NotifyProgress, AddressOf ProcessCMSearchProgress
         Catch ex As Exception
         End Try
 
@@ -117,16 +118,19 @@ Public Class CreditMemosInfo
     End Sub
     Protected Friend Sub Search(ByRef SearchSocket As TELTANORSocketProxy, ByVal strCommand As String, ByVal strOption As String)
         Const MODULE_NAME As String = "CreditMemosInfo.Search GLD.AP.GENERAL.06.05.00"
+        Dim ownsServerCall As Boolean = False
+        Dim requestFailed As Boolean = False
 
         Try
 
             Dim strCreditMemoParms As String = " "
 
             ' Only one server call may run at a time across callers sharing
-            ' __ServerCallInProgress. With DontWaitForServer set, the request is dropped without
-            ' being sent. Otherwise the UI keeps pumping messages until the other call finishes.
+            ' __ServerCallInProgress. With DontWaitForServer set, or when this instance's own request
+            ' is the one running, the request is dropped without being sent. Otherwise the UI keeps
+            ' pumping messages until the other call finishes.
             If __ServerCallInProgress Then
-                If DontWaitForServer Then
+                If DontWaitForServer OrElse _IsSearching OrElse _IsProcessing Then
                     Exit Sub
                 End If
                 ServerCallInProgressLogger(MODULE_NAME & " waiting for an in-progress server call to complete", False, True)
@@ -136,6 +140,7 @@ Public Class CreditMemosInfo
                 ServerCallInProgressLogger(MODULE_NAME & " is OK to continue", False, True)
             End If
             __ServerCallInProgress = True
+            ownsServerCall = True
             ServerCallInProgressLogger(MODULE_NAME, True, False)
 
             ' Records are cached and cleared before any handler is attached, so a reply is parsed
@@ -185,19 +190,37 @@ Public Class CreditMemosInfo
                 Application.DoEvents()
             Loop
 
+            RemoveHandler _SCB.NotifyServerTimeout, AddressOf HandleTimeout
+
 
         Catch ex As Exception
+            Try
+                RemoveHandler _SCB.NotifyReceiveComplete, AddressOf ProcessCMSearch
+                RemoveHandler _SCB.NotifyReceiveComplete, AddressOf ProcessCMRecord
+                RemoveHandler _SCB.NotifyProgress, AddressOf ProcessCMSearchProgress
+                RemoveHandler _SCB.NotifyServerTimeout, AddressOf HandleTimeout
+            Catch removeEx As Exception
+            End Try
+            requestFailed = True
+            _IsSearching = False
+            _IsProcessing = False
+            _mainForm.DisplayStatus("Server request failed: " & ex.Message, "", False, False)
+            Call UpdateSearchStatus()
         Finally
             ' The flag is cleared in Finally so a failed send or parse cannot block later server
             ' calls.
-            __ServerCallInProgress = False
-            ServerCallInProgressLogger(MODULE_NAME, False, False)
+            If ownsServerCall Then
+                __ServerCallInProgress = False
+                ServerCallInProgressLogger(MODULE_NAME, False, False)
+            End If
         End Try
 
         Try
-            ' This runs after both search and record requests. Any error is ignored, and
-            ' AddDataToGrid sets the search dataset to Nothing when it fails.
-            Call AddDataToGrid()
+            ' This runs after both search and record requests unless the request failed. Any error
+            ' is ignored, and AddDataToGrid sets the search dataset to Nothing when it fails.
+            If Not requestFailed Then
+                Call AddDataToGrid()
+            End If
         Catch ex As Exception
         End Try
     End Sub
@@ -381,7 +404,7 @@ Public Class CreditMemosInfo
                         ReDim _SearchData(UBound(SingleBuf))
                     Else
                         If _SearchData Is Nothing Then
-                            ReDim _SearchData(0)
+                            ReDim _SearchData(UBound(SingleBuf))
                         Else
                             ReDim Preserve _SearchData(UBound(_SearchData) + SingleBuf.Length)
                         End If
@@ -393,7 +416,7 @@ Public Class CreditMemosInfo
                     Array.Sort(SingleBuf)
                     Application.DoEvents()
                     If _AppendAddedCM Then
-                        arrayIndex = UBound(_SearchData)
+                        arrayIndex = UBound(_SearchData) - UBound(SingleBuf)
                     End If
                     For indexCM As Integer = LBound(SingleBuf) To UBound(SingleBuf)
                         _mainForm.DisplayStatus("Processing " & (indexCM + 1).ToString & _
@@ -837,18 +860,14 @@ S1:
         End Function
 
         ''' <summary>
-        ''' Only district and fiscal year are looked at. A match returns -1 and anything else
-        ''' returns 0.
+        ''' Only district and then fiscal year are looked at, so equal keys return 0.
         ''' </summary>
         Public Function CompareTo(ByVal other As PVSearchParms) As Integer Implements IComparable(Of PVSearchParms).CompareTo
 
             ' don't need to compare everything, just some key fields
-            If Me.District = other.District And _
-                Me.FiscalYear = other.FiscalYear Then
-                Return -1
-            Else
-                Return 0
-            End If
+            Dim intResult As Integer = String.CompareOrdinal(Me.District, other.District)
+            If intResult = 0 Then intResult = String.CompareOrdinal(Me.FiscalYear, other.FiscalYear)
+            Return intResult
         End Function
 
     End Structure

@@ -30,7 +30,7 @@ Partial Public NotInheritable Class GlobalServerCalls
         ' until it finishes. DoEvents lets that call's socket events run on this thread.
         If __ServerCallInProgress Then
             ' If already waiting for system response, exit
-            If DontWaitForServer Then
+            If DontWaitForServer OrElse _IsSearching OrElse _IsProcessing Then
 
                 Return Nothing
             Else
@@ -63,22 +63,27 @@ Partial Public NotInheritable Class GlobalServerCalls
         ' afterwards could undo a reply already handled and leave the loop spinning.
         _IsProcessing = True
         Dim objFTSTI As New ServerTaskInfo("GLD", "AP", "GENERAL")
-        SearchSocket.SendCommand(objFTSTI, New ServerCommandInfo(objFTSTI, "10", "05", "00", "N", strInfo))
+        Try
+            SearchSocket.SendCommand(objFTSTI, New ServerCommandInfo(objFTSTI, "10", "05", "00", "N", strInfo))
 
-        ' The loop ends only when _IsProcessing is cleared, normally by the reply handler's
-        ' Finally.
-        Do While _IsProcessing
-            Application.DoEvents()
-        Loop
+            ' The loop ends only when _IsProcessing is cleared, normally by the reply handler's
+            ' Finally.
+            Do While _IsProcessing
+                Application.DoEvents()
+            Loop
 
-        ' The tax ID is copied from the local vendor record, not from the reply. It is filled in
-        ' only when the server says it may be shown.
-        If _getTaxIDDisplayInfoResult IsNot Nothing AndAlso _getTaxIDDisplayInfoResult.ShowTaxID Then
-            _getTaxIDDisplayInfoResult.TaxID = Spec.VendorRecord.Value.IdNo
-        End If
+            ' The tax ID is copied from the local vendor record, not from the reply. It is filled in
+            ' only when the server says it may be shown.
+            If _getTaxIDDisplayInfoResult IsNot Nothing AndAlso _getTaxIDDisplayInfoResult.ShowTaxID Then
+                _getTaxIDDisplayInfoResult.TaxID = Spec.VendorRecord.Value.IdNo
+            End If
+        Finally
+            _IsProcessing = False
+            RemoveHandler _SCB.NotifyReceiveComplete, AddressOf ProcessGetTaxIDDisplayInfo
 
-        __ServerCallInProgress = False
-        ServerCallInProgressLogger(METHOD_NAME, False, False)
+            __ServerCallInProgress = False
+            ServerCallInProgressLogger(METHOD_NAME, False, False)
+        End Try
 
         Return _getTaxIDDisplayInfoResult
     End Function
@@ -122,14 +127,13 @@ Partial Public NotInheritable Class GlobalServerCalls
 
     Public Shared Function GetDefaultTaxRate_PXENCM(ByRef SearchSocket As TELTANORSocketProxy,
                                                     ByVal dist As String) As Double
-        ' This flag is set before the server is asked, so only the first call ever sends the
-        ' request. Later calls return the stored rate whatever dist they pass.
+        ' This flag is set once the server has been asked, so a later call with the same dist
+        ' returns the stored rate without asking again.
         Static Static_GetDefaultTaxRate_PXENCM_IsCompleted As Boolean = False
+        Static Static_GetDefaultTaxRate_PXENCM_Dist As String = Nothing
 
-        If Static_GetDefaultTaxRate_PXENCM_IsCompleted = True Then
+        If Static_GetDefaultTaxRate_PXENCM_IsCompleted = True AndAlso dist = Static_GetDefaultTaxRate_PXENCM_Dist Then
             Return _GetDefaultTaxRateResult_PXENCM
-        Else
-            Static_GetDefaultTaxRate_PXENCM_IsCompleted = True
         End If
 
 
@@ -137,7 +141,7 @@ Partial Public NotInheritable Class GlobalServerCalls
 
         If __ServerCallInProgress Then
             ' If already waiting for system response, exit
-            If DontWaitForServer Then
+            If DontWaitForServer OrElse _IsSearching OrElse _IsProcessing Then
 
                 ' Nothing in a Double function comes back as 0, so callers cannot tell "busy" from
                 ' a zero rate.
@@ -164,13 +168,18 @@ Partial Public NotInheritable Class GlobalServerCalls
         AddHandler _SCB.NotifyServerTimeout, AddressOf HandleTimeout
         _IsProcessing = True
         Dim objFTSTI As New ServerTaskInfo("GLD", "GLD", "GENERAL")
-        SearchSocket.SendCommand(objFTSTI, New ServerCommandInfo(objFTSTI, "09", "04", "00", "N", strInfo))
-        Do While _IsProcessing
-            Application.DoEvents()
-        Loop
-
-        __ServerCallInProgress = False
-        ServerCallInProgressLogger(METHOD_NAME, False, False)
+        Try
+            SearchSocket.SendCommand(objFTSTI, New ServerCommandInfo(objFTSTI, "09", "04", "00", "N", strInfo))
+            Do While _IsProcessing
+                Application.DoEvents()
+            Loop
+            Static_GetDefaultTaxRate_PXENCM_IsCompleted = True
+            Static_GetDefaultTaxRate_PXENCM_Dist = dist
+        Finally
+            _IsProcessing = False
+            __ServerCallInProgress = False
+            ServerCallInProgressLogger(METHOD_NAME, False, False)
+        End Try
         Return _GetDefaultTaxRateResult_PXENCM
     End Function
     Private Shared Sub ProcessGetDefaultDiscountPercentage(ByVal sender As Object,
@@ -218,7 +227,7 @@ Partial Public NotInheritable Class GlobalServerCalls
 
                     ' A failed TryParse stores 0, so an unreadable or short record yields a rate
                     ' of 0 rather than keeping an earlier value.
-                    Double.TryParse(TaxRateStr, _GetDefaultTaxRateResult_PXENCM)
+                    Double.TryParse(TaxRateStr, Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture, _GetDefaultTaxRateResult_PXENCM)
                 Catch Ex As Exception
                     ' couldn't get default discount rate
                 End Try
@@ -232,14 +241,12 @@ Partial Public NotInheritable Class GlobalServerCalls
     End Sub
     Public Shared Function GetCSSFOptionRecord(ByRef SearchSocket As TELTANORSocketProxy) _
      As CSSFOptionRecord
-        ' This is a one-shot flag like the tax rate one. After the first call, the stored record
+        ' This is a one-shot flag. After the first call that asks the server, the stored record
         ' is returned without a server call, even if that record is Nothing.
         Static Static_GetCSSFOptionRecord_IsCompleted As Boolean = False
 
         If Static_GetCSSFOptionRecord_IsCompleted = True Then
             Return _getCSSFOptionRecordResult
-        Else
-            Static_GetCSSFOptionRecord_IsCompleted = True
         End If
 
 
@@ -247,7 +254,7 @@ Partial Public NotInheritable Class GlobalServerCalls
 
         If __ServerCallInProgress Then
             ' If already waiting for system response, exit
-            If DontWaitForServer Then
+            If DontWaitForServer OrElse _IsSearching OrElse _IsProcessing Then
                 Return Nothing
             Else
                 ServerCallInProgressLogger(METHOD_NAME & " waiting for an in-progress server call to complete", False, True)
@@ -271,13 +278,17 @@ Partial Public NotInheritable Class GlobalServerCalls
         _getCSSFOptionRecordResult = Nothing
         'Call CSSF option
         Dim objFTSTI As New ServerTaskInfo("GLD", "AP", "GENERAL")
-        SearchSocket.SendCommand(objFTSTI, New ServerCommandInfo(objFTSTI, "10", "03", "00", "N", strInfo))
-        Do While _IsProcessing
-            Application.DoEvents()
-        Loop
-
-        __ServerCallInProgress = False
-        ServerCallInProgressLogger(METHOD_NAME, False, False)
+        Try
+            SearchSocket.SendCommand(objFTSTI, New ServerCommandInfo(objFTSTI, "10", "03", "00", "N", strInfo))
+            Do While _IsProcessing
+                Application.DoEvents()
+            Loop
+            Static_GetCSSFOptionRecord_IsCompleted = True
+        Finally
+            _IsProcessing = False
+            __ServerCallInProgress = False
+            ServerCallInProgressLogger(METHOD_NAME, False, False)
+        End Try
         Return _getCSSFOptionRecordResult
     End Function
     Private Shared Sub ProcessGetCSSFOptionRecord(ByVal sender As Object,
@@ -329,7 +340,7 @@ Partial Public NotInheritable Class GlobalServerCalls
 
         If __ServerCallInProgress Then
             ' If already waiting for system response, exit
-            If DontWaitForServer Then
+            If DontWaitForServer OrElse _IsSearching OrElse _IsProcessing Then
 
                 Return Nothing
             Else
@@ -434,7 +445,7 @@ Partial Public NotInheritable Class GlobalServerCalls
 
         If __ServerCallInProgress Then
             ' If already waiting for system response, exit
-            If DontWaitForServer Then
+            If DontWaitForServer OrElse _IsSearching OrElse _IsProcessing Then
 
                 Return Nothing
             Else
@@ -461,14 +472,17 @@ Partial Public NotInheritable Class GlobalServerCalls
         _GetWarrantsResult.Clear()
 
         Dim objFTSTI As New ServerTaskInfo("GLD", "AP", "GENERAL")
-        SearchSocket.SendCommand(objFTSTI, New ServerCommandInfo(objFTSTI, "10", "07", "00", "N", strInfo))
+        Try
+            SearchSocket.SendCommand(objFTSTI, New ServerCommandInfo(objFTSTI, "10", "07", "00", "N", strInfo))
 
-        Do While _IsProcessing
-            Application.DoEvents()
-        Loop
-
-        __ServerCallInProgress = False
-        ServerCallInProgressLogger(METHOD_NAME, False, False)
+            Do While _IsProcessing
+                Application.DoEvents()
+            Loop
+        Finally
+            _IsProcessing = False
+            __ServerCallInProgress = False
+            ServerCallInProgressLogger(METHOD_NAME, False, False)
+        End Try
 
         Return _GetWarrantsResult
     End Function
@@ -563,20 +577,24 @@ Partial Public NotInheritable Class GlobalServerCalls
 
         Dim objFTSTI As New ServerTaskInfo("GLD", "GLPXCM", "GENERAL")
         Dim objFTSCI As New ServerCommandInfo(objFTSTI, "02", "01", "00", "N", strInfo)
-        SearchSocket.SendCommand(objFTSTI, objFTSCI)
+        Try
+            SearchSocket.SendCommand(objFTSTI, objFTSCI)
 
-        ' The method waits for the search flag to clear first, then for any processing the reply
-        ' started.
-        Do While _IsSearching
-            Application.DoEvents()
-        Loop
+            ' The method waits for the search flag to clear first, then for any processing the reply
+            ' started.
+            Do While _IsSearching
+                Application.DoEvents()
+            Loop
 
-        Do While _IsProcessing
-            Application.DoEvents()
-        Loop
-
-        __ServerCallInProgress = False
-        ServerCallInProgressLogger(METHOD_NAME, False, False)
+            Do While _IsProcessing
+                Application.DoEvents()
+            Loop
+        Finally
+            _IsSearching = False
+            _IsProcessing = False
+            __ServerCallInProgress = False
+            ServerCallInProgressLogger(METHOD_NAME, False, False)
+        End Try
         Return _GetPOSearchLayoutResults
     End Function
 

@@ -68,11 +68,11 @@ Partial Public NotInheritable Class GlobalServerCalls
 		Dim _
 		 CallerIdentification As String = "GlobalServerCalls.CheckDuplicateInvoice" _
 		  & " GLD.AP.GENERAL.10.02.00"
-		' Only one server call may use EntryPoint._SCB at a time. With DontWaitForServer the call
-		' gives up at once; otherwise DoEvents keeps the UI and socket callbacks running while it
-		' waits, which can re-enter other code.
+		' Only one server call may use EntryPoint._SCB at a time. With DontWaitForServer, or while a
+		' call of this class waits, the call gives up at once; otherwise DoEvents keeps the UI and
+		' socket callbacks running while it waits, which can re-enter other code.
 		If EntryPoint.__ServerCallInProgress Then
-			If DontWaitForServer Then
+			If DontWaitForServer OrElse _IsSearching OrElse _IsProcessing Then
 				Return Nothing
 			Else
 				ServerCallInProgressLogger(CallerIdentification & " waiting for an in-progress server call to complete",
@@ -136,6 +136,7 @@ Partial Public NotInheritable Class GlobalServerCalls
 		Try
 
 			RemoveHandler EntryPoint._SCB.NotifyReceiveComplete, AddressOf ProcessCheckDuplicateInvoice
+			RemoveHandler EntryPoint._SCB.NotifyServerTimeout, AddressOf HandleTimeout
 
 			Select Case MH.strStatus
 
@@ -166,7 +167,7 @@ Partial Public NotInheritable Class GlobalServerCalls
 		 CallerIdentification As String = "GlobalServerCalls.GetVendorRecord" _
 		  & " GLD.GLD.GENERAL.50.21.00"
 		If EntryPoint.__ServerCallInProgress Then
-			If DontWaitForServer Then
+			If DontWaitForServer OrElse _IsSearching OrElse _IsProcessing Then
 				Return Nothing
 			Else
 				ServerCallInProgressLogger(CallerIdentification & " waiting for an in-progress server call to complete",
@@ -224,6 +225,7 @@ Partial Public NotInheritable Class GlobalServerCalls
 		Try
 
 			RemoveHandler EntryPoint._SCB.NotifyReceiveComplete, AddressOf ProcessGetVendorRecord
+			RemoveHandler EntryPoint._SCB.NotifyServerTimeout, AddressOf HandleTimeout
 
 			' _IsProcessing must be set before _IsSearching is cleared. Otherwise the caller could
 			' leave both wait loops before the record has been parsed.
@@ -386,13 +388,12 @@ Partial Public NotInheritable Class GlobalServerCalls
 	Public Shared Function GetVendorHoldMessageInfo _
 	 (ByRef SearchSocket As TELTANORSocketProxy, ByVal Spec As VendorHoldMessageInfoRequestBuffer) As VendorHoldMessageInfo
 
-		' The first call latches rv before anything is sent, so every later call returns that
-		' first stored result, whatever Spec holds, and never contacts the server again. This
-		' includes a first call that returned early with Nothing.
-		Static rv As Boolean = False
-		If rv Then Return _GetVendorHoldMessageInfoResult
+		' A result that came back is kept with the request that produced it, and a later call
+		' with the same request returns it without contacting the server again.
+		Static rv As String = Nothing
+		If rv IsNot Nothing AndAlso rv = Spec.ToString Then Return _GetVendorHoldMessageInfoResult
 
-		rv = True
+		rv = Nothing
 
 		_GetVendorHoldMessageInfoResult = Nothing
 
@@ -403,7 +404,7 @@ Partial Public NotInheritable Class GlobalServerCalls
 		 CallerIdentification As String =
 		  "GlobalServerCalls.GetVendorHoldMessageInfo" & " GLD.GLD.GENERAL.52.11.00"
 		If EntryPoint.__ServerCallInProgress Then
-			If DontWaitForServer Then
+			If DontWaitForServer OrElse _IsSearching OrElse _IsProcessing Then
 				Return Nothing
 			Else
 				ServerCallInProgressLogger(CallerIdentification & " waiting for an in-progress server call to complete",
@@ -433,6 +434,7 @@ Partial Public NotInheritable Class GlobalServerCalls
 		While _IsProcessing
 			Application.DoEvents()
 		End While
+		If _GetVendorHoldMessageInfoResult IsNot Nothing Then rv = ReqString
 
 		EntryPoint.__ServerCallInProgress = False
 		ServerCallInProgressLogger(CallerIdentification, False, False)
@@ -453,6 +455,7 @@ Partial Public NotInheritable Class GlobalServerCalls
 		Try
 
 			RemoveHandler EntryPoint._SCB.NotifyReceiveComplete, AddressOf ProcessGetVendorHoldMessageInfo
+			RemoveHandler EntryPoint._SCB.NotifyServerTimeout, AddressOf HandleTimeout
 
 			Select Case MH.strStatus
 
@@ -489,7 +492,7 @@ Partial Public NotInheritable Class GlobalServerCalls
 		 CallerIdentification As String = "GlobalServerCalls.GetVendorAddtlAddressRecords" _
 		  & " GLD.GLD.GENERAL.50.04.00"
 		If EntryPoint.__ServerCallInProgress Then
-			If DontWaitForServer Then
+			If DontWaitForServer OrElse _IsSearching OrElse _IsProcessing Then
 				Return Nothing
 			Else
 				ServerCallInProgressLogger(CallerIdentification & " waiting for an in-progress server call to complete",
@@ -547,6 +550,7 @@ Partial Public NotInheritable Class GlobalServerCalls
 		Try
 
 			RemoveHandler EntryPoint._SCB.NotifyReceiveComplete, AddressOf ProcessGetVendorAddtlAddressRecords
+			RemoveHandler EntryPoint._SCB.NotifyServerTimeout, AddressOf HandleTimeout
 
 			_IsProcessing = True
 			_IsSearching = False
@@ -629,7 +633,7 @@ Partial Public NotInheritable Class GlobalServerCalls
 		 CallerIdentification As String = "GlobalServerCalls.GetSoftwareDate" _
 		  & " GLD.GLD.GENERAL.36.01.00"
 		If EntryPoint.__ServerCallInProgress Then
-			If DontWaitForServer Then
+			If DontWaitForServer OrElse _IsSearching OrElse _IsProcessing Then
 				' Nothing converts to the default Date here, and nothing is cached for FY.
 				Return Nothing
 			Else

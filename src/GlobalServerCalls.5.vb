@@ -27,6 +27,7 @@ Partial Public NotInheritable Class GlobalServerCalls
                 Try
 
                     RemoveHandler EntryPoint._SCB.NotifyReceiveComplete, AddressOf ProcessGetSoftwareDate
+                    RemoveHandler EntryPoint._SCB.NotifyServerTimeout, AddressOf HandleTimeout
 
                     Dim Response As String
 
@@ -80,10 +81,10 @@ Partial Public NotInheritable Class GlobalServerCalls
         Dim methodName = "GlobalServerCalls.CheckOdometer GLD.GLD.GENERAL.11.15.00"
 
         ' Calls are serialized through __ServerCallInProgress because all of them share
-        ' _IsProcessing and the single EntryPoint._SCB callback. With DontWaitForServer set, a
-        ' busy client gets Nothing instead of waiting.
+        ' _IsProcessing and the single EntryPoint._SCB callback. With DontWaitForServer set, or
+        ' while a call of this class waits, a busy client gets Nothing instead of waiting.
         If __ServerCallInProgress = True Then
-            If DontWaitForServer = True Then
+            If DontWaitForServer = True OrElse _IsSearching OrElse _IsProcessing Then
 
                 Return Nothing
             Else
@@ -131,6 +132,8 @@ Partial Public NotInheritable Class GlobalServerCalls
         End While
 
         __ServerCallInProgress = False
+
+        RemoveHandler EntryPoint._SCB.NotifyServerTimeout, AddressOf HandleTimeout
 
         ServerCallInProgressLogger(methodName, False, False)
 
@@ -193,7 +196,7 @@ Partial Public NotInheritable Class GlobalServerCalls
         Dim methodName = "GlobalServerCalls.CheckAutonumberAllowed GLD.GLD.GENERAL.09.04.00"
 
         If __ServerCallInProgress = True Then
-            If DontWaitForServer = True Then
+            If DontWaitForServer = True OrElse _IsSearching OrElse _IsProcessing Then
 
                 Return Nothing
             Else
@@ -235,6 +238,8 @@ Partial Public NotInheritable Class GlobalServerCalls
         End While
 
         __ServerCallInProgress = False
+
+        RemoveHandler EntryPoint._SCB.NotifyServerTimeout, AddressOf HandleTimeout
 
         ServerCallInProgressLogger(methodName, False, False)
 
@@ -326,7 +331,7 @@ Partial Public NotInheritable Class GlobalServerCalls
         Dim methodName = "GlobalServerCalls.PerformBudgetCheck GLD.GLD.GENERAL.32.03.03"
 
         If __ServerCallInProgress = True Then
-            If DontWaitForServer = True Then
+            If DontWaitForServer = True OrElse _IsSearching OrElse _IsProcessing Then
 
                 Return Nothing
             Else
@@ -373,6 +378,8 @@ Partial Public NotInheritable Class GlobalServerCalls
         End While
 
         __ServerCallInProgress = False
+
+        RemoveHandler EntryPoint._SCB.NotifyServerTimeout, AddressOf HandleTimeout
 
         ServerCallInProgressLogger(methodName, False, False)
 
@@ -439,6 +446,7 @@ Partial Public NotInheritable Class GlobalServerCalls
                 Try
 
                     RemoveHandler EntryPoint._SCB.NotifyReceiveComplete, AddressOf ProcessGetBalance
+                    RemoveHandler EntryPoint._SCB.NotifyServerTimeout, AddressOf HandleTimeout
 
                     Dim RtnStatus As String
 
@@ -544,7 +552,7 @@ Partial Public NotInheritable Class GlobalServerCalls
         Dim methodName = "GlobalServerCalls.CheckTNXDoesNotExist GLD.AP.GENERAL.10.09.00"
 
         If __ServerCallInProgress = True Then
-            If DontWaitForServer = True Then
+            If DontWaitForServer = True OrElse _IsSearching OrElse _IsProcessing Then
 
                 ' When busy and not waiting, this returns False with InfoOut left unchanged.
                 Return False
@@ -738,7 +746,7 @@ Partial Public NotInheritable Class GlobalServerCalls
         Dim methodName = "GlobalServerCalls.CallForDistrictRecord GLD.GLD.GENERAL.04.06.00"
 
         If __ServerCallInProgress = True Then
-            If DontWaitForServer = True Then
+            If DontWaitForServer = True OrElse _IsSearching OrElse _IsProcessing Then
 
                 ' When busy and not waiting, this returns Nothing rather than an empty record.
                 Return Nothing
@@ -791,6 +799,8 @@ Partial Public NotInheritable Class GlobalServerCalls
         End While
 
         __ServerCallInProgress = False
+
+        RemoveHandler EntryPoint._SCB.NotifyServerTimeout, AddressOf HandleTimeout
 
         ServerCallInProgressLogger(methodName, False, False)
 

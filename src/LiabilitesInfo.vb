@@ -95,12 +95,9 @@ Public Class LiabilitesInfo
         End Function
 
         Public Function CompareTo(ByVal other As PVSearchParms) As Integer Implements System.IComparable(Of PVSearchParms).CompareTo
-            If (Me.District = other.District) And _
-            (Me.FiscalYear = other.FiscalYear) Then
-                Return -1
-            Else
-                Return 0
-            End If
+            Dim intResult As Integer = String.CompareOrdinal(Me.District, other.District)
+            If intResult = 0 Then intResult = String.CompareOrdinal(Me.FiscalYear, other.FiscalYear)
+            Return intResult
         End Function
     End Structure
     ''' <summary>
@@ -255,11 +252,11 @@ Public Class LiabilitesInfo
         Dim _strParms As String = " "
         Dim strAPPCD As String = "LiabilitesInfo.Search GLD.AP.GENERAL." & strCommand & "." & strOption & ".00"
 
-        ' Only one server call runs at a time. With DontWaitForServer set, a second caller returns
-        ' without sending anything. Otherwise it pumps messages until the running call clears the
-        ' flag.
+        ' Only one server call runs at a time. With DontWaitForServer set, or when this instance's
+        ' own request is the one running, a second caller returns without sending anything.
+        ' Otherwise it pumps messages until the running call clears the flag.
         If __ServerCallInProgress Then
-            If DontWaitForServer Then Exit Sub
+            If DontWaitForServer OrElse _IsSearching OrElse _IsProcessing Then Exit Sub
             ServerCallInProgressLogger(strAPPCD & " waiting for an in-progress server call to complete", False, True)
             Do Until __ServerCallInProgress = False
                 Application.DoEvents()
@@ -421,6 +418,7 @@ Public Class LiabilitesInfo
 
             If strRecords(LBound(strRecords)) Is Nothing Then
                 _mainForm.DisplayStatus("No records found", "", False, False)
+                AddDataToGrid()
                 ' _IsProcessing must be cleared on this early exit, or the wait loop in Search
                 ' would never end.
                 _IsProcessing = False
@@ -775,7 +773,7 @@ Public Class LiabilitesInfo
                     Next
                     ' The first listed warrant number is selected so the DisplayExtraInfo call
                     ' below shows it.
-                    CType(frmLBInfo.qcbWarrantNo, ComboBox).SelectedIndex = 0
+                    If CType(frmLBInfo.qcbWarrantNo, ComboBox).Items.Count > 0 Then CType(frmLBInfo.qcbWarrantNo, ComboBox).SelectedIndex = 0
 
                     frmLBInfo.DisplayExtraInfo("not supplied", CType(frmLBInfo.qcbWarrantNo, ComboBox).Text, "not supplied", "not supplied")
                 End If

@@ -46,10 +46,10 @@ Public Class PCL010Manager
         Dim requestText As String = Spec.ToString()
         Dim logTag As String = "frmTCInfo.cmdSaveTCInfo GLD.AP.GENERAL.09.05.00"
         ' Only one server call may run at a time across the program. When DontWaitForServer is
-        ' set, a busy server makes this return Nothing at once. Otherwise the loop pumps messages
-        ' until the other call clears the flag.
+        ' set, or this manager's own call is the one running, a busy server makes this return
+        ' Nothing at once. Otherwise the loop pumps messages until the other call clears the flag.
         If EntryPoint.__ServerCallInProgress Then
-            If DontWaitForServer Then
+            If DontWaitForServer OrElse _IsSearching OrElse _IsProcessing Then
                 Return Nothing
             End If
             ServerCallInProgressLogger(logTag & " waiting for an in-progress server call to complete", False, True)
@@ -60,6 +60,7 @@ Public Class PCL010Manager
         End If
         EntryPoint.__ServerCallInProgress = True
         ServerCallInProgressLogger(logTag, True, False)
+        Try
         EntryPoint._SCB.Caching = MySocketCallBack.CACHING_MODE.CACHE_RECORDS
         EntryPoint._SCB.ResetRecords()
         EntryPoint._SCB.SuppressStatus = True
@@ -82,8 +83,11 @@ Public Class PCL010Manager
         While _IsProcessing
             Application.DoEvents()
         End While
+        Finally
+        RemoveHandler EntryPoint._SCB.NotifyServerTimeout, AddressOf HandleTimeout
         EntryPoint.__ServerCallInProgress = False
         ServerCallInProgressLogger(logTag, False, False)
+        End Try
         Return _SearchPayablesResult
     End Function
 
@@ -148,8 +152,9 @@ Public Class PCL010Manager
 #Region "Detail"
     Protected Friend Shared Function GetPayablesDetail(ByRef SearchSocket As TELTANORSocketProxy, ByVal Spec As GetPayablesDetailParms) As PayablesDetail
         Dim logTag As String = "PCL010Manager.GetPayablesDetail GLD.AP.GENERAL.09.01.00"
+        ' As in SearchPayables, a call started while this manager's own call waits returns Nothing.
         If EntryPoint.__ServerCallInProgress Then
-            If DontWaitForServer Then
+            If DontWaitForServer OrElse _IsSearching OrElse _IsProcessing Then
                 Return Nothing
             End If
             ServerCallInProgressLogger(logTag & " waiting for an in-progress server call to complete", False, True)
@@ -184,6 +189,7 @@ Public Class PCL010Manager
             End While
         Catch ex As Exception
         Finally
+            RemoveHandler EntryPoint._SCB.NotifyServerTimeout, AddressOf HandleTimeout
             EntryPoint.__ServerCallInProgress = False
             ServerCallInProgressLogger(logTag, False, False)
         End Try
@@ -228,6 +234,7 @@ Public Class PCL010Manager
         End If
         EntryPoint.__ServerCallInProgress = True
         ServerCallInProgressLogger(logTag, True, False)
+        Try
         ' Add replies arrive through NotifyProcessCommand one status message at a time. So record
         ' caching is off, and the wait uses only _IsProcessing.
         EntryPoint._SCB.Caching = MySocketCallBack.CACHING_MODE.NO_CACHING
@@ -246,8 +253,11 @@ Public Class PCL010Manager
         While _IsProcessing
             Application.DoEvents()
         End While
+        Finally
+        RemoveHandler EntryPoint._SCB.NotifyServerTimeout, AddressOf HandleTimeout
         EntryPoint.__ServerCallInProgress = False
         ServerCallInProgressLogger(logTag, False, False)
+        End Try
         Return _AddPayablesRecordResult
     End Function
 
@@ -315,6 +325,7 @@ Public Class PCL010Manager
         End If
         EntryPoint.__ServerCallInProgress = True
         ServerCallInProgressLogger(logTag, True, False)
+        Try
         EntryPoint._SCB.Caching = MySocketCallBack.CACHING_MODE.NO_CACHING
         EntryPoint._SCB.ResetRecords()
         EntryPoint._SCB.SuppressStatus = True
@@ -328,8 +339,11 @@ Public Class PCL010Manager
         While _IsProcessing
             Application.DoEvents()
         End While
+        Finally
+        RemoveHandler EntryPoint._SCB.NotifyServerTimeout, AddressOf HandleTimeout
         EntryPoint.__ServerCallInProgress = False
         ServerCallInProgressLogger(logTag, False, False)
+        End Try
         Return _ChangePayablesRecordResult
     End Function
 
@@ -427,6 +441,7 @@ Public Class PCL010Manager
         End If
         EntryPoint.__ServerCallInProgress = True
         ServerCallInProgressLogger(logTag, True, False)
+        Try
         EntryPoint._SCB.Caching = MySocketCallBack.CACHING_MODE.NO_CACHING
         EntryPoint._SCB.ResetRecords()
         EntryPoint._SCB.SuppressStatus = True
@@ -440,8 +455,11 @@ Public Class PCL010Manager
         While _IsProcessing
             Application.DoEvents()
         End While
+        Finally
+        RemoveHandler EntryPoint._SCB.NotifyServerTimeout, AddressOf HandleTimeout
         EntryPoint.__ServerCallInProgress = False
         ServerCallInProgressLogger(logTag, False, False)
+        End Try
         Return _DeletePayablesRecordResult
     End Function
 
@@ -499,6 +517,22 @@ Public Class PCL010Manager
         End Try
         Try
             RemoveHandler EntryPoint._SCB.NotifyReceiveComplete, AddressOf ProcessGetPayablesDetail
+        Catch ex As Exception
+        End Try
+        Try
+            RemoveHandler EntryPoint._SCB.NotifyProgress, AddressOf ProcessPayablesSearchProgress
+        Catch ex As Exception
+        End Try
+        Try
+            RemoveHandler EntryPoint._SCB.NotifyProcessCommand, AddressOf AddPayablesRecordProcessCommand
+        Catch ex As Exception
+        End Try
+        Try
+            RemoveHandler EntryPoint._SCB.NotifyProcessCommand, AddressOf ChangePayablesRecordProcessCommand
+        Catch ex As Exception
+        End Try
+        Try
+            RemoveHandler EntryPoint._SCB.NotifyProcessCommand, AddressOf DeletePayablesRecordProcessCommand
         Catch ex As Exception
         End Try
         Try
@@ -1075,7 +1109,7 @@ Public Class PCL010Manager
         Public Sub Parse(ByVal str As String)
             Dim i = 0
             _info = AcctClassValidations.AccountInformationUninitialized
-            Integer.TryParse(str, i)
+            If Not Integer.TryParse(str, i) Then i = AcctClassValidations.AccountUnknownError
             Try
                 ' Converting an integer to the enum does not throw. A number outside the list is
                 ' kept as is, and ToString reports it as an unknown error.
@@ -1275,7 +1309,9 @@ Public Class PCL010Manager
                     End Try
                 Case AddPayablesResultCodes.UnInitialized
                     ToString = "Uninitialized"
-                ' UnknownError falls through to here and reads as "Uninitialized".
+                Case AddPayablesResultCodes.UnknownError
+                    ToString = "Unknown error occurred."
+                ' Any other code falls through to here and reads as "Uninitialized".
                 Case Else
                     ToString = "Uninitialized"
             End Select
@@ -1474,6 +1510,8 @@ Public Class PCL010Manager
                     End Try
                 Case ChangePayablesResultCodes.UnInitialized
                     ToString = "Uninitialized"
+                Case ChangePayablesResultCodes.UnknownError
+                    ToString = "Unknown error occurred."
                 Case Else
                     ToString = "Uninitialized"
             End Select
@@ -1658,6 +1696,8 @@ Public Class PCL010Manager
                     End Try
                 Case DeletePayablesResultCodes.UnInitialized
                     ToString = "Uninitialized"
+                Case DeletePayablesResultCodes.UnknownError
+                    ToString = "Unknown error occurred."
                 Case Else
                     ToString = "Uninitialized"
             End Select

@@ -675,7 +675,7 @@ Public Class POManager
   Private Shared _batchEnvironment As BatchEnvironment
   ''' <summary>
   ''' The environment is fetched only once per process. The first call fixes the district and year
-  ''' used, and a failure is remembered as Nothing and never retried. Only the first returned
+  ''' used; a failure returns Nothing and a later call asks again. Only the first returned
   ''' environment is kept.
   ''' </summary>
   Public Shared Function GetBatchEnvironment() As GlobalServerCalls.BatchEnvironment
@@ -687,11 +687,10 @@ Public Class POManager
                                                                    New GlobalServerCalls.GetBatchEnvironmentParms(TELTANORNetBase.TELTANORClass.UserDiNo, _
                                                                                                            TELTANORNetBase.TELTANORClass.UserYear, _
                                                                                                            False))(0)
+        HaveDone = True
       Catch ex As Exception
         _batchEnvironment = Nothing
       End Try
-
-      HaveDone = True
     End If
 
     Return _batchEnvironment
@@ -772,6 +771,7 @@ Public Class POManager
        MH.strOption _
        = NotificationString Then
       RemoveHandler _SCB.NotifyReceiveComplete, AddressOf ProcessGetPOPaymentRecord
+      RemoveHandler _SCB.NotifyServerTimeout, AddressOf HandleTimeout
       Try
 
         ' Status 03 carries payment records, and status 04 ends the read with no payments. Every
@@ -1414,10 +1414,11 @@ Public Class POManager
        (MH.strCmd = C_CMD_PO And
        MH.strOption = C_OPTION_SEARCH) Then
       RemoveHandler _SCB.NotifyReceiveComplete, AddressOf ProcessGetPOReqHeaderRecord
+      RemoveHandler _SCB.NotifyServerTimeout, AddressOf HandleTimeout
 
       Dim recordArray As String() = _SCB.Records
       ' An empty first record means no header was found, and the result stays Nothing.
-      If recordArray(LBound(recordArray)) Is Nothing Then
+      If recordArray Is Nothing OrElse recordArray(LBound(recordArray)) Is Nothing Then
         _IsProcessing = False
         Exit Sub
       End If
@@ -1436,6 +1437,9 @@ Public Class POManager
   Private Shared Sub HandleTimeout(ByVal sender As Object)
     Try : RemoveHandler _SCB.NotifyReceiveComplete, AddressOf ProcessGetPOReqHeaderRecord : Catch ex As Exception : End Try
     Try : RemoveHandler _SCB.NotifyReceiveComplete, AddressOf ProcessGetPOPaymentRecord : Catch ex As Exception : End Try
+    Try : RemoveHandler _SCB.NotifyReceiveComplete, AddressOf ProcessAddPORecord : Catch ex As Exception : End Try
+    Try : RemoveHandler _SCB.NotifyReceiveComplete, AddressOf ProcessChangePORecord : Catch ex As Exception : End Try
+    Try : RemoveHandler _SCB.NotifyReceiveComplete, AddressOf ProcessDeletePORecord : Catch ex As Exception : End Try
     Try : RemoveHandler _SCB.NotifyServerTimeout, AddressOf HandleTimeout : Catch ex As Exception : End Try
 
     _IsSearching = False

@@ -137,6 +137,7 @@ Public Class PayVoucherInfo
         Try
             RemoveHandler _SCB.NotifyReceiveComplete, AddressOf ProcessPVSearch
             RemoveHandler _SCB.NotifyReceiveComplete, AddressOf ProcessPVRecord
+            RemoveHandler _SCB.NotifyProgress, AddressOf ProcessPVSearchProgress
         Catch ex As Exception
             'MAY NOT BE THERE
         End Try
@@ -167,10 +168,10 @@ Public Class PayVoucherInfo
         End If
 
         ' Only one server call runs at a time. If one is in progress and DontWaitForServer is
-        ' False, this spins on DoEvents until it clears. Otherwise it returns without sending
-        ' anything.
+        ' False, this spins on DoEvents until it clears. Otherwise, or when this instance's own
+        ' search is the one running, it returns without sending anything.
         If __ServerCallInProgress Then
-            If DontWaitForServer = False Then
+            If DontWaitForServer = False AndAlso Not _IsSearching AndAlso Not _IsProcessing Then
                 ServerCallInProgressLogger(ApName & " waiting for an in-progress server call to complete", False, True)
                 Do
                     Application.DoEvents()
@@ -247,6 +248,7 @@ Public Class PayVoucherInfo
         Do While _IsProcessing = True
             Application.DoEvents()
         Loop
+        RemoveHandler _SCB.NotifyServerTimeout, AddressOf HandleTimeout
 
         ' This releases the call so the next waiting Search can proceed.
         __ServerCallInProgress = False
@@ -315,6 +317,8 @@ Public Class PayVoucherInfo
             _IsProcessing = False
             UpdateSearchStatus()
         Catch ex As Exception
+            _PVHeaderData = Nothing
+            _PVDetailData = Nothing
         Finally
             ' Whether parsing succeeds or throws, the flags are cleared here so the wait loops in
             ' Search can end.
@@ -384,7 +388,8 @@ Public Class PayVoucherInfo
         'comes back as a string
         If ra(LBound(ra)) Is Nothing Then
             ' If the first slot is Nothing, no data came back. _SearchData stays as Search left
-            ' it, which is Nothing unless appending, and the grid is not rebuilt.
+            ' it, which is Nothing unless appending, and the grid is rebuilt from it.
+            Call AddDataToGrid()
             _mainForm.DisplayStatus("No records found", "", False, False)
             _IsProcessing = False
             UpdateSearchStatus()
@@ -821,7 +826,7 @@ Public Class PayVoucherInfo
 
                     ' After loading, the first warrant is selected and the extra info is refreshed
                     ' with it.
-                    _PVData(TELTANOREnumerations.DATA_FORM_MODE.dfmSelect, Nothing).qcbWarrantNo.SelectedIndex = 0
+                    If _PVData(TELTANOREnumerations.DATA_FORM_MODE.dfmSelect, Nothing).qcbWarrantNo.Items.Count > 0 Then _PVData(TELTANOREnumerations.DATA_FORM_MODE.dfmSelect, Nothing).qcbWarrantNo.SelectedIndex = 0
                     _PVData(TELTANOREnumerations.DATA_FORM_MODE.dfmSelect, Nothing).DisplayExtraInfo("not supplied", _PVData(TELTANOREnumerations.DATA_FORM_MODE.dfmSelect, Nothing).qcbWarrantNo.Text, "not supplied", "not supplied")
 
                 End If
@@ -918,15 +923,13 @@ Public Class PayVoucherInfo
         End Function
 
         ''' <summary>
-        ''' Only District and FiscalYear are compared, returning -1 when both match and 0 otherwise.
+        ''' Only District and then FiscalYear are compared, so equal keys return 0.
         ''' </summary>
         Public Function CompareTo(ByVal other As PVSearchParms) As Integer Implements System.IComparable(Of PVSearchParms).CompareTo
 
-            If Me.District = other.District And Me.FiscalYear = other.FiscalYear Then
-                Return -1
-            Else
-                Return 0
-            End If
+            Dim intResult As Integer = String.CompareOrdinal(Me.District, other.District)
+            If intResult = 0 Then intResult = String.CompareOrdinal(Me.FiscalYear, other.FiscalYear)
+            Return intResult
 
         End Function
     End Structure

@@ -109,13 +109,9 @@ Public Class TravelClaimsInfo
 
       Public Function CompareTo(ByVal other As PVSearchParms) As Integer Implements IComparable(Of PVSearchParms).CompareTo
          'verify dist and FY
-         If Me.District = other.District And Me.FiscalYear = other.FiscalYear Then
-            'everything is equal
-            Return -1
-         Else
-            'something is different
-            Return 0
-         End If
+         Dim intResult As Integer = String.CompareOrdinal(Me.District, other.District)
+         If intResult = 0 Then intResult = String.CompareOrdinal(Me.FiscalYear, other.FiscalYear)
+         Return intResult
 
       End Function
 
@@ -241,10 +237,10 @@ Public Class TravelClaimsInfo
       End If
 
       ' Only one server call runs at a time across the program. When DontWaitForServer is set,
-      ' the request is dropped without being sent. Otherwise the UI keeps pumping messages
-      ' until the other call ends.
+      ' or when this instance's own request is the one running, the request is dropped without
+      ' being sent. Otherwise the UI keeps pumping messages until the other call ends.
       If __ServerCallInProgress Then
-         If DontWaitForServer Then
+         If DontWaitForServer OrElse _IsSearching OrElse _IsProcessing Then
             Exit Sub
          Else
             ServerCallInProgressLogger(CallingFunction & " waiting for an in-progress server call to complete", False, True)
@@ -431,10 +427,11 @@ Public Class TravelClaimsInfo
             Dim SearchResults() As String = _SCB.Records
             _RecordCount = 0
 
-            ' An empty reply returns before AddDataToGrid is called, so the previous search
-            ' table stays in SearchDataAsDataset.
+            ' An empty reply rebuilds the grid from _SearchData as Search left it, so the
+            ' previous search's table does not stay in SearchDataAsDataset.
             If SearchResults(LBound(SearchResults)) Is Nothing Then
                _mainForm.DisplayStatus("No records found", "", False, False)
+               AddDataToGrid()
                _IsProcessing = False
                UpdateSearchStatus()
                Exit Sub
@@ -829,7 +826,7 @@ Public Class TravelClaimsInfo
 
             ' Selecting the first warrant after the loop shows its details. The call before the
             ' loop shows the cleared combo's text.
-            TCForm.qcbWarrantNo.SelectedIndex = 0
+            If TCForm.qcbWarrantNo.Items.Count > 0 Then TCForm.qcbWarrantNo.SelectedIndex = 0
             TCForm.DisplayExtraInfo("not supplied", TCForm.qcbWarrantNo.Text, "not supplied", "not supplied")
 
          End If

@@ -73,6 +73,9 @@ Public Class VendorInfo
     Protected Friend Sub Search(strMsg As String, strCommand As String, strOption As String)
 
         Dim strCallType As String = "VendorInfo.Search GLD.GLD.GENERAL." & strCommand & "." & strOption & ".00 " & strMsg
+        ' A search started while this instance's own call waits returns at once, before the Try,
+        ' whose Finally would clear that call's flags.
+        If __ServerCallInProgress AndAlso (_IsSearching OrElse _IsProcessing) Then Exit Sub
         Try
             ' Only one server call may run at a time. If DontWaitForServer is set, return without
             ' sending. Otherwise pump messages until the running call clears the flag; the pumping
@@ -126,6 +129,7 @@ Public Class VendorInfo
             _IsSearching = False             'allow the end of the search
             _IsProcessing = False
             _SearchIsDone = True
+            RemoveHandler _SCB.NotifyServerTimeout, AddressOf HandleTimeout
             __ServerCallInProgress = False
             ServerCallInProgressLogger(strCallType, False, False)
         End Try
@@ -324,6 +328,7 @@ Public Class VendorInfo
 
                     Catch ex As Exception
                         Console.WriteLine("VendorInfo.ProcessVendorSearch error: " & ex.Message)
+                        _SearchData = Nothing
                     Finally
                         _IsSearching = False             'allow the end of the search
                         _IsProcessing = False            'allow the end of processing 
@@ -345,7 +350,7 @@ Public Class VendorInfo
 
         Dim strCallType As String = "VendorInfo.SearchAddlAddresses GLD.GLD.GENERAL." & C_CMD_ADDLADDR & "." & C_OPTION_ADDLADDR & ".00"
         If __ServerCallInProgress Then
-            If DontWaitForServer Then
+            If DontWaitForServer OrElse _IsSearching OrElse _IsProcessing Then
                 Exit Sub
             End If
             ServerCallInProgressLogger(strCallType & " waiting for an in-progress server call to complete", False, True)
@@ -357,6 +362,7 @@ Public Class VendorInfo
 
         __ServerCallInProgress = True
         ServerCallInProgressLogger(strCallType, True, False)
+        Try
         _SCB.Caching = MySocketCallBack.CACHING_MODE.CACHE_RECORDS
         _SCB.ResetRecords()
         AddHandler _SCB.NotifyReceiveComplete, AddressOf ProcessAddlAddressSearch
@@ -377,8 +383,13 @@ Public Class VendorInfo
             Application.DoEvents()
         End While
 
-        __ServerCallInProgress = False
-        ServerCallInProgressLogger(strCallType, False, False)
+        Finally
+            RemoveHandler _SCB.NotifyServerTimeout, AddressOf HandleTimeout
+            _IsSearching = False
+            _IsProcessing = False
+            __ServerCallInProgress = False
+            ServerCallInProgressLogger(strCallType, False, False)
+        End Try
 
     End Sub
 
@@ -515,6 +526,7 @@ Public Class VendorInfo
 
         __ServerCallInProgress = True
         ServerCallInProgressLogger(strCallType, True, False)
+        Try
         _SCB.Caching = MySocketCallBack.CACHING_MODE.CACHE_RECORDS
         _SCB.ResetRecords()
         AddHandler _SCB.NotifyReceiveComplete, AddressOf ProcessVendorSecurity
@@ -535,8 +547,13 @@ Public Class VendorInfo
             Application.DoEvents()
         End While
 
-        __ServerCallInProgress = False
-        ServerCallInProgressLogger(strCallType, False, False)
+        Finally
+            RemoveHandler _SCB.NotifyServerTimeout, AddressOf HandleTimeout
+            _IsSearching = False
+            _IsProcessing = False
+            __ServerCallInProgress = False
+            ServerCallInProgressLogger(strCallType, False, False)
+        End Try
     End Sub
 
     ''' <summary>

@@ -848,6 +848,7 @@ Partial Public Class frmChangePOPaymentX
     Private Sub frmChangePOPaymentX_FormClosing(ByVal sender As Object, ByVal e As FormClosingEventArgs) Handles Me.FormClosing
         ' Unsaved entries are confirmed unless a save is closing the form.
         If IsDirty AndAlso Not _FormClosing AndAlso Mode <> DATA_FORM_MODE.VIEW_RECORD_MODE AndAlso Not ConfirmClose("PO Payment (PO)") Then
+            _SkipValidation = False
             e.Cancel = True
             Exit Sub
         End If
@@ -1094,7 +1095,13 @@ Partial Public Class frmChangePOPaymentX
         If IsNumeric(strNextPO) Then
             ' The PO number is zero-padded to 6 digits, for example "123" becomes "000123". The
             ' line is padded to 2 digits, for example "5" becomes "05".
-            strNextPO = GetFixedLengthString(CInt(strNextPO), 6, "0"c, False)
+            Dim intNextPO As Integer
+            Try
+                intNextPO = CInt(strNextPO)
+            Catch ex As OverflowException
+                Exit Sub
+            End Try
+            strNextPO = GetFixedLengthString(intNextPO, 6, "0"c, False)
             With tstNextPO
                 .Text = strNextPO
                 .SelectAll()

@@ -31,7 +31,7 @@ Partial Public Class frmImportPV
             AddValidationError("", "", "", True, False)
 
             '~~ check for batch selection
-            If _currBatchEnvironment.BatchType <> BatchTypeEnum.UnBatched Then
+            If _currBatchEnvironment IsNot Nothing AndAlso _currBatchEnvironment.BatchType <> BatchTypeEnum.UnBatched Then
                 SelectBatchFromText()
                 ' Index 0 counts as no selection, the same as -1, so the first list entry is never
                 ' accepted as a batch.
@@ -82,7 +82,7 @@ Partial Public Class frmImportPV
                 Exit Try
             End If
 
-            If _currBatchEnvironment.BatchType <> BatchTypeEnum.UnBatched Then
+            If _currBatchEnvironment IsNot Nothing AndAlso _currBatchEnvironment.BatchType <> BatchTypeEnum.UnBatched Then
                 If Not IsNumeric(batchNumber) Then
                     retval = False
                     ErrorMsg = "Please select a batch"
@@ -394,11 +394,15 @@ Partial Public Class frmImportPV
                 FillGrid(pvra)
 
             Catch ex As Exception
+                retval = False
+                MessageBox.Show(ex.Message, "Import", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1, "OK", "Yes", "No", "Cancel", "Abort", "Retry", "Ignore", 0, Nothing, HorizontalAlignment.Left, False, "OK", 0)
 
 
             End Try
 
         Catch ex As Exception
+            retval = False
+            MessageBox.Show(ex.Message, "Import", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1, "OK", "Yes", "No", "Cancel", "Abort", "Retry", "Ignore", 0, Nothing, HorizontalAlignment.Left, False, "OK", 0)
 
         Finally
             ' Only progress messages are cleared. Error text such as "Please select a batch" stays
@@ -419,8 +423,8 @@ Partial Public Class frmImportPV
     ''' <summary>
     ''' Brings pvrec.Acctclass to the district's account class length. An over-long value goes
     ''' through the account control's ClipText. A shorter value is treated as a pseudocode and
-    ''' resolved on the server. Returns False only when the format is wrong or the pseudocode is not
-    ''' found.
+    ''' resolved on the server. Returns False when the format is wrong, the pseudocode is not found
+    ''' or resolving fails.
     ''' </summary>
     Private Function ResolveAccount(ByRef pvrec As PVImport, ByRef errmsgOUT As String) As Boolean
         Dim retval As Boolean = True
@@ -494,6 +498,8 @@ Partial Public Class frmImportPV
             End If
 
         Catch ex As Exception
+            retval = False
+            errmsgOUT = "Account could not be resolved: " & ex.Message
 
         End Try
 
@@ -622,8 +628,7 @@ Partial Public Class frmImportPV
         Dim errorCount As Integer
 
         Try
-            If Not colErrors Is Nothing AndAlso colErrors.Count > 0 Then
-                DisplayStatus("")
+            If colErrors Is Nothing OrElse colErrors.Count = 0 Then
                 Exit Try
             End If
 
@@ -637,6 +642,10 @@ Partial Public Class frmImportPV
                     End If
                 End If
             Next
+
+            If errorCount > 0 OrElse warningCount > 0 Then
+                DisplayStatus("Errors: " & errorCount.ToString & "  Warnings: " & warningCount.ToString)
+            End If
 
         Catch ex As Exception
 

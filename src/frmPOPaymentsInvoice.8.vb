@@ -557,7 +557,7 @@ Partial Public Class frmPOPaymentsInvoice
                     attcList.DocRef = CurrPurchaseOrderRecord._PurchaseOrder.POHeaderRec.PohxNo
                     If Mid(usrPrefData2, 1, 6).Trim <> "" Then
                         attcList.DocSize = CInt(Mid(usrPrefData2, 1, 6).Trim)
-                    Else
+                    ElseIf IsNumeric(Mid(usrPrefData1, 1, 6).Trim) Then
                         attcList.DocSize = CInt(Mid(usrPrefData1, 1, 6).Trim)
                     End If
                     secListAttachInfo.Add(attcList)
@@ -569,6 +569,7 @@ Partial Public Class frmPOPaymentsInvoice
             Dim attForm As New TELTANORSystem.frmAttachments(UserName, Convert.ToInt32(UserDiNo), CurrentDistRecord.Name, Convert.ToInt32(UserYear),
                                                         secList, "APY", Mid(sysoptData1, 1, 1) = "Y", True, secListAttachInfo)
             attForm.ShowDialog()
+            attForm.Dispose()
 
         End If
 

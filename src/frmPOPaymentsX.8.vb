@@ -192,9 +192,7 @@ Partial Public Class frmPOPaymentsX
                         ' instead.
                         If Mid(pmfs, 1, 6).Trim <> "" Then
                             attachparms.DocSize = CInt(Mid(pmfs, 1, 6).Trim)
-                        Else
-                            ' If both settings are blank, CInt("") throws. The catch then ends the
-                            ' click and no attachment form opens.
+                        ElseIf IsNumeric(Mid(vendfs, 1, 6).Trim) Then
                             attachparms.DocSize = CInt(Mid(vendfs, 1, 6).Trim)
                         End If
 
@@ -214,6 +212,7 @@ Partial Public Class frmPOPaymentsX
                 Dim f As New frmAttachments(UserName, Convert.ToInt32(UserDiNo), CurrentDistRecord.Name, Convert.ToInt32(UserYear), parms, "APY", Mid(FullAttachmentAccess, 1, 1) = "Y", , PMparms)
 
                 f.ShowDialog()
+                f.Dispose()
             Catch ex As Exception
 
             End Try
@@ -386,7 +385,7 @@ Partial Public Class frmPOPaymentsX
                         attachparms.DocRef = qtbPONumber.Text.Trim
                         If Mid(pmfs, 1, 6).Trim <> "" Then
                             attachparms.DocSize = CInt(Mid(pmfs, 1, 6).Trim)
-                        Else
+                        ElseIf IsNumeric(Mid(vendfs, 1, 6).Trim) Then
                             attachparms.DocSize = CInt(Mid(vendfs, 1, 6).Trim)
                         End If
 
@@ -402,6 +401,7 @@ Partial Public Class frmPOPaymentsX
                 Dim f As New frmAttachments(UserName, Convert.ToInt32(UserDiNo), CurrentDistRecord.Name, Convert.ToInt32(UserYear), parms, "APY", Mid(FullAttachmentAccess, 1, 1) = "Y", , PMparms)
 
                 f.ShowDialog()
+                f.Dispose()
             Catch ex As Exception
 
             End Try

@@ -84,7 +84,7 @@ Partial Class frmPVInfoX
             ' general attachment size limit applies.
             If Mid(strATTCHFSPV, 1, 6).Trim <> "" Then
                 attParms.DocSize = CInt(Mid(strATTCHFSPV, 1, 6).Trim)
-            Else
+            ElseIf IsNumeric(Mid(strATTCHFS, 1, 6).Trim) Then
                 attParms.DocSize = CInt(Mid(strATTCHFS, 1, 6).Trim)
             End If
 
@@ -106,6 +106,7 @@ Partial Class frmPVInfoX
                                           lstParms, "APY",
                                           bolAttchSu, True, attParms2)
             frm.ShowDialog()
+            frm.Dispose()
         Else
             ' Without API attachment rights, the older attachment tool opens for the same PV.
             AttachmentsManager.LaunchAttachmentTool(AttachmentDocType.APInvoice, strDINo, strYrNo, strPVNo)

@@ -313,8 +313,6 @@ Partial Public Class frmRevCash
     End Function
 
     Private Function PVDetailString() As String
-        Dim strBuildString As New StringBuilder
-
         Dim Buildpvtable As New StringBuilder
         Dim intAddSpace As Integer = 0
 
@@ -324,12 +322,12 @@ Partial Public Class frmRevCash
         Else
             ' Centers the none
             intAddSpace = CInt((46.5 - CDbl("***No Pay Voucher Records***".Length) / 2))
-            Buildpvtable.AppendLine(intAddSpace)
+            Buildpvtable.Append(Space(intAddSpace))
             Buildpvtable.AppendLine("***No Pay Voucher Records***")
         End If
 
 
-        Return strBuildString.ToString
+        Return Buildpvtable.ToString
     End Function
 
     Private Function PVHeaderString() As String
@@ -426,8 +424,8 @@ Partial Public Class frmRevCash
             strBuildLIne.Append(paddingstring)
             strBuildLIne.Append(strVendorlines(0))
             ' The remit column starts at column 48 (8 + 40). A vendor line longer than 40
-            ' characters makes Space() throw, which turns the whole header into "".
-            paddssing = 40 - strVendorlines(0).Length
+            ' characters gets no padding, so the remit line follows it directly.
+            paddssing = Math.Max(0, 40 - strVendorlines(0).Length)
             paddingstring = Space(paddssing)
             strBuildLIne.Append(paddingstring)
             strBuildLIne.Append(strRemitlines(0))
@@ -445,7 +443,7 @@ Partial Public Class frmRevCash
 
             If UBound(strRemitlines) >= 1 Then
                 If UBound(strVendorlines) >= 1 Then
-                    paddssing = 40 - strVendorlines(1).Length
+                    paddssing = Math.Max(0, 40 - strVendorlines(1).Length)
                 Else
                     ' When the vendor has no line at this position, 48 spaces put the remit
                     ' line in the same column 48.
@@ -471,7 +469,7 @@ Partial Public Class frmRevCash
 
             If UBound(strRemitlines) >= 2 Then
                 If UBound(strVendorlines) >= 2 Then
-                    paddssing = 40 - strVendorlines(2).Length
+                    paddssing = Math.Max(0, 40 - strVendorlines(2).Length)
                 Else
                     paddssing = 48
                 End If
@@ -495,7 +493,7 @@ Partial Public Class frmRevCash
 
             If UBound(strRemitlines) >= 3 Then
                 If UBound(strVendorlines) >= 3 Then
-                    paddssing = 40 - strVendorlines(3).Length
+                    paddssing = Math.Max(0, 40 - strVendorlines(3).Length)
                 Else
                     paddssing = 48
                 End If
@@ -520,7 +518,7 @@ Partial Public Class frmRevCash
 
             If UBound(strRemitlines) >= 4 Then
                 If UBound(strVendorlines) >= 4 Then
-                    paddssing = 40 - strVendorlines(4).Length
+                    paddssing = Math.Max(0, 40 - strVendorlines(4).Length)
                 Else
                     paddssing = 48
                 End If

@@ -207,6 +207,7 @@ Partial Public Class frmSetupPayables
         ' the closing event nor the layout save runs.
         If _isDirty Then
             If Not ConfirmClose("Setup Payables (EP)") Then
+                _SkipValidation = False
                 e.Cancel = True
                 Exit Sub
             End If
@@ -521,7 +522,7 @@ Partial Public Class frmSetupPayables
             ' only when those are blank.
             If Mid(ATTFSEP_String, 1, 6).Trim <> "" Then
                 parms.DocSize = CInt(Mid(ATTFSEP_String, 1, 6).Trim)
-            Else
+            ElseIf IsNumeric(Mid(ATTSUBSET_String, 1, 6).Trim) Then
                 parms.DocSize = CInt(Mid(ATTSUBSET_String, 1, 6).Trim)
             End If
             attachmentSizesList.Add(parms)
@@ -534,6 +535,7 @@ Partial Public Class frmSetupPayables
         'open frmAttachments
         Dim frmAttach As New frmAttachments(TELTANORSystem.TELTANORNetBase.TELTANORClass.UserName, Convert.ToInt32(attachDI), CurrentDistRecord.Name, Convert.ToInt32(attachYR), attachmentParamList, "APY", Mid(USER_SEC_1, 1, 1) = "Y", True, attachmentSizesList)
         frmAttach.ShowDialog()
+        frmAttach.Dispose()
     End Sub
 
 End Class

@@ -103,7 +103,8 @@ Public Class ucEndOfYearTransactionsResults
             Try
                 _frmNotes.ShowDialog(Me)
             Catch ex As Exception
-
+            Finally
+                _frmNotes.Dispose()
             End Try
             If (_USERSEC_GLNOTEPO.NoteMode = UserSecurityManager.Note_Mode.Enabled) Then
                 CheckForNotes()
@@ -518,7 +519,7 @@ Public Class ucEndOfYearTransactionsResults
                         tmpparm.DocRef = ponum.Trim
                         If Mid(tmpstr2, 1, 6).Trim() <> "" Then
                             tmpparm.DocSize = Mid(tmpstr2, 1, 6).Trim()
-                        Else
+                        ElseIf IsNumeric(Mid(tmpstr, 1, 6).Trim()) Then
                             tmpparm.DocSize = Mid(tmpstr, 1, 6).Trim()
                         End If
                         tmpparms2.Add(tmpparm)
@@ -791,7 +792,7 @@ ShowSelectedAttachments:
                     tmpparm.DocRef = ar.PONo
                     If Mid(tmpstr2, 1, 6).Trim() <> "" Then
                         tmpparm.DocSize = Mid(tmpstr2, 1, 6).Trim()
-                    Else
+                    ElseIf IsNumeric(Mid(tmpstr, 1, 6).Trim()) Then
                         tmpparm.DocSize = Mid(tmpstr, 1, 6).Trim()
                     End If
                     tmpparms2.Add(tmpparm)
@@ -806,6 +807,7 @@ ShowSelectedAttachments:
             Dim tmpfrm As New frmAttachments(TELTANORClass.UserName, Convert.ToInt32(TELTANORClass.UserDiNo), CurrentDistRecord.Name, Convert.ToInt32(TELTANORClass.UserYear), tmpparms, "APY", (Mid(xxx, 1, 1) = "Y"), True, tmpparms2)
 
             tmpfrm.ShowDialog()
+            tmpfrm.Dispose()
         End If
     End Sub
 

@@ -5,13 +5,17 @@
 Public Class CMTests
     Inherits BeforeBatchEnvironment
 
-    ''' <summary>Selects node CM, searches numbers lo to hi and returns the results' rows as "CM#|description".</summary>
-    Private Shared Function Search(ByVal lo As String, ByVal hi As String) As List(Of String)
+    ''' <summary>
+    ''' Selects node CM, searches numbers lo to hi and returns the results' rows as "CM#|description". With
+    ''' <paramref name="twice"/> the user clicks Search again before the first search has its answer.
+    ''' </summary>
+    Private Shared Function Search(ByVal lo As String, ByVal hi As String, Optional ByVal twice As Boolean = False) As List(Of String)
         Dim f = TCTests.Main()
         Return AppHarness.Run(Function()
                                   f.tvMain.SelectedNode = f.tvMain.Nodes.Find("CM", True)(0)
                                   f.ucCreditmemos.CMLoNumber.Text = lo
                                   f.ucCreditmemos.CMHiNumber.Text = hi
+                                  If twice Then f.BeginInvoke(New Action(Sub() f.tsbSearch.PerformClick()))
                                   f.tsbSearch.PerformClick()
                                   Return f.ucCreditMemosResults.qgResults.Rows.Cast(Of DataGridViewRow).
                                       Select(Function(r) CStr(r.Cells("colPVNumber").Value) & "|" & Trim(CStr(r.Cells("colDesc").Value))).ToList
@@ -85,7 +89,7 @@ Public Class CMTests
     <Fact>
     Public Sub SearchOpenChangeAddFromAndDelete_AsTheUserDoes()
         Reset()
-        Assert.Equal({"000450|J2 CREDIT RETURN", "000451|J2 CREDIT TO DELETE"}, Search("450", "451"))
+        Assert.Equal({"000450|J2 CREDIT RETURN", "000451|J2 CREDIT TO DELETE"}, Search("450", "451", twice:=True))
 
         ' Open 450, Change, new description, Save and Return; the search and the reopened memo show it.
         Dim frm = Open("000450")
@@ -184,6 +188,23 @@ Public Class CMTests
                            TCTests.Click(frm.tsbSaveandReturn)
                        End Sub)
         Assert.True(AppHarness.Messages.Any(Function(m) m.Contains("successfully added")), TCTests.State(frm, frm.qcbBatchNumber, frm.qtbBatchNumber, "Credit Memos"))
+    End Sub
+
+    ''' <summary>A use tax picked on a line whose amount was emptied gives a use tax of 0.00, and the memo form goes on.</summary>
+    <Fact>
+    Public Sub UseTaxPickedOnALineWithoutAnAmount_GivesNoTax()
+        Reset()
+        Dim frm = StartAdd()
+        Dim tax As String = AppHarness.Run(Function()
+                                               frm.VendorNumber = "000101"
+                                               TCTests.TypeLine(frm.qgCM, "0100004300001", "4.00")
+                                               frm.qgCM.Rows(0).Cells("colPayment").Value = DBNull.Value
+                                               TCTests.TypeCell(frm.qgCM, 0, "colUseTax", "1 - 7.25")
+                                               frm.qgCM.CurrentCell = frm.qgCM.Rows(0).Cells("col1099")
+                                               Return Convert.ToString(frm.qgCM.Rows(0).Cells("colUseTaxAmt").Value)
+                                           End Function)
+        CloseForm(frm)
+        Assert.Equal("0.00", tax)
     End Sub
 
     ''' <summary>A memo only viewed closes without asking about changes, with lines of 1099 code N (450) or 7 (460, vendor 000102).</summary>
