@@ -320,7 +320,7 @@ Partial Public Class frmPOPaymentsInvoice
                     'PO Payment Users Security always overrides GO Parameters
                     Try
                         If UserSecurityManager.USERSEC_POPYMT.PaymentOverEncumbranceOverride.Substring(0, 1) <> "." Then
-                            Decimal.TryParse("." & BatchNumber, overexpenditureUsersecurity)
+                            Decimal.TryParse("." & UserSecurityManager.USERSEC_POPYMT.PaymentOverEncumbranceOverride, overexpenditureUsersecurity)
                         End If
                     Catch ex As Exception
 
@@ -438,6 +438,7 @@ Partial Public Class frmPOPaymentsInvoice
                                         Catch ex As Exception
 
                                         End Try
+                                        separateCheckDialog.Dispose()
 
                                         ' Exit For stops comparing once a choice is made. Any
                                         ' result other than the two "Mark all" choices, including
