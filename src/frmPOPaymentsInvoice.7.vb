@@ -148,9 +148,13 @@ Partial Public Class frmPOPaymentsInvoice
         If qtbPayment.Text = "" Then
             qtbPayment.Text = "0.00"
         Else
-            ' A non-numeric entry throws here. A blank entry becomes 0.00, so the split and use
+            ' A non-numeric entry becomes 0.00, as a blank entry does, so the split and use
             ' tax always read a number.
-            qtbPayment.Text = CType(qtbPayment.Text, Decimal).ToString("N2")
+            Try
+                qtbPayment.Text = CType(qtbPayment.Text, Decimal).ToString("N2")
+            Catch ex As Exception
+                qtbPayment.Text = "0.00"
+            End Try
         End If
         ' Use tax is shown before the split, which rebuilds the records.
         DisplayUseTaxAmount()
@@ -169,6 +173,7 @@ Partial Public Class frmPOPaymentsInvoice
         Dim row As Integer
         Dim maxrow As Integer = -1
         Dim maxamt As Decimal = 0
+        Dim openRows As Integer = 0
 
         With qgPOPayments
             ' Closed ("C") and "Max" rows are left out of both the totals and the split.
@@ -180,6 +185,7 @@ Partial Public Class frmPOPaymentsInvoice
                 End If
                 balance = balance + CDec(qgPOPayments.Item("colBalance", row).Value.ToString)
                 tot_net = tot_net + CDec(qgPOPayments.Item("colOrigAmount", row).Value.ToString)
+                openRows = openRows + 1
             Next row
             Dim d1 As Decimal
             For row = 0 To qgPOPayments.RowCount - 1
@@ -196,7 +202,7 @@ Partial Public Class frmPOPaymentsInvoice
                     d1 = CDec(qgPOPayments.Item("colOrigAmount", row).Value.ToString) / tot_net
                     rca = CDec((d1 * (CDec(qtbPayment.Text))).ToString("N2"))
                 Else
-                    d1 = CDec(qtbPayment.Text) / qgPOPayments.RowCount
+                    d1 = CDec(qtbPayment.Text) / openRows
                     rca = CDec(d1.ToString("N2"))
                 End If
                 ' This sums the rounded shares, so any gap against the entered payment is exactly
@@ -267,6 +273,11 @@ Partial Public Class frmPOPaymentsInvoice
                     Case "P"
                         qgPOPayments.Item("colCalcStatus", maxrow).Value = "P"
                         qgPOPayments.Item("colLiquidate", maxrow).ReadOnly = False
+                        If _NumPaymentlines(CInt(qgPOPayments.Item("colLineNo", maxrow).Value.ToString)) = MAX_PAYMENT_LINES Then
+                            qgPOPayments.Item("colCalcStatus", maxrow).Value = "F"
+                            qgPOPayments.Item("colLiquidate", maxrow).Value = qgPOPayments.Item("colBalance", maxrow).Value.ToString
+                            qgPOPayments.Item("colLiquidate", maxrow).ReadOnly = True
+                        End If
                     Case "A"
                         If (maxamt + diff) >= CDec(qgPOPayments.Item("colBalance", maxrow).Value.ToString) Then
                             qgPOPayments.Item("colCalcStatus", maxrow).Value = "F"
