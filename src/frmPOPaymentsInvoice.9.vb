@@ -237,6 +237,7 @@ HandleREQ:
 
             End If
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "View Attachments", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1, "OK", "Yes", "No", "Cancel", "Abort", "Retry", "Ignore", 0, Nothing, HorizontalAlignment.Left, False, "OK", 0)
         End Try
     End Sub
 
