@@ -327,6 +327,7 @@ Partial Public Class frmPOPaymentsInvoice
                 If .Items.Count = 1 Then .SelectedIndex = 0
             End With
         Catch ex As Exception
+            MessageBox.Show(ex.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
             ' Runs on every exit, including the early exits and swallowed exceptions, so the
             ' payment box always ends enabled even when the list is empty.
