@@ -267,7 +267,7 @@ Partial Public Class frmPOPaymentsInvoice
                 If DiscountPercentage = 0 Then
                     qlDiscountAmount.Text = ""
                     qlNetAmount.Text = qtbPayment.Text
-                End If
+                Else
 
                 ' Math.Round uses banker's rounding by default. For example, 1,250.00 at 2% gives
                 ' 25.00 and a net of 1,225.00. But 12.50 at 1% is 0.125, which rounds to 0.12, not
@@ -276,6 +276,7 @@ Partial Public Class frmPOPaymentsInvoice
                 qlDiscountAmount.Text = FormatNumericString(DiscAmount, "$#,##0.00")
 
                 qlNetAmount.Text = FormatNumericString(CDec(PaymentAmount - DiscAmount), "$#,##0.00")
+                End If
             Else
                 'set disc amount to 0, net = payment amount
                 qlDiscountAmount.Text = ""
