@@ -180,6 +180,7 @@ Partial Public Class frmPOPaymentsX
                     sbTorubleShooting.Append("vAuditDate" & vbTab)
                     sbTorubleShooting.AppendLine("vAuditTime")
                     For Each basePayment As POManager.POPaymentRecord In CurrPOPaymentRecords.POPayments
+                        If basePayment Is Nothing Then Continue For
 
                         sbTorubleShooting.Append(statusNum.ToString & vbTab) 'counter
                         sbTorubleShooting.Append(basePayment.RecNumber & vbTab) 'RecNumber
