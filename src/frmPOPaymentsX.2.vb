@@ -255,7 +255,7 @@ Partial Public Class frmPOPaymentsX
             Return False
         Else
             tsbChange.ToolTipText = STR_CHANGE
-            Return False
+            Return True
         End If
     End Function
 
