@@ -17,6 +17,9 @@ Partial Public Class frmPOPaymentsX
         ' once. The Finally block clears the flag on every exit, including the early Returns.
         If dm Then Return False
         dm = True
+        Dim row As DataGridViewRow = Nothing
+        Dim origBackcolor As Color = Color.Empty
+        Dim priorModeOrig = Mode
         Try
             Me.DisplayStatus("")
             ' A grid with two rows or fewer is treated as having no deletable payment line.
@@ -25,8 +28,8 @@ Partial Public Class frmPOPaymentsX
                 Return False
             End If
 
-            Dim row As DataGridViewRow = Me.qgPOPaymentDetail.CurrentRow
-            Dim origBackcolor As Color = row.DefaultCellStyle.BackColor
+            row = Me.qgPOPaymentDetail.CurrentRow
+            origBackcolor = row.DefaultCellStyle.BackColor
             Dim poPayment As POManager.POPaymentRecord
             If _UsePOPaymentsDataset Then
                 ' Cell 25 holds the key used to look up the payment record. An empty cell means no
@@ -144,7 +147,7 @@ Partial Public Class frmPOPaymentsX
             & "Amount: " & sAmount
             ' The mode is saved so it can be restored whether the user cancels, the delete fails
             ' or it succeeds.
-            Dim priorModeOrig = Mode
+            priorModeOrig = Mode
             Me.DisplayMode(TELTANORSystem.ConstantsAndStructures.TELTANOREnumerations.DATA_FORM_MODE.DATA_DELETE_MODE, "Delete")
 
             ' Only an explicit No cancels. Any other result from this dialog falls through and the
@@ -215,7 +218,11 @@ Partial Public Class frmPOPaymentsX
             End If
             Me.DisplayMode(priorModeOrig, "")
             Return result.IsSuccessful
-        Catch
+        Catch ex As Exception
+            If row IsNot Nothing Then row.DefaultCellStyle.BackColor = origBackcolor
+            Me.DisplayMode(priorModeOrig, "")
+            Me.DisplayStatus(ex.Message)
+            Return False
         Finally
             dm = False
 
@@ -244,6 +251,7 @@ Partial Public Class frmPOPaymentsX
         If _ClosingAfterSave Then Exit Sub
         If _displayingData Then Exit Sub
         _displayingData = True
+        Try
 
         Me.DisplayStatus(Nothing)
         frmWait.WaitMessage = "Retrieving PO Payments information..."
@@ -512,6 +520,7 @@ Partial Public Class frmPOPaymentsX
         Catch
         End Try
 
+        Finally
         Try
             frmWait.Close()
         Catch
@@ -521,6 +530,7 @@ Partial Public Class frmPOPaymentsX
             EntryPoint._mainForm.DisplayStatus(_sBADStatus, "", False, False)
         End If
         _displayingData = False
+        End Try
 
     End Sub
     Private Sub UpdateVendorInformation(ByVal vendorNumber As String)
