@@ -285,8 +285,15 @@ Partial Public Class frmPOPaymentsX
 
                 If results.IsSuccessful Then
                     If modGlobal.frmChangePOPaymentsXUpdateAllSeparateCheck Then
-                        POManager.ChangePORecord(UserDiNo, Me.CurrPOPaymentRecords, Space(1), _IsOverrideMode)
-                        UpdateSeparateCheck()
+                        ' The add is already stored, so a failure here is told and the records are
+                        ' still reset below; saving them again would add them twice.
+                        Dim changeResults As POManager.ChangePORecordResult = POManager.ChangePORecord(UserDiNo, Me.CurrPOPaymentRecords, Space(1), _IsOverrideMode)
+                        If Not changeResults.IsSuccessful Then
+                            MsgBox("The following errors occurred: " & vbCrLf & changeResults.ToString, MsgBoxStyle.Critical Or MsgBoxStyle.OkOnly, "Error adding PO data")
+                        End If
+                        If Not UpdateSeparateCheck() Then
+                            MsgBox("The separate check value could not be updated on all lines.", MsgBoxStyle.Critical Or MsgBoxStyle.OkOnly, "Error adding PO data")
+                        End If
                     End If
                     ' Every record is reset after an add. Each value is read, edited and written
                     ' back so the cleared Tag reaches the stored record.
@@ -318,7 +325,10 @@ Partial Public Class frmPOPaymentsX
                 Dim results As POManager.ChangePORecordResult = POManager.ChangePORecord(UserDiNo, Me.CurrPOPaymentRecords, Space(1), _IsOverrideMode)
                 If results.IsSuccessful Then
                     If modGlobal.frmChangePOPaymentsXUpdateAllSeparateCheck Then
-                        UpdateSeparateCheck()
+                        If Not UpdateSeparateCheck() Then
+                            MsgBox("The separate check value could not be updated on all lines.", MsgBoxStyle.Critical Or MsgBoxStyle.OkOnly, "Error changing PO data")
+                            Return False
+                        End If
                     End If
                     Try
                         For Each rec As POPaymentRecord In Me.CurrPOPaymentRecords.POPayments
@@ -364,7 +374,7 @@ Partial Public Class frmPOPaymentsX
                 Return results.IsSuccessful
             End If
         Catch ex As Exception
-
+            MsgBox(ex.Message, MsgBoxStyle.Critical Or MsgBoxStyle.OkOnly, "Error saving PO data")
         Finally
             ' Any exception returns False, as does a mode that is neither add nor change. The form
             ' is always re-enabled.
@@ -706,6 +716,7 @@ Partial Public Class frmPOPaymentsX
             Me.Mode = DATA_FORM_MODE.nullDataMode
             Me.ProcessHideCheckBoxes()
         ElseIf modGlobal.ConfirmChangeOfMode(Me.Mode, DATA_FORM_MODE.nullDataMode) Then
+            Me.ClearDirtyFlag()
             Me.Mode = DATA_FORM_MODE.nullDataMode
             Me.ProcessHideCheckBoxes()
         End If
