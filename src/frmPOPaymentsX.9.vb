@@ -215,10 +215,10 @@ Partial Public Class frmPOPaymentsX
 
             If frmChangePOPaymentsXClosingWithSaveALL Then
                 ' The audit flag must be set before SaveData. The Save All flag is cleared
-                ' afterwards so the save runs only once.
+                ' first so the save runs only once, even if it fails.
                 _ApyAuditCallNeeded = True 'to force audit updateing
-                SaveData()
                 frmChangePOPaymentsXClosingWithSaveALL = False
+                SaveData()
             End If
         Catch ex As Exception
         End Try
