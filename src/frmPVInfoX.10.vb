@@ -162,7 +162,7 @@ Partial Public Class frmPVInfoX
                 If CoreRoutines.BlankStringValue(Me.qtbBatchNumber.Text) Then
                     _ValidationFailedMsg &= "Batch number cannot be blank.  "
                     Me.AddValidationError("", "Batch number cannot be blank", "", False, True)
-                    _ControlToFocus = Me.qcbBatchNumber
+                    _ControlToFocus = Me.qtbBatchNumber
                 End If
             End If
         End If
@@ -200,6 +200,7 @@ CheckAccountGrid:
             qacAccount.Text = qacAccount.FldPresetAllFields
             sCurrentAcct = Me.qacAccount.ClipText
             Me.RemoveBlankRows()
+            nRowCount = Me.qgPV.RowCount
             ' With AllowAddNew the grid's last row is the new-row placeholder and is excluded.
             ' For example, 3 rows give 2 real lines, indexes 0 and 1.
             If Me.qgPV.AllowAddNew Then forced_add_rows = 1
@@ -233,7 +234,7 @@ CheckAccountGrid:
                             ' Any non-blank 1099 flag other than "N", on a vendor whose
                             ' Ve1099Flag is not "Y", gives a warning rather than a hard error.
                             If sIs1099Flag <> "N" Then
-                                If CurrVendorRecord.Value.Ve1099Flag <> "Y" Then
+                                If CurrVendorRecord IsNot Nothing AndAlso CurrVendorRecord.Value.Ve1099Flag <> "Y" Then
                                     AddValidationError((i + 1).ToString, "Vendor NOT set up for 1099s.", "", False, False)
                                 End If
                             End If
