@@ -407,7 +407,7 @@ Partial Public Class frmPVInfoX
 
                     strAcctStrReturned = Me.qacAccount.FormatAcct(Me.qacAccount.FldPresetAllFields)
                     'since we originally abused the account number, swap it for the original pseudo code that had been entered so that edit restarts in pseudo mode
-                    Me.qgPV.SetCellValue(Me.COLI_ACCTNUMBER, Me._CurrentGridRow, Me.qacAccount.FormatAcct(strAcctStrReturned))
+                    Me.qgPV.SetCellValue(Me.COLI_ACCTNUMBER, Me._CurrentGridRow, pseudoCode)
                 Catch ex As Exception
                 End Try
             Else
@@ -539,7 +539,7 @@ Partial Public Class frmPVInfoX
         End Try
 
         Try
-            If Me.qgPV.RowCount - e.RowCount > 80 Then
+            If Me.qgPV.RowCount > 80 Then
                 DisplayStatus("Max valid rows = 80")
             Else
                 If _SSManager.getStatusMessage = "Max valid rows = 80" Then 'and the statusmessage is max valid rows - then clear it
