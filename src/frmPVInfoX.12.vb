@@ -91,8 +91,8 @@ Partial Public Class frmPVInfoX
                                             .Rows(e.RowIndex).Tag = sAcct
                                             DisplayStatus("Getting the Account balance ...")
                                             ' Any exception from this call or from sBal(0) is
-                                            ' swallowed by the Catch below, and the balance cell
-                                            ' keeps its previous value.
+                                            ' shown in the status bar by the Catch below, and the
+                                            ' balance cell keeps its previous value.
                                             Dim sBal() As String = GlobalServerCalls.BalanceAmt.GetBalance("PV", TELTANORSystem.TELTANORNetBase.TELTANORClass.UserDiNo, TELTANORSystem.TELTANORNetBase.TELTANORClass.UserYear, New String() {sAcct})
                                             qgPV.SetCellValue(qgPV.Columns(COLN_BdgBal).Index, e.RowIndex, FormatNumericString(sBal(0), "#,##0.00"))
                                             DisplayStatus("")
@@ -159,7 +159,7 @@ Partial Public Class frmPVInfoX
                 End Select
             End If
         Catch ex As Exception
-
+            DisplayStatus("Error: " & ex.Message)
         Finally
             ' Only the call that set the flag clears it.
             If Not AlreadyRunning Then SubAlreadyRunning = False
@@ -273,13 +273,17 @@ UpdateTotals:
 
 #Region "Background Workers"
     ''' <summary>
-    ''' Polls the lookup every 100 ms on the worker thread. The loop ends only when a non-blank
-    ''' account comes back.
+    ''' Polls the lookup every 100 ms on the worker thread. The loop ends when a non-blank
+    ''' account comes back or when cancellation is requested.
     ''' </summary>
     Private Sub BackgroundWorker2_DoWork(sender As Object, e As System.ComponentModel.DoWorkEventArgs) Handles BackgroundWorker2.DoWork
         Dim AccountReturned As String = ""
         'wait for the gllookupwrapper to give us an account
         Do While AccountReturned.Trim.Length <= 0
+            If BackgroundWorker2.CancellationPending Then
+                e.Cancel = True
+                Exit Sub
+            End If
             AccountReturned = GLLookupWrapper.AccountReturned
             Thread.Sleep(100)
         Loop
@@ -391,7 +395,7 @@ UpdateTotals:
 
                 _originalPVRecord = CurrPVRecord
 
-                successmsg = _SSManager.getStatusMessage()
+                successmsg = _successmsg
                 If successmsg Is Nothing Then
                     successmsg = ""
                 End If
@@ -503,10 +507,10 @@ UpdateTotals:
             End Try
 
             Try
-                If _successmsg <> "" Then
-                    DisplayStatus(_successmsg)
+                If successmsg <> "" Then
+                    DisplayStatus(successmsg)
 
-                    EntryPoint._mainForm.DisplayStatus(_successmsg, "", False, False)
+                    EntryPoint._mainForm.DisplayStatus(successmsg, "", False, False)
 
                 End If
             Catch ex As Exception
@@ -682,6 +686,7 @@ UpdateTotals:
                         End If
 
                     End While
+                    SetDirtyFlag()
 
                 Catch exNoContext As InvalidOperationException
                     If qgPV.SelectedRows(0).Index = (qgPV.RowCount - 1) Then
