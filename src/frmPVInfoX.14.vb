@@ -431,6 +431,7 @@ Partial Public Class frmPVInfoX
                         .Focus()
                         .CurrentCell = Nothing
                         .CurrentCell = .Rows(Me.qgPV.RowCount - 1).Cells(Me.COLN_AcctNumber)
+                        intCurrentLine = .RowCount - 1
                         .BeginEdit(False)
                         'new row was just created and account number field is now being edited
                         If .RowCount > 1 AndAlso intCurrentLine > 0 Then
