@@ -578,7 +578,6 @@ Partial Public Class frmPVInfoX
                     DisplayExtraInfo("not supplied", "not supplied", "", "not supplied")
                 End If
             Catch ex As System.Exception
-                qdpPaymentDue.ClearDate()
             End Try
 
             PopulateWarrantNumbers()
