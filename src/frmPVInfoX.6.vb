@@ -261,6 +261,7 @@ Partial Public Class frmPVInfoX
 		' itself. They are cleared at the end.
 		_ignoreVendorAddressNoComboChange = True
 		_ignoreVendorNumberChanged = True
+		Try
 		If Not CurrVendorRecord Is Nothing Then
 			Dim TaxIDInfo As GlobalServerCalls.TaxIDDisplayInfo = GlobalServerCalls.GetTaxIDDisplayInfo(_MySocketProxy, New GlobalServerCalls.TaxIDDisplayInfoRequestBuffer(TELTANORClass.UserDiNo, CurrVendorRecord))
 			If Not TaxIDInfo Is Nothing AndAlso TaxIDInfo.ShowTaxID Then
@@ -282,8 +283,10 @@ Partial Public Class frmPVInfoX
 		If Mode <> 0 Then
 			UpdateUTAmounts(-1)
 		End If
+		Finally
 		_ignoreVendorAddressNoComboChange = False
 		_ignoreVendorNumberChanged = False
+		End Try
 
 	End Sub
 	''' <summary>
