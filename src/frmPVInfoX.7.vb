@@ -278,8 +278,8 @@ Partial Public Class frmPVInfoX
     Private Sub MessagePanel_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
         Try
             If e.Button = Windows.Forms.MouseButtons.Right Then
-                'relative to the Upper Status Strip, the mouse click happened at location e.Location
-                cmsMessagePanel.Show(_SSManager.UpperStatusStrip, e.Location)
+                'e.Location is relative to the message panel; offset it by the panel's bounds to get the location on the strip that holds it
+                cmsMessagePanel.Show(_SSManager.MessagePanel.Owner, New Point(e.X + _SSManager.MessagePanel.Bounds.X, e.Y + _SSManager.MessagePanel.Bounds.Y))
             End If
         Catch ex As Exception
         End Try
@@ -580,7 +580,9 @@ Partial Public Class frmPVInfoX
     ''' </summary>
     ''' <remarks>Also closes the form once the work is done if the delete succeeded</remarks>
     Public Function DeleteData(ByVal data As Object) As Boolean Implements IDataForm.DeleteData
-        If DeleteData() Then Close()
+        Dim deleted As Boolean = DeleteData()
+        If deleted Then Close()
+        Return deleted
 
     End Function
 
