@@ -32,8 +32,8 @@ Partial Public Class frmPVInfoX
 #Region "Public Methods, functions, and events"
 
     ''' <summary>
-    ''' Copies the screen into CurrPVRecord. Every exception is swallowed, so a failure part way
-    ''' leaves the record partly updated.
+    ''' Copies the screen into CurrPVRecord. An unhandled exception is passed to the caller, and a
+    ''' failure part way leaves the record partly updated.
     ''' </summary>
     Public Sub GetData() Implements IDataForm.GetData
         Try
@@ -347,7 +347,7 @@ RetryBatch:
 
 
         Catch ex As Exception
-
+            Throw
         End Try
 
     End Sub
@@ -574,7 +574,7 @@ RetryBatch:
                     DisplayStatus(Nothing)
                 End If
                 i = 7
-                If _PrefAppendToGridPV Then
+                If successful AndAlso _PrefAppendToGridPV Then
                     _mainForm.AppendRecordToGrid("PV", tResult.PVNumber)
                 End If
                 tFlag = successful
@@ -615,7 +615,7 @@ RetryBatch:
             End If
             tFlag = tChangeResult.IsSuccessful
         Catch ex As Exception
-
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "Error saving data")
         Finally
             Me.Enabled = True
             ' The status is rewritten only when validation left a message; on success the success
