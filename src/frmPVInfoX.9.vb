@@ -116,7 +116,7 @@ Partial Public Class frmPVInfoX
                 qgPV.Editable = bEditable And UserSecurityManager.USERSEC_PVPYMT.CanAddChangeDeleteAccount And UserSecurityManager.USERSEC_PVPYMT.CanChange And ApplicationWritable And NodeWritable
                 If qgPV.Columns.Count > 0 Then
                     qgPV.Columns(0).Visible = bEditable And UserSecurityManager.USERSEC_PVPYMT.CanAddChangeDeleteAccount And UserSecurityManager.USERSEC_PVPYMT.CanChange And ApplicationWritable And NodeWritable
-                    qgPV.Columns(COLN_Payment).ReadOnly = Not bEditable And Not UserSecurityManager.USERSEC_PVPYMT.CanAddChangeDeleteAccount And Not UserSecurityManager.USERSEC_PVPYMT.CanChange And Not ApplicationWritable And Not NodeWritable
+                    qgPV.Columns(COLN_Payment).ReadOnly = Not (bEditable And UserSecurityManager.USERSEC_PVPYMT.CanAddChangeDeleteAccount And UserSecurityManager.USERSEC_PVPYMT.CanChange And ApplicationWritable And NodeWritable)
                 End If
 
                 ' Accounts are preset only when the grid can be edited.
