@@ -270,7 +270,8 @@ Partial Public Class frmPreferences
 
     ''' <summary>
     ''' Shared by the menu item and the toolbar button. It sets every CheckBox returned by
-    ''' getAllControlsOnForm, whether enabled or not. Nothing is stored until SaveSettings runs.
+    ''' getAllControlsOnForm, except the reuse-date boxes locked by the force-date option.
+    ''' Nothing is stored until SaveSettings runs.
     ''' </summary>
     Private Sub tsmSelectAll_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmSelectAll.Click, tsbSelectAll.Click
         Dim arrControl As ArrayList
@@ -280,6 +281,10 @@ Partial Public Class frmPreferences
         For i = 0 To arrControl.Count - 1
             iChk = TryCast(arrControl(i), CheckBox)
             If Not iChk Is Nothing Then
+                If _BCUPDTUserSec.ProgramOptionForceDate AndAlso _
+                    (iChk Is Me.chkReuseInvoiceDate OrElse iChk Is Me.chkReuseInvoiceDateIP) Then
+                    Continue For
+                End If
                 iChk.Checked = True
             End If
         Next
