@@ -293,10 +293,12 @@ Partial Public Class frmRevCash
                 sortedAccounts = GetSortedAccounts()
                 If sortedAccounts Is Nothing Then
                     DisplayStatus("an error occurred getting the accounts.")
+                    AddValidationError("", "an error occurred getting the accounts.", "", False, True)
                     GoTo ShowErrors
                 End If
                 If sortedAccounts.Count = 0 Then
                     DisplayStatus("No valid accounts found")
+                    AddValidationError("", "No valid accounts found", "", False, True)
                     GoTo ShowErrors
                 End If
                 ' The posting type is set before the bulk call and again before each single budget
@@ -684,10 +686,12 @@ Partial Public Class frmRevCash
                 Next
             Catch ex As Exception
                 DisplayStatus("A validation error occurred while checking line " & (y + 1).ToString & " (id:1009)")
+                AddValidationError((y + 1).ToString, "A validation error occurred while checking this line (id:1009).", "", False, True)
             End Try
 
             If Not booLineItemsExist Then
                 strReturnedMsg = "You have no valid Account lines.  " & strReturnedMsg
+                AddValidationError("", "You have no valid Account lines", "", False, True)
             End If
         End If
 
