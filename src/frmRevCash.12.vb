@@ -699,7 +699,7 @@ Partial Public Class frmRevCash
                             If (_RCData._RevCashRCDetailData IsNot Nothing) AndAlso
                             (_RCData._RevCashRCDetailData.Length > 0) AndAlso
                             _RCData._RevCashRCDetailData(i).RevCashRCDetail.Vendor = vendorNumber Then
-                                qgPV.SetCellValue(COLI_VENDORNAME, i, _RCData._RevCashRCDetailData(0).RevCashRCDetail.VendorDesc)
+                                qgPV.SetCellValue(COLI_VENDORNAME, i, _RCData._RevCashRCDetailData(i).RevCashRCDetail.VendorDesc)
                             Else
                                 qgPV.SetCellValue(COLI_VENDORNAME, i, "Increase Balance")
                             End If
