@@ -476,7 +476,7 @@ Partial Public Class frmRevCash
 
                 End With
             Catch ex As Exception
-
+                retVal = False
             End Try
         End If
         Return retVal
