@@ -320,7 +320,7 @@ Partial Public Class frmRevCash
 
             If RowCount > 0 AndAlso MessageBox.Show("Append?", "LoadTestAccounts", MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1, "OK", "Append", "Replace", "Cancel", "Abort", "Retry", "Ignore", 0, Nothing, HorizontalAlignment.Left, False, "OK", 0) = Windows.Forms.DialogResult.No Then       'only if there are rows other than one empty row
                 qgPV.Rows.Clear()
-                startAt = 1
+                startAt = 0
             Else
                 startAt = RowCount
             End If
@@ -446,7 +446,7 @@ Partial Public Class frmRevCash
             DisplayStatus("No valid accounts found")
             Exit Sub
         End If
-        EntryPoint._mainForm.BudgetCheckPostingType = _BudCheckFlag & "PVPYMT"
+        EntryPoint._mainForm.BudgetCheckPostingType = _BudCheckFlag & "RCPYMT"
         If GetMassValidations(sl) Then
             Call UpdateBalances()
         End If
