@@ -399,6 +399,7 @@ Partial Public Class frmRevCash
             Next i
             MyRCData._RevCashDetailData = MyRCDetails
         Catch ex As Exception
+            Throw
         End Try
 
         DisplayTotalPayment()
