@@ -214,7 +214,7 @@ Partial Public Class frmRevCash
 
             cmdPaymentInformation(DATA_FORM_MODE.BROWSE_MODE)
 
-            If (_Mode = DATA_FORM_MODE.CHANGE_MODE AndAlso IsRCUnpaid() AndAlso Not _RCPYMTUserSec.allowChangeUnpaidRC) Then
+            If (IsRCUnpaid() AndAlso Not _RCPYMTUserSec.allowChangeUnpaidRC) Then
                 tsbChange.Enabled = False ' Do not allow Change pvs for unpaid RCs, or not paid RCs (which are cleared unpaids).
                 mnuOptions_Change.Enabled = False
             End If
@@ -442,7 +442,7 @@ Partial Public Class frmRevCash
                 LoadGridColumnIndices()
             End If
 
-            If qgPV.GetCellValue(COLI_TRANSDATE, qgPV.GetTotalRows - 1) Is Nothing Then
+            If qgPV.GetCellValue(COLI_TRANSDATE, e.RowIndex) Is Nothing Then
                 ' A Nothing, "<Select Date>" or empty transaction date gets the software date.
                 qgPV.SetCellValue(COLI_TRANSDATE, e.RowIndex, FormatTELTANORDateString(SoftwareDate))
             ElseIf qgPV.GetCellValue(COLI_TRANSDATE, e.RowIndex).ToString = "<Select Date>" Then
@@ -577,9 +577,9 @@ Partial Public Class frmRevCash
 
                                         sPaymentAmount = qgPV.Rows(qgPV.GetCurrentRow).Cells(COLI_OVERDRAWNAMT).Value.ToString
                                         ' A BW status with a zero overdrawn amount gives no
-                                        ' warning. CInt rounds, so an amount such as 0.40 also
-                                        ' counts as zero.
-                                        If IsNumeric(sPaymentAmount) AndAlso CInt(sPaymentAmount) = 0 Then
+                                        ' warning. Fractional amounts such as 0.40 are not
+                                        ' treated as zero.
+                                        If IsNumeric(sPaymentAmount) AndAlso CDbl(sPaymentAmount) = 0 Then
                                             Exit Select
                                         End If
                                         qgPV.Rows(qgPV.GetCurrentRow).Cells(COLI_PAYMENT).Style.BackColor = Drawing.Color.Yellow
