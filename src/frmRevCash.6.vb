@@ -672,7 +672,7 @@ Partial Public Class frmRevCash
                             IIf(.AllowUserToAddRows, (.RowCount - 1).ToString, .RowCount.ToString).ToString)
                 End If
             Catch ex As Exception
-                ' quietly
+                DisplayStatus("Import failed: " & ex.Message)
             End Try
             ' The total is refreshed even when the import fails or no file is chosen. Cancelling
             ' at the append prompt returns before this line.
