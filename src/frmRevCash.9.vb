@@ -170,6 +170,7 @@ Partial Public Class frmRevCash
 
         Catch ex As Exception
             Console.WriteLine(ex.Message)
+            MessageBox.Show(ex.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         ' These run outside the Try so totals and line numbers are redrawn even when loading
         ' failed partway.
@@ -475,7 +476,9 @@ Partial Public Class frmRevCash
             End If
 
         Catch ex As Exception
-
+            Call TELTANORGlobal.CloseProgress()
+            DisplayStatus("")
+            MessageBox.Show(ex.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
 
             ' This is in Finally, so the columns are set up even after an early Exit Sub or a
@@ -581,6 +584,7 @@ Partial Public Class frmRevCash
 
         End While
         EnableMove(True)
+        If _mode <> DATA_FORM_MODE.DF_INSPECT Then cmdInspect()
         DisplayStatus(StrTemp2)
         _KeepMsg = False
         ' After any move attempt, even a refused one, the form is left in inspect mode.
