@@ -483,7 +483,7 @@ Partial Public Class frmSetupPayables
                 ' At the first row gotoRow stays equal to currentRow, so nothing is reloaded.
                 If currentRow > 0 Then gotoRow = currentRow - 1
             Case "Next"
-                If currentRow < lastRow - 1 Then gotoRow = currentRow + 1
+                If currentRow < lastRow - 1 Then gotoRow = currentRow + 1 Else gotoRow = currentRow
             Case "Last"
                 gotoRow = lastRow - 1
         End Select
