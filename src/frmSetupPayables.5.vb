@@ -133,6 +133,8 @@ Partial Public Class frmSetupPayables
             ' 04/27/2007 - Bug 5112 Reformat the account below
             PopulateAccountClassCombo(qacAccount, strTestingAccount, False)
         Catch ex As Exception
+            sMsg = ex.Message
+            Return False
         Finally
             _blnCurrentGridIsValidating = False
         End Try
@@ -361,7 +363,7 @@ Partial Public Class frmSetupPayables
                 Return Not ri.HasErrorOccurred
             End If
         Catch ex As Exception
-
+            blnValid = False
         Finally
             Me.Enabled = True
         End Try
