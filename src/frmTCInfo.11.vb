@@ -175,6 +175,7 @@ Partial Public Class frmTCInfo
         End If
 
         'Set the account class and post type on the row
+        sFormattedAcct = qacAccount.FormatAcct(sAcctClass)
         PopulateAccountClassCombo(qacAccount, sFormattedAcct, False)
         Return True
 
@@ -282,6 +283,7 @@ Partial Public Class frmTCInfo
            MH.strCmd & "." & MH.strOption = GLDTaskID Then
             If MH.strCmd = "32" Then
                 RemoveHandler _SCB.NotifyReceiveComplete, AddressOf ProcessFundsAvailability
+                RemoveHandler _SCB.NotifyServerTimeout, AddressOf HandleTimeout
                 ' Only a reply with command "32" detaches this handler and ends the wait at 326;
                 ' replies for other tasks leave it attached and the loop waiting.
                 _IsProcessing = True
