@@ -94,7 +94,7 @@ Partial Public Class frmTCInfo
                 ' stops at index 1, so row 0 is never removed even when blank. qacAccount.Text is
                 ' overwritten with each row's value.
                 For Index = (qgTC.Rows.Count - 1) To 1 Step -1
-                    qacAccount.Text = CStr(qgTC.GetCellValue(1, Index))
+                    qacAccount.Text = Convert.ToString(qgTC.GetCellValue(1, Index))
                     If (BlankStringValue((qacAccount.ClipText))) Then
                         If Not Me.qgTC.Rows(Index).IsNewRow Then
                             ' The new-row placeholder cannot be removed, so it is skipped. Any
@@ -431,10 +431,10 @@ Partial Public Class frmTCInfo
             If _originalTCData IsNot Nothing Then
                 Dim msg As String = ""
                 If Not IsOKToDeleteOrChangeConsideringXBatchStatus(_originalTCData._PVHeaderData.PVHeader.AphdXDdStatus, msg) Then
-                    tsbChange.ToolTipText = "Can't delete this Travel Claim because the Batch Due-Date Status is " & msg
+                    tsbDelete.ToolTipText = "Can't delete this Travel Claim because the Batch Due-Date Status is " & msg
                     Return False
                 Else
-                    tsbChange.ToolTipText = STR_DELETE
+                    tsbDelete.ToolTipText = STR_DELETE
                 End If
             End If
 
@@ -613,11 +613,11 @@ Partial Public Class frmTCInfo
 
             Cursor.Current = Cursors.WaitCursor
             ' The purge option is on only when the first character of ATCHSU is "Y".
-            Dim dlg As TELTANORSystem.frmAttachments = New TELTANORSystem.frmAttachments(TELTANORClass.UserName, Convert.ToInt32(DiNo), CurrentDistRecord.Name, Convert.ToInt32(Year), _AttachmentList, "APY", Mid(AttachmentPurge, 1, 1) = "Y", True, _AttachmentSizeList)
+            Using dlg As TELTANORSystem.frmAttachments = New TELTANORSystem.frmAttachments(TELTANORClass.UserName, Convert.ToInt32(DiNo), CurrentDistRecord.Name, Convert.ToInt32(Year), _AttachmentList, "APY", Mid(AttachmentPurge, 1, 1) = "Y", True, _AttachmentSizeList)
 
 
-            dlg.ShowDialog()
-            dlg.Dispose()
+                dlg.ShowDialog()
+            End Using
         End If
 
 
