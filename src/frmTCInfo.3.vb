@@ -46,7 +46,7 @@ Partial Public Class frmTCInfo
                         ElseIf _BatchData.booEnvironmentSet And _BatchData._SearchData Is Nothing Then
                             boolEnableDelete = False
                             reason = "Cannot delete because the batch was not found"
-                        ElseIf searchIdx = -1 OrElse CInt(_TCData._SearchData(EntryPoint._mainForm.utlTravelClaimsResults.qgResults.GetCurrentRow()).BatchNumber) > 8999 And _BCUPDTUserSec.super_user_flag <> "Y" Then
+                        ElseIf searchIdx = -1 OrElse CInt(_TCData._SearchData(searchIdx).BatchNumber) > 8999 And _BCUPDTUserSec.super_user_flag <> "Y" Then
                             boolEnableDelete = False
                             reason = "Cannot delete because the batch is in the 9000 range, and you are not a 'SuperUser'"
                         ElseIf _BCUPDTUserSec.super_user_flag <> "Y" AndAlso _BCUPDTUserSec.UseHiLoBatch_flag = "Y" Then
@@ -97,9 +97,9 @@ Partial Public Class frmTCInfo
                 tsbDelete.Enabled = False
                 tsbDelete.ToolTipText = reason
             Else
-                'Disable changes in a foreign batch
+                'Disable delete in a foreign batch
                 If Not IsDeleteModeAllowed() Then
-                    tsbChange.Enabled = False
+                    tsbDelete.Enabled = False
                 Else
 
                     ' Even when every rule passes, a read-only application keeps Delete disabled.
@@ -178,7 +178,7 @@ Partial Public Class frmTCInfo
             ' RowCount - 2 is taken as the last data row, leaving out the trailing new row. Grid
             ' rows beyond the detail data are removed.
             If qgTC.RowCount - 2 > UBound(_TCData._PVDetailData) Then
-                For X As Integer = 0 To qgTC.RowCount - 2
+                For X As Integer = qgTC.RowCount - 2 To 0 Step -1
                     Try
                         If X <= UBound(_TCData._PVDetailData) Then
                             qgTC.Rows(X).Cells(1).Value = qacAccount.FormatAcct(_TCData._PVDetailData(X).PVDetail.ApdtAcctclass)
