@@ -568,9 +568,9 @@ RetryBudgetCheck:
 
             For lngCtr = 0 To qgTC.RowCount - intStartingDataRow
                 ' Each detail chunk holds at most 28 records (sequence index 0 to 27), and rows
-                ' with a blank account cell are never added. A row that fails this test is not
-                ' buffered. It only triggers sending the chunk once the buffer has reached 7952
-                ' characters, after which the index restarts at 0.
+                ' with a blank account cell are never added. Once the chunk is full or the buffer
+                ' has reached 7952 characters, the next row sends the chunk, the index restarts
+                ' at 0 and that row is read again.
                 If (lngSequenceIndex <= 27) And Not (String.IsNullOrEmpty(CType(qgTC.GetCellValue(1, lngCtr), String))) Then
                     ReDim Preserve arrTCDetail(lngSequenceIndex)
                     arrTCDetail(lngSequenceIndex).ApdtRefDist = TELTANORClass.UserDiNo
@@ -636,9 +636,11 @@ RetryBudgetCheck:
                     End Try
                     arrTCDetail(lngSequenceIndex).ApdtAcctclass = qacAccount.ClipText
                     If CType(qgTC.GetCellValue(5, lngCtr), Object).Equals(DBNull.Value) Then
-                        If arrTCDetail(lngSequenceIndex).ApdtUFlag = "Y" Then
+                        If Not (qgTC.GetCellValue(4, lngCtr) Is DBNull.Value) AndAlso Microsoft.VisualBasic.Left(CType(qgTC.GetCellValue(4, lngCtr), String), 1) = "Y" Then
                             Dim intLineNumber As Integer = lngCtr + 1
                             MsgBox("UseTax value needed on line " & intLineNumber.ToString, MsgBoxStyle.Exclamation, "Save")
+                            EndCancelledSave()
+                            ServerCallInProgressLogger(strLogger, False, False)
                             Return
                         Else
                             arrTCDetail(lngSequenceIndex).ApdtUAmount = 0.0
@@ -654,7 +656,7 @@ RetryBudgetCheck:
                     Try
                         arrTCDetail(lngSequenceIndex).ApdtAmount = CType(qgTC.GetCellValue(2, lngCtr), Decimal)
 
-                        arrTCDetail(lngSequenceIndex).ApdtAddtlDesc = CType(qgTC.GetCellValue(3, lngCtr), String)
+                        arrTCDetail(lngSequenceIndex).ApdtAddtlDesc = Convert.ToString(qgTC.GetCellValue(3, lngCtr))
                         arrTCDetail(lngSequenceIndex).ApdtCustomerAcct = Space(30)
                         ' A null or empty 1099 cell is sent as "N".
                         If CType(qgTC.GetCellValue(6, lngCtr), Object) Is DBNull.Value Then
@@ -729,7 +731,7 @@ RetryBudgetCheck:
                     ' records in the current chunk and is sent as NumberOfRecords.
                     strDetailData = strDetailData & arrTCDetail(lngSequenceIndex).AsString(_MySocketProxy.ServerDataType)
                     lngSequenceIndex = lngSequenceIndex + 1
-                ElseIf strDetailData.Length >= 7952 Then
+                ElseIf lngSequenceIndex > 27 OrElse strDetailData.Length >= 7952 Then
                     ' a blank account line may be present
                     If Mode = 1 Then
                         sciDetail = New TELTANORSystem.ConstantsAndStructures.TELTANORDataStructures.ServerCommandInfo(ssiAP, "04", "03", "02", "N", strDetailData)
@@ -741,6 +743,8 @@ RetryBudgetCheck:
                     _MySocketProxy.SendCommand(ssiAP, sciDetail)
                     strDetailData = ""
                     lngSequenceIndex = 0
+                    'read this row again into the new chunk
+                    lngCtr = lngCtr - 1
                 Else 'line is full but empty so we have completed the datafat at the lngctr-1 line
                     'do nothing
                 End If
