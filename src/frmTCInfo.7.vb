@@ -347,6 +347,8 @@ Partial Public Class frmTCInfo
 
         If Not UcVendorDisplay1.IsVendorValid Then
             Call DisplayStatus(UcVendorDisplay1.InValidReason)
+            Call TELTANORGlobal.CloseProgress()
+            Cursor.Current = Cursors.Default
             Return False
         End If
         ' Errors from the vendor rates are swallowed, so the combo still offers at least the "N"
@@ -462,6 +464,7 @@ Partial Public Class frmTCInfo
 
             'Is there data for the use tax flag
             If qgTC.Rows(RowIndex).Cells(COL_Seq_4) Is Nothing OrElse _
+               qgTC.Rows(RowIndex).Cells(COL_Seq_4).Value Is Nothing OrElse _
                qgTC.Rows(RowIndex).Cells(COL_Seq_4).Value Is DBNull.Value OrElse _
                qgTC.Rows(RowIndex).Cells(COL_Seq_4).Value.ToString.Length = 0 OrElse _
                qgTC.Rows(RowIndex).Cells(COL_Seq_4).Value.ToString.Substring(0, 1) = "N" Then
