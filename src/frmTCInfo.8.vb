@@ -342,9 +342,13 @@ Partial Public Class frmTCInfo
                 Dim balances() As String = BalanceAmt.GetBalance("TC", UserDiNo, UserYear, acctClasses)
 
                 For i As Integer = 0 To acctsFilled - 1
-                    Dim Amount As Double
-                    If qgTC.GetCellValue(7, iRows(i)) IsNot Nothing Then Amount = CDbl(qgTC.GetCellValue(7, iRows(i)))
-                    qgTC.SetCellValue(8, iRows(i), "$" & String.Format("{0:#,###.00}", balances(i).Trim))
+                    ' Runs after a save, so the balance already holds the saved lines' amounts.
+                    Dim balance As Double = 0
+                    If Double.TryParse(balances(i).Trim, balance) Then
+                        qgTC.SetCellValue(8, iRows(i), "$" & String.Format("{0:#,###.00}", balance))
+                    Else
+                        qgTC.SetCellValue(8, iRows(i), "")
+                    End If
                 Next
             End If
         Catch ex As Exception
@@ -373,7 +377,7 @@ Partial Public Class frmTCInfo
             If acctsFilled > 0 Then
                 Dim balances() As String = BalanceAmt.GetBalance("TC", UserDiNo, UserYear, acctClasses)
 
-                If Not (qgTC.GetCellValue(7, iRow)).Equals(DBNull.Value) Then Amount = CDbl(qgTC.GetCellValue(7, iRow)) Else Amount = 0
+                If qgTC.GetCellValue(7, iRow) IsNot Nothing AndAlso Not (qgTC.GetCellValue(7, iRow)).Equals(DBNull.Value) Then Amount = CDbl(qgTC.GetCellValue(7, iRow)) Else Amount = 0
                 Dim balance As Double = 0
                 If Double.TryParse(balances(0).Trim, balance) Then
                     ' The shown balance is the returned balance minus this row's amount. A balance
@@ -399,7 +403,7 @@ Partial Public Class frmTCInfo
         SetDirtyFlag()
     End Sub
     Private Sub qtbBatchNumber_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles qtbBatchNumber.TextChanged
-        If Not _FormLoaded AndAlso Not Mode = Nothing Then
+        If _FormLoaded AndAlso Not Mode = Nothing Then
             SetDirtyFlag()
         End If
     End Sub
@@ -567,7 +571,7 @@ Partial Public Class frmTCInfo
     ''' column 11 is "BE".
     ''' </summary>
     Private Sub OverridePWMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OverridePWMenuItem.Click
-        ValidateOverride(True)
+        ValidateOverride(False)
         If _IsOverrideMode Then
             tsbSaveandReturn.Enabled = _ApplicationWritable
             tsbSaveandStay.Enabled = _ApplicationWritable
