@@ -139,7 +139,7 @@ Partial Public Class frmTCInfo
                         End If
                     End If
 
-                    useTaxFlag = CurrVendorRecord.Value.UtDftFlag
+                    useTaxFlag = If(CurrVendorRecord IsNot Nothing, CurrVendorRecord.Value.UtDftFlag, "")
                     If (useTaxFlag = "N") Then
                         rowv.Item("colUseTax") = "N"
 
@@ -274,6 +274,13 @@ Partial Public Class frmTCInfo
         Catch FMTEX As Exception
         End Try
 
+        ' The wait cursor doubles as a re-entrancy guard. DoEvents at the top of this handler can
+        ' run another CellValidated while a validation is still in progress; a nested account
+        ' class validation leaves here, before the Finally block below can reset the cursor.
+        If e.ColumnIndex = ACCTCLASS AndAlso Cursor = Cursors.WaitCursor Then
+            Exit Sub
+        End If
+
         Try
 
             Select Case e.ColumnIndex
@@ -281,14 +288,6 @@ Partial Public Class frmTCInfo
                     ' In pseudo mode the cell holds a pseudo code, not an account class.
                     ' HandlePseudoModeChanged resolves it instead.
                     If CType(qgTC.Rows(e.RowIndex).Cells(1), TELTANORAccountClassCell).IsPseudoMode Then
-                        Exit Sub
-                    End If
-
-                    ' The wait cursor doubles as a re-entrancy guard. DoEvents at the top of this
-                    ' handler can run another CellValidated while a validation is still in
-                    ' progress. The Finally block always resets the cursor, which releases the
-                    ' guard.
-                    If Cursor = Cursors.WaitCursor Then
                         Exit Sub
                     End If
 
@@ -340,12 +339,13 @@ Partial Public Class frmTCInfo
                                 If OrigNet <> AllowNet Then
                                     If IsNumeric(AllowNet) Then
                                         qgTC.Rows(rowIndex).Cells(7).Value = qgTC.Rows(rowIndex).Cells(2).Value
+                                        OrigNet = AllowNet
                                     End If
                                 End If
 
-                                ' Budget left is computed from the net value read before the copy
+                                ' Budget left is computed from the net value after the copy
                                 ' above. A row whose payment just changed from 100 to 250
-                                ' therefore still shows its balance minus 100 here.
+                                ' therefore shows its balance minus 250 here.
                                 Dim dblOrigNet As Double
                                 If Double.TryParse(OrigNet, dblOrigNet) Then
                                     Dim BudAvail1 As Double = LineBudgetVal - dblOrigNet
@@ -397,6 +397,8 @@ Partial Public Class frmTCInfo
                             qgTC.SetCellValue(BUDGETLEFT, e.RowIndex, "$" & String.Format("{0:#,###.00}", dblCurBal - PrrgrowVal))
                         End If
                     Catch ex As Exception
+                        DisplayStatus("An error occurred validating account class: " + ex.Message)
+                        booAcctError = True
                     End Try
 L3:
 
