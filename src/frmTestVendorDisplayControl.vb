@@ -29,7 +29,7 @@ Public Class frmTestVendorDisplayControl
     ''' </summary>
     Private Sub frmTestVendorDisplayControl_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         With UcVendorDisplay1
-            .AllowOnlyRevolvingCashVendor = chkAllowRCVendor.Checked
+            .AllowRevolvingCashVendor = chkAllowRCVendor.Checked
             .AllowOnlyRevolvingCashVendor = chkAllowOnlyRCVendor.Checked
             .Editable = chkEnable.Checked
             chkVendorLookupVisible.Checked = .VendorLookupVisible
@@ -117,7 +117,7 @@ Public Class frmTestVendorDisplayControl
         If _currVendorAddtlAddresses Is Nothing Then
             txtEvent.AppendText("no additional addresses" & vbCrLf)
         Else
-            Plural = IIf(_currVendorAddtlAddresses.Count = 1, "s", "es").ToString
+            Plural = IIf(_currVendorAddtlAddresses.Count = 1, "", "es").ToString
             txtEvent.AppendText((_currVendorAddtlAddresses.Count.ToString & " additional address" & Plural & vbCrLf))
         End If
         If _currVendorHoldMessageInfo Is Nothing Then
