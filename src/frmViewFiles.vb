@@ -622,10 +622,6 @@ Public Class frmViewFiles
         ' ****************************************************************************************
         holdDBError = ""
         hadDBError = False
-        ' The socket callback carries no reference to the caller's object, so the target is kept
-        ' in a Shared field. This works only because the wait loop below lets one request run at a
-        ' time across every instance of this form.
-        holdAttachmentData = holdData
 
         Dim sendTxt As String = holdData.ToString()
 
@@ -636,6 +632,10 @@ Public Class frmViewFiles
             Application.DoEvents()
         End While
         _IsViewFilesProcessing = True
+        ' The socket callback carries no reference to the caller's object, so the target is kept
+        ' in a Shared field. This works only because the wait loop above lets one request run at a
+        ' time across every instance of this form.
+        holdAttachmentData = holdData
         EntryPoint._SCB.Caching = MySocketCallBack.CACHING_MODE.NO_CACHING
         EntryPoint._SCB.ResetRecords()
         EntryPoint._SCB.SuppressStatus = False
@@ -761,13 +761,6 @@ Public Class frmViewFiles
         ' ****************************************************************************************
         holdDBError = ""
         hadDBError = False
-        holdRetreiveData = holdData
-
-        ' These counters are Shared and survive between downloads, so they are reset for each
-        ' request. FirstReturn must start True so the first record received is read as the header.
-        numOfReturns = 0
-        prevPercent = 0
-        FirstReturn = True
 
 
         '
@@ -790,6 +783,13 @@ Public Class frmViewFiles
             Application.DoEvents()
         End While
         _IsViewFilesProcessing = True
+        holdRetreiveData = holdData
+
+        ' These counters are Shared and survive between downloads, so they are reset for each
+        ' request. FirstReturn must start True so the first record received is read as the header.
+        numOfReturns = 0
+        prevPercent = 0
+        FirstReturn = True
         EntryPoint._SCB.Caching = MySocketCallBack.CACHING_MODE.NO_CACHING
         EntryPoint._SCB.ResetRecords()
         EntryPoint._SCB.SuppressStatus = False
@@ -1027,8 +1027,8 @@ Public Class frmViewFiles
         ' *****************************************************************************
         Try
             ' Clearing the flag ends the wait loop of whichever request is running, and that
-            ' request then removes its own handlers after its loop. This routine does not set
-            ' hadDBError.
+            ' request then removes its own handlers after its loop. This routine sets hadDBError
+            ' so the request reports that it did not complete.
             RemoveHandler EntryPoint._SCB.NotifyProcessCommand, AddressOf ProcessCheckForAttachments
         Catch
         End Try
@@ -1038,6 +1038,8 @@ Public Class frmViewFiles
         Catch
         End Try
 
+        hadDBError = True
+        holdDBError = "The server did not respond in time."
         _IsViewFilesProcessing = False
         Try
             Call TELTANORGlobal.CloseProgress()
