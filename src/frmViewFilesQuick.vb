@@ -9,11 +9,11 @@ Public Class frmViewFilesQuick
     Private _Mode As DATA_FORM_MODE
     Public Event RecordsChanged(ByVal HasAttachment As Boolean)
     ''' <summary>
-    ''' Shared, so every frmViewFilesQuick uses one AttachmentProcessing. The Key, DocumentType,
-    ''' District and Year set by GetAttachmentData on one instance are what Load, RefreshData,
-    ''' upload and the read-only properties of every other instance see.
+    ''' Each frmViewFilesQuick has its own AttachmentProcessing. The Key, DocumentType,
+    ''' District and Year set by GetAttachmentData on an instance are what Load, RefreshData,
+    ''' upload and the read-only properties of that same instance see.
     ''' </summary>
-    Shared _AttachmentProcessing As New AttachmentProcessing
+    Private _AttachmentProcessing As New AttachmentProcessing
     Friend _DocumentType As String
     Dim _DocumentNum As String = ""
     Dim _District As String = ""
@@ -74,7 +74,7 @@ Public Class frmViewFilesQuick
     End Property
 
     ''' <summary>
-    ''' Read from the shared processor, so the result reflects the last lookup by any instance.
+    ''' Read from this instance's processor, so the result reflects this form's last lookup.
     ''' </summary>
     Public ReadOnly Property FileReceived() As Boolean
         Get
@@ -254,7 +254,7 @@ Public Class frmViewFilesQuick
         End Try
     End Sub
     ''' <summary>
-    ''' District and Year come from the shared processor, not from this form's fields.
+    ''' District and Year come from this form's processor, which GetAttachmentData always sets.
     ''' AttachmentAdded reloads the grid once the upload form reports a new file.
     ''' </summary>
     Private Sub tsmImport_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuImport.Click, tsbImport.Click
@@ -270,6 +270,9 @@ Public Class frmViewFilesQuick
             oUploadResults.ShowDialog(Me)
         Catch ex As Exception
 
+        Finally
+            RemoveHandler oUploadResults.AttachmentAdded, AddressOf AttachmentAdded
+            oUploadResults.Dispose()
         End Try
 
     End Sub
@@ -357,6 +360,7 @@ Public Class frmViewFilesQuick
         ' screen is refreshed on success and on failure.
         If _AttachmentProcessing.DeleteFile = True Then
             grdMain.RemoveRow(grdMain.GetCurrentRow)
+            EnableDisableFields()
             DisplayStatus("File Deleted")
         Else
             MsgBox(_AttachmentProcessing.DBError, MsgBoxStyle.OkOnly, "View Attachments")
@@ -756,7 +760,7 @@ Public Class frmViewFilesQuick
     End Sub
     ''' <summary>
     ''' Call this before the form is shown so Load's status message and bound grid reflect this
-    ''' document. It writes straight into the shared processor. A blank key only posts "No data". A
+    ''' document. It writes straight into this form's processor. A blank key only posts "No data". A
     ''' key of "000000" skips the lookup and posts no status at all. In both cases the dataset keeps
     ''' whatever it held from the previous call.
     ''' </summary>
@@ -774,6 +778,8 @@ Public Class frmViewFilesQuick
         _TranFilesCount = 0
         ' Set outside the Try so the key is stored even if a later step throws.
         _AttachmentProcessing.Key = pDocumentNumber
+        _AttachmentProcessing.District = pDistrict
+        _AttachmentProcessing.Year = _Year
         Try
             DisplayStatus("")
             _AttachmentProcessing.DocumentType = _DocumentType
