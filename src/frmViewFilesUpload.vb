@@ -214,7 +214,7 @@ Public Class frmViewFilesUpload
             End If
 
         Catch ex As Exception
-            ' Ignore this error.
+            MsgBox(ex.Message, MsgBoxStyle.OkOnly, "Upload Attachment")
 
         Finally
             Me.Enabled = True
@@ -271,7 +271,7 @@ Public Class frmViewFilesUpload
                 .FileName = ""
 
                 If .ShowDialog() = Windows.Forms.DialogResult.OK Then
-                    Dim Strm As Stream = .OpenFile
+                    Using Strm As Stream = .OpenFile
 
                     ' The size is checked only when a document type is selected, and only for REQ,
                     ' PM and PO.
@@ -341,6 +341,7 @@ Public Class frmViewFilesUpload
 
                     ' Populate the file description.
                     txtDesc.Text = FileDesc
+                    End Using
 
                 End If
             End With
