@@ -59,6 +59,9 @@ Public Class frmWait
                          picMessage.ClientRectangle, stringFormat)
         Application.DoEvents()
         e.Graphics.FillPath(textColor, myPath)
+        myPath.Dispose()
+        stringFormat.Dispose()
+        textColor.Dispose()
 
     End Sub
 
@@ -72,18 +75,21 @@ Public Class frmWait
     Private Sub BW_RunWorkerCompleted(sender As Object, e As RunWorkerCompletedEventArgs) Handles BW.RunWorkerCompleted
         LoadGif()
     End Sub
+    Private gifBox As PictureBox = Nothing
     Private Sub LoadGif()
-        Dim gifBox As New PictureBox
-        gifBox.Image = Me.picIcon.Image
-        gifBox.Location = Me.picIcon.Location
+        If gifBox Is Nothing Then
+            gifBox = New PictureBox
+            gifBox.Image = Me.picIcon.Image
+            gifBox.Location = Me.picIcon.Location
+            Me.Controls.Add(gifBox)
+        End If
         gifBox.BringToFront()
-        Me.Controls.Add(gifBox)
     End Sub
     Private Sub frmWait_VisibleChanged(sender As Object, e As EventArgs) Handles MyBase.VisibleChanged
         If Me.Visible Then
-            ' Runs each time the form is shown; RunWorkerAsync throws if the previous run is still
-            ' busy.
-            BW.RunWorkerAsync()
+            ' Runs each time the form is shown; skipped while the previous run is still
+            ' busy, whose completion still loads the gif.
+            If Not BW.IsBusy Then BW.RunWorkerAsync()
         End If
     End Sub
 
