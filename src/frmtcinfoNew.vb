@@ -298,10 +298,11 @@ Partial Public Class frmTCInfo
 
         If ec Then Exit Sub
 
-        ' ec blocks re-entry while a command runs. Any path that leaves before ec is cleared at
-        ' the end, including an exception, leaves every later command ignored.
+        ' ec blocks re-entry while a command runs. It is cleared in Finally, so every path that
+        ' leaves, including an exception, allows later commands again.
         ec = True
 
+        Try
         Select Case strCommand
             Case "First"
                 Me.Cursor = Cursors.WaitCursor
@@ -369,7 +370,9 @@ Partial Public Class frmTCInfo
                 cmdInstaprint()
         End Select
 
-        ec = False
+        Finally
+            ec = False
+        End Try
 
     End Sub
 
