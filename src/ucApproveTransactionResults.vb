@@ -522,6 +522,7 @@ Partial Public Class ucApproveTransactionResults
             Dim ttext As String = _APPTCDData.SearchDataDatasetAsHtml(tfilename)
             bFrm.LoadHTML(ttext)
         Catch ex As Exception
+            EntryPoint._mainForm.DisplayStatus(ex.Message, "", False, False)
 
         End Try
     End Sub
