@@ -88,8 +88,11 @@ Public Class ucCreditMemosResults
         ' Index -1 means a header cell; those double-clicks are ignored.
         If e.ColumnIndex <> -1 AndAlso e.RowIndex <> -1 AndAlso Not _ChangingSelection AndAlso Not _Busy Then
             _Busy = True
-            GetCMInfo()
-            _Busy = False
+            Try
+                GetCMInfo()
+            Finally
+                _Busy = False
+            End Try
         End If
     End Sub
 
@@ -112,8 +115,11 @@ Public Class ucCreditMemosResults
                     e.Handled = True
                     If Not _Busy Then
                         _Busy = True
-                        GetCMInfo()
-                        _Busy = False
+                        Try
+                            GetCMInfo()
+                        Finally
+                            _Busy = False
+                        End Try
                     End If
                 End If
             End If
@@ -286,8 +292,10 @@ Public Class ucCreditMemosResults
                     CloseProgress()
                 End With
             Catch ex As Exception
+                CloseProgress()
+                MsgBox(ex.Message, MsgBoxStyle.Exclamation)
             End Try
-            ' Any exception while filling the form is discarded; the status line is still cleared.
+            ' Any exception while filling the form is reported; the status line is still cleared.
             _mainForm.DisplayStatus("")
         Else
             frmCMInfo.lblAuditInfo.Text = "***No Payment record found***"
@@ -379,8 +387,8 @@ Public Class ucCreditMemosResults
             ' _Records(0); ResetRecords drops records left from an earlier call.
             _SCB.Caching = MySocketCallBack.CACHING_MODE.CACHE_RECORDS
             _SCB.ResetRecords()
-            ' The receive handler is detached by ProcessCMDelete or HandleTimeout, the timeout
-            ' handler by HandleTimeout.
+            ' Both the receive handler and the timeout handler are detached by ProcessCMDelete or
+            ' HandleTimeout.
             AddHandler _SCB.NotifyReceiveComplete, AddressOf ProcessCMDelete
             AddHandler _SCB.NotifyServerTimeout, AddressOf HandleTimeout
             ' Raised before SendCommand so that a reply arriving at once, which clears the flag,
@@ -438,6 +446,7 @@ Public Class ucCreditMemosResults
         Const C_CMD = "06", C_OPT = "04"
         If Trim(MH.strTask_App) & "." & Trim(MH.strTask_Module) & "." & Trim(MH.strTask_Task) & "." & MH.strCmd & "." & MH.strOption = C_Proc AndAlso MH.strCmd = C_CMD And MH.strOption = C_OPT Then
             RemoveHandler _SCB.NotifyReceiveComplete, AddressOf ProcessCMDelete
+            RemoveHandler _SCB.NotifyServerTimeout, AddressOf HandleTimeout
             _IsProcessing = True
             ' A return status of 3 is reported as success; otherwise the first cached record, or
             ' the server's return message, becomes the status text.
@@ -500,7 +509,7 @@ Public Class ucCreditMemosResults
         End If
 
         'verify super user
-        If CInt(_CMData._SearchData(qgResults.GetCurrentRow).BatchNumber) > 8999 And _BCUPDTUserSec.super_user_flag <> "Y" Then
+        If CInt(qgResults.GetCellValue(qgResults.Columns("colBatch").Index, qgResults.GetCurrentRow).ToString) > 8999 And _BCUPDTUserSec.super_user_flag <> "Y" Then
             openUpdate = False
             OpenUpdateReason = "Only a 'SuperUser' and change a transaction using a batch in the 9000 range"    'CRMEMO SUPERUSER
             Exit Sub
@@ -632,8 +641,11 @@ Public Class ucCreditMemosResults
             MsgBox("Please search and select a record in the results grid first.", MsgBoxStyle.Exclamation, "AddFrom")
         ElseIf Not _Busy Then
             _Busy = True
-            GetCMInfo()
-            _Busy = False
+            Try
+                GetCMInfo()
+            Finally
+                _Busy = False
+            End Try
             ' After the memo loads, the invoice number becomes "*AUTO*" when autonumbering is on
             ' for this district and year, else empty.
             frmCMInfo._AutonumberOn = IsAutonumberOn(UserDiNo, UserYear, "CM", "CRMEMO")
@@ -897,7 +909,8 @@ Public Class ucCreditMemosResults
             End With
 
         Catch ex As Exception
-
+            oReturnVal = False
+            DeleteReasonOUT = ex.Message
         End Try
 
         Return oReturnVal
