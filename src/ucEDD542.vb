@@ -272,6 +272,7 @@ Public Class ucEDD542
                     Else
                         _CFDiNo = TELTANORClass.UserDiNo
                     End If
+                    SelectItemByTag(qcbDiNo, _CFDiNo)
                 Case "ED"
                     LoadDistrictDropdownPERPAY(qcbDiNo,
                                            False,
@@ -289,6 +290,7 @@ Public Class ucEDD542
                     Else
                         _EDDiNo = TELTANORClass.UserDiNo
                     End If
+                    SelectItemByTag(qcbDiNo, _EDDiNo)
             End Select
         Catch ex As Exception
 
