@@ -240,9 +240,9 @@ Public Class ucLiabilites
         ' Saved payment-due dates are restored only when the payment-due pickers are enabled.
         ' Otherwise they stay cleared.
         If _APDCTLUserSec.Allow_a_Non_Zero_Batch_to_be_the_Revolving_Batch = True Then
-            sTemp = getDateFromDateString(SearchTCPaymentDueBegin)
+            sTemp = getDateFromDateString(SearchLBPaymentDueBegin)
             If isZeroDate(sTemp) Then Me.PaymentDueBegin.ClearDate() Else Me.PaymentDueBegin.Value = sTemp
-            sTemp = getDateFromDateString(SearchTCPaymentDueEnd)
+            sTemp = getDateFromDateString(SearchLBPaymentDueEnd)
             If isZeroDate(sTemp) Then Me.PaymentDueEnd.ClearDate() Else Me.PaymentDueEnd.Value = sTemp
         Else
             Me.PaymentDueEnd.ClearDate()
