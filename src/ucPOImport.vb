@@ -36,7 +36,9 @@ Public Class ucPOImport
             Try
                 oForm.ShowDialog()
             Catch excForm As Exception
-
+                MessageBox.Show(excForm.Message, btnImport.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Finally
+                oForm.Dispose()
             End Try
         Catch exc As Exception
 
