@@ -195,6 +195,7 @@ Public Class ucPOXREFResults
         Dim currentDataSource = TryCast(qgResults.DataSource, List(Of EndOfYearMassTransactionsManager.POAccountRecord))
         If currentDataSource IsNot Nothing AndAlso Not DoingSort Then
             DoingSort = True
+            Try
             Dim colName As String = qgResults.Columns(__emSearchSortColumnIndex).DataPropertyName
             ' The grid column index is used as a position in __columnDataTypes, so the grid's
             ' column order must match that list's order.
@@ -230,6 +231,9 @@ Public Class ucPOXREFResults
                     DoingSort = False
                 End Try
             End If
+            Finally
+                DoingSort = False
+            End Try
         End If
     End Sub
 
