@@ -232,6 +232,11 @@ Partial Public Class ucPayVoucherResults
 
             If _frmPVInfoX.Mode <> DATA_FORM_MODE.DFM_READ_ONLY Then
                 _mainForm.DisplayStatus("", "", False, False)
+                Try
+                    frmWait.Close()
+                Catch ex As Exception
+
+                End Try
                 Exit Sub
             End If
         Else
@@ -547,6 +552,7 @@ Partial Public Class ucPayVoucherResults
         ' not.
         If (Trim(MH.strTask_App) & "." & Trim(MH.strTask_Module) & "." & Trim(MH.strTask_Task) & "." & MH.strCmd & "." & MH.strOption) = ksProcedure AndAlso (MH.strCmd = C_CMD_PV And MH.strOption = C_OPTION_DELETE) Then
             RemoveHandler _SCB.NotifyReceiveComplete, AddressOf ProcessPVDelete
+            RemoveHandler _SCB.NotifyServerTimeout, AddressOf HandleTimeout
 
             _IsProcessing = True
 
