@@ -435,6 +435,11 @@ Public Class ucPurchaseOrderResults
                     _POData.AddAccountInfoToGrid()
                     ' A cancelled mode override stops here, before any payment is added.
                     If Not ShowPOPaymentsX(intLines) Then
+                        TELTANORGlobal.CloseProgress()
+                        Try
+                            frmWait.Close()
+                        Catch
+                        End Try
                         Exit Sub
                     End If
                     ' With quick pay and a line number that exists on this PO, a payment is added
@@ -536,6 +541,10 @@ Public Class ucPurchaseOrderResults
             ' Lets the forms shown above repaint before control returns.
             Application.DoEvents()
         Else
+            Try
+                frmWait.Close()
+            Catch
+            End Try
             _mainForm.DisplayStatus(Join(strTNXLines, " "), "", False, False)
         End If
     End Sub
