@@ -339,7 +339,6 @@ Public Class ucRevCashPayments
         If _RCData.ucRevCashSearchCriteria Is Nothing Then
             ' The first save creates the shared list that ApplySearchCriteria reads.
             _RCData.ucRevCashSearchCriteria = New SortedList()
-            InitializeDates()
         End If
         With _RCData.ucRevCashSearchCriteria
             ' The same SortedList is reused on every save, and Add throws on a duplicate key. It
