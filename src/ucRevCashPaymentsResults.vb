@@ -650,7 +650,7 @@ Public Class ucRevCashPaymentsResults
                         ' On a saved array that does not fit the current column set, the loop
                         ' stops. Columns already placed keep their new positions and the rest keep
                         ' theirs.
-                        If .Columns.Count < i OrElse .Columns.Count < n Then   '** our profile is corrupt or something
+                        If .Columns.Count <= i OrElse .Columns.Count <= n Then   '** our profile is corrupt or something
                             GoTo exitlbl ' rather than saving each level of fixes, just bail
                         End If
                         If indices(i) = n Then
