@@ -215,7 +215,7 @@ Partial Public Class ucSearchPayablesResults
                 MsgBox("EP Detail record could not be obtained", MsgBoxStyle.Exclamation, "EP Detail couldn't be obtained")
                 Exit Sub
             End If
-            ' A live form keeps its current Mode. Only its record is replaced, whereas a new one
+            ' A live form is switched to add mode and its record replaced, whereas a new one
             ' starts in add mode.
             If _frmSetupPayables Is Nothing Then
                 _frmSetupPayables = New frmSetupPayables(TELTANOREnumerations.DATA_FORM_MODE.ADD_MODE, ep, _currFY)
@@ -223,6 +223,7 @@ Partial Public Class ucSearchPayablesResults
                 If _frmSetupPayables.IsDisposed Then
                     _frmSetupPayables = New frmSetupPayables(TELTANOREnumerations.DATA_FORM_MODE.ADD_MODE, ep, _currFY)
                 Else
+                    _frmSetupPayables.Mode = TELTANOREnumerations.DATA_FORM_MODE.ADD_MODE
                     _frmSetupPayables.CurrPayablesRecord = ep
                 End If
             End If
@@ -359,9 +360,9 @@ Partial Public Class ucSearchPayablesResults
         Dim PVCol As Integer = qgResults.Columns("colPVNumber").Index
         For i = 0 To qgResults.RowCount - 1
             If qgResults.GetCellValue(PVCol, i) IsNot Nothing Then
-                ' Exact, case-sensitive comparison with the cell text. With duplicates the first
-                ' matching row wins.
-                If qgResults.GetCellValue(PVCol, i).ToString() = TNXNo Then
+                ' Exact, case-sensitive comparison with the cell text, bare or with its "EP #" or
+                ' "CL #" prefix. With duplicates the first matching row wins.
+                If qgResults.GetCellValue(PVCol, i).ToString() = TNXNo OrElse "EP #" & qgResults.GetCellValue(PVCol, i).ToString() = TNXNo OrElse "CL #" & qgResults.GetCellValue(PVCol, i).ToString() = TNXNo Then
                     Return i
                 End If
             End If
