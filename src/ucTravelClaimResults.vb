@@ -164,7 +164,7 @@ Public Class ucTravelClaimResults
                             _ChangingSelection = False
                             Me.qgResults_SelectionChanged(sender, New EventArgs)
                         Catch ex As Exception
-                            'Do nothing
+                            _ChangingSelection = False
                         End Try
                         Console.WriteLine(Me.qgResults.GetCurrentRow.ToString)
                     End If
@@ -349,7 +349,7 @@ Public Class ucTravelClaimResults
 
                                                 End If
 
-                                                frmTC.qgTC.Rows(ii).Cells(frmTC.qgTC.Columns("colBdgBal").Index).Value = "$" & String.Format("{0:#,###.00}", astrBalances(ii).Trim)
+                                                frmTC.qgTC.Rows(ii).Cells(frmTC.qgTC.Columns("colBdgBal").Index).Value = "$" & String.Format("{0:#,###.00}", CDec(astrBalances(ii).Trim))
                                             Next ii
                                         End If
                                     End If
@@ -361,7 +361,8 @@ Public Class ucTravelClaimResults
                             End If
 
                         Catch ex As Exception
-                            'Do nothing
+                            TELTANORSystem.TELTANORNetBase.TELTANORGlobal.CloseProgress()
+                            MsgBox(ex.Message, MsgBoxStyle.Exclamation)
                         End Try
                         EntryPoint._mainForm.DisplayStatus("", "", False, False)
                     Else
@@ -592,6 +593,7 @@ Public Class ucTravelClaimResults
         If MH.strCmd = "04" Then
 
             RemoveHandler EntryPoint._SCB.NotifyReceiveComplete, AddressOf ProcessTCDelete
+            RemoveHandler EntryPoint._SCB.NotifyServerTimeout, AddressOf HandleTimeout
 
             _IsProcessing = True
 
@@ -668,7 +670,7 @@ Public Class ucTravelClaimResults
             End If
         End If
         'is BatchNumber out of BCUPDT permission range
-        If CInt(_TCData._SearchData(Me.qgResults.GetCurrentRow).BatchNumber) > 8999 _
+        If CInt(_TCData._SearchData(GetSearchDataIndex(Me.GetCurrentTNXNumber(False))).BatchNumber) > 8999 _
           And _BCUPDTUserSec.super_user_flag <> "Y" Then
             openUpdate = False
             OpenUpdateReason = "Cannot change a transaction using a batch in the 9000 range"
