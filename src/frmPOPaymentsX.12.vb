@@ -127,6 +127,7 @@ Partial Public Class frmPOPaymentsX
         Try
             DisplayPOPayments(-1, 0, False)
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "Payments", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
             _ShowAllPayments = False
         End Try
@@ -205,6 +206,8 @@ Partial Public Class frmPOPaymentsX
         Try
             frmFiles.ShowDialog(Me)
         Catch ex As Exception
+        Finally
+            frmFiles.Dispose()
         End Try
     End Sub
     Private Sub GetAccountLines(ByVal di As String, ByVal yr As String, ByVal ponum As String)
@@ -243,6 +246,8 @@ Partial Public Class frmPOPaymentsX
             mnuPONote.Font = New Font("Tahoma", 8.25!, FontStyle.Regular, GraphicsUnit.Point, CType(0, Byte))
             mnuRQNote.Font = New Font("Tahoma", 8.25!, FontStyle.Regular, GraphicsUnit.Point, CType(0, Byte))
             mnuPMNote.Font = New Font("Tahoma", 8.25!, FontStyle.Regular, GraphicsUnit.Point, CType(0, Byte))
+            tsbNotes.Font = New Font("Tahoma", 8.25!, FontStyle.Regular, GraphicsUnit.Point, CType(0, Byte))
+            tsmNotes.Font = New Font("Tahoma", 8.25!, FontStyle.Regular, GraphicsUnit.Point, CType(0, Byte))
             ' Permissions are applied before the early return, so they hold even with no PO
             ' loaded.
             mnuPMNote.Enabled = (_USERSEC_GLNOTEPM.NoteMode <> UserSecurityManager.Note_Mode.Disabled)
