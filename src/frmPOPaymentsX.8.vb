@@ -18,7 +18,7 @@ Partial Public Class frmPOPaymentsX
     ''' <summary>
     ''' Opens attachments for this order. With API attachments off, the user picks a type and a
     ''' quick viewer opens; with them on, one attachment manager opens with every permitted type.
-    ''' Any exception ends the click with no message.
+    ''' Any exception ends the click; in the API path the user is shown its message.
     ''' </summary>
     Private Sub tsbAttachments_Click(sender As Object, e As EventArgs) Handles tsbAttachments.Click, tsmAttachments.Click
         If UserSecurityManager.USERSEC_ATCHNEW.UseAPIAttachments = False Then
@@ -214,7 +214,7 @@ Partial Public Class frmPOPaymentsX
                 f.ShowDialog()
                 f.Dispose()
             Catch ex As Exception
-
+                MessageBox.Show(ex.Message)
             End Try
         End If
     End Sub
@@ -403,7 +403,7 @@ Partial Public Class frmPOPaymentsX
                 f.ShowDialog()
                 f.Dispose()
             Catch ex As Exception
-
+                MessageBox.Show(ex.Message)
             End Try
 
         End If
