@@ -165,6 +165,29 @@ Public Class POPaymentTests
         End Try
     End Sub
 
+    ''' <summary>Inspect with a payment not yet saved asks once whether to drop it, and Yes drops it.</summary>
+    <Fact>
+    Public Sub PO_InspectWithAnUnsavedPayment_AsksOnce()
+        Dim f = AppHarness.MainForm()
+        AppHarness.ClearMessages()
+        AppHarness.DialogHandler = AddressOf AnswerYes
+        Try
+            Dim frm = OpenPO(f, "779")
+            Dim chg = AddOnLine(frm, 0)
+            FillPayment(chg, "P", "J55 INSPECT", "10.00")
+            AppHarness.Run(Sub() chg.tsbSaveandReturn.PerformClick())
+            PayablesTests.Pump(800)
+            AppHarness.ClearMessages()
+            AppHarness.Run(Sub() frm.tsbInspect.PerformClick())
+            PayablesTests.Pump(300)
+            Assert.Equal(1, AppHarness.Messages.Where(Function(m) m.Contains("have not been saved")).Count)
+            Assert.Empty(ServerPayments("000779"))
+        Finally
+            AppHarness.DialogHandler = Nothing
+            CloseForms()
+        End Try
+    End Sub
+
     ''' <summary>The discount is a percent of the payment: 2 on a payment of 100.00 stays 2 when left, a discount of $2.00 and a net of $98.00.</summary>
     <Fact>
     Public Sub PO_DiscountIsAPercentOfThePayment()
