@@ -92,4 +92,28 @@ Public Class PVLineTests
                        End Sub)
     End Sub
 
+    ''' <summary>The second and third of four lines cleared before the save: the voucher is saved with the other two lines.</summary>
+    <Fact>
+    Public Sub ClearedLines_AreLeftOutAndTheVoucherIsSaved()
+        Dim f = TCTests.Main()
+        AppHarness.Run(Sub()
+                           f.tvMain.SelectedNode = f.tvMain.Nodes.Find("PV", True)(0)
+                           f.tsbAdd.PerformClick()
+                           Dim frm = CybeLia.PayVoucherInfo._frmPVInfoX
+                           frm.VendorNumber = "000102"
+                           frm.qtbDescription.Text = "C2 CLEARED LINES"
+                           frm.qcbBatchNumber.SelectedIndex = frm.qcbBatchNumber.FindString("0001")
+                           Dim g = frm.qgPV
+                           TypeLine(g, 0, "0100004300001", "10.00")
+                           TypeLine(g, 1, "0100004400001", "20.00")
+                           TypeLine(g, 2, "0100005800001", "30.00")
+                           TypeLine(g, 3, "0100004300001", "40.00")
+                           PVTests.TypeCell(g, 1, "colAcctNumber", "")
+                           PVTests.TypeCell(g, 2, "colAcctNumber", "")
+                           frm.tsbSaveandStay.PerformClick()
+                           Assert.Matches("^\d{6}$", frm.qtbPayvoucher.Text.Trim)
+                           Assert.Equal({10D, 40D}, frm.CurrPVRecord.DetailRecords.Select(Function(d) CDec(d.Value.ApdtAmount)))
+                       End Sub)
+    End Sub
+
 End Class
