@@ -175,8 +175,8 @@ Public Class PVTests
     End Sub
 
     ''' <summary>
-    ''' Errors the user meets: a search without a match says so and lists nothing; a save without a vendor is refused with
-    ''' the form's own message and adds nothing; a paid voucher cannot be deleted from the results.
+    ''' Errors the user meets: a search without a match says so and lists nothing; a save without a vendor, of lines with a
+    ''' 1099 flag, is refused with the form's own message and adds nothing; a paid voucher cannot be deleted from the results.
     ''' </summary>
     <Fact>
     Public Sub Errors_NoMatchMissingVendorAndPaidVoucherAreReported()
@@ -188,6 +188,9 @@ Public Class PVTests
         Dim before = Search("", "")
         Dim refused As String = AppHarness.Run(Function()
                                                    Dim frm = FillNewVoucher("J1 NO VENDOR", "0100004300001", "10.00")
+                                                   ' A second line of the 1099 vendor carries its 1099 flag when the vendor is taken out.
+                                                   TypeCell(frm.qgPV, 1, "colAcctNumber", "0100004400001")
+                                                   TypeCell(frm.qgPV, 1, "colPayment", "20.00")
                                                    frm.VendorNumber = ""
                                                    frm.tsbSaveandReturn.PerformClick()
                                                    Assert.False(frm.IsDisposed, "the form closed")
@@ -196,6 +199,7 @@ Public Class PVTests
                                                    Return String.Join("|", msgForm.qg1.Rows.Cast(Of DataGridViewRow).SelectMany(Function(r) r.Cells.Cast(Of DataGridViewCell)).Select(Function(c) Convert.ToString(c.Value)))
                                                End Function)
         Assert.Contains("Please specify the Vendor", refused)
+        Assert.DoesNotContain("NO MESSAGE FORM", refused)
         Assert.Equal(before, Search("", ""))
 
         ' PV 000102 is paid: the server refuses, the row stays.
