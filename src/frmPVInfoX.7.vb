@@ -601,6 +601,7 @@ Partial Public Class frmPVInfoX
         End Try
 
 
+        Try
         DisplayPVRecord()
 
         Try
@@ -609,7 +610,9 @@ Partial Public Class frmPVInfoX
 
         End Try
 
+        Finally
         _displayingData = False
+        End Try
 
     End Sub
 
