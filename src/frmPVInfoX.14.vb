@@ -451,7 +451,7 @@ Partial Public Class frmPVInfoX
                                     End If
                                 End If
                             Catch ex As Exception
-
+                                DisplayStatus("Error: " & ex.Message)
                             End Try
                         End If
                     End If
