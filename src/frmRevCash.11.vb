@@ -303,7 +303,7 @@ Partial Public Class frmRevCash
                 End If
                 ' The posting type is set before the bulk call and again before each single budget
                 ' check.
-                EntryPoint._mainForm.BudgetCheckPostingType = _BudCheckFlag & "PVPYMT"
+                EntryPoint._mainForm.BudgetCheckPostingType = _BudCheckFlag & "RCPYMT"
                 If GetMassValidations(sortedAccounts) Then
                     blnBulkValidated = True
                     UpdateBalances()
@@ -523,7 +523,7 @@ Partial Public Class frmRevCash
                             ' password is set. Every path leaves by Exit Do, Continue Do or GoTo.
                             Do
                                 If TransType = "B" Then Exit Do
-                                EntryPoint._mainForm.BudgetCheckPostingType = _BudCheckFlag & "PVPYMT"
+                                EntryPoint._mainForm.BudgetCheckPostingType = _BudCheckFlag & "RCPYMT"
                                 budgetRequest = New GlobalServerCalls.BudgetCheckRequestBuffer(TELTANORClass.UserYear, TELTANORClass.UserDiNo, strClipTextBuf, strAmount, _BudgetTypeFlagRC, "RCPYMT")
                                 budgetResult = GlobalServerCalls.PerformBudgetCheck(_MySocketProxy, budgetRequest, y + 1)
                                 strBudgetMsg = ""
