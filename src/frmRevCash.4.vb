@@ -589,7 +589,7 @@ Partial Public Class frmRevCash
                                         ' For BE and SE, the payment amount, not the overdrawn
                                         ' amount, decides whether the status is skipped.
                                         sPaymentAmount = qgPV.Rows(qgPV.GetCurrentRow).Cells(COLI_PAYMENT).Value.ToString
-                                        If IsNumeric(sPaymentAmount) AndAlso CInt(sPaymentAmount) = 0 Then
+                                        If IsNumeric(sPaymentAmount) AndAlso CDbl(sPaymentAmount) = 0 Then
                                             Exit Select
                                         End If
 
