@@ -240,6 +240,31 @@ Public Class RCTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' Entered dates typed on node RC stay when the user looks at node LB and comes back (the first time since the start),
+    ''' and the Retrieve keeps to them: January 2025 has no payment.
+    ''' </summary>
+    <Fact>
+    Public Sub EnteredDates_StayAfterAVisitToAnotherNode_AndHoldTheSearch()
+        Dim f = AppHarness.MainForm()
+        LBTests.SelectNode("RC")
+        AppHarness.Run(Sub()
+                           CybeLia.modGlobal._RCData.ucRevCashSearchCriteria = Nothing
+                           f.ucRevCashPayments.qdpEnteredBegin.Value = New Date(2025, 1, 1)
+                           f.ucRevCashPayments.qdpEnteredEnd.Value = New Date(2025, 1, 31)
+                       End Sub)
+        LBTests.SelectNode("LB")
+        Try
+            Assert.Empty(Search("", ""))
+        Finally
+            AppHarness.Run(Sub()
+                               f.ucRevCashPayments.qdpEnteredBegin.ClearDate()
+                               f.ucRevCashPayments.qdpEnteredEnd.ClearDate()
+                               CybeLia.modGlobal._RCData.ucRevCashSearchCriteria = Nothing
+                           End Sub)
+        End Try
+    End Sub
+
     ''' <summary>Save and Return of a new payment closes the form without asking about unsaved changes.</summary>
     <Fact>
     Public Sub SaveAndReturn_ClosesTheFormWithoutTheUnsavedChangesQuestion()
