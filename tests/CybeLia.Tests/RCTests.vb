@@ -241,6 +241,28 @@ Public Class RCTests
     End Sub
 
     ''' <summary>
+    ''' A change of 000601 given up by Previous on the first record (wrap off, the loss confirmed) is dropped: the form shows
+    ''' the saved description again and offers no Save.
+    ''' </summary>
+    <Fact>
+    Public Sub ChangeGivenUpByPreviousOnTheFirstRecord_IsDropped()
+        Search("000601", "000601")
+        Dim frm = OpenFirstResult()
+        Try
+            Dim shown As String = AppHarness.Run(Function()
+                                                     LBTests.Click(frm.tsbChange)
+                                                     frm.qtbDescription.Text = "RC J3 GIVEN UP"
+                                                     frm.mnuOptions_WrapRecords.PerformClick()
+                                                     frm.tsbPrevious.PerformClick()
+                                                     Return frm.qtbDescription.Text & "|" & frm.tsbSaveandStay.Enabled
+                                                 End Function)
+            Assert.Equal("RC REIMB SEPT|False", shown)
+        Finally
+            AppHarness.Run(Sub() frm.Close())
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' Entered dates typed on node RC stay when the user looks at node LB and comes back (the first time since the start),
     ''' and the Retrieve keeps to them: January 2025 has no payment.
     ''' </summary>
