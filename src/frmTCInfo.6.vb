@@ -34,7 +34,7 @@ Partial Public Class frmTCInfo
         strViInv = ""
         strDupInvoice = ""
 
-        If Mode = DATA_FORM_MODE.EDIT_MODE Then
+        If Mode <> DATA_FORM_MODE.EDIT_MODE Then
 
             'See if a dup invoice before doing set ups
             If checkForDuplicateNum() Then
@@ -42,8 +42,8 @@ Partial Public Class frmTCInfo
                 Return True
             End If
         Else
-            ' Outside edit mode, the stored vendor and invoice values go to the duplicate check.
-            ' In edit mode they stay empty.
+            ' In edit mode, the stored vendor and invoice values go to the duplicate check.
+            ' Outside edit mode they stay empty.
             If _originalTCData._PVHeaderData.PVHeader.AphdViVe IsNot Nothing Then strViVe = _originalTCData._PVHeaderData.PVHeader.AphdViVe
             If _originalTCData._PVHeaderData.PVHeader.AphdViInv IsNot Nothing Then strViInv = _originalTCData._PVHeaderData.PVHeader.AphdViInv
         End If
@@ -392,7 +392,7 @@ Partial Public Class frmTCInfo
 
         ucInst.grdPVInstaprint.Columns(2).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
         ucInst.grdPVInstaprint.Columns(2).DefaultCellStyle.Font = f
-        ucInst.grdPVInstaprint.Columns(7).DefaultCellStyle.Format = "N"
+        ucInst.grdPVInstaprint.Columns(2).DefaultCellStyle.Format = "N"
         ucInst.grdPVInstaprint.Columns(2).Width = 100
 
         ucInst.grdPVInstaprint.Columns(3).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
