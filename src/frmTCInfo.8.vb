@@ -327,7 +327,7 @@ Partial Public Class frmTCInfo
             For i As Integer = 0 To qgTC.Rows.Count - 1
                 ' Setting Text on qacAccount and reading ClipText yields the account without its
                 ' display formatting.
-                qacAccount.Text = CStr(qgTC.GetCellValue(1, i))
+                qacAccount.Text = Convert.ToString(qgTC.GetCellValue(1, i))
                 If Not BlankStringValue(qacAccount.ClipText) Then
                     If ValidAccount(qacAccount.ClipText) Then
                         acctsFilled += 1
