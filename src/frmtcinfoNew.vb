@@ -47,6 +47,7 @@ Partial Public Class frmTCInfo
                 ' The handler removes itself once the header matches, so it runs once per save.
                 ' Messages with other keys leave it attached.
                 RemoveHandler EntryPoint._SCB.NotifyReceiveComplete, AddressOf ProcessTCInfo
+                RemoveHandler EntryPoint._SCB.NotifyServerTimeout, AddressOf HandleTimeout
                 _IsProcessing = True
                 EntryPoint.strRetMsg = "" 'Global variable used for any error information returned from server
                 ' A return status of 4 is handled as a failed save. Every other status, including
