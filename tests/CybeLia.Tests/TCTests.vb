@@ -147,6 +147,22 @@ Public Class TCTests
         Assert.Empty(Search("351", "351"))
     End Sub
 
+    ''' <summary>Change on claim 350 and Save and Return with its description kept: the claim is saved (its own invoice is no duplicate).</summary>
+    <Fact>
+    Public Sub ChangedClaimKeepingItsDescription_IsSaved()
+        Reset()
+        Search("350", "350")
+        Dim frm = Open("000350")
+        AppHarness.Run(Sub()
+                           Click(frm.tsbChange)
+                           frm.qcbMileage.Checked = Not frm.qcbMileage.Checked
+                           Click(frm.tsbSaveandReturn)
+                       End Sub)
+        Dim seen As String = State(frm, frm.qcbBatchNumber, frm.qtbBatchNumber, "Travel Claims")
+        CloseForm(frm)
+        Assert.True(AppHarness.Messages.Contains("Travel Claim 000350 successfully updated"), seen)
+    End Sub
+
     ''' <summary>Types <paramref name="text"/> into cell (row, column) of <paramref name="grid"/> as a user does: enters the cell and edits it (the next cell entered commits it).</summary>
     Friend Shared Sub TypeCell(ByVal grid As DataGridView, ByVal row As Integer, ByVal column As String, ByVal text As String)
         grid.Focus()
