@@ -129,6 +129,8 @@ Public Class frmViewFiles
         Try
             holdForm.ShowDialog(Me)
         Catch ex As Exception
+        Finally
+            holdForm.Dispose()
         End Try
     End Sub
 
