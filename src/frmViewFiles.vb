@@ -220,6 +220,7 @@ Public Class frmViewFiles
             ' The row is removed from the grid only when DeleteFile returns True. No new search is
             ' run afterwards.
             Me.grdMain.RemoveRow(Me.grdMain.GetCurrentRow())
+            EnableDisableFields()
         Else
             MsgBox(_AttachmentProcessing.DBError, , "View Attachments")
         End If
