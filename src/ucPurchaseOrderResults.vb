@@ -670,6 +670,10 @@ Public Class ucPurchaseOrderResults
 
                 Application.DoEvents()
             Else
+                Try
+                    frmWait.Close()
+                Catch
+                End Try
                 _mainForm.DisplayStatus(Join(strTNXLines, " "), "", False, False)
             End If
         End If
