@@ -120,6 +120,10 @@ Public Class AttachmentTests
             Assert.Equal({"J7 receipt|" & today}, Rows(v).ToArray)
             AppHarness.Run(Sub() v.tsbRefresh.PerformClick())
             Assert.Equal({"J7 receipt|" & today}, Rows(v).ToArray)
+            ' Once the last one is deleted there is nothing left to display.
+            AppHarness.Run(Sub() v.tsbDelete.PerformClick())
+            Assert.Empty(Rows(v))
+            Assert.False(AppHarness.Run(Function() v.tsbDisplayFile.Enabled))
         Finally
             AppHarness.Run(Sub() v.Close())
         End Try
