@@ -130,6 +130,23 @@ Public Class AttachmentTests
     End Sub
 
     <Fact>
+    Public Sub SecondViewerOpened_FirstStillListsItsOwnFiles()
+        AppHarness.MainForm()
+        AppHarness.ClearMessages()
+        Dim first = OpenViewer("J7PM03")
+        Dim second As CybeLia.frmViewFilesQuick = Nothing
+        Try
+            Upload(first, MakeFile("first.txt", 60), "J7 first document")
+            second = OpenViewer("J7PM04")
+            AppHarness.Run(Sub() first.tsbRefresh.PerformClick())
+            Assert.Equal({"J7 first document|" & Date.Today.ToString("MM\/dd\/yyyy")}, Rows(first).ToArray)
+        Finally
+            AppHarness.Run(Sub() first.Close())
+            If second IsNot Nothing Then AppHarness.Run(Sub() second.Close())
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub UploadWithoutDescription_IsRefused_AndPOAttachmentsAreViewOnly()
         AppHarness.MainForm()
         AppHarness.ClearMessages()
