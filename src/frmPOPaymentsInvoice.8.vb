@@ -115,7 +115,7 @@ Partial Public Class frmPOPaymentsInvoice
         With PODisplay
             BuildRecords()
             ' Only the first record's Amount is checked for the blank marker.
-            If _POPRecords IsNot Nothing AndAlso _POPRecords.Length <> 0 AndAlso _POPRecords(0).Amount <> _minDouble Then
+            If _POPRecords IsNot Nothing AndAlso _POPRecords.Length <> 0 AndAlso _POPRecords(0) IsNot Nothing AndAlso _POPRecords(0).Amount <> _minDouble Then
                 .CurrPurchaseOrderRecord = CurrPurchaseOrderRecord
                 .CurrVendorRecord = CurrVendorRecord
 
@@ -195,7 +195,6 @@ Partial Public Class frmPOPaymentsInvoice
                     Else
                         .DateEnt = dtDate
                     End If
-                    .DateEnt = GetSoftwareDateForLogonFY()
                     .InvNo = Me.qtbDescription.Text
                     .ViInv = .InvNo
 
@@ -362,11 +361,11 @@ Partial Public Class frmPOPaymentsInvoice
     Private _intRowClick As Integer
 
     ''' <summary>
-    ''' Despite its name, this handles CellMouseDown. A right-click stores the row used later by
+    ''' Despite its name, this handles CellMouseDown. A right-click on a row stores the row used later by
     ''' View History and opens the menu under the cell.
     ''' </summary>
     Private Sub qgPOPayments_CellContentClick(sender As Object, e As System.Windows.Forms.DataGridViewCellMouseEventArgs) Handles qgPOPayments.CellMouseDown
-        If e.Button = System.Windows.Forms.MouseButtons.Right Then
+        If e.Button = System.Windows.Forms.MouseButtons.Right AndAlso e.RowIndex >= 0 Then
             _intRowClick = e.RowIndex
             Dim intX As Integer = qgPOPayments.GetCellDisplayRectangle(e.ColumnIndex, e.RowIndex, False).Left + qgPOPayments.Left
             Dim intY As Integer = qgPOPayments.GetCellDisplayRectangle(e.ColumnIndex, e.RowIndex, False).Bottom
@@ -521,6 +520,7 @@ Partial Public Class frmPOPaymentsInvoice
                         End If
                 End Select
             Catch ex As Exception
+                MsgBox(ex.Message, MsgBoxStyle.Exclamation)
             End Try
         Else
 
