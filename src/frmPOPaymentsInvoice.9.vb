@@ -330,9 +330,8 @@ HandleREQ:
     ''' </summary>
     Private Sub CheckSaveEnabled()
 
-        ' OrElse stops before CDec when the text is blank or a lone ".". Other non-numeric text
-        ' makes CDec throw, and this line is outside the Try.
-        If Trim(qtbPayment.Text) = "" OrElse Trim(qtbPayment.Text) = "." OrElse CDec(qtbPayment.Text) = 0 Then
+        ' OrElse stops before CDec when the text is blank, a lone "." or other non-numeric text.
+        If Trim(qtbPayment.Text) = "" OrElse Trim(qtbPayment.Text) = "." OrElse Not IsNumeric(qtbPayment.Text) OrElse CDec(qtbPayment.Text) = 0 Then
             EnableDisableSaveButtons(False)
             Exit Sub
         End If
