@@ -402,4 +402,30 @@ Public Class POPaymentTests
         End Try
     End Sub
 
+    ''' <summary>Text typed as an invoice's payment becomes 0.00 when the box is left.</summary>
+    <Fact>
+    Public Sub PO_InvoicePaymentTypedAsText_BecomesZero()
+        Dim f = AppHarness.MainForm()
+        AppHarness.ClearMessages()
+        Try
+            Dim frm = OpenPO(f, "779")
+            AppHarness.Run(Sub() frm.tsbAddInvoice.PerformClick())
+            PayablesTests.Pump(800)
+            Dim inv = PayablesTests.OpenForm(Of frmPOPaymentsInvoice)()
+            AppHarness.Run(Sub()
+                               inv.qcbStatus.SelectItemByTag("P")
+                               inv.qtbDescription.Text = "J55 TEXT"
+                               inv.qtbPayment.Focus()
+                               inv.qtbPayment.Text = "ten"
+                               inv.qtbDescription.Focus()
+                           End Sub)
+            PayablesTests.Pump(300)
+            Assert.Equal("0.00", AppHarness.Run(Function() inv.qtbPayment.Text))
+            Assert.DoesNotContain(AppHarness.Messages, Function(m) m.Contains("exception"))
+            AppHarness.Run(Sub() inv.Close())
+        Finally
+            CloseForms()
+        End Try
+    End Sub
+
 End Class
