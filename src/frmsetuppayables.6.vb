@@ -192,6 +192,10 @@ Partial Public Class frmSetupPayables
     End Sub
     'form event handlers
     Private Sub frmSetupPayables_FormClosed(sender As System.Object, e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
+        If BackgroundWorker2.IsBusy AndAlso Not BackgroundWorker2.CancellationPending Then
+            BackgroundWorker2.WorkerSupportsCancellation = True
+            BackgroundWorker2.CancelAsync()
+        End If
         'fire formclosed event here
         RaiseEvent DataFormClosed(sender, e)
         'remove from Window menu here
