@@ -197,6 +197,32 @@ Public Class PayablesTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub EP_AddFromWhileThePayableIsOpenForViewing_SavesTheCopy()
+        Dim f = AppHarness.MainForm()
+        AppHarness.ClearMessages()
+        CustomMessageBoxes.Install()
+        Try
+            ' EP 000701 is open for viewing when the user clicks Add From: its form turns to add mode and saves the copy.
+            SelectNode(f, "EP")
+            SearchPayables(f, "000701")
+            OpenRow(f, 0)
+            AppHarness.Run(Sub() f.tsbAddFrom.PerformClick())
+            Dim frm As frmSetupPayables = OpenForm(Of frmSetupPayables)()
+            AppHarness.Run(Sub() frm.qgPV.SetCellValue(2, 0, "25.00"))
+            AppHarness.Run(Sub() frm.tsbSaveandReturn.PerformClick())
+            Dim added As String = AppHarness.LastMessage()
+            Assert.StartsWith("Added Payables No: ", added)
+
+            SearchPayables(f, added.Split(" "c)(3))
+            OpenRow(f, 0)
+            frm = OpenForm(Of frmSetupPayables)()
+            AppHarness.Run(Sub() frm.tsbDelete.PerformClick())
+        Finally
+            CustomMessageBoxes.Remove()
+        End Try
+    End Sub
+
     ''' <summary>Fills the payment form: payment action, amounts, invoice and batch.</summary>
     Private Shared Sub FillPayment(ByVal chg As frmChangePCL020, ByVal action As String, ByVal amount As String, ByVal liquidate As String, ByVal invoice As String, ByVal batch As String)
         AppHarness.Run(Sub()
