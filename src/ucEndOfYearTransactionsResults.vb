@@ -28,6 +28,9 @@ Public Class ucEndOfYearTransactionsResults
         DefaultHederBackColor = qgResults.ColumnHeadersDefaultCellStyle.BackColor
         ' Add any initialization after the InitializeComponent() call.
         qgResults.AutoGenerateColumns = False
+        AddHandler _VFQ_PO.RecordsChanged, AddressOf QuickViewRecordsChangedPO
+        AddHandler _VFQ_PM.RecordsChanged, AddressOf QuickViewRecordsChangedPM
+        AddHandler _VFQ_REQ.RecordsChanged, AddressOf QuickViewRecordsChangedREQ
         LoadIcons()
         ' Re-applies the frozen column recorded in the shared index. An index of -1 leaves the
         ' columns as designed.
@@ -217,7 +220,6 @@ Public Class ucEndOfYearTransactionsResults
         ' _inSorting blocks re-entry while the DataSource is being replaced. Only a List(Of
         ' POAccountRecord) source can be sorted.
         If (lItems Is Nothing OrElse _inSorting) Then Return
-        _inSorting = True
         ' __columnDataTypes is read by column index, so it must stay in the same order as the
         ' designer's column list, not the display order.
         Dim propName = qgResults.Columns(__emSearchSortColumnIndex).DataPropertyName
@@ -238,6 +240,7 @@ Public Class ucEndOfYearTransactionsResults
             __emSearchSortDescending = sortDescending
         End If
         If (String.IsNullOrEmpty(propName)) Then Return
+        _inSorting = True
         Try
             ' PO numbers sort with the line number as a Decimal tie-breaker, so lines stay in
             ' numeric order within each PO.
@@ -303,7 +306,7 @@ Public Class ucEndOfYearTransactionsResults
         ' Adding L/R transactions requires the AllowAdd right.
         tsbAddItem.Enabled = UserSecurityManager.USERSEC_EMMNT.AllowAdd
         ' UnlockColumnHeaders resets the frozen index to -1, so it is saved and restored around
-        ' the call.
+        ' the call, and the column is locked again once the saved order is loaded.
         Dim idx As Integer = __emSearchFrozenColumnHeaderIndex
         UnlockColumnHeaders()
         __emSearchFrozenColumnHeaderIndex = idx
@@ -323,6 +326,7 @@ Public Class ucEndOfYearTransactionsResults
         ' The settings key must match the one used by the two save handlers, or saved widths and
         ' order will not load back.
         SaveCustomSettings.LoadGridSettings(qgResults, True, True, False, "EMSEARCHGRID")
+        LockColumnHeaders(idx)
     End Sub
     Private Sub qgResults_ColumnDisplayIndexChanged(sender As Object, e As DataGridViewColumnEventArgs) Handles qgResults.ColumnDisplayIndexChanged
         ' Settings are saved on every column reorder and every width change, not just once when
