@@ -1127,8 +1127,8 @@ Public Class ucTravelClaimResults
     ''' <summary>
     ''' Checks run in a fixed order and most return at the first failure. A missing delete
     ''' permission or an out-of-range batch only clears booOK, so a later failing check can replace
-    ''' the reason while the result stays False. An exception is written to the console and booOK is
-    ''' returned as it stood.
+    ''' the reason while the result stays False. An exception is written to the console and
+    ''' refuses the delete, with its message as the reason.
     ''' </summary>
     Friend Function CanDelete(ByVal TCNo As String, ByVal DoBatchLookup As Boolean, Optional ByRef openDeleteReason As String = "") As Boolean
         Dim booOK As Boolean = True
@@ -1264,6 +1264,8 @@ Public Class ucTravelClaimResults
 
         Catch ex As Exception
             Console.WriteLine("TCDeleteButton error: " & ex.Message)
+            booOK = False
+            openDeleteReason = ex.Message
         End Try
 
         Return booOK
