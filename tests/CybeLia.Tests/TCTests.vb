@@ -286,4 +286,27 @@ Public Class TCTests
         Assert.Equal(before, Search("", "").Count)
     End Sub
 
+    ''' <summary>A right-click on a row's header, then a double-click on the claim, opens the claim (double-clicks were ignored from then on).</summary>
+    <Fact>
+    Public Sub RightClickOnARowHeader_ThenADoubleClickStillOpensTheClaim()
+        Reset()
+        Search("350", "350")
+        CloseForm(AppHarness.Run(Function() CybeLia.modGlobal._TCData.TCForm))
+        Dim f = Main()
+        Dim frm = AppHarness.Run(Function()
+                                     Dim g = f.utlTravelClaimsResults.qgResults
+                                     Dim r = g.GetCellDisplayRectangle(-1, 0, False)
+                                     GetType(Control).GetMethod("OnMouseDown", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(g, New Object() {New MouseEventArgs(MouseButtons.Right, 1, r.X + 2, r.Y + 2, 0)})
+                                     g.CurrentCell = g.Rows(0).Cells(1)
+                                     GetType(DataGridView).GetMethod("OnCellDoubleClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(g, New Object() {New DataGridViewCellEventArgs(1, 0)})
+                                     Return CybeLia.modGlobal._TCData.TCForm
+                                 End Function)
+        Try
+            Assert.True(AppHarness.Run(Function() frm.Visible), "the claim did not open")
+            Assert.Equal("000350", AppHarness.Run(Function() frm.qtbInvoiceNo.Text.Trim))
+        Finally
+            CloseForm(frm)
+        End Try
+    End Sub
+
 End Class
