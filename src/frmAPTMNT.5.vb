@@ -191,9 +191,9 @@ Partial Public Class frmAPTMNT
         Try
             ' Only the right button opens the menu. Left clicks go to MessagePanel_Click.
             If e.Button = MouseButtons.Right Then
-                ' The menu is anchored to the upper status strip at the mouse position from the
-                ' event.
-                ContextMenuStrip_MessagePanel.Show(DirectCast(_SSManager.UpperStatusStrip, Control), e.Location)
+                ' The menu is anchored to the strip that holds the panel, at the mouse position from
+                ' the event offset by the panel's bounds.
+                ContextMenuStrip_MessagePanel.Show(DirectCast(_SSManager.MessagePanel.Owner, Control), New Point(e.X + _SSManager.MessagePanel.Bounds.X, e.Y + _SSManager.MessagePanel.Bounds.Y))
             End If
         Catch ex As Exception
         End Try
