@@ -616,7 +616,7 @@ Partial Public Class frmCMInfo
         Try
 
             If e.Button = System.Windows.Forms.MouseButtons.Right Then
-                ContextMenuStrip_MessagePanel.Show(_SSManager.UpperStatusStrip, e.Location)
+                ContextMenuStrip_MessagePanel.Show(_SSManager.MessagePanel.Owner, New Point(e.X + _SSManager.MessagePanel.Bounds.X, e.Y + _SSManager.MessagePanel.Bounds.Y))
             End If
 
         Catch ex As Exception
