@@ -80,7 +80,7 @@ Partial Public Class frmChangePCL020
         Try
             ' Only the right button opens the Copy/Clear menu.
             If e.Button = MouseButtons.Right Then
-                ContextMenuStrip_MessagePanel.Show(_SSManager.UpperStatusStrip, e.Location)
+                ContextMenuStrip_MessagePanel.Show(_SSManager.MessagePanel.Owner, New Point(e.X + _SSManager.MessagePanel.Bounds.X, e.Y + _SSManager.MessagePanel.Bounds.Y))
             End If
         Catch ex As Exception
         End Try
