@@ -177,7 +177,7 @@ Partial Public Class frmChangePOPaymentX
     Private Sub MessagePanel_MouseUp(sender As Object, e As MouseEventArgs)
         Try
             If e.Button = Windows.Forms.MouseButtons.Right Then
-                Me.ContextMenuStrip_MessagePanel.Show(CType(Me._SSManager.UpperStatusStrip, Control), e.Location)
+                Me.ContextMenuStrip_MessagePanel.Show(CType(Me._SSManager.MessagePanel.Owner, Control), New Point(e.X + Me._SSManager.MessagePanel.Bounds.X, e.Y + Me._SSManager.MessagePanel.Bounds.Y))
             End If
         Catch ex As Exception
 
