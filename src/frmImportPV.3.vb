@@ -450,7 +450,7 @@ Partial Public Class frmImportPV
         'Identify cmsMessagePanel.Show as event procedure to handle a right click (show context menu)
         Try
             If e.Button = Windows.Forms.MouseButtons.Right Then
-                cmsMessagePanel.Show(_SSManager.UpperStatusStrip, e.Location)
+                cmsMessagePanel.Show(_SSManager.MessagePanel.Owner, New Point(e.X + _SSManager.MessagePanel.Bounds.X, e.Y + _SSManager.MessagePanel.Bounds.Y))
             End If
 
         Catch ex As Exception
