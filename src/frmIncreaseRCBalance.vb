@@ -782,7 +782,7 @@ Public Class frmIncreaseRCBalance
             If Not e.Button = MouseButtons.Right Then Return
             ' show a menu here that gives us
             '   an option to clear, and an option to copy
-            ContextMenuStrip_MessagePanel.Show(_SSManager.UpperStatusStrip, e.Location)
+            ContextMenuStrip_MessagePanel.Show(_SSManager.MessagePanel.Owner, New Point(e.X + _SSManager.MessagePanel.Bounds.X, e.Y + _SSManager.MessagePanel.Bounds.Y))
         Catch ex As Exception
         End Try
     End Sub
