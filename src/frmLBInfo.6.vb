@@ -566,7 +566,7 @@ Partial Public Class frmLBInfo
             ' Only a right-button release opens the copy/clear menu.
             If e.Button <> System.Windows.Forms.MouseButtons.Right Then Exit Try
 
-            Me.ContextMenuStrip_MessagePanel.Show(CType(_SSManager.UpperStatusStrip, Control), e.Location)
+            Me.ContextMenuStrip_MessagePanel.Show(CType(_SSManager.MessagePanel.Owner, Control), New Point(e.X + _SSManager.MessagePanel.Bounds.X, e.Y + _SSManager.MessagePanel.Bounds.Y))
 
         Catch ex As Exception
         End Try
