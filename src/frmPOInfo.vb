@@ -121,7 +121,7 @@ Partial Public Class frmPOInfo
     Private Sub MessagePanel_MouseUp(ByVal sender As Object, ByVal e As MouseEventArgs)
         Try
             If e.Button = Windows.Forms.MouseButtons.Right Then
-                ContextMenuStrip_MessagePanel.Show(_SSManager.UpperStatusStrip, e.Location)
+                ContextMenuStrip_MessagePanel.Show(_SSManager.MessagePanel.Owner, New Point(e.X + _SSManager.MessagePanel.Bounds.X, e.Y + _SSManager.MessagePanel.Bounds.Y))
             End If
         Catch ex As Exception
 
