@@ -58,8 +58,8 @@ Public Class frmPOPayments
    Private Sub MessagePanel_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
       Try
          If e.Button = MouseButtons.Right Then
-            ' The menu opens at the click point relative to the upper status strip.
-            ContextMenuStrip_MessagePanel.Show(_SSManager.UpperStatusStrip, e.Location)
+            ' The menu opens at the click point relative to the status strip that holds the panel.
+            ContextMenuStrip_MessagePanel.Show(_SSManager.MessagePanel.Owner, New Point(e.X + _SSManager.MessagePanel.Bounds.X, e.Y + _SSManager.MessagePanel.Bounds.Y))
          End If
       Catch ex As Exception
       End Try
