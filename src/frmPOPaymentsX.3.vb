@@ -646,10 +646,10 @@ SkipStatusControl:
     ''' </summary>
     Private Sub MessagePanel_MouseUp(sender As Object, e As MouseEventArgs)
         Try
-            ' Only a right click opens the menu. It is positioned relative to the upper status
-            ' strip at the mouse location.
+            ' Only a right click opens the menu. It is positioned relative to the status strip that
+            ' holds the panel, at the mouse location offset by the panel's bounds.
             If e.Button = Windows.Forms.MouseButtons.Right Then
-                Me.ContextMenuStrip_MessagePanel.Show(_SSManager.UpperStatusStrip, e.Location)
+                Me.ContextMenuStrip_MessagePanel.Show(_SSManager.MessagePanel.Owner, New Point(e.X + _SSManager.MessagePanel.Bounds.X, e.Y + _SSManager.MessagePanel.Bounds.Y))
             End If
         Catch ex As Exception
         End Try
