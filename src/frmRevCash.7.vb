@@ -657,7 +657,7 @@ Partial Public Class frmRevCash
             'Make sure they right-clicked.
             If e.Button = MouseButtons.Right Then
                 'Point where the mouse is clicked.
-                Me.ContextMenuStrip_MessagePanel.Show(Me._SSManager.UpperStatusStrip, e.Location)
+                Me.ContextMenuStrip_MessagePanel.Show(Me._SSManager.MessagePanel.Owner, New Point(e.X + Me._SSManager.MessagePanel.Bounds.X, e.Y + Me._SSManager.MessagePanel.Bounds.Y))
             End If
         Catch ex As Exception
 
