@@ -620,7 +620,7 @@ Partial Public Class frmSetupPayables
     Private Sub MessagePanel_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
         Try
             If e.Button = Windows.Forms.MouseButtons.Right Then
-                Me.ContextMenuStrip_MessagePanel.Show(_SSManager.UpperStatusStrip, e.Location)
+                Me.ContextMenuStrip_MessagePanel.Show(_SSManager.MessagePanel.Owner, New Point(e.X + _SSManager.MessagePanel.Bounds.X, e.Y + _SSManager.MessagePanel.Bounds.Y))
             End If
         Catch ex As Exception
 
