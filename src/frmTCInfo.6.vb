@@ -537,9 +537,9 @@ Partial Public Class frmTCInfo
         Try
             ' Only a right click opens the copy/clear menu.
             If e.Button <> Windows.Forms.MouseButtons.Right Then Exit Sub
-            ' The menu is placed relative to the upper strip, using the mouse position from the
-            ' event.
-            ContextMenuStrip_MessagePanel.Show(_SSManager.UpperStatusStrip, e.Location)
+            ' The menu is placed relative to the strip that holds the panel, using the mouse position
+            ' from the event offset by the panel's bounds.
+            ContextMenuStrip_MessagePanel.Show(_SSManager.MessagePanel.Owner, New Point(e.X + _SSManager.MessagePanel.Bounds.X, e.Y + _SSManager.MessagePanel.Bounds.Y))
         Catch ex As Exception
         End Try
     End Sub
