@@ -449,7 +449,7 @@ Partial Public Class frmCMInfo
 
         grdPVInstaPrint.grdPVInstaprint.Columns(2).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
         grdPVInstaPrint.grdPVInstaprint.Columns(2).DefaultCellStyle.Font = fn
-        grdPVInstaPrint.grdPVInstaprint.Columns(7).DefaultCellStyle.Format = "N"
+        grdPVInstaPrint.grdPVInstaprint.Columns(2).DefaultCellStyle.Format = "N"
 
         grdPVInstaPrint.grdPVInstaprint.Columns(2).Width = 100
 
