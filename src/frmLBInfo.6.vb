@@ -397,7 +397,7 @@ Partial Public Class frmLBInfo
 
         ucPVLines.grdPVInstaprint.Columns(2).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
         ucPVLines.grdPVInstaprint.Columns(2).DefaultCellStyle.Font = fontHomeOffice
-        ucPVLines.grdPVInstaprint.Columns(7).DefaultCellStyle.Format = "N"
+        ucPVLines.grdPVInstaprint.Columns(2).DefaultCellStyle.Format = "N"
         ucPVLines.grdPVInstaprint.Columns(2).Width = 100
 
         ucPVLines.grdPVInstaprint.Columns(3).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
