@@ -1116,6 +1116,8 @@ Public Class AttachmentProcessing
         Catch ex As Exception
         End Try
 
+        m_DBHadError = True
+        m_DBError = "The server did not respond in time."
         m_IsViewFilesProcessing = False
 
         Try
