@@ -337,6 +337,7 @@ Public Class frmViewFilesUploadQuick
 
 
         Catch ex As Exception
+            MsgBox(ex.Message, 0, "Upload Attachment")
         Finally
             Me.Enabled = True
         End Try
@@ -363,10 +364,9 @@ Public Class frmViewFilesUploadQuick
                 .FileName = ""
 
                 If .ShowDialog() = System.Windows.Forms.DialogResult.OK Then
-                    Dim fileReader As Stream
                     ' The length is checked before anything is read, so an oversized file is never
                     ' loaded into memory.
-                    fileReader = .OpenFile()
+                    Using fileReader As Stream = .OpenFile()
                     'include check to see if file size limited
                     'check for file size limitation for type
                     Select Case _AttachmentProcessing.DocumentType
@@ -429,6 +429,7 @@ Public Class frmViewFilesUploadQuick
                     Dim holdP As Integer = _holdFileName.LastIndexOf("\") + 1
                     Dim fileDesc As String = Mid(_holdFileName, holdP + 1, Len(_holdFileName) - holdP).Trim
                     txtDesc.Text = fileDesc
+                    End Using
 
                 End If
             End With
