@@ -154,6 +154,10 @@ Public Class AttachmentTests
         Try
             Upload(v, MakeFile("nodesc.txt", 40), "")
             Assert.Equal("A description must be selected.", AppHarness.LastMessage())
+            ' A file of a type the list lacks leaves no type chosen: the save says so rather than doing nothing.
+            AppHarness.ClearMessages()
+            Upload(v, MakeFile("scan.png", 40), "J7 scan")
+            Assert.NotEqual("", AppHarness.LastMessage())
             AppHarness.Run(Sub() v.tsbRefresh.PerformClick())
             Assert.Empty(Rows(v))
         Finally
