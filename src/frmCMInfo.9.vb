@@ -158,10 +158,14 @@ Partial Public Class frmCMInfo
     'cm11172 - 4/18/2017
     Private Sub BackgroundWorker2_DoWork(sender As Object, e As System.ComponentModel.DoWorkEventArgs) Handles BackgroundWorker2.DoWork
         Dim ClipText As String = ""
-        ' Polls every 100 ms with no time limit. The loop ends only when the lookup returns
-        ' non-blank text, and a cancel arrives as the text "Stop now", which UpdateClipText
-        ' handles.
+        ' Polls every 100 ms with no time limit. The loop ends when the lookup returns
+        ' non-blank text or the stop button cancels, and a cancel may also arrive as the text
+        ' "Stop now", which UpdateClipText handles.
         Do While ClipText.Trim.Length <= 0
+            If BackgroundWorker2.CancellationPending Then
+                e.Cancel = True
+                Exit Sub
+            End If
             ClipText = GLLookupWrapper.AccountReturned
             System.Threading.Thread.Sleep(100)
         Loop
