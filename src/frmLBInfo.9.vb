@@ -226,8 +226,12 @@ ByVal e As System.Windows.Forms.DataGridViewRowPostPaintEventArgs) Handles qgLB.
     Private Sub BackgroundWorker2_DoWork(ByVal sender As System.Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles BackgroundWorker2.DoWork
         Dim sAcct As String = ""
         ' Polls every 100 ms until the lookup returns non-blank text. Whitespace counts as empty,
-        ' and the worker finishes only once such text arrives.
+        ' and the worker finishes once such text arrives or the stop button cancels.
         While sAcct.Trim.Length <= 0
+            If BackgroundWorker2.CancellationPending Then
+                e.Cancel = True
+                Exit Sub
+            End If
             sAcct = GLLookupWrapper.AccountReturned
             System.Threading.Thread.Sleep(100)
         End While
