@@ -121,8 +121,12 @@ Partial Public Class frmTCInfo
         ' Do some time-consuming work on this thread.
         Dim clipText As String = ""
         ' Polls every 100 ms until the lookup returns non-blank text, and "Stop now" is the value
-        ' that means the lookup was cancelled.
+        ' that means the lookup was cancelled. The stop button's cancel also ends the loop.
         While clipText.Trim.Length <= 0
+            If BackgroundWorker2.CancellationPending Then
+                e.Cancel = True
+                Exit Sub
+            End If
             clipText = GLLookupWrapper.AccountReturned
             System.Threading.Thread.Sleep(100)
         End While
