@@ -749,6 +749,10 @@ UpdateTotals:
 
     Private Sub frmPVInfoX_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
         ConsoleWriteLine("frmPVInfoX_FormClosed")
+        If BackgroundWorker2.IsBusy AndAlso Not BackgroundWorker2.CancellationPending Then
+            BackgroundWorker2.WorkerSupportsCancellation = True
+            BackgroundWorker2.CancelAsync()
+        End If
 
         Try
             ' Failures while removing handlers or closing the wait form must not stop
