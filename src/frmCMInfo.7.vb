@@ -361,6 +361,10 @@ Partial Public Class frmCMInfo
         End If
     End Sub
     Private Sub frmCMInfo_FormClosed(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
+        If BackgroundWorker2.IsBusy AndAlso Not BackgroundWorker2.CancellationPending Then
+            BackgroundWorker2.WorkerSupportsCancellation = True
+            BackgroundWorker2.CancelAsync()
+        End If
 
         If Me.WindowState = FormWindowState.Normal Then
 
