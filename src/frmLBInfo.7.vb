@@ -402,6 +402,10 @@ Partial Public Class frmLBInfo
 #Region " Form & Control Events "
 
     Private Sub frmLBInfo_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
+        If BackgroundWorker2.IsBusy AndAlso Not BackgroundWorker2.CancellationPending Then
+            BackgroundWorker2.WorkerSupportsCancellation = True
+            BackgroundWorker2.CancelAsync()
+        End If
 
         ' Location and size are saved only in the normal window state, so a maximized or minimized
         ' size is never stored; column widths are saved in every state.
