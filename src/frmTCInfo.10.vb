@@ -208,6 +208,10 @@ Partial Public Class frmTCInfo
     End Sub
 
     Private Sub frmTCInfo_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
+        If BackgroundWorker2.IsBusy AndAlso Not BackgroundWorker2.CancellationPending Then
+            BackgroundWorker2.WorkerSupportsCancellation = True
+            BackgroundWorker2.CancelAsync()
+        End If
         With _TCData
             ' save the width of the datagrid based on user's resize action
             ' 342
