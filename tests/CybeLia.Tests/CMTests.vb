@@ -242,6 +242,35 @@ Public Class CMTests
         Assert.Equal(before, Search("", "").Count)
     End Sub
 
+    ''' <summary>The account lookup opened from a line ends when the user stops it, and when the memo form is closed.</summary>
+    <Fact>
+    Public Sub AccountLookupStoppedOrFormClosed_EndsTheLookup()
+        Reset()
+        Dim frm = StartAdd()
+        Dim lookup As Action = Sub()
+                                   frm.VendorNumber = "000101"
+                                   frm.qgCM.CurrentCell = frm.qgCM.Rows(0).Cells("colAcctLookup")
+                                   GetType(DataGridView).GetMethod("OnCellContentClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).
+                                       Invoke(frm.qgCM, New Object() {New DataGridViewCellEventArgs(frm.qgCM.CurrentCell.ColumnIndex, 0)})
+                               End Sub
+        Dim ended As Func(Of Boolean) = Function()
+                                            Dim until As Date = Date.Now.AddSeconds(3)
+                                            Do While AppHarness.Run(Function() frm.BackgroundWorker2.IsBusy) AndAlso Date.Now < until
+                                                Threading.Thread.Sleep(100)
+                                            Loop
+                                            Return Not AppHarness.Run(Function() frm.BackgroundWorker2.IsBusy)
+                                        End Function
+        AppHarness.Run(lookup)
+        Assert.True(AppHarness.Run(Function() frm.BackgroundWorker2.IsBusy))
+        AppHarness.Run(Sub() TCTests.Click(frm.tsbStopAccountLookup))
+        Assert.True(ended())
+        AppHarness.Run(lookup)
+        Assert.True(AppHarness.Run(Function() frm.BackgroundWorker2.IsBusy))
+        CloseForm(frm)
+        AppHarness.Run(Sub() TELTANORSystem.TELTANORNetBase.GLLookupWrapper.CloseLookup())
+        Assert.True(ended())
+    End Sub
+
     <Fact>
     Public Sub MemoWithoutInvoiceDate_IsRefusedWithTheFormsMessage()
         Reset()
