@@ -409,10 +409,10 @@ Partial Public Class frmAPTMNT
                                 ' not blocked.
                                 Case "BW"
                                     strFndError = qgPV.Rows(qgPV.GetCurrentRow).Cells(qgPV.Columns("colOverdrawnAmt").Index).Value.ToString
-                                    ' CInt rounds, so an overdrawn amount such as "0.40" counts as
-                                    ' zero and gives no warning. Text that is not numeric always
-                                    ' falls through to the warning.
-                                    If IsNumeric(strFndError) AndAlso CInt(strFndError) = 0 Then
+                                    ' An overdrawn amount such as "0.40" is not zero and gives the
+                                    ' warning. Text that is not numeric always falls through to the
+                                    ' warning.
+                                    If IsNumeric(strFndError) AndAlso CDbl(strFndError) = 0 Then
 
                                     Else
                                         qgPV.Rows(qgPV.GetCurrentRow).Cells(qgPV.Columns("colPayment").Index).Style.BackColor = Color.Yellow
@@ -423,7 +423,7 @@ Partial Public Class frmAPTMNT
                                 ' turns pink in override mode and red outside it.
                                 Case "BE", "SE"
                                     strFndError = qgPV.Rows(qgPV.GetCurrentRow).Cells(qgPV.Columns("colPayment").Index).Value.ToString
-                                    If IsNumeric(strFndError) AndAlso CInt(strFndError) = 0 Then
+                                    If IsNumeric(strFndError) AndAlso CDbl(strFndError) = 0 Then
 
                                     Else
                                         If _OverrideMode Then
