@@ -262,6 +262,8 @@ Public Class ucLiabilitesResults
 
 
             Catch ex As Exception
+                TELTANORGlobal.CloseProgress()
+                MsgBox(ex.Message, MsgBoxStyle.Exclamation)
             End Try
             ' Reached even when the Try block failed part way, so the status is cleared and the
             ' form may be only partly filled.
@@ -425,6 +427,7 @@ Public Class ucLiabilitesResults
 
         ' Detached on a match so later replies are ignored.
         RemoveHandler _SCB.NotifyReceiveComplete, AddressOf ProcessLBDelete
+        RemoveHandler _SCB.NotifyServerTimeout, AddressOf HandleTimeout
 
         _IsProcessing = False
 
