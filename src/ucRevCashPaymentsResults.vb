@@ -227,7 +227,8 @@ Public Class ucRevCashPaymentsResults
                 TELTANORGlobal.CloseProgress()
                 _mainForm.DisplayStatus("")
             Catch ex As Exception
-                _mainForm.DisplayStatus(ex.Message)
+                TELTANORGlobal.CloseProgress()
+                MsgBox(ex.Message, MsgBoxStyle.Exclamation)
             End Try
             _mainForm.DisplayStatus("")
         Else
