@@ -674,7 +674,7 @@ Partial Public Class frmTCInfo
 
             ' At most 28 detail records (APDetailCount 0 to 27) go into one buffer. A line without
             ' an account, or one arriving when the buffer is full, goes to the Else branch instead
-            ' of being added.
+            ' of being added; a full buffer is sent there and the line is read again.
             If APDetailCount <= 27 And Not String.IsNullOrEmpty(CStr(qgTC.GetCellValue(1, Line))) Then
                 ReDim Preserve AP_DETAIL(APDetailCount)
                 AP_DETAIL(APDetailCount) = New TELTANORSystem.Databases.GLDSYS.D_AP_DETAIL(Nothing)
@@ -752,7 +752,7 @@ Partial Public Class frmTCInfo
 
                 AP_DETAIL(APDetailCount).ApdtAcctclass = qacAccount.ClipText
                 If qgTC.GetCellValue(5, Line) Is Nothing OrElse qgTC.GetCellValue(5, Line).Equals(DBNull.Value) Then
-                    If AP_DETAIL(APDetailCount).ApdtUFlag = "Y" Then
+                    If Strings.Left(Convert.ToString(qgTC.GetCellValue(4, Line)), 1) = "Y" Then
                         MsgBox("UseTax value needed on line " & (Line + 1).ToString(), MsgBoxStyle.Exclamation, "Save")
                         EndCancelledSave()
                         Exit Sub
@@ -773,7 +773,7 @@ Partial Public Class frmTCInfo
                     ' An exception anywhere in this block skips the remaining assignments in it,
                     ' including the 1099 check and the use-tax flag and rate.
                     AP_DETAIL(APDetailCount).ApdtAmount = CDec(qgTC.GetCellValue(2, Line))
-                    AP_DETAIL(APDetailCount).ApdtAddtlDesc = qgTC.GetCellValue(3, Line)
+                    AP_DETAIL(APDetailCount).ApdtAddtlDesc = Convert.ToString(qgTC.GetCellValue(3, Line))
                     AP_DETAIL(APDetailCount).ApdtCustomerAcct = Space(30)
 
                     ' A blank 1099 column is sent as N.
@@ -856,9 +856,9 @@ Partial Public Class frmTCInfo
 
                 APDetailCount += 1
             Else
-                ' Buffered records are sent only from this branch, and only when DetStr already
-                ' holds at least 7952 characters. The remainder goes out after the loop.
-                If DetStr.Length >= 7952 Then
+                ' Buffered records are sent only from this branch, and only when the buffer holds
+                ' 28 records or DetStr at least 7952 characters. The remainder goes out after the loop.
+                If APDetailCount > 27 OrElse DetStr.Length >= 7952 Then
                     Dim servcmd As TELTANORSystem.ConstantsAndStructures.TELTANORDataStructures.ServerCommandInfo
                     If Mode = DATA_FORM_MODE.DATA_FORM_UPDATE_MODE Then
                         servcmd = New TELTANORSystem.ConstantsAndStructures.TELTANORDataStructures.ServerCommandInfo(ServerTaskInfo, "04", "03", "02", "N", DetStr)
@@ -877,6 +877,8 @@ Partial Public Class frmTCInfo
                     ' After the reset, the next ReDim Preserve shrinks AP_DETAIL back to one
                     ' element, so array indexes start again at 0 for the new buffer.
                     APDetailCount = 0
+                    'read this line again into the new buffer
+                    Line -= 1
                 End If
             End If
         Next
