@@ -208,6 +208,36 @@ Public Class TCTests
         CloseForm(frm)
     End Sub
 
+    ''' <summary>A claim of 29 lines (the grid takes 40) is saved whole: the line after the 28th was lost.</summary>
+    <Fact>
+    Public Sub ClaimOf29Lines_IsSavedWhole()
+        Reset()
+        Dim frm = StartAdd()
+        AppHarness.Run(Sub()
+                           frm.qtbDescription.Text = "J2 LONG CLAIM"
+                           frm.VendorNumber = "000101"
+                           TypeLine(frm.qgTC, "0100005200001", "1.00")
+                           ' The other 28 lines go straight into the grid's list, with the blank description and use tax N a new line gets.
+                           For i As Integer = 1 To 28
+                               Dim line = CType(CType(frm.qgTC.DataSource, BindingSource).AddNew(), DataRowView)
+                               line("colAcctNumber") = "01-0000-5200-001"
+                               line("colPayment") = 1D
+                               line("colDescription") = ""
+                               line("colUseTax") = "N"
+                               line.EndEdit()
+                           Next
+                           Click(frm.tsbSaveandReturn)
+                       End Sub)
+        Dim added As String = AppHarness.Messages.Select(Function(m) System.Text.RegularExpressions.Regex.Match(m, "Travel Claim (\d{6}) successfully added")).
+            Where(Function(m) m.Success).Select(Function(m) m.Groups(1).Value).FirstOrDefault
+        Assert.True(added IsNot Nothing, State(frm, frm.qcbBatchNumber, frm.qtbBatchNumber, "Travel Claims"))
+        Search(added, added)
+        frm = Open(added)
+        Dim saved As String = AppHarness.Run(Function() Lines(frm))
+        CloseForm(frm)
+        Assert.Equal(String.Join(",", Enumerable.Repeat("01-0000-5200-001=1.00", 29)), saved)
+    End Sub
+
     ''' <summary>A line typed into a claim shows its account's budget balance less its payment (01-0000-5210-001 has 100.00 left).</summary>
     <Fact>
     Public Sub TypedLine_ShowsTheAccountsBalanceLessThePayment()
