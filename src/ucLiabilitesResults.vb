@@ -474,7 +474,7 @@ Public Class ucLiabilitesResults
         ElseIf ((_BatchData._SearchData IsNot Nothing) AndAlso _BatchData._batchStatus = BatchInfo.BatchStatus.CLOSED) Then
             openUpdate = False
             OpenUpdateReason = "Batch is closed"
-        ElseIf CInt(_LBData._SearchData(qgResults.GetCurrentRow).BatchNumber) > 8999 And _BCUPDTUserSec.super_user_flag <> "Y" Then
+        ElseIf CInt(_LBData._SearchData(GetSearchDataIndex(qgResults.GetCellValue(1, qgResults.GetCurrentRow).ToString)).BatchNumber) > 8999 And _BCUPDTUserSec.super_user_flag <> "Y" Then
             'The SuperUser Flag is set only when a SuperUser logs into the GLD
             'until the user logs out.
             openUpdate = False
