@@ -504,7 +504,6 @@ Partial Public Class frmPOPaymentsInvoice
                 Else
                     .DateEnt = tmpDate
                 End If
-                .DateEnt = GetSoftwareDateForLogonFY()
                 .InvNo = qtbDescription.Text
                 .ViInv = .InvNo
                 Dim tmpBatchNumber As Integer = 0
