@@ -593,7 +593,6 @@ Partial Public Class frmChangePOPaymentX
                 Else
                     .DateEnt = theDate
                 End If
-                .DateEnt = GlobalServerCalls.GetSoftwareDateForLogonFY()
                 .InvNo = qtbDescription.Text
 
                 .ViInv = .InvNo
