@@ -18,7 +18,7 @@ Partial Public Class frmPOPaymentsX
     ''' <summary>
     ''' Opens attachments for this order. With API attachments off, the user picks a type and a
     ''' quick viewer opens; with them on, one attachment manager opens with every permitted type.
-    ''' Any exception ends the click; in the API path the user is shown its message.
+    ''' Any exception ends the click, and the user is shown its message.
     ''' </summary>
     Private Sub tsbAttachments_Click(sender As Object, e As EventArgs) Handles tsbAttachments.Click, tsmAttachments.Click
         If UserSecurityManager.USERSEC_ATCHNEW.UseAPIAttachments = False Then
@@ -140,6 +140,7 @@ Partial Public Class frmPOPaymentsX
                         _VFQ_REQ.ShowDialog()
                 End Select
             Catch ex As Exception
+                MessageBox.Show(ex.Message)
             End Try
 
         Else
@@ -340,7 +341,7 @@ Partial Public Class frmPOPaymentsX
                 End Select
 
             Catch ex As Exception
-
+                MessageBox.Show(ex.Message)
             End Try
 
         Else
