@@ -257,8 +257,8 @@ RetryBatch:
                 theDetail.ApdtViInv = currHdr.AphdViInv
                 theDetail.ApdtAmount = ExtractNumericAmountFromDollarAmount(qgPV.GetCellValue(qgPV.Columns(COLN_Payment).Index, x))
 
-                theDetail.ApdtAddtlDesc = qgPV.GetCellValue(qgPV.Columns(COLN_Description).Index, x)
-                theDetail.ApdtCustomerAcct = qgPV.GetCellValue(qgPV.Columns(COLN_Description2).Index, x)
+                theDetail.ApdtAddtlDesc = Convert.ToString(qgPV.GetCellValue(qgPV.Columns(COLN_Description).Index, x))
+                theDetail.ApdtCustomerAcct = Convert.ToString(qgPV.GetCellValue(qgPV.Columns(COLN_Description2).Index, x))
                 Dim sUTFlag As String = Nothing
                 Dim sUTRate As String = Nothing
                 Try
