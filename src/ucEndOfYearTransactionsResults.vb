@@ -760,7 +760,7 @@ Public Class ucEndOfYearTransactionsResults
                 End Select
 ShowSelectedAttachments:
             Catch ex As Exception
-
+                MessageBox.Show(ex.Message, "View Attachments", MessageBoxButtons.OK, MessageBoxIcon.Error)
             End Try
         Else
             Dim ar = DirectCast(qgResults.CurrentRow.DataBoundItem, EndOfYearMassTransactionsManager.POAccountRecord)
