@@ -449,7 +449,7 @@ Partial Public Class frmCMInfo
 
         grdPVInstaPrint.grdPVInstaprint.Columns(2).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
         grdPVInstaPrint.grdPVInstaprint.Columns(2).DefaultCellStyle.Font = fn
-        grdPVInstaPrint.grdPVInstaprint.Columns(7).DefaultCellStyle.Format = "N"
+        grdPVInstaPrint.grdPVInstaprint.Columns(2).DefaultCellStyle.Format = "N"
 
         grdPVInstaPrint.grdPVInstaprint.Columns(2).Width = 100
 
@@ -616,7 +616,7 @@ Partial Public Class frmCMInfo
         Try
 
             If e.Button = System.Windows.Forms.MouseButtons.Right Then
-                ContextMenuStrip_MessagePanel.Show(_SSManager.UpperStatusStrip, e.Location)
+                ContextMenuStrip_MessagePanel.Show(_SSManager.MessagePanel.Owner, New Point(e.X + _SSManager.MessagePanel.Bounds.X, e.Y + _SSManager.MessagePanel.Bounds.Y))
             End If
 
         Catch ex As Exception

@@ -397,7 +397,7 @@ Partial Public Class frmLBInfo
 
         ucPVLines.grdPVInstaprint.Columns(2).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
         ucPVLines.grdPVInstaprint.Columns(2).DefaultCellStyle.Font = fontHomeOffice
-        ucPVLines.grdPVInstaprint.Columns(7).DefaultCellStyle.Format = "N"
+        ucPVLines.grdPVInstaprint.Columns(2).DefaultCellStyle.Format = "N"
         ucPVLines.grdPVInstaprint.Columns(2).Width = 100
 
         ucPVLines.grdPVInstaprint.Columns(3).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
@@ -566,7 +566,7 @@ Partial Public Class frmLBInfo
             ' Only a right-button release opens the copy/clear menu.
             If e.Button <> System.Windows.Forms.MouseButtons.Right Then Exit Try
 
-            Me.ContextMenuStrip_MessagePanel.Show(CType(_SSManager.UpperStatusStrip, Control), e.Location)
+            Me.ContextMenuStrip_MessagePanel.Show(CType(_SSManager.MessagePanel.Owner, Control), New Point(e.X + _SSManager.MessagePanel.Bounds.X, e.Y + _SSManager.MessagePanel.Bounds.Y))
 
         Catch ex As Exception
         End Try

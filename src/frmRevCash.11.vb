@@ -293,15 +293,17 @@ Partial Public Class frmRevCash
                 sortedAccounts = GetSortedAccounts()
                 If sortedAccounts Is Nothing Then
                     DisplayStatus("an error occurred getting the accounts.")
+                    AddValidationError("", "an error occurred getting the accounts.", "", False, True)
                     GoTo ShowErrors
                 End If
                 If sortedAccounts.Count = 0 Then
                     DisplayStatus("No valid accounts found")
+                    AddValidationError("", "No valid accounts found", "", False, True)
                     GoTo ShowErrors
                 End If
                 ' The posting type is set before the bulk call and again before each single budget
                 ' check.
-                EntryPoint._mainForm.BudgetCheckPostingType = _BudCheckFlag & "PVPYMT"
+                EntryPoint._mainForm.BudgetCheckPostingType = _BudCheckFlag & "RCPYMT"
                 If GetMassValidations(sortedAccounts) Then
                     blnBulkValidated = True
                     UpdateBalances()
@@ -521,7 +523,7 @@ Partial Public Class frmRevCash
                             ' password is set. Every path leaves by Exit Do, Continue Do or GoTo.
                             Do
                                 If TransType = "B" Then Exit Do
-                                EntryPoint._mainForm.BudgetCheckPostingType = _BudCheckFlag & "PVPYMT"
+                                EntryPoint._mainForm.BudgetCheckPostingType = _BudCheckFlag & "RCPYMT"
                                 budgetRequest = New GlobalServerCalls.BudgetCheckRequestBuffer(TELTANORClass.UserYear, TELTANORClass.UserDiNo, strClipTextBuf, strAmount, _BudgetTypeFlagRC, "RCPYMT")
                                 budgetResult = GlobalServerCalls.PerformBudgetCheck(_MySocketProxy, budgetRequest, y + 1)
                                 strBudgetMsg = ""
@@ -684,10 +686,12 @@ Partial Public Class frmRevCash
                 Next
             Catch ex As Exception
                 DisplayStatus("A validation error occurred while checking line " & (y + 1).ToString & " (id:1009)")
+                AddValidationError((y + 1).ToString, "A validation error occurred while checking this line (id:1009).", "", False, True)
             End Try
 
             If Not booLineItemsExist Then
                 strReturnedMsg = "You have no valid Account lines.  " & strReturnedMsg
+                AddValidationError("", "You have no valid Account lines", "", False, True)
             End If
         End If
 

@@ -483,7 +483,7 @@ Partial Public Class frmSetupPayables
                 ' At the first row gotoRow stays equal to currentRow, so nothing is reloaded.
                 If currentRow > 0 Then gotoRow = currentRow - 1
             Case "Next"
-                If currentRow < lastRow - 1 Then gotoRow = currentRow + 1
+                If currentRow < lastRow - 1 Then gotoRow = currentRow + 1 Else gotoRow = currentRow
             Case "Last"
                 gotoRow = lastRow - 1
         End Select
@@ -620,7 +620,7 @@ Partial Public Class frmSetupPayables
     Private Sub MessagePanel_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
         Try
             If e.Button = Windows.Forms.MouseButtons.Right Then
-                Me.ContextMenuStrip_MessagePanel.Show(_SSManager.UpperStatusStrip, e.Location)
+                Me.ContextMenuStrip_MessagePanel.Show(_SSManager.MessagePanel.Owner, New Point(e.X + _SSManager.MessagePanel.Bounds.X, e.Y + _SSManager.MessagePanel.Bounds.Y))
             End If
         Catch ex As Exception
 

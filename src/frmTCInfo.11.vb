@@ -121,8 +121,12 @@ Partial Public Class frmTCInfo
         ' Do some time-consuming work on this thread.
         Dim clipText As String = ""
         ' Polls every 100 ms until the lookup returns non-blank text, and "Stop now" is the value
-        ' that means the lookup was cancelled.
+        ' that means the lookup was cancelled. The stop button's cancel also ends the loop.
         While clipText.Trim.Length <= 0
+            If BackgroundWorker2.CancellationPending Then
+                e.Cancel = True
+                Exit Sub
+            End If
             clipText = GLLookupWrapper.AccountReturned
             System.Threading.Thread.Sleep(100)
         End While
@@ -175,6 +179,7 @@ Partial Public Class frmTCInfo
         End If
 
         'Set the account class and post type on the row
+        sFormattedAcct = qacAccount.FormatAcct(sAcctClass)
         PopulateAccountClassCombo(qacAccount, sFormattedAcct, False)
         Return True
 
@@ -282,6 +287,7 @@ Partial Public Class frmTCInfo
            MH.strCmd & "." & MH.strOption = GLDTaskID Then
             If MH.strCmd = "32" Then
                 RemoveHandler _SCB.NotifyReceiveComplete, AddressOf ProcessFundsAvailability
+                RemoveHandler _SCB.NotifyServerTimeout, AddressOf HandleTimeout
                 ' Only a reply with command "32" detaches this handler and ends the wait at 326;
                 ' replies for other tasks leave it attached and the loop waiting.
                 _IsProcessing = True

@@ -47,6 +47,7 @@ Partial Public Class frmTCInfo
                 ' The handler removes itself once the header matches, so it runs once per save.
                 ' Messages with other keys leave it attached.
                 RemoveHandler EntryPoint._SCB.NotifyReceiveComplete, AddressOf ProcessTCInfo
+                RemoveHandler EntryPoint._SCB.NotifyServerTimeout, AddressOf HandleTimeout
                 _IsProcessing = True
                 EntryPoint.strRetMsg = "" 'Global variable used for any error information returned from server
                 ' A return status of 4 is handled as a failed save. Every other status, including
@@ -298,10 +299,11 @@ Partial Public Class frmTCInfo
 
         If ec Then Exit Sub
 
-        ' ec blocks re-entry while a command runs. Any path that leaves before ec is cleared at
-        ' the end, including an exception, leaves every later command ignored.
+        ' ec blocks re-entry while a command runs. It is cleared in Finally, so every path that
+        ' leaves, including an exception, allows later commands again.
         ec = True
 
+        Try
         Select Case strCommand
             Case "First"
                 Me.Cursor = Cursors.WaitCursor
@@ -369,7 +371,9 @@ Partial Public Class frmTCInfo
                 cmdInstaprint()
         End Select
 
-        ec = False
+        Finally
+            ec = False
+        End Try
 
     End Sub
 

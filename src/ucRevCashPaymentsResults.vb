@@ -227,7 +227,8 @@ Public Class ucRevCashPaymentsResults
                 TELTANORGlobal.CloseProgress()
                 _mainForm.DisplayStatus("")
             Catch ex As Exception
-                _mainForm.DisplayStatus(ex.Message)
+                TELTANORGlobal.CloseProgress()
+                MsgBox(ex.Message, MsgBoxStyle.Exclamation)
             End Try
             _mainForm.DisplayStatus("")
         Else
@@ -650,7 +651,7 @@ Public Class ucRevCashPaymentsResults
                         ' On a saved array that does not fit the current column set, the loop
                         ' stops. Columns already placed keep their new positions and the rest keep
                         ' theirs.
-                        If .Columns.Count < i OrElse .Columns.Count < n Then   '** our profile is corrupt or something
+                        If .Columns.Count <= i OrElse .Columns.Count <= n Then   '** our profile is corrupt or something
                             GoTo exitlbl ' rather than saving each level of fixes, just bail
                         End If
                         If indices(i) = n Then

@@ -120,8 +120,29 @@ Public Class AttachmentTests
             Assert.Equal({"J7 receipt|" & today}, Rows(v).ToArray)
             AppHarness.Run(Sub() v.tsbRefresh.PerformClick())
             Assert.Equal({"J7 receipt|" & today}, Rows(v).ToArray)
+            ' Once the last one is deleted there is nothing left to display.
+            AppHarness.Run(Sub() v.tsbDelete.PerformClick())
+            Assert.Empty(Rows(v))
+            Assert.False(AppHarness.Run(Function() v.tsbDisplayFile.Enabled))
         Finally
             AppHarness.Run(Sub() v.Close())
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub SecondViewerOpened_FirstStillListsItsOwnFiles()
+        AppHarness.MainForm()
+        AppHarness.ClearMessages()
+        Dim first = OpenViewer("J7PM03")
+        Dim second As CybeLia.frmViewFilesQuick = Nothing
+        Try
+            Upload(first, MakeFile("first.txt", 60), "J7 first document")
+            second = OpenViewer("J7PM04")
+            AppHarness.Run(Sub() first.tsbRefresh.PerformClick())
+            Assert.Equal({"J7 first document|" & Date.Today.ToString("MM\/dd\/yyyy")}, Rows(first).ToArray)
+        Finally
+            AppHarness.Run(Sub() first.Close())
+            If second IsNot Nothing Then AppHarness.Run(Sub() second.Close())
         End Try
     End Sub
 
@@ -133,6 +154,10 @@ Public Class AttachmentTests
         Try
             Upload(v, MakeFile("nodesc.txt", 40), "")
             Assert.Equal("A description must be selected.", AppHarness.LastMessage())
+            ' A file of a type the list lacks leaves no type chosen: the save says so rather than doing nothing.
+            AppHarness.ClearMessages()
+            Upload(v, MakeFile("scan.png", 40), "J7 scan")
+            Assert.NotEqual("", AppHarness.LastMessage())
             AppHarness.Run(Sub() v.tsbRefresh.PerformClick())
             Assert.Empty(Rows(v))
         Finally

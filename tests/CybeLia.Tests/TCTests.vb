@@ -147,6 +147,22 @@ Public Class TCTests
         Assert.Empty(Search("351", "351"))
     End Sub
 
+    ''' <summary>Change on claim 350 and Save and Return with its description kept: the claim is saved (its own invoice is no duplicate).</summary>
+    <Fact>
+    Public Sub ChangedClaimKeepingItsDescription_IsSaved()
+        Reset()
+        Search("350", "350")
+        Dim frm = Open("000350")
+        AppHarness.Run(Sub()
+                           Click(frm.tsbChange)
+                           frm.qcbMileage.Checked = Not frm.qcbMileage.Checked
+                           Click(frm.tsbSaveandReturn)
+                       End Sub)
+        Dim seen As String = State(frm, frm.qcbBatchNumber, frm.qtbBatchNumber, "Travel Claims")
+        CloseForm(frm)
+        Assert.True(AppHarness.Messages.Contains("Travel Claim 000350 successfully updated"), seen)
+    End Sub
+
     ''' <summary>Types <paramref name="text"/> into cell (row, column) of <paramref name="grid"/> as a user does: enters the cell and edits it (the next cell entered commits it).</summary>
     Friend Shared Sub TypeCell(ByVal grid As DataGridView, ByVal row As Integer, ByVal column As String, ByVal text As String)
         grid.Focus()
@@ -190,6 +206,36 @@ Public Class TCTests
         frm = Open(added)
         Assert.Equal("01-0000-5200-001=25.00", AppHarness.Run(Function() Lines(frm)))
         CloseForm(frm)
+    End Sub
+
+    ''' <summary>A claim of 29 lines (the grid takes 40) is saved whole: the line after the 28th was lost.</summary>
+    <Fact>
+    Public Sub ClaimOf29Lines_IsSavedWhole()
+        Reset()
+        Dim frm = StartAdd()
+        AppHarness.Run(Sub()
+                           frm.qtbDescription.Text = "J2 LONG CLAIM"
+                           frm.VendorNumber = "000101"
+                           TypeLine(frm.qgTC, "0100005200001", "1.00")
+                           ' The other 28 lines go straight into the grid's list, with the blank description and use tax N a new line gets.
+                           For i As Integer = 1 To 28
+                               Dim line = CType(CType(frm.qgTC.DataSource, BindingSource).AddNew(), DataRowView)
+                               line("colAcctNumber") = "01-0000-5200-001"
+                               line("colPayment") = 1D
+                               line("colDescription") = ""
+                               line("colUseTax") = "N"
+                               line.EndEdit()
+                           Next
+                           Click(frm.tsbSaveandReturn)
+                       End Sub)
+        Dim added As String = AppHarness.Messages.Select(Function(m) System.Text.RegularExpressions.Regex.Match(m, "Travel Claim (\d{6}) successfully added")).
+            Where(Function(m) m.Success).Select(Function(m) m.Groups(1).Value).FirstOrDefault
+        Assert.True(added IsNot Nothing, State(frm, frm.qcbBatchNumber, frm.qtbBatchNumber, "Travel Claims"))
+        Search(added, added)
+        frm = Open(added)
+        Dim saved As String = AppHarness.Run(Function() Lines(frm))
+        CloseForm(frm)
+        Assert.Equal(String.Join(",", Enumerable.Repeat("01-0000-5200-001=1.00", 29)), saved)
     End Sub
 
     ''' <summary>A line typed into a claim shows its account's budget balance less its payment (01-0000-5210-001 has 100.00 left).</summary>
@@ -268,6 +314,29 @@ Public Class TCTests
         Assert.Contains("1 error found", said)
         Assert.DoesNotContain("Saving the header", said)
         Assert.Equal(before, Search("", "").Count)
+    End Sub
+
+    ''' <summary>A right-click on a row's header, then a double-click on the claim, opens the claim (double-clicks were ignored from then on).</summary>
+    <Fact>
+    Public Sub RightClickOnARowHeader_ThenADoubleClickStillOpensTheClaim()
+        Reset()
+        Search("350", "350")
+        CloseForm(AppHarness.Run(Function() CybeLia.modGlobal._TCData.TCForm))
+        Dim f = Main()
+        Dim frm = AppHarness.Run(Function()
+                                     Dim g = f.utlTravelClaimsResults.qgResults
+                                     Dim r = g.GetCellDisplayRectangle(-1, 0, False)
+                                     GetType(Control).GetMethod("OnMouseDown", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(g, New Object() {New MouseEventArgs(MouseButtons.Right, 1, r.X + 2, r.Y + 2, 0)})
+                                     g.CurrentCell = g.Rows(0).Cells(1)
+                                     GetType(DataGridView).GetMethod("OnCellDoubleClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(g, New Object() {New DataGridViewCellEventArgs(1, 0)})
+                                     Return CybeLia.modGlobal._TCData.TCForm
+                                 End Function)
+        Try
+            Assert.True(AppHarness.Run(Function() frm.Visible), "the claim did not open")
+            Assert.Equal("000350", AppHarness.Run(Function() frm.qtbInvoiceNo.Text.Trim))
+        Finally
+            CloseForm(frm)
+        End Try
     End Sub
 
 End Class
