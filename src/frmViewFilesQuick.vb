@@ -776,7 +776,8 @@ Public Class frmViewFilesQuick
         _Year = GetFullYear(pYear)
         _TranHasFiles = False
         _TranFilesCount = 0
-        ' Set outside the Try so the key is stored even if a later step throws.
+        ' Set outside the Try, and before a blank or 000000 key skips the lookup, so the key, district
+        ' and year are stored even if a later step throws.
         _AttachmentProcessing.Key = pDocumentNumber
         _AttachmentProcessing.District = pDistrict
         _AttachmentProcessing.Year = _Year
@@ -793,8 +794,6 @@ Public Class frmViewFilesQuick
                         Debug.Print(_AttachmentProcessing.DocumentType & " - " & _AttachmentProcessing.Key)
                         Debug.Print(_AttachmentProcessing.FileType)
 #End If
-                        .District = pDistrict
-                        .Year = GetFullYear(pYear)
                         .AppID = "APY"
                         .DocumentType = pDocumentType
                         .FileType = ""

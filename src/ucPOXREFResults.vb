@@ -194,8 +194,6 @@ Public Class ucPOXREFResults
         ' TryCast return Nothing and the click does nothing.
         Dim currentDataSource = TryCast(qgResults.DataSource, List(Of EndOfYearMassTransactionsManager.POAccountRecord))
         If currentDataSource IsNot Nothing AndAlso Not DoingSort Then
-            DoingSort = True
-            Try
             Dim colName As String = qgResults.Columns(__emSearchSortColumnIndex).DataPropertyName
             ' The grid column index is used as a position in __columnDataTypes, so the grid's
             ' column order must match that list's order.
@@ -217,6 +215,7 @@ Public Class ucPOXREFResults
                 __emSearchSortDescending = sortDescending
             End If
             If Not String.IsNullOrEmpty(colName) Then
+                DoingSort = True
                 Try
                     ' PO numbers get LineNo2Digit as a second key, so lines of one PO stay in
                     ' order.
@@ -231,9 +230,6 @@ Public Class ucPOXREFResults
                     DoingSort = False
                 End Try
             End If
-            Finally
-                DoingSort = False
-            End Try
         End If
     End Sub
 
