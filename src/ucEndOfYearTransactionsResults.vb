@@ -803,12 +803,12 @@ ShowSelectedAttachments:
                 End If
             End If
 
-            Dim xxx = TELTANORClass.ProcessRequestForUSERSEC("ATCHSU", 1, 70).PadRight((70 + 2), " ")
+            Dim atchSU = TELTANORClass.ProcessRequestForUSERSEC("ATCHSU", 1, 70).PadRight((70 + 2), " ")
 
             System.Windows.Forms.Cursor.Current = Cursors.WaitCursor
             ' Write access is passed only when ATCHSU starts with "Y". The year used is the user's
             ' year, not the row's FY.
-            Dim tmpfrm As New frmAttachments(TELTANORClass.UserName, Convert.ToInt32(TELTANORClass.UserDiNo), CurrentDistRecord.Name, Convert.ToInt32(TELTANORClass.UserYear), tmpparms, "APY", (Mid(xxx, 1, 1) = "Y"), True, tmpparms2)
+            Dim tmpfrm As New frmAttachments(TELTANORClass.UserName, Convert.ToInt32(TELTANORClass.UserDiNo), CurrentDistRecord.Name, Convert.ToInt32(TELTANORClass.UserYear), tmpparms, "APY", (Mid(atchSU, 1, 1) = "Y"), True, tmpparms2)
 
             tmpfrm.ShowDialog()
             tmpfrm.Dispose()
@@ -826,11 +826,11 @@ ShowSelectedAttachments:
                 ' InStr is 1-based, so a length of InStr + 3 keeps everything up to "PO:" plus one
                 ' more character. For example, "PO: N (2)" keeps "PO: " and becomes "PO: Y (3)".
                 ' Only the first segment containing "PO:" is rewritten.
-                Dim posElts = parts(i).Substring(0, InStr(parts(i), "PO:") + 3)
+                Dim prevText = parts(i).Substring(0, InStr(parts(i), "PO:") + 3)
                 If (booHasAttach) Then
-                    parts(i) = posElts + indicator + " (" + CStr(_VFQ_PO.FileReceivedCount()) + ")"
+                    parts(i) = prevText + indicator + " (" + CStr(_VFQ_PO.FileReceivedCount()) + ")"
                 Else
-                    parts(i) = posElts + indicator
+                    parts(i) = prevText + indicator
                 End If
                 Exit For
             End If
@@ -846,11 +846,11 @@ ShowSelectedAttachments:
         Dim parts As String() = Split(lnkAttachments.Text, ",")
         For i = 0 To parts.Length - 1
             If parts(i).Contains("PM:") Then
-                Dim posElts = parts(i).Substring(0, InStr(parts(i), "PM:") + 3)
+                Dim prevText = parts(i).Substring(0, InStr(parts(i), "PM:") + 3)
                 If (booHasAttach) Then
-                    parts(i) = posElts + indicator + " (" + CStr(_VFQ_PM.FileReceivedCount()) + ")"
+                    parts(i) = prevText + indicator + " (" + CStr(_VFQ_PM.FileReceivedCount()) + ")"
                 Else
-                    parts(i) = posElts + indicator
+                    parts(i) = prevText + indicator
                 End If
                 Exit For
             End If
@@ -868,11 +868,11 @@ ShowSelectedAttachments:
             If parts(i).Contains("REQ:") Then
                 ' "REQ:" is four characters, hence + 4. For example, " REQ: N" gives InStr 2 and
                 ' keeps " REQ: " before the new indicator.
-                Dim posElts = parts(i).Substring(0, InStr(parts(i), "REQ:") + 4)
+                Dim prevText = parts(i).Substring(0, InStr(parts(i), "REQ:") + 4)
                 If (booHasAttach) Then
-                    parts(i) = posElts + indicator + " (" + CStr(_VFQ_REQ.FileReceivedCount()) + ")"
+                    parts(i) = prevText + indicator + " (" + CStr(_VFQ_REQ.FileReceivedCount()) + ")"
                 Else
-                    parts(i) = posElts + indicator
+                    parts(i) = prevText + indicator
                 End If
                 Exit For
             End If
