@@ -313,21 +313,21 @@ Partial Public Class frmRevCash
     End Function
 
     Private Function PVDetailString() As String
-        Dim Buildpvtable As New StringBuilder
+        Dim detailText As New StringBuilder
         Dim intAddSpace As Integer = 0
 
         ' Builds the PV Table which has the account, and amount information
         If qgPV.RowCount > 0 Then
-            Buildpvtable.Append(Me.BuildPVTable())
+            detailText.Append(Me.BuildPVTable())
         Else
             ' Centers the none
             intAddSpace = CInt((46.5 - CDbl("***No Pay Voucher Records***".Length) / 2))
-            Buildpvtable.Append(Space(intAddSpace))
-            Buildpvtable.AppendLine("***No Pay Voucher Records***")
+            detailText.Append(Space(intAddSpace))
+            detailText.AppendLine("***No Pay Voucher Records***")
         End If
 
 
-        Return Buildpvtable.ToString
+        Return detailText.ToString
     End Function
 
     Private Function PVHeaderString() As String
@@ -336,7 +336,7 @@ Partial Public Class frmRevCash
 
         Dim buildString As New StringBuilder
         Dim strBuildLIne As New StringBuilder
-        Dim paddssing As Integer = 0
+        Dim paddingLength As Integer = 0
         Dim paddingstring As String = ""
 
         Try
@@ -347,22 +347,22 @@ Partial Public Class frmRevCash
             ' minus the "District: " prefix. For "District: 12" (12 characters) that is 25
             ' spaces. A prefix over 37 characters gives a negative pad, PadRight throws, and
             ' the whole header comes back as "".
-            paddssing = CInt(((93 - "Payable Information".Length) / 2)) - strBuildLIne.ToString.Length
-            paddingstring = paddingstring.PadRight(paddssing, " "c)
+            paddingLength = CInt(((93 - "Payable Information".Length) / 2)) - strBuildLIne.ToString.Length
+            paddingstring = paddingstring.PadRight(paddingLength, " "c)
             strBuildLIne.Append(paddingstring)
             strBuildLIne.Append("Payable Information")
 
-            paddssing = 0
+            paddingLength = 0
             paddingstring = ""
 
             ' Right-aligns the label so the line ends at column 93. After the centered title
             ' the line is 56 long, so 93 - 56 - 14 = 23 spaces.
-            paddssing = (93 - strBuildLIne.ToString.Length) - "TELTANOR/OASIS".Length
-            paddingstring = paddingstring.PadRight(paddssing, " "c)
+            paddingLength = (93 - strBuildLIne.ToString.Length) - "TELTANOR/OASIS".Length
+            paddingstring = paddingstring.PadRight(paddingLength, " "c)
             strBuildLIne.Append(paddingstring)
             strBuildLIne.Append("TELTANOR/OASIS")
 
-            paddssing = 0
+            paddingLength = 0
             paddingstring = ""
 
             buildString.AppendLine(strBuildLIne.ToString)
@@ -372,7 +372,7 @@ Partial Public Class frmRevCash
             strBuildLIne.AppendLine()
             strBuildLIne.Append("Description: ")
             strBuildLIne.Append(Me.qtbDescription.Text)
-            paddssing = 69 - strBuildLIne.ToString.Length
+            paddingLength = 69 - strBuildLIne.ToString.Length
             buildString.AppendLine(strBuildLIne.ToString)
 
             strBuildLIne = New StringBuilder
@@ -425,8 +425,8 @@ Partial Public Class frmRevCash
             strBuildLIne.Append(strVendorlines(0))
             ' The remit column starts at column 48 (8 + 40). A vendor line longer than 40
             ' characters gets no padding, so the remit line follows it directly.
-            paddssing = Math.Max(0, 40 - strVendorlines(0).Length)
-            paddingstring = Space(paddssing)
+            paddingLength = Math.Max(0, 40 - strVendorlines(0).Length)
+            paddingstring = Space(paddingLength)
             strBuildLIne.Append(paddingstring)
             strBuildLIne.Append(strRemitlines(0))
             buildString.AppendLine(strBuildLIne.ToString)
@@ -443,14 +443,14 @@ Partial Public Class frmRevCash
 
             If UBound(strRemitlines) >= 1 Then
                 If UBound(strVendorlines) >= 1 Then
-                    paddssing = Math.Max(0, 40 - strVendorlines(1).Length)
+                    paddingLength = Math.Max(0, 40 - strVendorlines(1).Length)
                 Else
                     ' When the vendor has no line at this position, 48 spaces put the remit
                     ' line in the same column 48.
-                    paddssing = 48
+                    paddingLength = 48
                 End If
 
-                paddingstring = Space(paddssing)
+                paddingstring = Space(paddingLength)
                 strBuildLIne.Append(paddingstring)
                 strBuildLIne.Append(strRemitlines(1))
 
@@ -469,11 +469,11 @@ Partial Public Class frmRevCash
 
             If UBound(strRemitlines) >= 2 Then
                 If UBound(strVendorlines) >= 2 Then
-                    paddssing = Math.Max(0, 40 - strVendorlines(2).Length)
+                    paddingLength = Math.Max(0, 40 - strVendorlines(2).Length)
                 Else
-                    paddssing = 48
+                    paddingLength = 48
                 End If
-                paddingstring = Space(paddssing)
+                paddingstring = Space(paddingLength)
                 strBuildLIne.Append(paddingstring)
                 strBuildLIne.Append(strRemitlines(2))
 
@@ -493,12 +493,12 @@ Partial Public Class frmRevCash
 
             If UBound(strRemitlines) >= 3 Then
                 If UBound(strVendorlines) >= 3 Then
-                    paddssing = Math.Max(0, 40 - strVendorlines(3).Length)
+                    paddingLength = Math.Max(0, 40 - strVendorlines(3).Length)
                 Else
-                    paddssing = 48
+                    paddingLength = 48
                 End If
 
-                paddingstring = Space(paddssing)
+                paddingstring = Space(paddingLength)
                 strBuildLIne.Append(paddingstring)
                 strBuildLIne.Append(strRemitlines(3))
 
@@ -518,12 +518,12 @@ Partial Public Class frmRevCash
 
             If UBound(strRemitlines) >= 4 Then
                 If UBound(strVendorlines) >= 4 Then
-                    paddssing = Math.Max(0, 40 - strVendorlines(4).Length)
+                    paddingLength = Math.Max(0, 40 - strVendorlines(4).Length)
                 Else
-                    paddssing = 48
+                    paddingLength = 48
                 End If
 
-                paddingstring = Space(paddssing)
+                paddingstring = Space(paddingLength)
                 strBuildLIne.Append(paddingstring)
                 strBuildLIne.Append(strRemitlines(4))
 
@@ -539,9 +539,9 @@ Partial Public Class frmRevCash
                 strBuildLIne.Append(BuildPVTable)
             Else
                 ' Centers the 25-character text in 93 columns: 46.5 - 12.5 = 34 spaces.
-                paddssing = CInt((46.5 - CDbl("***No Payables Records***".Length) / 2))
+                paddingLength = CInt((46.5 - CDbl("***No Payables Records***".Length) / 2))
 
-                paddingstring = Space(paddssing)
+                paddingstring = Space(paddingLength)
                 strBuildLIne.Append(paddingstring)
                 strBuildLIne.Append("***No Payables Records***")
             End If
