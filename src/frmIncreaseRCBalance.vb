@@ -1441,13 +1441,13 @@ Public Class frmIncreaseRCBalance
                 ' combo is matched.
                 If .SelectedIndex >= 0 Then Exit Sub
                 Dim batchstr As String = ""
-                Dim test As String = .Text.Trim
+                Dim typedText As String = .Text.Trim
                 batchstr = ""
                 ' Unlike the Validating handler, this takes only the leading digits and stops at
                 ' the first non-digit. For example, "12A3" gives "0012".
                 For j As Integer = 1 To 4
-                    If test.Length >= j AndAlso IsNumeric(Mid(test, j, 1)) Then
-                        batchstr = batchstr & Mid(test, j, 1)
+                    If typedText.Length >= j AndAlso IsNumeric(Mid(typedText, j, 1)) Then
+                        batchstr = batchstr & Mid(typedText, j, 1)
                     Else
                         Exit For
                     End If
