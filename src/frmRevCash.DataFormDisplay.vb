@@ -291,7 +291,7 @@ Partial Public Class frmRevCash
                 .VeAddrNo = UcVendorDisplay1.VendorAddress
                 .Velposted = ""
                 .VeNo = UcVendorDisplay1.VendorNumber
-                .WrNo = CStr(qcbWarrantNo.Text) 'this should always be blank and auto-filled in later
+                .WrNo = qcbWarrantNo.Text 'this should always be blank and auto-filled in later
                 .YrNo = TELTANORClass.UserYear.PadLeft(2, "0")
                 If _mode = TELTANORSystem.ConstantsAndStructures.TELTANOREnumerations.DATA_FORM_MODE.UPDATE_MODE Then
                     ' Audit fields are carried over only when the transaction number is unchanged.

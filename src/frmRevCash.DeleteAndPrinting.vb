@@ -615,7 +615,7 @@ Partial Public Class frmRevCash
         PVtable.Width = 10000
         ' The control grows 15 for each grid row so every row fits.
         PVtable.Height += 15 * PVtable.grdPVInstaprint.Rows.Count
-        PVtable.Anchor = CType(AnchorStyles.Top Or AnchorStyles.Left Or AnchorStyles.Right, AnchorStyles)
+        PVtable.Anchor = AnchorStyles.Top Or AnchorStyles.Left Or AnchorStyles.Right
         PVtable.BackColor = Color.FromArgb(221, 232, 232)
         ' Cleared so the container holds only this table.
         Me.ccPVLines.Clear()

@@ -536,7 +536,7 @@ Partial Public Class frmRevCash
             ' Since the account numbers in this grid column are short, we might as well use FormatAcct on them
             ' here.
             '
-            PopulateAccountClassCombo(qacAccount, CStr(sFormattedAccount), False)
+            PopulateAccountClassCombo(qacAccount, sFormattedAccount, False)
 
             Return True
 

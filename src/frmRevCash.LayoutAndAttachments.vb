@@ -80,7 +80,7 @@ Partial Public Class frmRevCash
         Dim rtc As String = String.Empty
 
         Try
-            rtc = CStr(qtbTNXNo.Text)
+            rtc = qtbTNXNo.Text
         Catch ex As Exception
 
         End Try
@@ -91,7 +91,7 @@ Partial Public Class frmRevCash
         End If
 
         Dim diNo As String = TELTANORClass.UserDiNo
-        Dim year As String = CStr(qtbFY.Text)
+        Dim year As String = qtbFY.Text
 
         ' A blank FY falls back to the user's year.
         If String.IsNullOrWhiteSpace(year) Then

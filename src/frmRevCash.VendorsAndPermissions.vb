@@ -286,7 +286,7 @@ Partial Public Class frmRevCash
             Try
                 ' Without a current row there is nothing to size.
                 If .CurrentRow Is Nothing OrElse .CurrentRow.Index < 0 Then Exit Sub
-                .AutoResizeRow(CInt(.CurrentRow.Index), DataGridViewAutoSizeRowMode.AllCells)
+                .AutoResizeRow(.CurrentRow.Index, DataGridViewAutoSizeRowMode.AllCells)
             Catch ex As Exception
 
             End Try
