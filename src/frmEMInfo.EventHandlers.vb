@@ -606,9 +606,7 @@ REQ:
 
         If Not chkHideColumnL.Visible Then Exit Sub
 
-        Dim checkedState As Boolean = chkHideColumnL.Checked
-
-        If (checkedState) Then
+        If (chkHideColumnL.Checked) Then
             HideLColumns()
         Else
             ShowLColumns()
@@ -636,9 +634,7 @@ REQ:
 
         If Not chkHideColumnR.Visible Then Exit Sub
 
-        Dim checkedState As Boolean = chkHideColumnR.Checked
-
-        If (checkedState) Then
+        If (chkHideColumnR.Checked) Then
             HideRColumns()
         Else
             ShowRColumns()
