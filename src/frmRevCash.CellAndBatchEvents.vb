@@ -386,8 +386,7 @@ Partial Public Class frmRevCash
         If s <> "" Then
             'If user enters 1 then s = 0001 
             Dim s2 As String = ""
-            Dim il As Integer = s.Length
-            For i As Integer = 1 To il
+            For i As Integer = 1 To s.Length
                 If IsNumeric(Mid(s, i, 1)) Then
                     s2 = s2 & Mid(s, i, 1)
                 End If

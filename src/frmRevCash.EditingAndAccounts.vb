@@ -672,8 +672,7 @@ Partial Public Class frmRevCash
         ' We keep a dictionary to cache results
         Dim dictVendor As New Dictionary(Of String, GlobalServerCalls.VendorRecord)
         Try
-            Dim RowCount As Integer = qgPV.GetTotalRows()
-            For i As Integer = 0 To RowCount - 1
+            For i As Integer = 0 To qgPV.GetTotalRows() - 1
                 If qgPV.GetCellValue(COLI_VENDORNUMBER, i) IsNot Nothing Then
                     Dim vendorNumber As String = qgPV.GetCellValue(COLI_VENDORNUMBER, i).ToString()
                     ' A blank number, or one whose Val is 0 (including text with no leading
@@ -689,8 +688,7 @@ Partial Public Class frmRevCash
                         If vendor Is Nothing Then
                             qgPV.SetCellValue(COLI_VENDORNAME, i, "(vendor not found)")
                         Else
-                            Dim vendorName As String = vendor.Value.Name
-                            qgPV.SetCellValue(COLI_VENDORNAME, i, vendorName)
+                            qgPV.SetCellValue(COLI_VENDORNAME, i, vendor.Value.Name)
                         End If
                     Else
                         ' Only for TransType "B" do rows with no vendor get a name; for other
