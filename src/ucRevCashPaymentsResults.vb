@@ -209,8 +209,7 @@ Public Class ucRevCashPaymentsResults
         _RCData.SearchParms.District = TELTANORClass.UserDiNo
         _RCData.SearchParms.FiscalYear = qgResults.GetCellValue(ECOL.colFY, qgResults.GetCurrentRow)
         _RCData.SearchParms.TNXLoNumber = qgResults.GetCellValue(ECOL.colItemNo, qgResults.GetCurrentRow)
-        Dim cmd As String = _RCData.GetTypeCmd()
-        _RCData.Search(_MySocketProxy, cmd, "01")
+        _RCData.Search(_MySocketProxy, _RCData.GetTypeCmd(), "01")
         If _RCData IsNot Nothing Then
             Try
                 ' The mode is set before the form is shown. If the form is not ready to process
