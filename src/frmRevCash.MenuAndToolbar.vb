@@ -335,9 +335,9 @@ Partial Public Class frmRevCash
                             Dim strErrorMessage As String = ""
                             DisplayStatus("")
                             Dim theCell As TELTANORAccountClassCell = Nothing
-                            Dim theRow As DataGridView = qgPV
+                            Dim theGrid As DataGridView = qgPV
 
-                            theCell = TryCast(theRow.Rows(intIndex - 1).Cells(theRow.Columns(COLN_ACCTNUMBER).Index), TELTANORAccountClassCell)
+                            theCell = TryCast(theGrid.Rows(intIndex - 1).Cells(theGrid.Columns(COLN_ACCTNUMBER).Index), TELTANORAccountClassCell)
                             ' When the previous account cell is in pseudo mode, validation is
                             ' skipped and the payment total is not refreshed either.
                             If theCell IsNot Nothing AndAlso theCell.IsPseudoMode Then Exit Try
