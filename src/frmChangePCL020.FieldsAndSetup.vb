@@ -549,13 +549,13 @@ Partial Public Class frmChangePCL020
 
             .AddItem(Space(1), Space(1))
 
-            Dim vendorMesage1099Stuff As String = GlobalServerCalls.GetVendorHoldMessage1099Stuff(CurrFY)
+            Dim vendorMessage1099Stuff As String = GlobalServerCalls.GetVendorHoldMessage1099Stuff(CurrFY)
             ' Each non-blank character of the vendor-hold 1099 string becomes its own option,
             ' after the blank item at index 0.
-            Dim aryInsertions As Char() = vendorMesage1099Stuff.ToCharArray()
-            For Each textThing As Char In aryInsertions
-                If Not String.IsNullOrEmpty(Trim(textThing)) Then
-                    .AddItem(CStr(textThing), CStr(textThing))
+            Dim aryInsertions As Char() = vendorMessage1099Stuff.ToCharArray()
+            For Each flagChar As Char In aryInsertions
+                If Not String.IsNullOrEmpty(Trim(flagChar)) Then
+                    .AddItem(CStr(flagChar), CStr(flagChar))
                 End If
             Next
 
