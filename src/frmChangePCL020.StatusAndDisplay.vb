@@ -164,8 +164,8 @@ Partial Public Class frmChangePCL020
     ''' 'C' line is raised from 50 to 70.
     ''' </summary>
     Private Sub AdjustLiqs()
-        Dim xpFeed As PCL020Manager.EMPaymentRecord = Nothing
-        Dim dbFeed As New TELTANORSystem.Databases.GLDSYS.EP_PAYMENT
+        Dim paymentRecord As PCL020Manager.EMPaymentRecord = Nothing
+        Dim paymentValue As New TELTANORSystem.Databases.GLDSYS.EP_PAYMENT
 
         Dim runningBalance As Double = CurrBalance
         Dim decreasedLiqCnt As Integer = 0
@@ -174,26 +174,26 @@ Partial Public Class frmChangePCL020
 
         For idx As Integer = CurrTransactionLineIdx To CurrEMPaymentRecords.EMPayments.Length - 1
 
-            xpFeed = CurrEMPaymentRecords.EMPayments(idx)
+            paymentRecord = CurrEMPaymentRecords.EMPayments(idx)
 
             ' The decrease check runs before the status check, so a 'C' or 'F' line that is too
             ' large is first lowered to the balance and is then equal, not raised.
-            If xpFeed.Value.Liq > runningBalance Then
-                dbFeed = dbFeed.FromString(xpFeed.Value.AsString(EntryPoint._MySocketProxy.ServerDataType), EntryPoint._MySocketProxy.ServerDataType)
-                dbFeed.Liq = runningBalance
-                xpFeed.Value = dbFeed
+            If paymentRecord.Value.Liq > runningBalance Then
+                paymentValue = paymentValue.FromString(paymentRecord.Value.AsString(EntryPoint._MySocketProxy.ServerDataType), EntryPoint._MySocketProxy.ServerDataType)
+                paymentValue.Liq = runningBalance
+                paymentRecord.Value = paymentValue
                 decreasedLiqCnt += 1
             End If
 
             ' String.Contains is true for an empty string, so a line with an empty Status also
             ' stops the walk here, as does a Status of "C", "F" or "CF".
-            If "CF".Contains(xpFeed.Value.Status) Then
-                If xpFeed.Value.Liq < runningBalance Then
-                    dbFeed = dbFeed.FromString(xpFeed.Value.AsString(EntryPoint._MySocketProxy.ServerDataType), EntryPoint._MySocketProxy.ServerDataType)
-                    dbFeed.Liq = runningBalance
-                    xpFeed.Value = dbFeed
+            If "CF".Contains(paymentRecord.Value.Status) Then
+                If paymentRecord.Value.Liq < runningBalance Then
+                    paymentValue = paymentValue.FromString(paymentRecord.Value.AsString(EntryPoint._MySocketProxy.ServerDataType), EntryPoint._MySocketProxy.ServerDataType)
+                    paymentValue.Liq = runningBalance
+                    paymentRecord.Value = paymentValue
                     increasedLiqLoc = idx
-                    increasedLiqStatus = xpFeed.Value.Status
+                    increasedLiqStatus = paymentRecord.Value.Status
                 End If
                 ' Only the first matching line is touched. Lines after it keep their Liquidate
                 ' even if the balance is already used up.
@@ -202,7 +202,7 @@ Partial Public Class frmChangePCL020
 
             ' This subtracts the adjusted value, so after a clamp the balance is exactly zero and
             ' every later line is clamped to zero.
-            runningBalance = runningBalance - xpFeed.Value.Liq
+            runningBalance = runningBalance - paymentRecord.Value.Liq
         Next
 
         If decreasedLiqCnt > 0 Then
@@ -456,24 +456,24 @@ Partial Public Class frmChangePCL020
 ' Every field below is in one Try, so a failure on any field leaves the fields after it unchanged.
 ShowTheRecord:
         Try
-            Dim curFeed As Date
+            Dim curDate As Date
 
             SelectItemByTag(Me.qcbStatus, Me.CurrEMPaymentRecord.Value.Status)
 
             'INVOICE DATE
-            curFeed = Me.CurrEMPaymentRecord.Value.InvDate
-            If isZeroDate(curFeed) Then
+            curDate = Me.CurrEMPaymentRecord.Value.InvDate
+            If isZeroDate(curDate) Then
                 ClearDate(Me.qdpInvoiceDate)
             Else
-                Me.qdpInvoiceDate.Value = curFeed
+                Me.qdpInvoiceDate.Value = curDate
             End If
 
             'PAYMENT DUE DATE
-            curFeed = Me.CurrEMPaymentRecord.Value.PaymentDueDate
-            If isZeroDate(curFeed) Then
+            curDate = Me.CurrEMPaymentRecord.Value.PaymentDueDate
+            If isZeroDate(curDate) Then
                 ClearDate(Me.qdpPaymentDue)
             Else
-                Me.qdpPaymentDue.Value = curFeed
+                Me.qdpPaymentDue.Value = curDate
             End If
 
             'DESCRIPTION
