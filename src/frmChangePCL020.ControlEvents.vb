@@ -410,7 +410,7 @@ Partial Public Class frmChangePCL020
             Dim paymentRecord As PCL020Manager.EMPaymentRecord = Nothing
             Dim record As EP_PAYMENT = Nothing
             Dim liqsum As Double
-            Dim liqdomount = CurrBalance
+            Dim liqavail = CurrBalance
             If CurrEMPaymentRecords IsNot Nothing AndAlso CurrEMPaymentRecords.EMPayments IsNot Nothing Then
                 If CurrTransactionLineIdx = CurrEMPaymentRecords.EMPayments.Length - 1 Then
                     'last item, grab the disposition of the last liquidate entry to set the max.
@@ -450,7 +450,7 @@ Partial Public Class frmChangePCL020
                 End If
             End If
 
-            Return liqdomount - liqsum
+            Return liqavail - liqsum
         End If
     End Function
 
@@ -591,8 +591,8 @@ Partial Public Class frmChangePCL020
 
         Dim beginleft As Integer
         Dim endleft As Integer
-        Dim beghillside As Integer
-        Dim endhillside As Integer
+        Dim begintop As Integer
+        Dim endtop As Integer
         Dim yarate As Double
 
         ' The icon is loaded once and kept across ticks. Each tick rotates from this unrotated
@@ -604,8 +604,8 @@ Partial Public Class frmChangePCL020
 
         beginleft = qtbPayment.Left + qtbPayment.Width
         endleft = qtbPayment.Left + qtbPayment.Width
-        beghillside = qtbPayment.Top - 2
-        endhillside = qtbLiquidate.Top - 2
+        begintop = qtbPayment.Top - 2
+        endtop = qtbLiquidate.Top - 2
         yarate = 360 - (moveStep * 6)
         Dim xarate As Double
         ' The horizontal swing is sin(3 * step degrees), from 0 at step 0 to a peak of 1 at step
@@ -615,8 +615,8 @@ Partial Public Class frmChangePCL020
 
         endleft = beginleft + 5 + (xarate * 40)
 
-        picBlue.Location = New Point(beginleft, beghillside + (moveStep * (endhillside - beghillside) \ 60))
-        picGreen.Location = New Point(endleft, endhillside - (moveStep * (endhillside - beghillside) \ 60))
+        picBlue.Location = New Point(beginleft, begintop + (moveStep * (endtop - begintop) \ 60))
+        picGreen.Location = New Point(endleft, endtop - (moveStep * (endtop - begintop) \ 60))
         ' The rotation runs from 360 degrees at step 0 down to 0 at step 60, one full turn.
         picGreen.Image = RotateBitmap(bmpGreen, 360 - (moveStep * 6))
         picGreen.BackColor = Color.PaleGreen
@@ -629,8 +629,8 @@ Partial Public Class frmChangePCL020
             ' At the end the icons are left swapped, green on the payment row and blue on the
             ' liquidate row. The counter is reset so the next run starts from step 0.
             picGreen.Image = bmpGreen
-            picGreen.Location = New Point(beginleft, beghillside)
-            picBlue.Location = New Point(beginleft, endhillside)
+            picGreen.Location = New Point(beginleft, begintop)
+            picBlue.Location = New Point(beginleft, endtop)
 
             moveStep = 0
             tmrMove.Enabled = False
