@@ -413,7 +413,7 @@ Partial Public Class frmChangePOPaymentX
             Next
 
             If adjlinescnt > 0 Then
-                Dim pmntsmnt = adjlinescnt.ToString & " payment" & IIf(adjlinescnt = 1, "", "s").ToString
+                Dim pmtWord = adjlinescnt.ToString & " payment" & IIf(adjlinescnt = 1, "", "s").ToString
                 Dim linescol As String = ""
                 If Not adjlines Is Nothing Then
                     If adjlines.Length = 1 Then
@@ -427,7 +427,7 @@ Partial Public Class frmChangePOPaymentX
                     End If
                 End If
 
-                adjliqmsg = "Liquidate can be decreased on " & pmntsmnt &
+                adjliqmsg = "Liquidate can be decreased on " & pmtWord &
                     " following payment line " & (CurrTransactionLineIdx + 1).ToString & " to keep the balance non-negative." & linescol
             End If
 
@@ -477,7 +477,7 @@ Partial Public Class frmChangePOPaymentX
             Next
 
             If adjlinescnt > 0 Then
-                Dim pmntsmnt = adjlinescnt.ToString & " payment" & IIf(adjlinescnt = 1, "", "s").ToString
+                Dim pmtWord = adjlinescnt.ToString & " payment" & IIf(adjlinescnt = 1, "", "s").ToString
                 Dim linescol As String = ""
                 If Not adjlines Is Nothing Then
                     If adjlines.Length = 1 Then
@@ -491,7 +491,7 @@ Partial Public Class frmChangePOPaymentX
                     End If
                 End If
 
-                adjliqmsg = "Liquidate has been decreased on " & pmntsmnt &
+                adjliqmsg = "Liquidate has been decreased on " & pmtWord &
                     " following payment line " & (CurrTransactionLineIdx + 1).ToString & " to keep the balance non-negative." & linescol
             End If
 
