@@ -235,13 +235,13 @@ Friend Class MessageBoxCustom
         ' The text is measured as unwrapped lines in the message font, so TextBox1.Font must be
         ' set before this line. At this point requiredWidth still holds the width the button row
         ' needs.
-        Dim tar As Size
+        Dim textSize As Size
         Using g = TextBox1.CreateGraphics()
-            tar = g.MeasureString(TextBox1.Text, TextBox1.Font).ToSize
+            textSize = g.MeasureString(TextBox1.Text, TextBox1.Font).ToSize
         End Using
-        Dim required_height = tar.Height
-        If tar.Width + TextBox1.Padding.Horizontal > requiredWidth Then
-            requiredWidth = tar.Width + TextBox1.Padding.Horizontal
+        Dim required_height = textSize.Height
+        If textSize.Width + TextBox1.Padding.Horizontal > requiredWidth Then
+            requiredWidth = textSize.Width + TextBox1.Padding.Horizontal
         End If
         ' The width is capped at 1092 so very long lines do not widen the form without limit. The
         ' multiline box wraps or scrolls anything longer.
@@ -558,7 +558,7 @@ Friend Class MessageBoxCustom
             Case Else
                 Exit Sub
         End Select
-        Dim amatches = 0
+        Dim matchCount = 0
         Dim loc As Integer
         Dim buttonLetter As String
         Select Case showingbuttons
@@ -575,7 +575,7 @@ Friend Class MessageBoxCustom
                 End If
                 If buttonLetter = letter Then
                     btn = Abort
-                    amatches += 1
+                    matchCount += 1
                 End If
                 loc = InStr(Retry.Text, "&")
                 If loc > 0 AndAlso Retry.Text.Length > loc Then
@@ -585,7 +585,7 @@ Friend Class MessageBoxCustom
                 End If
                 If buttonLetter = letter Then
                     btn = Retry
-                    amatches += 1
+                    matchCount += 1
                 End If
                 loc = InStr(Ignore.Text, "&")
                 If loc > 0 AndAlso Ignore.Text.Length > loc Then
@@ -595,7 +595,7 @@ Friend Class MessageBoxCustom
                 End If
                 If buttonLetter = letter Then
                     btn = Ignore
-                    amatches += 1
+                    matchCount += 1
                 End If
             Case MessageBoxButtons.OK
                 loc = InStr(OK.Text, "&")
@@ -606,7 +606,7 @@ Friend Class MessageBoxCustom
                 End If
                 If buttonLetter = letter Then
                     btn = OK
-                    amatches += 1
+                    matchCount += 1
                 End If
             Case MessageBoxButtons.OKCancel
                 loc = InStr(OK.Text, "&")
@@ -617,7 +617,7 @@ Friend Class MessageBoxCustom
                 End If
                 If buttonLetter = letter Then
                     btn = OK
-                    amatches += 1
+                    matchCount += 1
                 End If
                 loc = InStr(Cancel.Text, "&")
                 If loc > 0 AndAlso Cancel.Text.Length > loc Then
@@ -627,7 +627,7 @@ Friend Class MessageBoxCustom
                 End If
                 If buttonLetter = letter Then
                     btn = Cancel
-                    amatches += 1
+                    matchCount += 1
                 End If
             Case MessageBoxButtons.RetryCancel
                 loc = InStr(Retry.Text, "&")
@@ -638,7 +638,7 @@ Friend Class MessageBoxCustom
                 End If
                 If buttonLetter = letter Then
                     btn = Retry
-                    amatches += 1
+                    matchCount += 1
                 End If
                 loc = InStr(Cancel.Text, "&")
                 If loc > 0 AndAlso Cancel.Text.Length > loc Then
@@ -648,7 +648,7 @@ Friend Class MessageBoxCustom
                 End If
                 If buttonLetter = letter Then
                     btn = Cancel
-                    amatches += 1
+                    matchCount += 1
                 End If
             Case MessageBoxButtons.YesNo
                 loc = InStr(Yes.Text, "&")
@@ -659,7 +659,7 @@ Friend Class MessageBoxCustom
                 End If
                 If buttonLetter = letter Then
                     btn = Yes
-                    amatches += 1
+                    matchCount += 1
                 End If
                 loc = InStr(No.Text, "&")
                 If loc > 0 AndAlso No.Text.Length > loc Then
@@ -669,7 +669,7 @@ Friend Class MessageBoxCustom
                 End If
                 If buttonLetter = letter Then
                     btn = No
-                    amatches += 1
+                    matchCount += 1
                 End If
 
             Case MessageBoxButtons.YesNoCancel
@@ -681,7 +681,7 @@ Friend Class MessageBoxCustom
                 End If
                 If buttonLetter = letter Then
                     btn = Yes
-                    amatches += 1
+                    matchCount += 1
                 End If
                 loc = InStr(No.Text, "&")
                 If loc > 0 AndAlso No.Text.Length > loc Then
@@ -691,7 +691,7 @@ Friend Class MessageBoxCustom
                 End If
                 If buttonLetter = letter Then
                     btn = No
-                    amatches += 1
+                    matchCount += 1
                 End If
                 loc = InStr(Cancel.Text, "&")
                 If loc > 0 AndAlso Cancel.Text.Length > loc Then
@@ -701,7 +701,7 @@ Friend Class MessageBoxCustom
                 End If
                 If buttonLetter = letter Then
                     btn = Cancel
-                    amatches += 1
+                    matchCount += 1
                 End If
                 If Additional.Visible Then
                     loc = InStr(Additional.Text, "&")
@@ -712,14 +712,14 @@ Friend Class MessageBoxCustom
                     End If
                     If buttonLetter = letter Then
                         btn = Additional
-                        amatches += 1
+                        matchCount += 1
                     End If
                 End If
         End Select
         ' A button is clicked only when exactly one button of the current set has this hotkey
         ' letter. With no match, or with two buttons sharing a letter, the key does nothing.
-        ' Because amatches is 1, btn is never Nothing here.
-        If amatches = 1 Then
+        ' Because matchCount is 1, btn is never Nothing here.
+        If matchCount = 1 Then
             btn.PerformClick()
         End If
     End Sub
