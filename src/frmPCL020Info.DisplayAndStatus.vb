@@ -38,7 +38,7 @@ Partial Public Class frmPCL020Info
         Dim bAddedLine As Boolean = Nothing
         Dim bChangedLine As Boolean = Nothing
         Dim CurrentRunningBalance As Double
-        Dim PaymentTA As String = ""
+        Dim PaymentTag As String = ""
         Dim iCol As Int32
 
         With qgPV
@@ -62,18 +62,18 @@ Partial Public Class frmPCL020Info
                 ' below still takes the balance reached at that point.
                 Try
                     Dim SingleRecord As GLDSYS.EP_PAYMENT
-                    For Each CurrPayRecW As PCL020Manager.EMPaymentRecord In CurrEMPaymentRecords.EMPayments
-                        SingleRecord = CurrPayRecW.Value
-                        PaymentTA = ""
+                    For Each CurrPayRec As PCL020Manager.EMPaymentRecord In CurrEMPaymentRecords.EMPayments
+                        SingleRecord = CurrPayRec.Value
+                        PaymentTag = ""
                         iCol = 1
                         If SingleRecord.Tag IsNot Nothing Then
                             ' TryCast gives Nothing for a non-string Tag. VB treats Nothing as
                             ' equal to "", so such a row is not highlighted below.
-                            PaymentTA = TryCast(SingleRecord.Tag, String)
-                            If PaymentTA IsNot Nothing Then
-                                If PaymentTA = "A" Then
+                            PaymentTag = TryCast(SingleRecord.Tag, String)
+                            If PaymentTag IsNot Nothing Then
+                                If PaymentTag = "A" Then
                                     bAddedLine = True
-                                ElseIf PaymentTA = "C" Then
+                                ElseIf PaymentTag = "C" Then
                                     bChangedLine = True
                                 End If
                             End If
@@ -81,80 +81,80 @@ Partial Public Class frmPCL020Info
                         '    - Add a row
                         .AddRow()
                         ' Any non-empty tag string highlights the row, not only "A" or "C".
-                        If PaymentTA <> "" Then
+                        If PaymentTag <> "" Then
                             ChangeAGridRowsBackColor(qgPV, qgPV.RowCount - 1, _StatusMessageWarningColor)
                         End If
                         CurrRow = .RowCount - 1
-                        .SetCellValue(colStatus.Index, CurrRow, CurrPayRecW.Value.Status)
-                        If Not isZeroDate(CurrPayRecW.Value.InvDate) Then
-                            .SetCellValue(colDate.Index, CurrRow, FormatTELTANORDateString(CurrPayRecW.Value.InvDate))
+                        .SetCellValue(colStatus.Index, CurrRow, CurrPayRec.Value.Status)
+                        If Not isZeroDate(CurrPayRec.Value.InvDate) Then
+                            .SetCellValue(colDate.Index, CurrRow, FormatTELTANORDateString(CurrPayRec.Value.InvDate))
                         End If
-                        .SetCellValue(colInvoiceDesc.Index, CurrRow, CurrPayRecW.Value.InvNo)
-                        Dim LiqString As String = "$" & Format(CurrPayRecW.Value.Liq, "#0.00")
+                        .SetCellValue(colInvoiceDesc.Index, CurrRow, CurrPayRec.Value.InvNo)
+                        Dim LiqString As String = "$" & Format(CurrPayRec.Value.Liq, "#0.00")
                         .SetCellValue(colLiq.Index, CurrRow, LiqString)
                         ' A payment amount of Double.MinValue is shown as $0.00 rather than
                         ' formatted.
-                        If CurrPayRecW.Value.Amount = Double.MinValue Then
+                        If CurrPayRec.Value.Amount = Double.MinValue Then
                             LiqString = "$0.00"
                         Else
-                            LiqString = "$" & Format(CurrPayRecW.Value.Amount, "#0.00")
+                            LiqString = "$" & Format(CurrPayRec.Value.Amount, "#0.00")
                         End If
                         .SetCellValue(colPayment.Index, CurrRow, LiqString)
 
                         ' The running balance drops by Liq, not by the payment amount. For
                         ' example, a 1000.00 payable with Liq 250.00 then 300.00 shows balances
                         ' $750.00 and $450.00.
-                        CurrentRunningBalance -= CurrPayRecW.Value.Liq
+                        CurrentRunningBalance -= CurrPayRec.Value.Liq
                         LiqString = "$" & Format(CurrentRunningBalance, "#0.00")
                         .SetCellValue(colBalance.Index, CurrRow, LiqString)
 
-                        If Not isZeroDate(CurrPayRecW.Value.DatePaid) Then
-                            .SetCellValue(colPaid.Index, CurrRow, FormatTELTANORDateString(CurrPayRecW.Value.DatePaid))
+                        If Not isZeroDate(CurrPayRec.Value.DatePaid) Then
+                            .SetCellValue(colPaid.Index, CurrRow, FormatTELTANORDateString(CurrPayRec.Value.DatePaid))
                         End If
-                        .SetCellValue(colWar.Index, CurrRow, CurrPayRecW.Value.WrNo)
-                        .SetCellValue(colBatch.Index, CurrRow, GetFixedLengthString(CurrPayRecW.Value.Batch, 4, "0"c, False))
-                        .SetCellValue(colHold.Index, CurrRow, CurrPayRecW.HoldFlag)
-                        .SetCellValue(colVendorAddressNo.Index, CurrRow, CurrPayRecW.Value.VeAddrNo)
-                        .SetCellValue(colUt.Index, CurrRow, CurrPayRecW.Value.Flag)
-                        If Not CurrPayRecW.Value.Flag Is Nothing Then
+                        .SetCellValue(colWar.Index, CurrRow, CurrPayRec.Value.WrNo)
+                        .SetCellValue(colBatch.Index, CurrRow, GetFixedLengthString(CurrPayRec.Value.Batch, 4, "0"c, False))
+                        .SetCellValue(colHold.Index, CurrRow, CurrPayRec.HoldFlag)
+                        .SetCellValue(colVendorAddressNo.Index, CurrRow, CurrPayRec.Value.VeAddrNo)
+                        .SetCellValue(colUt.Index, CurrRow, CurrPayRec.Value.Flag)
+                        If Not CurrPayRec.Value.Flag Is Nothing Then
                             ' This is a substring test. A one-character flag of Y, 1 or 2 fills
                             ' the utility amount and rate columns, and other flags leave them
                             ' blank.
-                            If CurrPayRecW.Value.Flag <> "" AndAlso "Y12".Contains(CurrPayRecW.Value.Flag) Then
-                                LiqString = "$" & Format(CurrPayRecW.Value.UAmount, "#0.00")
+                            If CurrPayRec.Value.Flag <> "" AndAlso "Y12".Contains(CurrPayRec.Value.Flag) Then
+                                LiqString = "$" & Format(CurrPayRec.Value.UAmount, "#0.00")
                                 .SetCellValue(coluamount.Index, CurrRow, LiqString)
-                                .SetCellValue(colutrate.Index, CurrRow, CurrPayRecW.Value.UTrate)
+                                .SetCellValue(colutrate.Index, CurrRow, CurrPayRec.Value.UTrate)
                             End If
                         End If
                         ' The 1099 column is filled only when a vendor record is loaded.
                         If CurrVendorRecord IsNot Nothing Then .SetCellValue(col1099.Index, CurrRow, CurrVendorRecord.Value.Ve1099Preset)
 
-                        .SetCellValue(colDiscountFlag.Index, CurrRow, CurrPayRecW.Value.DiscountFlag)
-                        .SetCellValue(colDiscountPCT.Index, CurrRow, CurrPayRecW.Value.DiscountPct.ToString)
+                        .SetCellValue(colDiscountFlag.Index, CurrRow, CurrPayRec.Value.DiscountFlag)
+                        .SetCellValue(colDiscountPCT.Index, CurrRow, CurrPayRec.Value.DiscountPct.ToString)
                         Dim dblTempValue As Double = 0
-                        If CurrPayRecW.Value.DiscountFlag = "Y" Then
+                        If CurrPayRec.Value.DiscountFlag = "Y" Then
                             ' The discount applies only when DiscountFlag is "Y". For example,
                             ' amount 200.00 at 2.5 percent gives a discount of $5.00 and a net of
                             ' $195.00.
-                            dblTempValue = CurrPayRecW.Value.Amount * CurrPayRecW.Value.DiscountPct / 100
+                            dblTempValue = CurrPayRec.Value.Amount * CurrPayRec.Value.DiscountPct / 100
                         End If
                         LiqString = "$" & Format(dblTempValue, "#0.00")
                         .SetCellValue(colDiscountAmount.Index, CurrRow, LiqString)
-                        LiqString = "$" & Format(CurrPayRecW.Value.Amount - dblTempValue, "#0.00")
+                        LiqString = "$" & Format(CurrPayRec.Value.Amount - dblTempValue, "#0.00")
                         .SetCellValue(colNet.Index, CurrRow, LiqString)
-                        .SetCellValue(colWrStatus.Index, CurrRow, Trim(CurrPayRecW.WarrantStatusMessage))
-                        .SetCellValue(colReconObject.Index, CurrRow, Trim(CurrPayRecW.Value.ReconObject))
+                        .SetCellValue(colWrStatus.Index, CurrRow, Trim(CurrPayRec.WarrantStatusMessage))
+                        .SetCellValue(colReconObject.Index, CurrRow, Trim(CurrPayRec.Value.ReconObject))
 
 
                         ' Save is only ever switched on here, so one changed record keeps it
                         ' enabled for the whole grid.
-                        If CurrPayRecW.ChangeFlag Then
-                            EnableDisableSaveButtons(CurrPayRecW.ChangeFlag)
+                        If CurrPayRec.ChangeFlag Then
+                            EnableDisableSaveButtons(CurrPayRec.ChangeFlag)
                         End If
                         ' The row keeps its payment record so later row actions can get back to
                         ' it.
-                        .Rows(CurrRow).Tag = CurrPayRecW
-                    Next CurrPayRecW
+                        .Rows(CurrRow).Tag = CurrPayRec
+                    Next CurrPayRec
                 Catch ex As Exception
 
                 End Try
@@ -211,7 +211,7 @@ Partial Public Class frmPCL020Info
     End Sub
 
     Private Sub DisplayPayablesRecord()
-        Dim SAFlexActBrow As String
+        Dim FormattedAcct As String
         Dim sAcctClass As String
         ClearForm()
         EnableDisableSaveButtons(False)
@@ -230,9 +230,9 @@ Partial Public Class frmPCL020Info
             End Try
 
             'Set X/B
-            SAFlexActBrow = qacAccount.FormatAcct(CurrPayablesRecord.Value.Acctclass)
+            FormattedAcct = qacAccount.FormatAcct(CurrPayablesRecord.Value.Acctclass)
             sAcctClass = CurrPayablesRecord.Value.Acctclass
-            qacAccount.Text = SAFlexActBrow
+            qacAccount.Text = FormattedAcct
             lblEstablished.Text = "$" + Format(CurrPayablesRecord.Value.Amount, "#0.00")
             lblStatus.Text = CurrPayablesRecord.Value.Status
             'We are assuming that the fiscal year of the account coded in the EP matches the fiscal year of the EP itself
