@@ -57,7 +57,7 @@ Partial Public Class frmChangePOPaymentX
 
         Dim CountOfTransactions As Integer = -1
         If (Not CurrPOPaymentRecords Is Nothing) AndAlso (Not CurrPOPaymentRecords.POPayments Is Nothing) Then
-            CountOfTransactions = CType(CurrPOPaymentRecords.POPayments.Length, Integer)
+            CountOfTransactions = CurrPOPaymentRecords.POPayments.Length
         End If
         If _mode = TELTANOREnumerations.DATA_FORM_MODE.ADD_MODE Then
             If CountOfTransactions >= MAX_PAYMENT_LINES_PLUS_ONE Then
