@@ -58,7 +58,7 @@ Public Class frmChangePOPayment
     _POData._SearchData(UBound(_POData._SearchData, 1)).ju.Liq = CDbl(qtbLiquidate.Text)
     _POData._SearchData(UBound(_POData._SearchData, 1)).ju.Amount = CDbl(qtbPayment.Text)
 
-    _POData._SearchData(UBound(_POData._SearchData, 1)).ju.VeAddrNo = CStr(qcbVendorAddress.Text)
+    _POData._SearchData(UBound(_POData._SearchData, 1)).ju.VeAddrNo = qcbVendorAddress.Text
     'Close me and switch back to form POPayments
     _POData.AddPOPaymentDetailToGrid()
     ' The new row is the last element, so its grid row index equals UBound.
@@ -313,8 +313,8 @@ Public Class frmChangePOPayment
   Private Function FieldsFilledIn() As Boolean
     With Me
       If Not BlankStringValue(qtbDescription.Text) And _
-       Not BlankStringValue(CStr(qtbLiquidate.Text)) And _
-       Not BlankStringValue(CStr(qtbPayment.Text)) And qdpInvoiceDate.ValueOnScreen <> "  /  /" Then
+       Not BlankStringValue(qtbLiquidate.Text) And _
+       Not BlankStringValue(qtbPayment.Text) And qdpInvoiceDate.ValueOnScreen <> "  /  /" Then
         FieldsFilledIn = True
       Else
         FieldsFilledIn = False
