@@ -24,11 +24,11 @@ Public Class frmTest
     ''' </summary>
     Private Sub qgPV_CellFormatting(sender As Object, e As DataGridViewCellFormattingEventArgs) Handles qgPV.CellFormatting
         If e.ColumnIndex > -1 = True AndAlso (qgPV.Columns(e.ColumnIndex) IsNot Nothing = True And e.Value IsNot Nothing = True) Then
-            If e.ColumnIndex = CInt(qgPV.Columns.Item("colPayment").Index) = True Then
+            If e.ColumnIndex = qgPV.Columns.Item("colPayment").Index = True Then
                 If e.Value Is DBNull.Value = True Then
                     e.Value = ""
                 ElseIf CDbl(e.Value) <> 0 = True Then
-                    e.Value = String.Format("{0:###.0000}", CDbl(Val(e.Value)))
+                    e.Value = String.Format("{0:###.0000}", Val(e.Value))
                     e.FormattingApplied = True
                 Else
                     e.Value = ""
