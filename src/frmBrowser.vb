@@ -607,8 +607,7 @@ Public Class frmBrowser
         Get
             ' CurrFontIdx must stay inside FontStyles. For example, an index of 2 gives
             ' "font-size: small;".
-            Dim theStyle = FontStyles(CurrFontIdx)
-            Return "font-size: " & theStyle
+            Return "font-size: " & FontStyles(CurrFontIdx)
 
         End Get
     End Property
