@@ -490,8 +490,7 @@ ShowTheRecord:
                     Me.qcbBatchNumber.Text = TELTANORSystem.TELTANORNetBase.CoreRoutines.GetFixedLengthString(Trim(Me.CurrEMPaymentRecord.Batch.Value.No), 4, "0"c, False) & " - " & Trim(Me.CurrEMPaymentRecord.Batch.Value.Desc) & " (NOT FOUND)"
                 End If
             ElseIf Me._mode = TELTANORDataFormModeView Then
-                Dim cur As TELTANORSystem.Databases.GLDSYS.EP_PAYMENT = Me.CurrEMPaymentRecord.Value
-                SelectBatchNumber(cur.Batch.ToString)
+                SelectBatchNumber(Me.CurrEMPaymentRecord.Value.Batch.ToString)
                 If Me.qcbBatchNumber.SelectedIndex = -1 Then
 
                     Me.qcbBatchNumber.Text = TELTANORSystem.TELTANORNetBase.CoreRoutines.GetFixedLengthString(Me.CurrEMPaymentRecord.Value.Batch, 4, "0"c, False) & " (NOT FOUND)"
