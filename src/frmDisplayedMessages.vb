@@ -24,8 +24,7 @@ Public Class frmDisplayedMessages
         'font size
         If _frmDisplayedMessagesFontSize > 5 AndAlso _frmDisplayedMessagesFontSize < 25 Then
             Dim styFont As Font = qtbMessages.Font
-            Dim NewFont As System.Drawing.Font = New Font(styFont.FontFamily, _frmDisplayedMessagesFontSize, styFont.Style, styFont.Unit)
-            qtbMessages.Font = NewFont
+            qtbMessages.Font = New Font(styFont.FontFamily, _frmDisplayedMessagesFontSize, styFont.Style, styFont.Unit)
         End If
 
         'window size & location
