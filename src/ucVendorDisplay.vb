@@ -665,8 +665,7 @@ Partial Public Class ucVendorDisplay
             If Not _VendorValid AndAlso Editable Then
                 Exit Sub
             End If
-            Dim tmpVendorAddtlAddresses As SortedDictionary(Of String, GlobalServerCalls.VendorAddtlAddressRecord) = GlobalServerCalls.GetVendorAddtlAddressRecords(_MySocketProxy, New GlobalServerCalls.GetVendorAddtlAddressRecordParms(DiNo, tmpVendorNumber, Nothing))
-            _CurrVendorAddtlAddresses = tmpVendorAddtlAddresses
+            _CurrVendorAddtlAddresses = GlobalServerCalls.GetVendorAddtlAddressRecords(_MySocketProxy, New GlobalServerCalls.GetVendorAddtlAddressRecordParms(DiNo, tmpVendorNumber, Nothing))
             LoadVendorAddressData(VendorAddress)
             DisplayVendorData()
         Catch ex As Exception
