@@ -370,9 +370,7 @@ Public Class ucVendorDisplayLite
             ' file.
             If Not IsNumeric(LocalDiNo) OrElse CInt(LocalDiNo) = 0 Then Exit Sub
 
-            Dim localNo = newVendorNumber
-
-            _CurrVendorRecord = GetVendorRecord(EntryPoint._MySocketProxy, New GetVendorRecordParms(DiNo, localNo))
+            _CurrVendorRecord = GetVendorRecord(EntryPoint._MySocketProxy, New GetVendorRecordParms(DiNo, newVendorNumber))
 
             _VendorValid = ValidVendor()
 
