@@ -17,7 +17,7 @@ Partial Public Class frmChangePCL020
         ' Message 16 is WM_CLOSE, sent for the title-bar close button, Alt+F4 and Form.Close().
         ' The flag is set before the base call because the base handling runs the closing
         ' sequence, and any validation that fires during it must already see the flag.
-        If m.Msg = 16 Then _SkipValidation = True
+        If m.Msg = WM_CLOSE Then _SkipValidation = True
         MyBase.WndProc(m)
     End Sub
 
