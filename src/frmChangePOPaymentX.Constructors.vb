@@ -34,7 +34,7 @@ Partial Public Class frmChangePOPaymentX
     Protected Overrides Sub WndProc(ByRef m As Message)
         ' Message 16 is WM_CLOSE. The flag is set before the base handler runs, because that
         ' handler raises the closing events, and they must already see it.
-        If m.Msg = 16 Then ' WM_CLOSE
+        If m.Msg = WM_CLOSE Then
             _SkipValidation = True
         End If
         MyBase.WndProc(m)
