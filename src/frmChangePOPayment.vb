@@ -323,11 +323,11 @@ Public Class frmChangePOPayment
 
   End Function
   Private Sub ClearFields()
-    Dim couple As ArrayList = getAllControlsOnForm(Me)
+    Dim allControls As ArrayList = getAllControlsOnForm(Me)
     With Me
 
 
-      For Each C As Control In couple
+      For Each C As Control In allControls
         ' The type match is exact, so subclasses of these controls are not reset.
         If C.GetType Is GetType(TELTANORTextBox) Then
           If CType(C, TELTANORTextBox).Name = "qtbVendorName" Then
