@@ -26,12 +26,12 @@ Public Class ucApproveTransaction
         SetDroppedWidth(qdlBatch, True)
         SetDroppedWidth(qdlStatus, True)
 
-        Dim XX As Integer
+        Dim rightEdge As Integer
         ' Both combos sit at x=102, so qdlStatus.Left also serves for qdlBatch. The group box goes
         ' 10 pixels right of the widest left-column control.
-        XX = Math.Max(qdlStatus.Left + qdlStatus.Width, qdlStatus.Left + qdlBatch.Width)
-        XX = Math.Max(qdpDueDateEnd.Left + qdpDueDateEnd.Width, XX)
-        GroupBox1.Left = XX + 10
+        rightEdge = Math.Max(qdlStatus.Left + qdlStatus.Width, qdlStatus.Left + qdlBatch.Width)
+        rightEdge = Math.Max(qdpDueDateEnd.Left + qdpDueDateEnd.Width, rightEdge)
+        GroupBox1.Left = rightEdge + 10
         qlDiName.Text = ""
         LoadDistrictDropdownGLDSYS(qcbDiNo, False, False, "  ")
         qcbDiNo.Enabled = _APPTCDUserSec.Allow_Multi_Dist
