@@ -226,11 +226,11 @@ Partial Public Class frmImportPV
                                         Dim found As Boolean = False
                                         vendorSearch.SearchAddlAddresses(district & ven)
                                         Dim dataAddl As VendorInfo.AddlAddressRecord() = vendorSearch._AddlAddressData
-                                        Dim iDsas As Integer
-                                        For iDsas = 0 To dataAddl.Length - 1
+                                        Dim addrIdx As Integer
+                                        For addrIdx = 0 To dataAddl.Length - 1
                                             ' Addresses are matched as text against
                                             ' Address.ToString.
-                                            If dataAddl(iDsas).AddrNumber = pvrec.Address.ToString Then
+                                            If dataAddl(addrIdx).AddrNumber = pvrec.Address.ToString Then
                                                 found = True
                                                 Exit For
                                             End If
