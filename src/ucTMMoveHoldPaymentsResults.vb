@@ -176,10 +176,10 @@ Public Class ucTMMoveHoldPaymentsResults
             ' The claim year is the last two digits of the fiscal year selected on the main form,
             ' and the original year is the one before it. For example, 2024 gives "24" and "23",
             ' and 2000 gives "00" and "99". This assumes a four-digit year.
-            Dim nMSG As Integer = _mainForm.tcbFY.SelectedItem
-            Dim nCLSE As Integer = nMSG - 1
-            ClaimYear = nMSG.ToString.Substring(2)
-            OriginalYear = nCLSE.ToString.Substring(2)
+            Dim fiscalYear As Integer = _mainForm.tcbFY.SelectedItem
+            Dim priorFiscalYear As Integer = fiscalYear - 1
+            ClaimYear = fiscalYear.ToString.Substring(2)
+            OriginalYear = priorFiscalYear.ToString.Substring(2)
 
             If (Not _APTMNTData.ShowEMDetail(ClaimNo, ClaimYear, OriginalYear)) Then
                 Exit Sub
