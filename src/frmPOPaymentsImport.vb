@@ -1090,11 +1090,11 @@ Public Class frmPOPaymentsImport
 
                         Dim NewRow As Data.DataRow
                         Dim testRows As Boolean = True
-                        Dim tmpIntroduces As Integer
+                        Dim lastColumn As Integer
 
                         ' check to see if any rows have data
-                        tmpIntroduces = .ImportColumns - 1
-                        For i As Integer = 0 To tmpIntroduces
+                        lastColumn = .ImportColumns - 1
+                        For i As Integer = 0 To lastColumn
                             ' Only import columns 0 to 8 are inspected, which in the order set by
                             ' FormatMainGrid ends at UseTax. A row whose only values are in
                             ' Flag1099, DiscountFlag, DiscountPercent, AddressNumber or
