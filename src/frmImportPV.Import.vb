@@ -438,7 +438,7 @@ Partial Public Class frmImportPV
                             Else
                                 vendS = pv.Vendor_number
 
-                                Dim VVvend As New VendorInfo
+                                Dim vendorSearch As New VendorInfo
 
                                 ' _dicVenAdds is keyed by district followed by vendor number, for
                                 ' example "12" and "345" give "12345". It is cleared at the start
@@ -456,26 +456,26 @@ Partial Public Class frmImportPV
                                     ' Application.DoEvents keeps the form responsive while
                                     ' waiting. Any other queued UI event can run during these
                                     ' loops.
-                                    While Not VVvend._SearchIsDone
+                                    While Not vendorSearch._SearchIsDone
                                         System.Windows.Forms.Application.DoEvents()
                                     End While
 
                                     ' The flag is reset before Search so the next loop waits for
                                     ' this search, not an earlier one.
-                                    VVvend._SearchIsDone = False
-                                    VVvend.Search(district & vendS, "52", "01")
-                                    While Not VVvend._SearchIsDone
+                                    vendorSearch._SearchIsDone = False
+                                    vendorSearch.Search(district & vendS, "52", "01")
+                                    While Not vendorSearch._SearchIsDone
                                         System.Windows.Forms.Application.DoEvents()
                                     End While
 
                                     ' A vendor is treated as found only when the returned number
                                     ' equals vendS. Vendors that are not found are not cached, so
                                     ' each of their lines searches again.
-                                    If VVvend._SearchData.VendorNumber <> vendS Then
+                                    If vendorSearch._SearchData.VendorNumber <> vendS Then
                                         AddValidationError(pv.LineNum.ToString, "Vendor " & vendS & " not found", "", False, True)
                                         Continue For
                                     Else
-                                        If VVvend._SearchData.Deleted = "Y" Then
+                                        If vendorSearch._SearchData.Deleted = "Y" Then
                                             AddValidationError(pv.LineNum.ToString, "Vendor " & vendS & " is not active", "", False, True)
                                             If _dicVenAdds.ContainsKey(district & vendS) Then
                                                 _dicVenAdds(district & vendS).VendorDeleted = True
@@ -493,7 +493,7 @@ Partial Public Class frmImportPV
                                         ' A 1099 flag on a vendor not set up for 1099s is passed
                                         ' with False as the last argument, unlike the errors that
                                         ' mark a line as hard.
-                                        If VVvend._SearchData.Flag1099 <> "Y" AndAlso Trim(pv.Ten99_flag) <> "" AndAlso pv.Ten99_flag <> "N" Then
+                                        If vendorSearch._SearchData.Flag1099 <> "Y" AndAlso Trim(pv.Ten99_flag) <> "" AndAlso pv.Ten99_flag <> "N" Then
                                             AddValidationError(pv.LineNum.ToString, "Vendor " & vendS & " is NOT set up for 1099s", "", False, False)
                                         End If
 
@@ -511,7 +511,7 @@ Partial Public Class frmImportPV
                                         foundAddr = False
                                     End If
                                 Else
-                                    VVvend.SearchAddlAddresses(district & vendS)
+                                    vendorSearch.SearchAddlAddresses(district & vendS)
                                     If _dicVenAdds.ContainsKey(district & vendS) Then
                                         vd = _dicVenAdds(district & vendS)
                                     Else
@@ -524,7 +524,7 @@ Partial Public Class frmImportPV
                                     ' All addresses are cached, even after a match, so later lines
                                     ' for the same vendor are checked from _dicVenAdds without
                                     ' another search.
-                                    For Each addrInfo In VVvend._AddlAddressData
+                                    For Each addrInfo In vendorSearch._AddlAddressData
                                         _dicVenAdds(district & vendS).AddAddress(addrInfo.AddrNumber)
                                         If addrInfo.AddrNumber = pv(False) Then
                                             foundAddr = True
