@@ -158,9 +158,9 @@ Public Class APPTCDInfo
             Dim rownode As Xml.XmlElement = outputdoc.CreateElement("tr")
             Dim colnode As Xml.XmlElement = outputdoc.CreateElement("td")
             Dim colcontent As Xml.XmlText = outputdoc.CreateTextNode("")
-            Dim ltr As Xml.XmlElement = outputdoc.CreateElement("b")
-            Dim ltu As Xml.XmlElement = outputdoc.CreateElement("u")
-            Dim ltf As Xml.XmlElement = outputdoc.CreateElement("font")
+            Dim boldnode As Xml.XmlElement = outputdoc.CreateElement("b")
+            Dim underlinenode As Xml.XmlElement = outputdoc.CreateElement("u")
+            Dim redfontnode As Xml.XmlElement = outputdoc.CreateElement("font")
             Try
                 outputdoc.AppendChild(headernode)
             Catch ex As Exception
@@ -172,15 +172,15 @@ Public Class APPTCDInfo
                 For Each dc As DataColumn In SearchDataAsDataset.Tables("APTransactions").Columns
                     colnode = outputdoc.CreateElement("td")
                     colnode.SetAttribute("bgcolor", "teal")
-                    ltf = outputdoc.CreateElement("font")
-                    ltf.SetAttribute("color", "red")
-                    ltr = outputdoc.CreateElement("b")
-                    ltu = outputdoc.CreateElement("u")
+                    redfontnode = outputdoc.CreateElement("font")
+                    redfontnode.SetAttribute("color", "red")
+                    boldnode = outputdoc.CreateElement("b")
+                    underlinenode = outputdoc.CreateElement("u")
                     colcontent = outputdoc.CreateTextNode(dc.Caption)
-                    ltu.AppendChild(colcontent)
-                    ltr.AppendChild(ltu)
-                    ltf.AppendChild(ltr)
-                    colnode.AppendChild(ltf)
+                    underlinenode.AppendChild(colcontent)
+                    boldnode.AppendChild(underlinenode)
+                    redfontnode.AppendChild(boldnode)
+                    colnode.AppendChild(redfontnode)
                     rownode.AppendChild(colnode)
                 Next
             Catch ex As Exception
@@ -1135,14 +1135,14 @@ Public Class APPTCDInfo
         Public Sub AddDataRow(ByVal dt As DataTable)
             ' The row is added to the table before it is filled, so if an assignment throws, a
             ' partly filled row stays in the table.
-            Dim pto As DataRow = dt.Rows.Add()
+            Dim newRow As DataRow = dt.Rows.Add()
             Try
                 ' Every loaded row starts selected for a status change.
-                pto("colChangeStatus") = True
-                pto("colTnxType") = TnxType
-                pto("colTnxNo") = TnxNo
-                pto("colTnxDate") = TnxDate
-                pto("colDescription") = Description.Trim
+                newRow("colChangeStatus") = True
+                newRow("colTnxType") = TnxType
+                newRow("colTnxNo") = TnxNo
+                newRow("colTnxDate") = TnxDate
+                newRow("colDescription") = Description.Trim
 
                 Dim numericResult As Integer
                 ' A line number that does not parse becomes 0, and "0003" is shown as "3". For CM,
@@ -1152,73 +1152,73 @@ Public Class APPTCDInfo
                     Case "CM", "CL", "LB"
                         If numericResult = 0 Then numericResult = 1
                 End Select
-                pto("colLineNo") = numericResult.ToString
+                newRow("colLineNo") = numericResult.ToString
 
                 ' Record number, liquidated amount and account class apply only to PO and CL.
                 ' Other types get blanks and a null amount.
                 If TnxType = "PO" OrElse TnxType = "CL" Then
-                    pto("colRecordNo") = RecordNo.Trim
-                    pto("colLiq") = Liq
-                    pto("colAcctClass") = FormattedAcctClass(AcctClass)
+                    newRow("colRecordNo") = RecordNo.Trim
+                    newRow("colLiq") = Liq
+                    newRow("colAcctClass") = FormattedAcctClass(AcctClass)
                 Else
-                    pto("colRecordNo") = ""
-                    pto("colLiq") = DBNull.Value
-                    pto("colAcctClass") = ""
+                    newRow("colRecordNo") = ""
+                    newRow("colLiq") = DBNull.Value
+                    newRow("colAcctClass") = ""
                 End If
 
                 Select Case Status
                     Case "F"
-                        pto("colStatus") = "Final Payment"
+                        newRow("colStatus") = "Final Payment"
                     Case "P"
-                        pto("colStatus") = "Partial Payment"
+                        newRow("colStatus") = "Partial Payment"
                     Case "C"
-                        pto("colStatus") = "Close"
+                        newRow("colStatus") = "Close"
                     Case "X"
-                        pto("colStatus") = "Close and Post Immediately"
+                        newRow("colStatus") = "Close and Post Immediately"
                     Case "O"
-                        pto("colStatus") = "Reopen"
+                        newRow("colStatus") = "Reopen"
                     Case "Y"
-                        pto("colStatus") = "Reopen and Post Immediately"
+                        newRow("colStatus") = "Reopen and Post Immediately"
                     Case "M"
-                        pto("colStatus") = "Credit Memo"
+                        newRow("colStatus") = "Credit Memo"
                     Case "N"
-                        pto("colStatus") = "Notation"
+                        newRow("colStatus") = "Notation"
                     Case "D"
-                        pto("colStatus") = "Delete"
+                        newRow("colStatus") = "Delete"
                     Case "R"
-                        pto("colStatus") = "Relieve"
+                        newRow("colStatus") = "Relieve"
                     Case "L"
-                        pto("colStatus") = "Liquidate"
+                        newRow("colStatus") = "Liquidate"
                     ' Unknown status codes are shown as the raw code.
                     Case Else
-                        pto("colStatus") = Status
+                        newRow("colStatus") = Status
                 End Select
-                pto("colAmount") = Amount
-                pto("colVendorNo") = VendorNo
-                pto("colVendorName") = VendorName.Trim
+                newRow("colAmount") = Amount
+                newRow("colVendorNo") = VendorNo
+                newRow("colVendorName") = VendorName.Trim
                 ' A zero due date leaves the cell null, which the HTML export shows as empty.
                 If Not isZeroDate(PaymentDueDate) Then
-                    pto("colPaymentDueDate") = PaymentDueDate
+                    newRow("colPaymentDueDate") = PaymentDueDate
                 End If
-                pto("colUAmount") = UAmount
+                newRow("colUAmount") = UAmount
                 ' Uses DueDateStatusDesc, so unknown codes show as empty text.
-                pto("colXDueDateStatus") = DueDateStatusDesc(XDueDateStatus)
+                newRow("colXDueDateStatus") = DueDateStatusDesc(XDueDateStatus)
                 ' All three audit cells follow AuditID. When AuditID is blank they are blank,
                 ' whatever date and time are stored.
                 If Trim(AuditID) = "" Then
-                    pto("colAuditID") = ""
+                    newRow("colAuditID") = ""
                 Else
-                    pto("colAuditID") = AuditID
+                    newRow("colAuditID") = AuditID
                 End If
                 If Trim(AuditID) = "" Then
-                    pto("colAuditDate") = DBNull.Value
+                    newRow("colAuditDate") = DBNull.Value
                 Else
-                    pto("colAuditDate") = AuditDate
+                    newRow("colAuditDate") = AuditDate
                 End If
                 If Trim(AuditID) = "" Then
-                    pto("colAuditTime") = ""
+                    newRow("colAuditTime") = ""
                 Else
-                    pto("colAuditTime") = AuditTime
+                    newRow("colAuditTime") = AuditTime
                 End If
 
             Catch ex As Exception
