@@ -595,9 +595,9 @@ Partial Public Class ucApproveTransactionResults
             Exit Sub
         End If
         Dim held As String = StatusDesc("H")
-        Dim N As String = StatusDesc("N")
-        Dim A As String = StatusDesc("A")
-        Dim W As String = StatusDesc("R")
+        Dim heldForAudit As String = StatusDesc("N")
+        Dim approvedForAudit As String = StatusDesc("A")
+        Dim returned As String = StatusDesc("R")
         Dim posted As String = StatusDesc("P")
         Dim changeto_allowed As String = " can only be changed to "
         Dim or_union As String = " or "
@@ -607,30 +607,30 @@ Partial Public Class ucApproveTransactionResults
                 ' This checks only the from-to transition. The user's rights were already applied
                 ' when the combo was filled in LoadStatusCodes.
                 If IsChangeToAllowed(SearchStatus, changeTo) = False Then
-                    EntryPoint._mainForm.DisplayStatus(current_status & changeto_allowed & A & or_union & N, "", False, False)
+                    EntryPoint._mainForm.DisplayStatus(current_status & changeto_allowed & approvedForAudit & or_union & heldForAudit, "", False, False)
                     Exit Sub
                 End If
 
             Case "N"
                 If IsChangeToAllowed(SearchStatus, changeTo) = False Then
-                    EntryPoint._mainForm.DisplayStatus(current_status & changeto_allowed & A, "", False, False)
+                    EntryPoint._mainForm.DisplayStatus(current_status & changeto_allowed & approvedForAudit, "", False, False)
                     Exit Sub
                 End If
 
             Case "A"
                 If IsChangeToAllowed(SearchStatus, changeTo) = False Then
-                    EntryPoint._mainForm.DisplayStatus(current_status & changeto_allowed & W & ", " & held & or_union & posted, "", False, False)
+                    EntryPoint._mainForm.DisplayStatus(current_status & changeto_allowed & returned & ", " & held & or_union & posted, "", False, False)
                     Exit Sub
                 End If
 
             Case "H"
                 If IsChangeToAllowed(SearchStatus, changeTo) = False Then
-                    EntryPoint._mainForm.DisplayStatus(current_status & changeto_allowed & W & or_union & posted, "", False, False)
+                    EntryPoint._mainForm.DisplayStatus(current_status & changeto_allowed & returned & or_union & posted, "", False, False)
                     Exit Sub
                 End If
             Case "P"
                 If IsChangeToAllowed(SearchStatus, changeTo) = False Then
-                    EntryPoint._mainForm.DisplayStatus(current_status & changeto_allowed & held & or_union & W, "", False, False)
+                    EntryPoint._mainForm.DisplayStatus(current_status & changeto_allowed & held & or_union & returned, "", False, False)
                     Exit Sub
                 End If
             Case Else
@@ -757,21 +757,21 @@ Partial Public Class ucApproveTransactionResults
     End Function
     Private Sub SetTooltip()
         Dim held As String = StatusDesc("H")
-        Dim N As String = StatusDesc("A")
-        Dim W As String = StatusDesc("R")
+        Dim approvedForAudit As String = StatusDesc("A")
+        Dim returned As String = StatusDesc("R")
         Dim archived As String = StatusDesc("P")
         Dim ChangeStatusAllowedFrom As String = ""
         Dim current_status As String = StatusDesc(SearchStatus)
 
         Select Case SearchStatus
             Case "T", "R", "X"
-                ChangeStatusAllowedFrom = current_status & " can be changed to " & N
+                ChangeStatusAllowedFrom = current_status & " can be changed to " & approvedForAudit
             Case "A"
                 ChangeStatusAllowedFrom = current_status & " can be changed to " & held & " or " & archived
             Case "H"
-                ChangeStatusAllowedFrom = current_status & " can be changed to " & W & " or " & archived
+                ChangeStatusAllowedFrom = current_status & " can be changed to " & returned & " or " & archived
             Case "P"
-                ChangeStatusAllowedFrom = current_status & " can be changed to " & held & " or " & W
+                ChangeStatusAllowedFrom = current_status & " can be changed to " & held & " or " & returned
             Case Else
                 ChangeStatusAllowedFrom = ""
         End Select
