@@ -684,9 +684,9 @@ Partial Public Class ucApproveTransactionResults
         alignright.Alignment = DataGridViewContentAlignment.MiddleRight
         Dim aligncenter As New DataGridViewCellStyle
         aligncenter.Alignment = DataGridViewContentAlignment.MiddleCenter
-        Dim amountforma As New DataGridViewCellStyle
-        amountforma.Alignment = DataGridViewContentAlignment.MiddleRight
-        amountforma.Format = "N2"
+        Dim amountformat As New DataGridViewCellStyle
+        amountformat.Alignment = DataGridViewContentAlignment.MiddleRight
+        amountformat.Format = "N2"
 
 
         If qgResults.Columns("colTnxType") IsNot Nothing Then
@@ -696,13 +696,13 @@ Partial Public Class ucApproveTransactionResults
             qgResults.Columns("colLineNo").DefaultCellStyle = alignright
         End If
         If qgResults.Columns("colAmount") IsNot Nothing Then
-            qgResults.Columns("colAmount").DefaultCellStyle = amountforma
+            qgResults.Columns("colAmount").DefaultCellStyle = amountformat
         End If
         If qgResults.Columns("colLiq") IsNot Nothing Then
-            qgResults.Columns("colLiq").DefaultCellStyle = amountforma
+            qgResults.Columns("colLiq").DefaultCellStyle = amountformat
         End If
         If qgResults.Columns("colUAmount") IsNot Nothing Then
-            qgResults.Columns("colUAmount").DefaultCellStyle = amountforma
+            qgResults.Columns("colUAmount").DefaultCellStyle = amountformat
         End If
 
         Dim aligncourierheader As New DataGridViewCellStyle
