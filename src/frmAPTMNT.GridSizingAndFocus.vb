@@ -178,20 +178,20 @@ Partial Public Class frmAPTMNT
     ''' Lays the batch header out left to right from the right edge of the batch number combo box.
     ''' Each control starts where the previous one ends. For example, a combo box at Left 10 and
     ''' Width 120 puts UcBatchInfoLabel1 at 130. If that label is 200 wide, TeltanorLabel21 goes at
-    ''' 330. The order of assignments matters because _lastx carries each width forward.
+    ''' 330. The order of assignments matters because nextLeft carries each width forward.
     ''' </summary>
     Private Sub SetLefts()
         Try
             ' ReSharper disable ReturnValueOfPureMethodIsNotUsed
-            Dim _lastx As Integer = (qcbBatchNumber.Left + qcbBatchNumber.Width)
+            Dim nextLeft As Integer = (qcbBatchNumber.Left + qcbBatchNumber.Width)
             ' Widths must already be final when this runs, since each Left depends on the widths
             ' before it.
-            UcBatchInfoLabel1.Left = _lastx
-            _lastx += UcBatchInfoLabel1.Width
-            TeltanorLabel21.Left = _lastx
-            _lastx += TeltanorLabel21.Width
-            qlWarrantNo.Left = _lastx
-            _lastx += qlWarrantNo.Width
+            UcBatchInfoLabel1.Left = nextLeft
+            nextLeft += UcBatchInfoLabel1.Width
+            TeltanorLabel21.Left = nextLeft
+            nextLeft += TeltanorLabel21.Width
+            qlWarrantNo.Left = nextLeft
+            nextLeft += qlWarrantNo.Width
         Catch ex As Exception
 
         End Try
