@@ -109,15 +109,15 @@ Partial Public Class frmAPTMNT
         PopulateWarrantNumbers()
 
         Dim strWarNo As String
-        Dim currentNoDX, i As Integer
+        Dim lastColIdx, i As Integer
         Dim currentLoc As Integer
 
         ' Any failure restoring the layout is swallowed and loading continues.
         Try
             'set back to the old column idx;s
             If frmAPTMNTColumnIndicesPV IsNot Nothing Then
-                currentNoDX = qgPV.Columns.Count - 1
-                For currentLoc = 0 To currentNoDX
+                lastColIdx = qgPV.Columns.Count - 1
+                For currentLoc = 0 To lastColIdx
                     ' Saved entries of zero or below are skipped, and so are columns past the end
                     ' of the array. Those columns keep their designer order.
                     If frmAPTMNTColumnIndicesPV.Length > currentLoc AndAlso frmAPTMNTColumnIndicesPV(currentLoc) > 0 Then
@@ -159,8 +159,8 @@ Partial Public Class frmAPTMNT
             Try
                 'set back to the old column idx;s
                 If frmAPTMNTColumnIndicesPO IsNot Nothing Then
-                    currentNoDX = qgPOPaymentDetail.Columns.Count - 1
-                    For currentLoc = 0 To currentNoDX
+                    lastColIdx = qgPOPaymentDetail.Columns.Count - 1
+                    For currentLoc = 0 To lastColIdx
                         If frmAPTMNTColumnIndicesPO.Length > currentLoc AndAlso frmAPTMNTColumnIndicesPO(currentLoc) > 0 Then
                             qgPOPaymentDetail.Columns(currentLoc).DisplayIndex = frmAPTMNTColumnIndicesPO(currentLoc)
                         End If
@@ -202,8 +202,8 @@ Partial Public Class frmAPTMNT
             Try
                 'set back to the old column idx;s
                 If frmAPTMNTColumnIndicesCL IsNot Nothing Then
-                    currentNoDX = qgCLPaymentDetail.Columns.Count - 1
-                    For currentLoc = 0 To currentNoDX
+                    lastColIdx = qgCLPaymentDetail.Columns.Count - 1
+                    For currentLoc = 0 To lastColIdx
                         If frmAPTMNTColumnIndicesCL.Length > currentLoc AndAlso frmAPTMNTColumnIndicesCL(currentLoc) > 0 Then
                             qgCLPaymentDetail.Columns(currentLoc).DisplayIndex = frmAPTMNTColumnIndicesCL(currentLoc)
                         End If
