@@ -405,7 +405,7 @@ Partial Public Class frmImportPV
                 ' This counts lines per PV number. Keys are the raw strings, so "12" and "012" are
                 ' counted separately. Non-numeric and zero PV numbers are not counted, and a
                 ' numeric value too large for CInt ends the count through the inner Catch.
-                Dim qd As New Dictionary(Of String, Integer)
+                Dim linesPerPV As New Dictionary(Of String, Integer)
                 Dim cnt As Integer
                 If _pvdic IsNot Nothing AndAlso _pvdic.Count > 0 Then
                     cnt = 0
@@ -415,15 +415,15 @@ Partial Public Class frmImportPV
                         Dim pv As GlobalServerCalls.PVImport
                         pv = q.Value
                         If IsNumeric(pv.Pv_no) AndAlso CInt(pv.Pv_no) <> 0 Then
-                            If qd.ContainsKey(pv.Pv_no) Then
-                                qd.Item(pv.Pv_no) += 1
+                            If linesPerPV.ContainsKey(pv.Pv_no) Then
+                                linesPerPV.Item(pv.Pv_no) += 1
                             Else
-                                qd.Add(pv.Pv_no, 1)
+                                linesPerPV.Add(pv.Pv_no, 1)
                             End If
                         End If
                     Next
 
-                    For Each kvpi As KeyValuePair(Of String, Integer) In qd
+                    For Each kvpi As KeyValuePair(Of String, Integer) In linesPerPV
                         ' Only counts above the limit are errors, so exactly 80 lines passes.
                         ' Output looks like "PV #123 has 81 lines".
                         If kvpi.Value > _PV_LINES_LIMIT Then
