@@ -32,11 +32,11 @@ Partial Public Class frmImportPV
             ' Courier New is fixed-width, so every character in the account header takes the
             ' same width. The Try lets the form keep loading if the column or style is not
             ' available.
-            With CType(qgPV, TELTANORGridNET).Columns("colAcctNumber").HeaderCell.Style
+            With qgPV.Columns("colAcctNumber").HeaderCell.Style
                 .Font = New Drawing.Font("Courier New", 8)
                 .WrapMode = DataGridViewTriState.False
             End With
-            CType(qgPV, TELTANORGridNET).Columns("colAcctNumber").HeaderCell.Style = CType(qgPV, TELTANORGridNET).Columns("colAcctNumber").HeaderCell.Style
+            qgPV.Columns("colAcctNumber").HeaderCell.Style = qgPV.Columns("colAcctNumber").HeaderCell.Style
         Catch ex As Exception
             'Ignore
         End Try
