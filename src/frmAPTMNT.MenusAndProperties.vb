@@ -473,7 +473,7 @@ Partial Public Class frmAPTMNT
                 Exit Property
             End If
 
-            MyDistrict = CType(dctDistrict(ObjDistrictKey), TELTANORSystem.Databases.GLDSYS.DISTRICT)
+            MyDistrict = dctDistrict(ObjDistrictKey)
 
         End Set
     End Property

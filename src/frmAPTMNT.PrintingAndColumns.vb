@@ -304,7 +304,7 @@ Partial Public Class frmAPTMNT
         PVTable.Height = PVTable.Height + (FLDI_STATUS * PVTable.grdPVInstaprint.Rows.Count)
 
         ' For setup
-        PVTable.Anchor = (CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles))
+        PVTable.Anchor = System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right
         PVTable.BackColor = Drawing.Color.FromArgb(221, 232, 232)
 
         ' Clear MAIN Instaprint Container, add the Instaprint Panel and return the container as a string.
