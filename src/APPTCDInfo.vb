@@ -199,8 +199,7 @@ Public Class APPTCDInfo
                         If dc.DataType.Equals(System.Type.GetType("System.DateTime")) Then
                             Dim s As String = dr(dc.ColumnName).ToString
                             If IsDate(s) AndAlso Not isZeroDate(s) Then
-                                Dim d As Date = CDate(s)
-                                colcontent = outputdoc.CreateTextNode(FormatTELTANORDateString(d))
+                                colcontent = outputdoc.CreateTextNode(FormatTELTANORDateString(CDate(s)))
                             Else
                                 colcontent = outputdoc.CreateTextNode("")
                             End If
