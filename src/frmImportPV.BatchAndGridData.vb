@@ -34,8 +34,7 @@ Partial Public Class frmImportPV
             If bm.BatchType = "X" Then
                 Dim xBatchRec As BATCH = GetXBatch(DiNo, Year, bm.BatchNumber)
 
-                Dim XBatchMessage As String = "XDateCtl=" & xBatchRec.XDateCtl & ", XDueDateClosed=" & FormatTELTANORDateString(xBatchRec.XDueDateClosed) & ", XDueDateLast=" & FormatTELTANORDateString(xBatchRec.XDueDateLast) & ", Audit ID=" & xBatchRec.AuditId & ", Audit Time=" & FormatTimeString(xBatchRec.AuditTime.ToString())
-                qlXBatchInfo.Text = XBatchMessage
+                qlXBatchInfo.Text = "XDateCtl=" & xBatchRec.XDateCtl & ", XDueDateClosed=" & FormatTELTANORDateString(xBatchRec.XDueDateClosed) & ", XDueDateLast=" & FormatTELTANORDateString(xBatchRec.XDueDateLast) & ", Audit ID=" & xBatchRec.AuditId & ", Audit Time=" & FormatTimeString(xBatchRec.AuditTime.ToString())
 
                 DisplayStatus("X-batch: a payment due date will be required")
             End If
