@@ -933,8 +933,7 @@ Public Class frmPOPaymentsImport
             ' One ticked row the server rejected blocks the whole save. Unticking that row lets
             ' the others go through.
             If Row("gValidated").ToString() = "N" And checkbox = "True" Then
-                Dim tmpinfo As String = "Row " & count & ": You cannot save a row with errors."
-                MsgBox(tmpinfo)
+                MsgBox("Row " & count & ": You cannot save a row with errors.")
                 Return False
             End If
 
