@@ -387,8 +387,7 @@ Public Class ucApproveTransaction
     Private Sub qdlBatch_SelectionChangeCommitted(ByVal sender As Object, ByVal e As System.EventArgs) Handles qdlBatch.SelectionChangeCommitted
         ' Skips the first seven characters of "No - Desc"; with a four-character batch number,
         ' "1234 - Office supplies" gives "Office supplies".
-        Dim s As String = Mid(qdlBatch.Text, 8)
-        qlBatchDesc.Text = Trim(s)
+        qlBatchDesc.Text = Trim(Mid(qdlBatch.Text, 8))
     End Sub
 
     Private Sub tsmInfoOutputGrid_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmInfoOutputGrid.Click
