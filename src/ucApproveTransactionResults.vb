@@ -519,8 +519,7 @@ Partial Public Class ucApproveTransactionResults
                 tfilename = filename
             End If
             ' A caller-supplied file name replaces the generated temporary .html path.
-            Dim ttext As String = _APPTCDData.SearchDataDatasetAsHtml(tfilename)
-            bFrm.LoadHTML(ttext)
+            bFrm.LoadHTML(_APPTCDData.SearchDataDatasetAsHtml(tfilename))
         Catch ex As Exception
             EntryPoint._mainForm.DisplayStatus(ex.Message, "", False, False)
 
