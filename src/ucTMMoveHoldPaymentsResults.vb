@@ -187,8 +187,7 @@ Public Class ucTMMoveHoldPaymentsResults
         Else
             ' Any type other than PO and CL goes through the generic search keyed by its type
             ' command.
-            Dim typeCmd As String = _APTMNTData.GetTypeCmd(TNXType)
-            _APTMNTData.Search(_MySocketProxy, typeCmd, "01")
+            _APTMNTData.Search(_MySocketProxy, _APTMNTData.GetTypeCmd(TNXType), "01")
         End If
 
         If _APTMNTData IsNot Nothing Then
