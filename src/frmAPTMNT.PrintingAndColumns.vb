@@ -197,7 +197,7 @@ Partial Public Class frmAPTMNT
             strBuild.AppendLine("".PadRight(93, CChar("_")))
 
             strTitle = New Text.StringBuilder
-            If Not TELTANORSystem.TELTANORNetBase.CoreRoutines.BlankStringValue((qgPV.GetCellValue(1, 0)).ToString) Then
+            If Not TELTANORSystem.TELTANORNetBase.CoreRoutines.BlankStringValue((qgPV.GetCellValue(FLDI_ACCT_CLASS, 0)).ToString) Then
                 strTitle.Append(BuildPVTable())
             Else
                 ' 46.5 is half of the 93-character width. The message is 25 characters, so the pad
@@ -238,14 +238,14 @@ Partial Public Class frmAPTMNT
                 ' BuildBindPVINSPTable. A mismatch throws, and the Catch then leaves that row
                 ' unfilled.
                 If TnxType = "CL" Then
-                    dr(MyDistrict.AcctTitle.Trim()) = (qgPV.GetCellValue(1, i)).ToString
+                    dr(MyDistrict.AcctTitle.Trim()) = (qgPV.GetCellValue(FLDI_ACCT_CLASS, i)).ToString
                 Else
-                    dr(objDistrict.AcctTitle.Trim()) = (qgPV.GetCellValue(1, i)).ToString
+                    dr(objDistrict.AcctTitle.Trim()) = (qgPV.GetCellValue(FLDI_ACCT_CLASS, i)).ToString
                 End If
                 ' The amount is formatted to text here because the Amount column of the print
                 ' table is typed as String.
-                dr(STR_Amount) = FormatNumericString((qgPV.GetCellValue(2, i)).ToString, "#,##0.00")
-                dr("Status") = (qgPV.GetCellValue(3, i)).ToString
+                dr(STR_Amount) = FormatNumericString((qgPV.GetCellValue(FLDI_PAYMENT, i)).ToString, "#,##0.00")
+                dr("Status") = (qgPV.GetCellValue(FLDI_DESCRIPTION, i)).ToString
             Catch ex As Exception
             End Try
 
