@@ -573,9 +573,9 @@ Public Class APPTCDInfo
         ''' </summary>
         Public Function Length(ByVal callstatus As Integer) As Integer
             Select Case callstatus
-                Case 1
+                Case APPTCDUpdateSections.APPTCD
                     Return _C_DI_LEN + _C_YR_LEN + _C_NEWSTATUS_LEN
-                Case 2
+                Case APPTCDUpdateSections.APPTTRAN
                     Return _C_TNXTYPE_LEN + _C_TNXNO_LEN + _C_RECORDNO_LEN
                 Case Else
                     Return 0
@@ -654,13 +654,13 @@ Public Class APPTCDInfo
 
         Public Function AsString(ByVal callstatus As Integer) As String
             Select Case callstatus
-                Case 1
+                Case APPTCDUpdateSections.APPTCD
                     Dim s As New System.Text.StringBuilder(_C_DI_LEN + _C_YR_LEN + _C_NEWSTATUS_LEN)
                     s.Append(Di)
                     s.Append(Yr)
                     s.Append(NewStatus)
                     Return s.ToString
-                Case 2
+                Case APPTCDUpdateSections.APPTTRAN
                     Dim s As New System.Text.StringBuilder(_C_TNXTYPE_LEN + _C_TNXNO_LEN + _C_RECORDNO_LEN)
                     s.Append(TnxType)
                     s.Append(TnxNo)
