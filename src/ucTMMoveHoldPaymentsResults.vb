@@ -149,16 +149,16 @@ Public Class ucTMMoveHoldPaymentsResults
         _APTMNTData.SearchParms.TNXHiNumber = _APTMNTData.SearchParms.TNXLoNumber
 
         If (TNXType = "PO") Then
-            Dim _MyDistrict As String = TELTANORClass.UserDiNo
-            Dim _MyFiscalYear As String = TELTANORClass.UserYear
-            Dim _MyPONumber As String = qgResults.GetCellValue(ECOL.colItemNo, qgResults.GetCurrentRow)
+            Dim poDistrict As String = TELTANORClass.UserDiNo
+            Dim poFiscalYear As String = TELTANORClass.UserYear
+            Dim poNumber As String = qgResults.GetCellValue(ECOL.colItemNo, qgResults.GetCurrentRow)
             Dim errorParams() As String = Nothing
 
-            errorParams = _APTMNTData.APTMNTForm.PurchaseOrderRecord.PurchaseOrder(_MySocketProxy, _MyDistrict, _MyFiscalYear, _MyPONumber)
+            errorParams = _APTMNTData.APTMNTForm.PurchaseOrderRecord.PurchaseOrder(_MySocketProxy, poDistrict, poFiscalYear, poNumber)
 
             'Retry with no accounting and without deactivated records if record is not found
             If (errorParams Is Nothing) Then
-                errorParams = _APTMNTData.APTMNTForm.PurchaseOrderRecord.PurchaseOrder(_MySocketProxy, _MyDistrict, _MyFiscalYear, _MyPONumber, "Y")
+                errorParams = _APTMNTData.APTMNTForm.PurchaseOrderRecord.PurchaseOrder(_MySocketProxy, poDistrict, poFiscalYear, poNumber, "Y")
             End If
 
             ' A non-Nothing result is treated as a list of messages, shown joined with single
