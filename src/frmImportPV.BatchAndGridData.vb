@@ -530,7 +530,7 @@ Resetting_Form:
                     Dim decAmt As Decimal
                     ' The cell holds "#,##0.00" text. Decimal.TryParse accepts the thousands
                     ' separator by default, so "1,234.50" reads back as 1234.50.
-                    Decimal.TryParse(row.Cells("colAmt").Value.ToString().ToString(), decAmt)
+                    Decimal.TryParse(row.Cells("colAmt").Value.ToString(), decAmt)
                     recPv.Amount = decAmt.ToString()
                     recPv.Date_Posted = Convert.ToString(row.Cells("colInvDate").Value)
                     recPv.Description = row.Cells("colDescription").Value.ToString()
