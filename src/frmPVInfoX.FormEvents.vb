@@ -416,9 +416,9 @@ Partial Public Class frmPVInfoX
     ' ======================================================================================================
     Private Sub ConsoleWriteLine(ByVal msg As String)
         ' ======================================================================================================
-        dw = dw + 1
-        ' Each line is numbered by the running counter dw to show event order.
-        Console.WriteLine(dw.ToString & ") " & msg)
+        _ConsoleLineNumber = _ConsoleLineNumber + 1
+        ' Each line is numbered by the running counter _ConsoleLineNumber to show event order.
+        Console.WriteLine(_ConsoleLineNumber.ToString & ") " & msg)
     End Sub
 
 #End Region

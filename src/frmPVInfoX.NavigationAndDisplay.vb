@@ -53,14 +53,14 @@ Partial Public Class frmPVInfoX
     Implements IDataForm
 
     Private Sub GoToRecord(ByVal sender As Object, ByVal e As System.EventArgs) Handles tsbFirst.Click, tsbPrevious.Click, tsbNext.Click, tsbLast.Click, FirstRecordMenuItem.Click, PreviousRecordMenuItem.Click, NextRecordMenuItem.Click, LastRecordMenuItem.Click
-        If du = True Then Exit Sub
+        If _InGoToRecord = True Then Exit Sub
         Dim ct As String = Nothing
         Dim currentPVRow As Integer = 0
         Dim NewRow As Integer
         Dim numRows As Integer
 
         'get the name of the control that raised this event
-        du = True
+        _InGoToRecord = True
         If sender.GetType() Is GetType(ToolStripButton) Then
             ct = CType(sender, ToolStripButton).Name
         Else
@@ -112,13 +112,13 @@ Partial Public Class frmPVInfoX
 
         If (_mode = DATA_FORM_MODE.CHANGE_MODE) Then
             If Not ConfirmChangeOfMode(_mode, DATA_FORM_MODE.READ_ONLY_MODE) Then
-                du = False
+                _InGoToRecord = False
                 Exit Sub
             End If
 
         ElseIf (_mode = DATA_FORM_MODE.ADD_MODE) Then
             If Not ConfirmChangeOfMode(_mode, DATA_FORM_MODE.READ_ONLY_MODE) Then
-                du = False
+                _InGoToRecord = False
                 Exit Sub
             End If
         End If
@@ -144,7 +144,7 @@ Partial Public Class frmPVInfoX
             End Try
         End Try
 
-        du = False
+        _InGoToRecord = False
 
 
     End Sub

@@ -100,8 +100,8 @@ Partial Public Class frmPVInfoX
     ''' <summary>
     ''' Re-entry guard of GoToRecord, and the running number of ConsoleWriteLine's lines.
     ''' </summary>
-    Private du As Boolean
-    Private dw As Integer
+    Private _InGoToRecord As Boolean
+    Private _ConsoleLineNumber As Integer
 
     'This window message shows up in the queue while the application
     'is minimized and a user is trying to shut down windows.
