@@ -1227,14 +1227,14 @@ Public Class frmEDD542CF
         End If
     End Sub
 
-    Private cl As Boolean
+    Private _RevertingDiNo As Boolean
 
     'selection change
     Private Sub qcbDiNo_SelectionChangeCommitted(ByVal sender As Object, ByVal e As System.EventArgs) Handles qcbDiNo.SelectionChangeCommitted
 
-        ' cl blocks re-entry while the selection is being reverted below. The KeyDown flag defers
+        ' _RevertingDiNo blocks re-entry while the selection is being reverted below. The KeyDown flag defers
         ' keyboard changes to KeyUp.
-        If (Me.cl) OrElse (Me._qcbDiNo_KeyDown) Then Return
+        If (Me._RevertingDiNo) OrElse (Me._qcbDiNo_KeyDown) Then Return
 
         Me.Mode = DATA_FORM_MODE.InspectMode
 
@@ -1244,9 +1244,9 @@ Public Class frmEDD542CF
             If Me._E542CFRecord IsNot Nothing Then
                 Dim strOldDino As String
                 strOldDino = Me._E542CFRecord.E542CF_DI_NO
-                cl = True
+                _RevertingDiNo = True
                 SelectItemByTag(Me.qcbDiNo, strOldDino)
-                cl = False
+                _RevertingDiNo = False
                 Return
             End If
         End If
