@@ -404,16 +404,16 @@ Partial Public Class frmEDD542ED
         Me.tsbStopVendorLookup.Visible = True
     End Sub
 
-    Dim ck As Boolean
+    Dim _RetrievingVendorData As Boolean
     Private Sub UcVendorDisplayLite1__VendorNumberChanged(ByVal VendorNumber As String, ByVal vendorType As String) Handles UcVendorDisplayLite1._VendorNumberChanged
-        ' ck blocks nested runs while RetrieveData is in progress. The flag is reset right after
+        ' _RetrievingVendorData blocks nested runs while RetrieveData is in progress. The flag is reset right after
         ' it returns.
-        If Not ck Then
+        If Not _RetrievingVendorData Then
             Me.qlVendorTIN.Text = "Vendor TIN: " & CurrVendorRecord.Value.IdNo
             DisplayStatus("")
-            ck = True
+            _RetrievingVendorData = True
             RetrieveData()
-            ck = False
+            _RetrievingVendorData = False
         End If
     End Sub
 
