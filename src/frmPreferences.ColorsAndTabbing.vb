@@ -3,7 +3,7 @@ Partial Public Class frmPreferences
 
     ''' <summary>
     ''' Runs when focus leaves any preference checkbox. It clears the checkbox highlight and puts
-    ''' the font in fr back on the label paired with that checkbox.
+    ''' the font in _RegularFont back on the label paired with that checkbox.
     ''' </summary>
     Private Sub chk_Leave(sender As Object, e As EventArgs) Handles chkAppendLB.Leave, chkAppendCL.Leave, chkAppendEP.Leave, chkAppendRC.Leave, chkAppendCM.Leave, chkAppendTC.Leave, chkAppendPV.Leave, chkSaveSearchSettingsLB.Leave, chkSaveSearchSettingsCL.Leave, chkSaveSearchSettingsEP.Leave, chkSaveSearchSettingsRC.Leave, chkSaveSearchSettingsCM.Leave, chkSaveSearchSettingsTC.Leave, chkSaveSearchSettingsPO.Leave, chkSaveSearchSettingsPV.Leave, chkSaveSearchSettingsHP.Leave, chkSaveSearchSettingsAP.Leave, chkReuseBatch.Leave, chkReuseInvoice.Leave, chkReuseInvoiceDate.Leave, chkAutoLoadEDD542CFIfUserCannotChangeDistrict.Leave, chkGridColor.Leave, chkPVImportSort.Leave, chkSaveSearchSettingsAA.Leave, chkPVImportVerbose.Leave, chkLocalSetting_AutoTabAtTheEndOfEntryFields.Leave, chkLocalSetting_UseAsteriskToAddNewRow.Leave, chkLocalSetting_UseSlashToTabBackward.Leave, chkLocalSetting_UseEnterKeyToTabForward.Leave, chkLocalSetting_UsePlusShiftPlusToTabForwardBackward.Leave, chkPOAutoSelect.Leave, chkCLAutoSelect.Leave, chkPOAutoSelectSearch.Leave, chkCLAutoSelectSearch.Leave, chkReuseBatchIP.Leave, chkReuseInvoiceIP.Leave, chkReuseInvoiceDateIP.Leave
         Dim Chk As CheckBox
@@ -15,69 +15,69 @@ Partial Public Class frmPreferences
             ' reaches the name checks below, so name new checkboxes with that in mind.
             Select Case Strings.Right(Chk.Name, 2)
                 Case "CL"
-                    Me.qlCL.Font = fr
+                    Me.qlCL.Font = _RegularFont
                 Case "CM"
-                    Me.qlCM.Font = fr
+                    Me.qlCM.Font = _RegularFont
                 Case "EP"
-                    Me.qlEP.Font = fr
+                    Me.qlEP.Font = _RegularFont
                 Case "HP"
-                    Me.qlHP.Font = fr
+                    Me.qlHP.Font = _RegularFont
                 Case "LB"
-                    Me.qlLB.Font = fr
+                    Me.qlLB.Font = _RegularFont
                 Case "PO"
-                    Me.qlPO.Font = fr
+                    Me.qlPO.Font = _RegularFont
                 Case "PV"
-                    Me.qlPV.Font = fr
+                    Me.qlPV.Font = _RegularFont
                 Case "RC"
-                    Me.qlRC.Font = fr
+                    Me.qlRC.Font = _RegularFont
                 Case "TC"
-                    Me.qlTC.Font = fr
+                    Me.qlTC.Font = _RegularFont
                 Case "AP"
-                    Me.qlAP.Font = fr
+                    Me.qlAP.Font = _RegularFont
                 Case "AA"
-                    Me.qlAA.Font = fr
+                    Me.qlAA.Font = _RegularFont
                 ' This branch is for checkboxes whose names end in no section code. They are
                 ' matched by their full control name instead.
                 Case Else
                     Select Case Chk.Name
                         Case Me.chkReuseBatch.Name
-                            Me.qlReuseBatch.Font = fr
+                            Me.qlReuseBatch.Font = _RegularFont
                         Case Me.chkReuseInvoice.Name
-                            Me.qlReuseInvoice.Font = fr
+                            Me.qlReuseInvoice.Font = _RegularFont
                         Case Me.chkReuseInvoiceDate.Name
-                            Me.qlReuseInvoiceDate.Font = fr
+                            Me.qlReuseInvoiceDate.Font = _RegularFont
                         Case Me.chkReuseBatchIP.Name
-                            Me.qlReuseBatchIP.Font = fr
+                            Me.qlReuseBatchIP.Font = _RegularFont
                         Case Me.chkReuseInvoiceIP.Name
-                            Me.qlReuseInvoiceIP.Font = fr
+                            Me.qlReuseInvoiceIP.Font = _RegularFont
                         Case Me.chkReuseInvoiceDateIP.Name
-                            Me.qlReuseInvoiceDateIP.Font = fr
+                            Me.qlReuseInvoiceDateIP.Font = _RegularFont
                         Case Me.chkAutoLoadEDD542CFIfUserCannotChangeDistrict.Name
-                            Me.qlAutoLoadEDD542CFIfUserCannotChangeDistrict.Font = fr
+                            Me.qlAutoLoadEDD542CFIfUserCannotChangeDistrict.Font = _RegularFont
                         Case Me.chkGridColor.Name
-                            Me.qlGridColor.Font = fr
+                            Me.qlGridColor.Font = _RegularFont
                         Case Me.chkPVImportSort.Name
-                            Me.qlPVImportSort.Font = fr
+                            Me.qlPVImportSort.Font = _RegularFont
                         Case Me.chkPVImportVerbose.Name
-                            Me.qlPVImportVerbose.Font = fr
+                            Me.qlPVImportVerbose.Font = _RegularFont
                         Case Me.chkPOAutoSelect.Name
-                            Me.qlPOAutoSelect.Font = fr
+                            Me.qlPOAutoSelect.Font = _RegularFont
                         Case Me.chkPOAutoSelectSearch.Name
-                            Me.qlPOAutoSelectSearch.Font = fr
+                            Me.qlPOAutoSelectSearch.Font = _RegularFont
                         Case Me.chkCLAutoSelect.Name
-                            Me.qlCLAutoSelect.Font = fr
+                            Me.qlCLAutoSelect.Font = _RegularFont
                         Case Me.chkCLAutoSelectSearch.Name
-                            Me.qlCLAutoSelectSearch.Font = fr
+                            Me.qlCLAutoSelectSearch.Font = _RegularFont
                         Case Me.chkLocalSetting_UseSlashToTabBackward.Name
-                            Me.qlLocalSetting_UseSlashToTabBackward.Font = fr
+                            Me.qlLocalSetting_UseSlashToTabBackward.Font = _RegularFont
                         Case Me.chkLocalSetting_UsePlusShiftPlusToTabForwardBackward.Name
-                            Me.qlLocalSetting_UsePlusShiftPlusToTabForwardBackward.Font = fr
+                            Me.qlLocalSetting_UsePlusShiftPlusToTabForwardBackward.Font = _RegularFont
                         Case Me.chkLocalSetting_UseEnterKeyToTabForward.Name
-                            Me.qlLocalSetting_UseEnterKeyToTabForward.Font = fr
+                            Me.qlLocalSetting_UseEnterKeyToTabForward.Font = _RegularFont
                         Case Me.chkLocalSetting_UseAsteriskToAddNewRow.Name
-                            Me.qlLocalSetting_UseAsteriskToAddNewRow.Font = fr
+                            Me.qlLocalSetting_UseAsteriskToAddNewRow.Font = _RegularFont
                         Case Me.chkLocalSetting_AutoTabAtTheEndOfEntryFields.Name
-                            Me.qlLocalSetting_AutoTabAtTheEndOfEntryFields.Font = fr
+                            Me.qlLocalSetting_AutoTabAtTheEndOfEntryFields.Font = _RegularFont
                     End Select
             End Select
         End If

@@ -44,8 +44,8 @@ Partial Public Class frmPreferences
             ' the remaining steps are skipped silently and the form opens at its designer
             ' position.
             LoadSettings()
-            fu = New Font(qlCL.Font, FontStyle.Underline)
-            fr = New Font(qlCL.Font, FontStyle.Regular)
+            _UnderlineFont = New Font(qlCL.Font, FontStyle.Underline)
+            _RegularFont = New Font(qlCL.Font, FontStyle.Regular)
 
             Dim S As String
             ' Builds "X,Y,Width,Height", for example "120,80,640,480" for a form at 120,80 sized

@@ -314,7 +314,7 @@ Partial Public Class frmPreferences
 #Region "chk_Enter"
 
     ''' <summary>
-    ''' Highlights the focused checkbox in green and gives its matching label the font held in fu.
+    ''' Highlights the focused checkbox in green and gives its matching label the font held in _UnderlineFont.
     ''' qchkInvoicePayment is not in this list, so it gets no highlight.
     ''' </summary>
     Private Sub chk_Enter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkAppendLB.Enter, _
@@ -348,70 +348,70 @@ Partial Public Class frmPreferences
             ' name ends in one of these codes is routed here before the full-name match below.
             Select Case Microsoft.VisualBasic.Right(iChk.Name, 2)
                 Case "CL"
-                    qlCL.Font = fu
+                    qlCL.Font = _UnderlineFont
                 Case "CM"
-                    qlCM.Font = fu
+                    qlCM.Font = _UnderlineFont
                 Case "EP"
-                    qlEP.Font = fu
+                    qlEP.Font = _UnderlineFont
                 Case "HP"
-                    qlHP.Font = fu
+                    qlHP.Font = _UnderlineFont
                 Case "LB"
-                    qlLB.Font = fu
+                    qlLB.Font = _UnderlineFont
                 Case "PO"
-                    qlPO.Font = fu
+                    qlPO.Font = _UnderlineFont
                 Case "PV"
-                    qlPV.Font = fu
+                    qlPV.Font = _UnderlineFont
                 Case "RC"
-                    qlRC.Font = fu
+                    qlRC.Font = _UnderlineFont
                 Case "TC"
-                    qlTC.Font = fu
+                    qlTC.Font = _UnderlineFont
                 Case "AP"
-                    qlAP.Font = fu
+                    qlAP.Font = _UnderlineFont
                 Case "AA"
-                    qlAA.Font = fu
+                    qlAA.Font = _UnderlineFont
                 Case Else
                     ' Names with no matching code fall through to an exact name match, e.g.
                     ' "chkReuseBatchIP" ends in "IP", which is not a case above. The first
                     ' matching Case wins.
                     Select Case iChk.Name
                         Case chkReuseBatch.Name
-                            qlReuseBatch.Font = fu
+                            qlReuseBatch.Font = _UnderlineFont
                         Case chkReuseInvoice.Name
-                            qlReuseInvoice.Font = fu
+                            qlReuseInvoice.Font = _UnderlineFont
                         Case chkReuseInvoiceDate.Name
-                            qlReuseInvoiceDate.Font = fu
+                            qlReuseInvoiceDate.Font = _UnderlineFont
                         Case chkReuseBatchIP.Name
-                            qlReuseBatchIP.Font = fu
+                            qlReuseBatchIP.Font = _UnderlineFont
                         Case chkReuseInvoiceIP.Name
-                            qlReuseInvoiceIP.Font = fu
+                            qlReuseInvoiceIP.Font = _UnderlineFont
                         Case chkReuseInvoiceDateIP.Name
-                            qlReuseInvoiceDateIP.Font = fu
+                            qlReuseInvoiceDateIP.Font = _UnderlineFont
                         Case chkAutoLoadEDD542CFIfUserCannotChangeDistrict.Name
-                            qlAutoLoadEDD542CFIfUserCannotChangeDistrict.Font = fu
+                            qlAutoLoadEDD542CFIfUserCannotChangeDistrict.Font = _UnderlineFont
                         Case chkGridColor.Name
-                            qlGridColor.Font = fu
+                            qlGridColor.Font = _UnderlineFont
                         Case chkPVImportSort.Name
-                            qlPVImportSort.Font = fu
+                            qlPVImportSort.Font = _UnderlineFont
                         Case chkPVImportVerbose.Name
-                            qlPVImportVerbose.Font = fu
+                            qlPVImportVerbose.Font = _UnderlineFont
                         Case chkPOAutoSelect.Name
-                            qlPOAutoSelect.Font = fu
+                            qlPOAutoSelect.Font = _UnderlineFont
                         Case chkPOAutoSelectSearch.Name
-                            qlPOAutoSelectSearch.Font = fu
+                            qlPOAutoSelectSearch.Font = _UnderlineFont
                         Case chkCLAutoSelect.Name
-                            qlCLAutoSelect.Font = fu
+                            qlCLAutoSelect.Font = _UnderlineFont
                         Case chkCLAutoSelectSearch.Name
-                            qlCLAutoSelectSearch.Font = fu
+                            qlCLAutoSelectSearch.Font = _UnderlineFont
                         Case chkLocalSetting_UseSlashToTabBackward.Name
-                            qlLocalSetting_UseSlashToTabBackward.Font = fu
+                            qlLocalSetting_UseSlashToTabBackward.Font = _UnderlineFont
                         Case chkLocalSetting_UsePlusShiftPlusToTabForwardBackward.Name
-                            qlLocalSetting_UsePlusShiftPlusToTabForwardBackward.Font = fu
+                            qlLocalSetting_UsePlusShiftPlusToTabForwardBackward.Font = _UnderlineFont
                         Case chkLocalSetting_UseEnterKeyToTabForward.Name
-                            qlLocalSetting_UseEnterKeyToTabForward.Font = fu
+                            qlLocalSetting_UseEnterKeyToTabForward.Font = _UnderlineFont
                         Case chkLocalSetting_UseAsteriskToAddNewRow.Name
-                            qlLocalSetting_UseAsteriskToAddNewRow.Font = fu
+                            qlLocalSetting_UseAsteriskToAddNewRow.Font = _UnderlineFont
                         Case chkLocalSetting_AutoTabAtTheEndOfEntryFields.Name
-                            qlLocalSetting_AutoTabAtTheEndOfEntryFields.Font = fu
+                            qlLocalSetting_AutoTabAtTheEndOfEntryFields.Font = _UnderlineFont
                     End Select
             End Select
         End If

@@ -66,8 +66,8 @@ Partial Public Class frmPreferences
 #Region "Properties/Variables"
 #Region "Variables"
 
-    Private fu As Font
-    Private fr As Font
+    Private _UnderlineFont As Font
+    Private _RegularFont As Font
 
     'This is just in case the check boxes get the change event triggered early
     '  so we can set AffectedUnAffected after that.
