@@ -520,8 +520,8 @@ Partial Public Class frmPVInfoX
         ' EndEdit commits the check box so validation sees its new state.
         qgPV.EndEdit()
         Dim checkBoxCell As DataGridViewCheckBoxCell = CType(qgPV.Rows(e.RowIndex).Cells(e.ColumnIndex), DataGridViewCheckBoxCell)
-        Dim y As New DataGridViewCellEventArgs(e.ColumnIndex, e.RowIndex)
-        qgPV_CellValidated(sender, y)
+        Dim cellArgs As New DataGridViewCellEventArgs(e.ColumnIndex, e.RowIndex)
+        qgPV_CellValidated(sender, cellArgs)
     End Sub
 
     ' ======================================================================================================
@@ -558,8 +558,8 @@ Partial Public Class frmPVInfoX
             If ColIndex = colDescriptionIndex And RowIndex >= 0 Then
                 qgPV.EndEdit()
                 Dim checkBoxCell As DataGridViewCheckBoxCell = CType(qgPV.Rows(RowIndex).Cells(ColIndex), DataGridViewCheckBoxCell)
-                Dim y As New DataGridViewCellEventArgs(ColIndex, RowIndex)
-                qgPV_CellValidated(sender, y)
+                Dim cellArgs As New DataGridViewCellEventArgs(ColIndex, RowIndex)
+                qgPV_CellValidated(sender, cellArgs)
             End If
         Catch ex As Exception
 

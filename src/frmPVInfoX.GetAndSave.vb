@@ -514,19 +514,19 @@ RetryBatch:
 
                     ' APY Audit 
                     If USERSEC_APYAUDIT.APYAuditActivated Then
-                        Dim ors As New APAuditRequestDto
+                        Dim auditRequest As New APAuditRequestDto
                         Dim apyAuditDto As APAuditDto = Nothing
                         Dim csPVNum As String = tResult.PVNumber.Trim
-                        ors.DiNo = Convert.ToInt32(UserDiNo)
-                        ors.RefNo = Convert.ToInt32(tResult.PVNumber.Trim)
-                        ors.TransType = "PV"
-                        ors.ValidateOnly = False
-                        ors.YrNo = Convert.ToInt32(GetFullYear(UserYear))
+                        auditRequest.DiNo = Convert.ToInt32(UserDiNo)
+                        auditRequest.RefNo = Convert.ToInt32(tResult.PVNumber.Trim)
+                        auditRequest.TransType = "PV"
+                        auditRequest.ValidateOnly = False
+                        auditRequest.YrNo = Convert.ToInt32(GetFullYear(UserYear))
 
                         Dim apyDtoMsg As String = ""
                         Dim apyAuditQuery As New WebApiSyncCalls(Of APAuditDto)
 
-                        If apyAuditQuery.UpDateSingleRecord(Of APAuditRequestDto)("/accountspayable/APAuditEvaluate", apyAuditDto, apyDtoMsg, ors) = True Then
+                        If apyAuditQuery.UpDateSingleRecord(Of APAuditRequestDto)("/accountspayable/APAuditEvaluate", apyAuditDto, apyDtoMsg, auditRequest) = True Then
                             If apyAuditDto.Qualified = True Then
                                 DisplayStatus("Apy Audit required.")
                                 MsgBox("Item flagged for audit.", MsgBoxStyle.Information, "APY Audit")

@@ -54,7 +54,7 @@ Partial Public Class frmPVInfoX
 
     Private Sub GoToRecord(ByVal sender As Object, ByVal e As System.EventArgs) Handles tsbFirst.Click, tsbPrevious.Click, tsbNext.Click, tsbLast.Click, FirstRecordMenuItem.Click, PreviousRecordMenuItem.Click, NextRecordMenuItem.Click, LastRecordMenuItem.Click
         If _InGoToRecord = True Then Exit Sub
-        Dim ct As String = Nothing
+        Dim whichRecord As String = Nothing
         Dim currentPVRow As Integer = 0
         Dim NewRow As Integer
         Dim numRows As Integer
@@ -62,19 +62,19 @@ Partial Public Class frmPVInfoX
         'get the name of the control that raised this event
         _InGoToRecord = True
         If sender.GetType() Is GetType(ToolStripButton) Then
-            ct = CType(sender, ToolStripButton).Name
+            whichRecord = CType(sender, ToolStripButton).Name
         Else
-            ct = CType(sender, ToolStripMenuItem).Name
+            whichRecord = CType(sender, ToolStripMenuItem).Name
         End If
         'convert the sender's name into a "control type"
-        If ct.Contains("First") = True Then
-            ct = "First"
-        ElseIf ct.Contains("Previous") = True Then
-            ct = "Previous"
-        ElseIf ct.Contains("Next") = True Then
-            ct = "Next"
+        If whichRecord.Contains("First") = True Then
+            whichRecord = "First"
+        ElseIf whichRecord.Contains("Previous") = True Then
+            whichRecord = "Previous"
+        ElseIf whichRecord.Contains("Next") = True Then
+            whichRecord = "Next"
         Else
-            ct = "Last"
+            whichRecord = "Last"
         End If
 
         'which row is currently selected in the result set?
@@ -85,7 +85,7 @@ Partial Public Class frmPVInfoX
         'how many rows are in the result set?
         numRows = EntryPoint._mainForm.ucPayVoucherResults.qgResults.RowCount
         'what row in the PV result set do we want to go to?
-        Select Case ct
+        Select Case whichRecord
             Case "First"
                 NewRow = 0
             Case "Previous"
