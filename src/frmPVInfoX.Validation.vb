@@ -50,11 +50,11 @@ Partial Public Class frmPVInfoX
         _ControlToFocus = Nothing
         ' (-1, -1) means no grid cell to focus.
         _GridCellToFocus = New Point(-1, -1)
-        Dim avb_step As String = ""
+        Dim batchText As String = ""
 
 
         'REUSE VALUE SETUP
-        modGlobal.SetReuseValues(modGlobal.GetBatchNumber(Me.qcbBatchNumber, avb_step), qtbDescription.Text, qdpInvoiceDate.DateOnScreen, avb_step)
+        modGlobal.SetReuseValues(modGlobal.GetBatchNumber(Me.qcbBatchNumber, batchText), qtbDescription.Text, qdpInvoiceDate.DateOnScreen, batchText)
 
         ' Starts at -1 so the first budget-check warning is stored at index 0 of
         ' sValidationErrors. At ExitValidation it is reset to 0 and reused as the warning
@@ -251,14 +251,14 @@ CheckAccountGrid:
                     ' The description cell is colored gold for a duplicate line and reset
                     ' otherwise, so the color clears once the duplicate is gone.
                     Dim bDuplicate As Boolean = Me.CancelSaveBecauseDuplicateInvoiceLine(i, sDupDesc)
-                    Dim ocvs As System.Windows.Forms.DataGridViewCellStyle = qgPV.Rows(i).Cells(COLN_Description).Style
+                    Dim descriptionStyle As System.Windows.Forms.DataGridViewCellStyle = qgPV.Rows(i).Cells(COLN_Description).Style
                     If bDuplicate Then
-                        ocvs.BackColor = Color.Gold
+                        descriptionStyle.BackColor = Color.Gold
                         AddValidationError((i + 1).ToString, sDupDesc, "Duplicate Invoice", False, False)
                     Else
-                        ocvs.BackColor = Color.Empty
+                        descriptionStyle.BackColor = Color.Empty
                     End If
-                    qgPV.Rows(i).Cells(COLN_Description).Style = ocvs
+                    qgPV.Rows(i).Cells(COLN_Description).Style = descriptionStyle
                     If qcbSeparateCheck.Visible And qcbSeparateCheck.Checked Then
                         ' A payment cell that is empty or not numeric raises here and is
                         ' ignored; only a negative amount stops a separate check.
