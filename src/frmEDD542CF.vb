@@ -847,7 +847,7 @@ Public Class frmEDD542CF
             Dim dtPV As New DataTable
             Dim labelfont As New Font("Courier New", 8)
             Dim biggerfont As Font
-            Dim rowstestinsp As Dictionary(Of Integer, Integer)
+            Dim rowheightsinsp As Dictionary(Of Integer, Integer)
             Dim rowcolorsinsp As Dictionary(Of Integer, Color)
             Dim rowfontsinsp As Dictionary(Of Integer, Font)
             Dim newResubmitPVRow As DataRow
@@ -862,16 +862,16 @@ Public Class frmEDD542CF
             dtPV.Rows.Add(newResubmitPVRow)
 
             'Sets the font and background colors for cell text and rows
-            rowstestinsp = New Dictionary(Of Integer, Integer) 'rowid, fontsize
+            rowheightsinsp = New Dictionary(Of Integer, Integer) 'rowid, fontsize
             rowcolorsinsp = New Dictionary(Of Integer, Color) 'rowid, color
             rowfontsinsp = New Dictionary(Of Integer, Font)
             biggerfont = New Font("Courier New", 8, FontStyle.Bold)
 
             'First method of setting row properties, in a dictionary
-            rowstestinsp(ucPV.grdPVInstaprint.Rows.Count - 1) = 3
+            rowheightsinsp(ucPV.grdPVInstaprint.Rows.Count - 1) = 3
             rowcolorsinsp(ucPV.grdPVInstaprint.Rows.Count - 1) = Color.Black
 
-            ucPV.SetRowHeights(rowstestinsp)
+            ucPV.SetRowHeights(rowheightsinsp)
             ucPV.SetRowColors(rowcolorsinsp)
 
             'Second method of setting row properties, using individual properties
