@@ -446,8 +446,8 @@ Partial Public Class frmPVInfoX
                         End If
                     End If
 
-                    Dim dbUseTaxRate As Decimal = CType(.ApdtUTrate, Decimal)
-                    Dim dbApAmount As Decimal = CType(.ApdtAmount, Decimal)
+                    Dim dbUseTaxRate As Decimal = .ApdtUTrate
+                    Dim dbApAmount As Decimal = .ApdtAmount
 
                     Dim dbUseTaxAmount As Decimal
                     If (UserSecurityManager.USERSEC_APYUTX.APYUTXSwitch) Then

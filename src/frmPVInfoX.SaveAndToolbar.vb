@@ -605,7 +605,7 @@ UpdateTotals:
                             For Each row As DataGridViewRow In .Rows
 
                                 If CType(.Item(1, row.Index).Value, String) = CurrPVRecord.HeaderRecord.Value.AphdNo Then
-                                    .RemoveRow(CType(row, DataGridViewRow))
+                                    .RemoveRow(row)
                                     ' Stops at the first match. Iteration cannot go on after the
                                     ' rows collection has changed.
                                     Exit For
