@@ -335,8 +335,7 @@ Partial Public Class frmPVInfoX
 							Flags1099(iRow) = Flag1099
 						End If
 						If Not qgPV.GetCellValue(qgPV.Columns(COLN_DiscountFlag).Index, iRow) Is Nothing Then
-							Dim FlagDiscount As String = qgPV.GetCellValue(qgPV.Columns(COLN_DiscountFlag).Index, iRow).ToString
-							FlagsDiscount(iRow) = FlagDiscount
+							FlagsDiscount(iRow) = qgPV.GetCellValue(qgPV.Columns(COLN_DiscountFlag).Index, iRow).ToString
 						End If
 					End If
 				Next

@@ -21,8 +21,7 @@ Partial Public Class frmPVInfoX
     Private Sub qgPV_CellValidating(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellValidatingEventArgs) Handles qgPV.CellValidating
         Try
 
-            Dim colindex As Integer = e.ColumnIndex
-            Select Case colindex
+            Select Case e.ColumnIndex
                 ' These Case values are grid column indexes looked up by name each time, so the
                 ' cases follow the columns even after they are reordered.
                 Case qgPV.Columns(COLN_Description).Index
@@ -570,8 +569,7 @@ Partial Public Class frmPVInfoX
             If (qgPV.GetCellValue(COLI_ACCTNUMBER, rowidx) Is Nothing) OrElse (qgPV.GetCellValue(COLI_ACCTNUMBER, rowidx) Is DBNull.Value) Then
                 Return AccountRowStatus.NoAccount
             End If
-            Dim sAcct As String = qgPV.GetCellValue(COLI_ACCTNUMBER, rowidx).ToString
-            qacAccount.Text = sAcct
+            qacAccount.Text = qgPV.GetCellValue(COLI_ACCTNUMBER, rowidx).ToString
             ' An empty ClipText counts as no account, even if Text was not empty.
             If qacAccount.ClipText = "" Then
                 Return AccountRowStatus.NoAccount

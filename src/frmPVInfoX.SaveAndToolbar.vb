@@ -450,11 +450,9 @@ UpdateTotals:
                 Else
                     CurrPVRecord = PVRecord
                     _originalPVRecord = PVRecord
-                    Dim sVendor As String = PVRecord.HeaderRecord.Value.AphdViVe
-                    VendorNumber = sVendor
+                    VendorNumber = PVRecord.HeaderRecord.Value.AphdViVe
 
-                    Dim sVendAddr As String = PVRecord.HeaderRecord.Value.AphdVeAddrNo
-                    VendorAddress = sVendAddr
+                    VendorAddress = PVRecord.HeaderRecord.Value.AphdVeAddrNo
 
                     DisplayAuditInfo()
                     Try

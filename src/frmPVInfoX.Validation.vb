@@ -215,8 +215,7 @@ CheckAccountGrid:
                     ' later line with a different fund gets a hard error.
                     If UserSecurityManager.USERSEC_PVPYMT.ForceSameFund Then
                         If Not qgPV.Rows.Item(i).Cells.Item(COLI_ACCTNUMBER).Value Is Nothing Then
-                            Dim sFormattedAcct As String = qacAccount.FormatAcct(qgPV.Rows(i).Cells(COLI_ACCTNUMBER).Value.ToString())
-                            qacAccount.Text = sFormattedAcct
+                            qacAccount.Text = qacAccount.FormatAcct(qgPV.Rows(i).Cells(COLI_ACCTNUMBER).Value.ToString())
                             Dim sClipText As String = qacAccount.ClipText
                             If sFund = "" Then
                                 sFund = Mid(sClipText, nFundLoc, nFundLen)
