@@ -269,9 +269,7 @@ Partial Public Class ucPayVoucherResults
         _frmPVInfoX.CurrPVRecord = PVRecord
 
 
-        Dim strVendorNumber As String = PVRecord.HeaderRecord.Value.AphdViVe
-
-        _frmPVInfoX.VendorNumber = strVendorNumber
+        _frmPVInfoX.VendorNumber = PVRecord.HeaderRecord.Value.AphdViVe
 
         Dim strVendorAddress As String = ""
 
@@ -360,9 +358,7 @@ Partial Public Class ucPayVoucherResults
 
         _frmPVInfoX.CurrPVRecord = PVRecord
 
-        Dim strVendorNumber As String = PVRecord.HeaderRecord.Value.AphdViVe
-
-        _frmPVInfoX.VendorNumber = strVendorNumber
+        _frmPVInfoX.VendorNumber = PVRecord.HeaderRecord.Value.AphdViVe
 
         Try
             _frmPVInfoX.DisplayData()
