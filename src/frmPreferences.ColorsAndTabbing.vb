@@ -132,8 +132,7 @@ Partial Public Class frmPreferences
     Private Sub ChangeColorHandler(sender As Object, e As EventArgs)
         Try
             Dim Button As Button = DirectCast(sender, Button)
-            Dim thisColorDialog As ColorDialog = Me.ColorDialog1
-            With thisColorDialog
+            With Me.ColorDialog1
                 Select Case Button.Name
                     ' The shared dialog opens with the tree colour that is being edited.
                     Case "btnMainTreeForeColor" : .Color = _TreeForeColor
