@@ -10,7 +10,7 @@ Partial Public Class frmEDD542ED
     Protected Overrides Sub WndProc(ByRef m As System.Windows.Forms.Message)
         ' Message 16 sets the flag before MyBase.WndProc runs, so it is already True while the
         ' base class handles that message. Nothing here sets it back to False.
-        If m.Msg = 16 Then _SkipValidation = True
+        If m.Msg = WM_CLOSE Then _SkipValidation = True
         MyBase.WndProc(m)
     End Sub
 
