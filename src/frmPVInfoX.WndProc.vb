@@ -16,7 +16,7 @@ Partial Public Class frmPVInfoX
     Protected Overrides Sub WndProc(ByRef m As System.Windows.Forms.Message)
         ' &H10 is the Windows WM_CLOSE message, sent by the close box, Alt+F4 or the system menu.
         ' Other messages leave the flag as it is.
-        If m.Msg = &H10 Then
+        If m.Msg = WM_CLOSE Then
             ' This must come before MyBase.WndProc, because FormClosing and any validation raised
             ' while closing run inside that call. Code reading _SkipValidation there must already
             ' see True. Nothing in this method sets it back to False.
