@@ -58,7 +58,7 @@ Public Class PVManager
     _SeperateCheckNeeded = False
     _SeperateCheckReceived = False
     Dim ServerTask As New ServerTaskInfo("GLD", "AP", "GENERAL")
-    SearchSocket.SendCommand(ServerTask, New ServerCommandInfo(ServerTask, "03", C_OPTION_SEPARATECHECK, "00", "N", EntryParms))
+    SearchSocket.SendCommand(ServerTask, New ServerCommandInfo(ServerTask, C_CMD_PV, C_OPTION_SEPARATECHECK, "00", "N", EntryParms))
 
     ' DoEvents keeps pumping Windows messages while waiting, so the reply and timeout handlers can
     ' run and other form events can also run during the wait. The loop ends only when a handler or
@@ -172,7 +172,7 @@ Public Class PVManager
     _IsSearching = True
     _GetPVRecordResult = Nothing
     Dim ServerTask As New ServerTaskInfo("GLD", "AP", "GENERAL")
-    SearchSocket.SendCommand(ServerTask, New ServerCommandInfo(ServerTask, "03", C_OPTION_RECORD, "00", "N", EntryParms))
+    SearchSocket.SendCommand(ServerTask, New ServerCommandInfo(ServerTask, C_CMD_PV, C_OPTION_RECORD, "00", "N", EntryParms))
 
     While _IsSearching
       Application.DoEvents()
@@ -297,7 +297,7 @@ Public Class PVManager
     ' The header message carries the header string, one space and the Y/N override flag, with
     ' sub-option "01". It must go before the detail chunks, which use "02", and before the closing
     ' "03" message.
-    _MySocketProxy.SendCommand(ServerTask, New ServerCommandInfo(ServerTask, "03", C_OPTION_ADD, C_OPTION_RECORD, "N", sBefore))
+    _MySocketProxy.SendCommand(ServerTask, New ServerCommandInfo(ServerTask, C_CMD_PV, C_OPTION_ADD, C_OPTION_RECORD, "N", sBefore))
 
     'build the account detail lines and send it to server.
     '=========================================================================================================================
@@ -324,7 +324,7 @@ Public Class PVManager
       ' Whole records only when every detail string is exactly SIZE long; otherwise CInt rounds
       ' the fractional count.
       Dim NbrRecsInString As Integer = CInt(item.Length / PVDetailRecord.SIZE)
-      record = New ServerCommandInfo(ServerTask, "03", C_OPTION_ADD, C_OPTION_ADD, "N", item)
+      record = New ServerCommandInfo(ServerTask, C_CMD_PV, C_OPTION_ADD, C_OPTION_ADD, "N", item)
       ' Four-digit zero-padded record count for this chunk, so 53 is sent as "0053".
       record.NumberOfRecords = GetFixedLengthString(NbrRecsInString.ToString, 4, "0"c, False)
       _MySocketProxy.SendCommand(ServerTask, record)
@@ -345,7 +345,7 @@ Public Class PVManager
     ' Sent only after all detail chunks. Its reply is the one ProcessAddPVRecord turns into the
     ' result.
     _MySocketProxy.SendCommand(ServerTask,
-                               New ServerCommandInfo(ServerTask, "03", C_OPTION_ADD, "03", "N", " "))
+                               New ServerCommandInfo(ServerTask, C_CMD_PV, C_OPTION_ADD, "03", "N", " "))
 
     While _IsProcessing
       Application.DoEvents()
@@ -437,7 +437,7 @@ Public Class PVManager
     Dim ServerTask As New ServerTaskInfo("GLD", "AP", "GENERAL")
     ' The same three-step sequence as AddPVRecord with the command option "03": header with
     ' sub-option "01", detail chunks with "02", then the closing "03".
-    _MySocketProxy.SendCommand(ServerTask, New ServerCommandInfo(ServerTask, "03", "03", C_OPTION_RECORD, "N", sBefore))
+    _MySocketProxy.SendCommand(ServerTask, New ServerCommandInfo(ServerTask, C_CMD_PV, C_OPTION_CHANGE, C_OPTION_RECORD, "N", sBefore))
 
     'build the account detail lines and send it to server.
     '=========================================================================================================================
@@ -459,7 +459,7 @@ Public Class PVManager
     Dim record As New ServerCommandInfo
     For Each item As String In strMsgArray
       Dim NbrRecsInString As Integer = CInt(item.Length / PVDetailRecord.SIZE)
-      record = New ServerCommandInfo(ServerTask, "03", "03", C_OPTION_ADD, "N", item)
+      record = New ServerCommandInfo(ServerTask, C_CMD_PV, C_OPTION_CHANGE, C_OPTION_ADD, "N", item)
       record.NumberOfRecords = GetFixedLengthString(NbrRecsInString.ToString, 4, "0"c, False)
       _MySocketProxy.SendCommand(ServerTask, record)
     Next
@@ -473,7 +473,7 @@ Public Class PVManager
 
     _ChangePVRecordResult = Nothing
     _IsProcessing = True
-    record = New ServerCommandInfo(ServerTask, "03", "03", "03", "N", " ")
+    record = New ServerCommandInfo(ServerTask, C_CMD_PV, C_OPTION_CHANGE, "03", "N", " ")
     _MySocketProxy.SendCommand(ServerTask, record)
 
     While _IsProcessing
@@ -496,7 +496,7 @@ Public Class PVManager
     Dim taskReceived As String = Trim(MH.strTask_App) & "." & Trim(MH.strTask_Module) & "." & Trim(MH.strTask_Task) & "." & MH.strCmd & "." & MH.strOption
 
     If taskReceived <> TaskID Then Exit Sub
-    If MH.strCmd <> C_CMD_PV Or MH.strOption <> "03" Then Exit Sub
+    If MH.strCmd <> C_CMD_PV Or MH.strOption <> C_OPTION_CHANGE Then Exit Sub
 
     Try
       RemoveHandler _SCB.NotifyReceiveComplete, AddressOf ProcessChangePVRecord
@@ -560,7 +560,7 @@ Public Class PVManager
 
     Dim ServerTask As New ServerTaskInfo("GLD", "AP", "GENERAL")
     _MySocketProxy.SendCommand(ServerTask,
-                               New ServerCommandInfo(ServerTask, "03", C_OPTION_DELETE, C_OPTION_RECORD, "Y", EntryParms))
+                               New ServerCommandInfo(ServerTask, C_CMD_PV, C_OPTION_DELETE, C_OPTION_RECORD, "Y", EntryParms))
 
     While _IsProcessing
       Application.DoEvents()
