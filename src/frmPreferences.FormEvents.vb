@@ -47,11 +47,11 @@ Partial Public Class frmPreferences
             _UnderlineFont = New Font(qlCL.Font, FontStyle.Underline)
             _RegularFont = New Font(qlCL.Font, FontStyle.Regular)
 
-            Dim S As String
+            Dim locSize As String
             ' Builds "X,Y,Width,Height", for example "120,80,640,480" for a form at 120,80 sized
             ' 640 by 480.
-            S = CStr(_PreferencesFormLocation.X) & "," & CStr(_PreferencesFormLocation.Y) & "," & CStr(Me.Width) & "," & CStr(Me.Height)
-            SetupFormLocSize(Me, S, True)
+            locSize = CStr(_PreferencesFormLocation.X) & "," & CStr(_PreferencesFormLocation.Y) & "," & CStr(Me.Width) & "," & CStr(Me.Height)
+            SetupFormLocSize(Me, locSize, True)
         Catch ex As Exception
         End Try
 
