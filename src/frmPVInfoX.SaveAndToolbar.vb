@@ -135,9 +135,9 @@ Partial Public Class frmPVInfoX
                         qgPV.EndEdit()
                         ' The discount flag changed, so the net payment is recomputed from the
                         ' stored payment, not from the old net value.
-                        Dim sngPayment As Double = ExtractNumericAmountFromDollarAmount(qgPV.Rows(e.RowIndex).Cells(qgPV.Columns(COLN_Payment).Index).Value)
+                        Dim dblPayment As Double = ExtractNumericAmountFromDollarAmount(qgPV.Rows(e.RowIndex).Cells(qgPV.Columns(COLN_Payment).Index).Value)
 
-                        qgPV.SetCellValue(qgPV.Columns(COLN_Payment).Index, e.RowIndex, FormatNumericString(sngPayment, "#,##0.00"))
+                        qgPV.SetCellValue(qgPV.Columns(COLN_Payment).Index, e.RowIndex, FormatNumericString(dblPayment, "#,##0.00"))
 
                         If qgPV.Rows(e.RowIndex).Cells(qgPV.Columns(COLN_DiscountFlag).Index).Value IsNot Nothing AndAlso HPYesNoToBoolean(qgPV.Rows(e.RowIndex).Cells(qgPV.Columns(COLN_DiscountFlag).Index).Value.ToString()) Then
                             ' The discount box is normalised before it is parsed. The payment
@@ -146,10 +146,10 @@ Partial Public Class frmPVInfoX
                             Dim dcmDiscPct As Decimal
                             dcmDiscPct = 0
                             Decimal.TryParse(qtbDiscount.Text, dcmDiscPct)
-                            sngPayment = CDec(sngPayment) * (100 - dcmDiscPct) / 100
+                            dblPayment = CDec(dblPayment) * (100 - dcmDiscPct) / 100
                         End If
 
-                        qgPV.SetCellValue(qgPV.Columns(COLN_NetPayment).Index, e.RowIndex, FormatNumericString(sngPayment.ToString(), "#,##0.00"))
+                        qgPV.SetCellValue(qgPV.Columns(COLN_NetPayment).Index, e.RowIndex, FormatNumericString(dblPayment.ToString(), "#,##0.00"))
 
                         qgPV.EndEdit()
                         DisplayTotals()
