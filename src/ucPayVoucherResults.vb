@@ -1083,9 +1083,9 @@ Partial Public Class ucPayVoucherResults
                 Return False
             End If
 
-            Dim lngBatchNo As Integer
-            Integer.TryParse(strBatchNo, lngBatchNo)
-            strBatchNo = GetFixedLengthString(lngBatchNo, 4, "0", False)
+            Dim intBatchNo As Integer
+            Integer.TryParse(strBatchNo, intBatchNo)
+            strBatchNo = GetFixedLengthString(intBatchNo, 4, "0", False)
 
             Dim intBCUPDTHiBatch As Integer
             Dim intBCUPDTLoBatch As Integer
@@ -1097,8 +1097,8 @@ Partial Public Class ucPayVoucherResults
                     ' A bound that is 0 (missing or unparsable) is not enforced. With Lo 100 and
                     ' Hi 199, batch 250 is refused and batch 150 passes. Super users skip this
                     ' check.
-                    If (intBCUPDTHiBatch > 0 AndAlso lngBatchNo > intBCUPDTHiBatch) OrElse _
-                    (intBCUPDTLoBatch > 0 AndAlso lngBatchNo < intBCUPDTLoBatch) Then
+                    If (intBCUPDTHiBatch > 0 AndAlso intBatchNo > intBCUPDTHiBatch) OrElse _
+                    (intBCUPDTLoBatch > 0 AndAlso intBatchNo < intBCUPDTLoBatch) Then
                         msgOUT = "Cannot delete because batch " & strBatchNo & " is out of BCUPDT permission range"
                         Return False
                     End If
@@ -1140,7 +1140,7 @@ Partial Public Class ucPayVoucherResults
 
             ' Batch numbers above 8999 are open only to BCUPDT super users. This runs after the
             ' batch-type checks.
-            If lngBatchNo > 8999 And _BCUPDTUserSec.super_user_flag <> "Y" Then
+            If intBatchNo > 8999 And _BCUPDTUserSec.super_user_flag <> "Y" Then
                 msgOUT = "Cannot delete from batches in the 9000 range"
                 Return False
             End If
