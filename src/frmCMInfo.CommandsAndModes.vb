@@ -13,14 +13,14 @@ Partial Public Class frmCMInfo
     ''' <summary>
     ''' True while cmdCentral runs a command.
     ''' </summary>
-    Private cg As Boolean
+    Private _inCmdCentral As Boolean
 
     Private Sub cmdCentral(ByVal strCommand As String)
-        ' The cg flag blocks re-entry while a command runs, for example when a mode change raises
+        ' The _inCmdCentral flag blocks re-entry while a command runs, for example when a mode change raises
         ' events that call back here. Exit Select still reaches the reset below, so the flag is
         ' released on every branch.
-        If cg Then Exit Sub
-        cg = True
+        If _inCmdCentral Then Exit Sub
+        _inCmdCentral = True
         Select Case strCommand
             Case "First"
                 Cursor = Cursors.WaitCursor
@@ -65,7 +65,7 @@ Partial Public Class frmCMInfo
             Case "GridOutput" : qgCM.OutputGrid()
             Case "Instaprint" : cmdInstaprint()
         End Select
-        cg = False
+        _inCmdCentral = False
     End Sub
     ''' <summary>
     ''' Sets which toolbar buttons, menu items and controls can be used for the given mode. Entry

@@ -225,13 +225,13 @@ Partial Public Class frmCMInfo
         If qgCM.Columns(e.ColumnIndex).Name.Contains("colPayment") Then
             ' An empty amount passes without a range check.
             If e.FormattedValue.ToString.Length > 0 Then
-                Dim newInteger As Double
+                Dim newAmount As Double
 
                 Try
-                    newInteger = CDbl(e.FormattedValue.ToString)
+                    newAmount = CDbl(e.FormattedValue.ToString)
                     ' Out-of-range amounts get error text and a message box, but e.Cancel is not
                     ' set, so the edit is not blocked.
-                    If newInteger < -99999999.99 Or newInteger > 99999999.99 Then
+                    If newAmount < -99999999.99 Or newAmount > 99999999.99 Then
                         qgCM.Rows(e.RowIndex).ErrorText = "The amount must be from -99,999,999.99 to 99,999,999.99"
                         MsgBox(qgCM.Rows(e.RowIndex).ErrorText, MsgBoxStyle.OkOnly, "Check value entered")
                     End If
@@ -251,7 +251,7 @@ Partial Public Class frmCMInfo
 
     Private Function ValidateAccounts(Optional rowindex As Integer = -1) As Boolean
 
-        Dim sAcctNum As String = ""
+        Dim sAcctMsg As String = ""
         Dim sMsg As String = ""
         Dim iCountAcct As Integer = 0
         booAcctError = False
@@ -275,11 +275,11 @@ Partial Public Class frmCMInfo
             oAcctCell = TryCast(qgCM.Rows(i).Cells(qgCM.Columns("colAcctNumber").Index), TELTANORSystem.GUI.Controls.TELTANORAccountClassCell)
             ' Pseudo-mode account cells are skipped and count neither as valid nor invalid.
             If oAcctCell Is Nothing OrElse Not oAcctCell.IsPseudoMode Then
-                sAcctNum = ""
-                If Not ValidateAccount(i, sAcctNum) Then
+                sAcctMsg = ""
+                If Not ValidateAccount(i, sAcctMsg) Then
                     booAcctError = True
                     If sMsg <> "" Then sMsg += ".  "
-                    sMsg += sAcctNum
+                    sMsg += sAcctMsg
                 Else
                     iCountAcct += 1
                 End If
@@ -300,17 +300,17 @@ Partial Public Class frmCMInfo
     Private Function ValidateAccount(ByVal RowIndex As Integer, ByRef sMsg As String) As Boolean
         Dim _curProcName As String = "frmCMInfo.ValidateAccount[" & RowIndex.ToString & "]"
         Dim sAcctNumberFormatted As String = ""
-        Dim testval2 As String = ""
+        Dim sAcctClipText As String = ""
         If qgCM.GetCellValue(qgCM.Columns("colAcctNumber").Index, RowIndex) IsNot DBNull.Value Then
             sAcctNumberFormatted = qgCM.Rows(RowIndex).Cells("colAcctNumber").EditedFormattedValue.ToString
             qacAccount.Text = sAcctNumberFormatted
             ' The cell holds the formatted account (as typed, while edited). ClipText gives the unformatted value passed to
             ' ValidateAccountClass, and a DBNull cell passes an empty string.
-            testval2 = qacAccount.ClipText()
+            sAcctClipText = qacAccount.ClipText()
         End If
 
         ' On failure sMsg carries the reason back to ValidateAccounts.
-        If Not ValidateAccountClass(TELTANORClass.UserDiNo, TELTANORClass.UserYear, "CM", testval2, sMsg, False, 0, RowIndex.ToString, Nothing, _curProcName) Then
+        If Not ValidateAccountClass(TELTANORClass.UserDiNo, TELTANORClass.UserYear, "CM", sAcctClipText, sMsg, False, 0, RowIndex.ToString, Nothing, _curProcName) Then
             Return False
         End If
 

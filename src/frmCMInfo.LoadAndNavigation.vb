@@ -553,12 +553,12 @@ Partial Public Class frmCMInfo
             ' In view mode, each distinct non-blank warrant number from the detail lines is added
             ' once.
             For intIndex As Integer = 0 To UBound(_CMData._PVDetailData)
-                Dim sWarrError = ""
-                sWarrError = _CMData._PVDetailData(intIndex).PVDetail.ApdtWrNo
-                If Not (BlankStringValue(sWarrError)) Then
+                Dim sWarrantNo = ""
+                sWarrantNo = _CMData._PVDetailData(intIndex).PVDetail.ApdtWrNo
+                If Not (BlankStringValue(sWarrantNo)) Then
 
-                    If Not qcbWarrantNo.Items.Contains(sWarrError) Then
-                        qcbWarrantNo.Items.Add(sWarrError)
+                    If Not qcbWarrantNo.Items.Contains(sWarrantNo) Then
+                        qcbWarrantNo.Items.Add(sWarrantNo)
 
                     End If
                 End If
@@ -583,12 +583,12 @@ Partial Public Class frmCMInfo
 
             With qgCM
                 If .Columns IsNot Nothing AndAlso .Columns("colAcctNumber") IsNot Nothing Then
-                    Dim intRowIndex As Integer = .Columns("colAcctNumber").Index()
-                    Dim fntHeader As Drawing.Font = .Columns(intRowIndex).InheritedStyle.Font()
+                    Dim intColIndex As Integer = .Columns("colAcctNumber").Index()
+                    Dim fntHeader As Drawing.Font = .Columns(intColIndex).InheritedStyle.Font()
 
                     ' The account column width is refitted from its header font whenever it
                     ' differs from the computed width.
-                    Dim intAcctColWidth As Integer = GetGridColumnHeaderTextWidth(qgCM, "", intRowIndex, fntHeader, 3, "X"c)
+                    Dim intAcctColWidth As Integer = GetGridColumnHeaderTextWidth(qgCM, "", intColIndex, fntHeader, 3, "X"c)
                     If .Columns("colAcctNumber").Width <> intAcctColWidth Then
                         .Columns("colAcctNumber").Width = intAcctColWidth
                     End If

@@ -22,7 +22,7 @@ Partial Public Class frmCMInfo
             Exit Sub
         End If
         Dim err2 As Boolean
-        Dim tmp As String = "frmCMInfo.cmdSaveCMInfo[" + SaveOption + "]"
+        Dim procName As String = "frmCMInfo.cmdSaveCMInfo[" + SaveOption + "]"
         _SaveEnabled = False
         Dim tmpPVHeaderRecord As New GLDSYS.D_AP_HEADER(Nothing)
         Dim tmpPVDetailRecord(0) As GLDSYS.D_AP_DETAIL
@@ -171,7 +171,7 @@ Partial Public Class frmCMInfo
                 Dim acctclass = GetUnformattedAcctClass(0)
 
                 ' Only the first line's account class is checked here.
-                If Not ValidateAccountClass(TELTANORClass.UserDiNo, TELTANORClass.UserYear, "CM", acctclass, tmpMsg, False, 0, "-1", Nothing, tmp) Then
+                If Not ValidateAccountClass(TELTANORClass.UserDiNo, TELTANORClass.UserYear, "CM", acctclass, tmpMsg, False, 0, "-1", Nothing, procName) Then
                     err2 = True
                     AddValidationError("1", tmpMsg, "invalid Account", False, True)
 

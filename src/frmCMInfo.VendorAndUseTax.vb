@@ -481,10 +481,10 @@ Partial Public Class frmCMInfo
 	
 	
 	Private Sub qgCM_RowPostPaint(sender As Object, e As System.Windows.Forms.DataGridViewRowPostPaintEventArgs) Handles qgCM.RowPostPaint
-        Using centeredStringFormat As New SolidBrush(qgCM.RowHeadersDefaultCellStyle.ForeColor)
+        Using rowNumberBrush As New SolidBrush(qgCM.RowHeadersDefaultCellStyle.ForeColor)
             ' Draws the 1-based row number in the header, 15 px right and 3 px down from the row's
             ' corner.
-            e.Graphics.DrawString((e.RowIndex + 1).ToString, e.InheritedRowStyle.Font, centeredStringFormat, e.RowBounds.Location.X + 15, e.RowBounds.Location.Y + 3)
+            e.Graphics.DrawString((e.RowIndex + 1).ToString, e.InheritedRowStyle.Font, rowNumberBrush, e.RowBounds.Location.X + 15, e.RowBounds.Location.Y + 3)
 
         End Using
 	End Sub
