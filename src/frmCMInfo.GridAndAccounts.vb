@@ -200,12 +200,12 @@ Partial Public Class frmCMInfo
             Me._PVDetailBindingSource.Position = qgCM.GetCurrentRow()
             Dim mydgRow As DataRowView = CType(Me._PVDetailBindingSource.Current, DataRowView)
             '258 12/20/2016 TELTANORAccountClassNET Update
-            mydgRow.Item("colAcctNumber") = qacAccount.FormatAcct(CType(clipText, String))
+            mydgRow.Item("colAcctNumber") = qacAccount.FormatAcct(clipText)
             qgCM.Focus()
             qgCM.CurrentCell.Selected = True
             qgCM.BeginEdit(True)
             qssacAcct = qacAccount
-            PopulateAccountClassCombo(qssacAcct, CType(clipText, String), False)
+            PopulateAccountClassCombo(qssacAcct, clipText, False)
             qacAccount = qssacAcct
         End If
     End Sub
