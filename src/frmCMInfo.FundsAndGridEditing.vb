@@ -377,9 +377,8 @@ Partial Public Class frmCMInfo
             doingit = True
             Dim sb = DirectCast(sender, ToolStripButton)
             If sb.Enabled Then
-                Dim myState As Boolean = _ApplicationWritable And _NodeWritable
                 ' Enabling is capped by both application and node write permission.
-                sb.Enabled = myState
+                sb.Enabled = _ApplicationWritable And _NodeWritable
                 SaveAndStayMenuItem.Enabled = tsbSaveandStay.Enabled
                 SaveAndReturnMenuItem.Enabled = tsbSaveandReturn.Enabled
                 InspectMenuItem.Enabled = tsbInspect.Enabled

@@ -427,9 +427,7 @@ Partial Public Class frmCMInfo
         Next
         ' With AllowUserToAddRows off, this blank row is the last grid row. The height and colour
         ' set below turn it into a thin black rule under the lines.
-        Dim row1 As DataRow
-        row1 = dtPV.NewRow
-        dtPV.Rows.Add(row1)
+        dtPV.Rows.Add(dtPV.NewRow)
 
         Dim rowHeights As New Dictionary(Of Integer, Integer)
         Dim rowColors As New Dictionary(Of Integer, Color)

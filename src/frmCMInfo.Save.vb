@@ -136,11 +136,9 @@ Partial Public Class frmCMInfo
             ' Check for Duplicates
             If Mode = DATA_FORM_MODE.ADD_MODE Then
                 If checkForDuplicateNum() Then
-                    Dim tmpStr As String
-                    tmpStr = "Credit Memo #" & _
+                    DisplayStatus("Credit Memo #" & _
                     String.Format("{0:000000}", qtbInvoiceNo.Text) & _
-                    " already exists"
-                    DisplayStatus(tmpStr)
+                    " already exists")
                     Exit Sub
                 End If
             End If
