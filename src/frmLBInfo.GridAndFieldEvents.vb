@@ -628,15 +628,15 @@ Partial Public Class frmLBInfo
         sBatch = Mid(qcbBatchNumber.Text, 1, 4).Trim()
         'qcbsanitybatch often does not work as events get fired in wrong order on lose :(
         If sBatch <> "" Then
-            Dim sTmp As String = ""
+            Dim sBatchNo As String = ""
             Dim idx As Integer
             For idx = 1 To sBatch.Length
                 If IsNumeric(Mid(sBatch, idx, 1)) Then
-                    sTmp &= Mid(sBatch, idx, 1)
+                    sBatchNo &= Mid(sBatch, idx, 1)
                 End If
             Next
-            If sTmp.Length < 4 Then sTmp = sTmp.PadLeft(4, "0"c)
-            SelectItemByString(qcbBatchNumber, sTmp, True, True, -1)
+            If sBatchNo.Length < 4 Then sBatchNo = sBatchNo.PadLeft(4, "0"c)
+            SelectItemByString(qcbBatchNumber, sBatchNo, True, True, -1)
             ' Called directly so that the payment-due and closed-batch checks run even when
             ' SelectItemByString leaves the index unchanged.
             qcbBatchNumber_SelectedIndexChanged(Nothing, New EventArgs)
@@ -644,7 +644,7 @@ Partial Public Class frmLBInfo
             ' box.
             If qcbBatchNumber.SelectedIndex = -1 Then
                 qcbBatchNumber.Text = ""
-                DisplayStatus("Batch " & sTmp & " not found")
+                DisplayStatus("Batch " & sBatchNo & " not found")
             End If
         End If
     End Sub

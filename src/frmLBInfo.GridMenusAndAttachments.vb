@@ -491,7 +491,7 @@ Partial Public Class frmLBInfo
             Exit Sub
         End If
 
-        Dim divNum As String = TELTANORSystem.TELTANORNetBase.TELTANORClass.UserDiNo
+        Dim diNo As String = TELTANORSystem.TELTANORNetBase.TELTANORClass.UserDiNo
 
         Dim currFY As String = Me.qtbFY.Text
 
@@ -500,7 +500,7 @@ Partial Public Class frmLBInfo
             currFY = TELTANORSystem.TELTANORNetBase.TELTANORClass.UserYear
         End If
 
-        AttachmentsManager.LaunchAttachmentTool(AttachmentDocType.XCBLiability, divNum, currFY, pvNum)
+        AttachmentsManager.LaunchAttachmentTool(AttachmentDocType.XCBLiability, diNo, currFY, pvNum)
     End Sub
 
 

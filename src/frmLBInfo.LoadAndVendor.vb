@@ -172,10 +172,10 @@ Partial Public Class frmLBInfo
         If Mode <> DATA_FORM_MODE.ADD_MODE AndAlso _LBData IsNot Nothing Then  'modGlobal._LBData is nothing when dataentry screen first run
             'do add warrant number
             For i As Integer = 0 To UBound(_LBData._PVDetailData)
-                Dim str As String = ""
-                str = _LBData._PVDetailData(i).PVDetail.ApdtWrNo
-                If Not BlankStringValue(str) AndAlso Not qcbWarrantNo.Items.Contains(str) Then
-                    qcbWarrantNo.Items.Add(str)
+                Dim warrantNo As String = ""
+                warrantNo = _LBData._PVDetailData(i).PVDetail.ApdtWrNo
+                If Not BlankStringValue(warrantNo) AndAlso Not qcbWarrantNo.Items.Contains(warrantNo) Then
+                    qcbWarrantNo.Items.Add(warrantNo)
                 End If
             Next
         End If

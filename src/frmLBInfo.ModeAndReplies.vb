@@ -47,8 +47,8 @@ Partial Public Class frmLBInfo
             Return _mode
         End Get
         Set(ByVal Value As TELTANORSystem.ConstantsAndStructures.TELTANOREnumerations.DATA_FORM_MODE)
-            Dim frmFlag As Boolean
-            frmFlag = True
+            Dim modeChangeConfirmed As Boolean
+            modeChangeConfirmed = True
             ' Confirmation is asked only when leaving a non-inspect mode with unsaved changes.
             ' Assigning the current mode again skips the prompt but still reruns that mode's
             ' command below.
@@ -57,14 +57,14 @@ Partial Public Class frmLBInfo
                     If _isDirty Then
                         ModeString(_mode)
                         ModeString(Value)
-                        frmFlag = ConfirmChangeOfMode(_mode, Value)
+                        modeChangeConfirmed = ConfirmChangeOfMode(_mode, Value)
                     End If
                 End If
             End If
 
             ' If the user declines, _mode and _isDirty stay as they were and no mode command runs.
             ' Callers detect this by reading Mode back.
-            If frmFlag Then
+            If modeChangeConfirmed Then
                 _mode = Value
                 ' The dirty flag is cleared before the mode command runs, so anything that command
                 ' marks dirty stays marked.
@@ -311,11 +311,11 @@ Partial Public Class frmLBInfo
         ' status it keeps its previous value.
         Select Case lngReturnStat
             Case TELTANORSystem.TELTANORNetBase.TELTANORSocketProxy.enmServerReturnStatus.SvRetStatErrors
-                Dim Button As New DialogResult
-                Button = MessageBox.Show("Duplication: " + Trim(strInfo) + System.Environment.NewLine + " Do you still want to add it?", "Confirm Adding", MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1, "OK", "Yes", "No", "Cancel", "Abort", "Retry", "Ignore", 0, Nothing, System.Windows.Forms.HorizontalAlignment.Left, False, "OK", 0)
+                Dim answer As New DialogResult
+                answer = MessageBox.Show("Duplication: " + Trim(strInfo) + System.Environment.NewLine + " Do you still want to add it?", "Confirm Adding", MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1, "OK", "Yes", "No", "Cancel", "Abort", "Retry", "Ignore", 0, Nothing, System.Windows.Forms.HorizontalAlignment.Left, False, "OK", 0)
                 ' Yes clears the flag so the add goes ahead. No leaves it True, marking the
                 ' invoice as a declined duplicate.
-                If Button = DialogResult.Yes Then booDuplicateInvoice = False Else booDuplicateInvoice = True
+                If answer = DialogResult.Yes Then booDuplicateInvoice = False Else booDuplicateInvoice = True
         End Select
         _IsProcessing = False
     End Sub
@@ -347,13 +347,13 @@ Partial Public Class frmLBInfo
     ''' <summary>
     ''' True while cmdCentral runs a command.
     ''' </summary>
-    Private de As Boolean
+    Private _inCmdCentral As Boolean
 
     Private Sub cmdCentral(ByVal strCommand As String)
-        ' de guards against re-entry. Any command arriving while another is still running is
+        ' _inCmdCentral guards against re-entry. Any command arriving while another is still running is
         ' ignored.
-        If de Then Exit Sub
-        de = True
+        If _inCmdCentral Then Exit Sub
+        _inCmdCentral = True
         Select Case strCommand
             Case "First"
                 Me.Cursor = Cursors.WaitCursor
@@ -408,7 +408,7 @@ Partial Public Class frmLBInfo
             Case "Instaprint"
                 cmdInstaprint()
         End Select
-        de = False
+        _inCmdCentral = False
 
     End Sub
 End Class
