@@ -156,14 +156,14 @@ Partial Public Class frmLBInfo
                     ' Pay voucher is editable only in create mode with autonumbering off. When
                     ' autonumbering is on, "*AUTO*" is shown in place of a number.
                     CType(xCTL, TELTANORTextBox).Editable = CanEditPayvoucher And (Not _AutonumberOn)
-                    CType(xCTL, Control).TabStop = CType(xCTL, TELTANORTextBox).Editable
+                    xCTL.TabStop = CType(xCTL, TELTANORTextBox).Editable
                     If _AutonumberOn Then qtbPayvoucher.Text = "*AUTO*"
 				ElseIf CType(xCTL, TELTANORTextBox).Name = "qtbLocalUse" Then
 					CType(xCTL, TELTANORTextBox).Editable = CanEditLocalUse
 				Else
 					CType(xCTL, TELTANORTextBox).Editable = CanChangeControls
 				End If
-				CType(xCTL, Control).Enabled = True
+				xCTL.Enabled = True
 			End If
 			If xCTL.[GetType] Is GetType(TELTANORDateTimePicker2) Then
 				' Payment Due date is editable only for X batches
@@ -180,7 +180,7 @@ Partial Public Class frmLBInfo
                 Else
 
                     CType(xCTL, TELTANORDateTimePicker2).Editable = CanChangeControls
-                    CType(xCTL, Control).Enabled = True
+                    xCTL.Enabled = True
 
                 End If
             End If
@@ -188,15 +188,15 @@ Partial Public Class frmLBInfo
                 ' qcbWarrantNo is left in whatever state it already has.
                 If CType(xCTL, TELTANORComboBox).Name <> "qcbWarrantNo" Then
                     CType(xCTL, TELTANORComboBox).Editable = CanChangeControls
-                    CType(xCTL, Control).Enabled = True
+                    xCTL.Enabled = True
                 End If
             End If
             If xCTL.[GetType] Is GetType(TELTANORCheckBox) Then
                 CType(xCTL, TELTANORCheckBox).Editable = CanChangeControls
-                CType(xCTL, Control).Enabled = True
+                xCTL.Enabled = True
             End If
             If xCTL.[GetType] Is GetType(TELTANORCommandButton) Then
-                CType(xCTL, Control).Enabled = CanChangeControls
+                xCTL.Enabled = CanChangeControls
             End If
         Next xCTL
 
@@ -240,7 +240,7 @@ Partial Public Class frmLBInfo
             ' Column 1 of the current results row is the key into the search data. A result of -1
             ' means the key was not found.
             dataPVindex = EntryPoint._mainForm.ucLiabilitesResults.GetSearchDataIndex(CType(EntryPoint._mainForm.ucLiabilitesResults.qgResults.GetCellValue(1, _
-            CType(EntryPoint._mainForm.ucLiabilitesResults.qgResults.GetCurrentRow(), Integer)), String))
+            EntryPoint._mainForm.ucLiabilitesResults.qgResults.GetCurrentRow()), String))
             previousTNX = ""
             EntryPoint._mainForm.ucLiabilitesResults.GetCurrentTNXNumber(previousTNX)
 
@@ -257,14 +257,14 @@ Partial Public Class frmLBInfo
                 canBeChanged = False
                 nReason = "Liability is not in " + GetFullYear(TELTANORNetBase.TELTANORClass.UserYear)
 
-            ElseIf EntryPoint._mainForm.ucLiabilitesResults.qgResults.GetCellValue(8, CType(EntryPoint._mainForm.ucLiabilitesResults.qgResults.GetCurrentRow(), Integer)) IsNot System.DBNull.Value Then
+            ElseIf EntryPoint._mainForm.ucLiabilitesResults.qgResults.GetCellValue(8, EntryPoint._mainForm.ucLiabilitesResults.qgResults.GetCurrentRow()) IsNot System.DBNull.Value Then
                 '********************************************************************************************
                 ' 3. Liability may not be paid.
                 '********************************************************************************************
                 canBeChanged = False
                 nReason = "Liability has been paid"
 
-            ElseIf EntryPoint._mainForm.ucLiabilitesResults.qgResults.GetCellValue(12, CType(EntryPoint._mainForm.ucLiabilitesResults.qgResults.GetCurrentRow(), Integer)) = "Y" Then
+            ElseIf EntryPoint._mainForm.ucLiabilitesResults.qgResults.GetCellValue(12, EntryPoint._mainForm.ucLiabilitesResults.qgResults.GetCurrentRow()) = "Y" Then
                 '********************************************************************************************
                 ' 4. Liability should NOT be on Hold.
                 '********************************************************************************************
@@ -295,7 +295,7 @@ Partial Public Class frmLBInfo
                 nReason = "You do not have permission to delete from batch " + _LBData._SearchData(dataPVindex).BatchNumber
             Else
                 'AP does not keep cash disbursement or receipt batch data hence the code below to get it 
-                pvDCDate = EntryPoint._mainForm.ucLiabilitesResults.qgResults.GetCellValue(5, CType(EntryPoint._mainForm.ucLiabilitesResults.qgResults.GetCurrentRow(), Integer)).ToString()
+                pvDCDate = EntryPoint._mainForm.ucLiabilitesResults.qgResults.GetCellValue(5, EntryPoint._mainForm.ucLiabilitesResults.qgResults.GetCurrentRow()).ToString()
                 ' When the cell is DBNull, ToString gives "". The batch checks below are then
                 ' skipped and deletion stays allowed.
                 If Not String.IsNullOrEmpty(pvDCDate.Trim) Then

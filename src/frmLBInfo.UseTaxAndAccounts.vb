@@ -30,8 +30,8 @@ Partial Public Class frmLBInfo
                     .ApdtAmount = CType(qgLB.Rows(lintRowPointer).Cells(qgLB.Columns("colPayment").Index).Value, Double)
                 End If
                 ComputeUTax(loApdtRecord)
-                _uAmount = CType(.ApdtUAmount, Decimal)
-                _uTrate = CType(.ApdtUTrate, Decimal)
+                _uAmount = .ApdtUAmount
+                _uTrate = .ApdtUTrate
                 ' The amount is shown with two decimals, e.g. 16.5 becomes "16.50".
                 qgLB.Rows(lintRowPointer).Cells(qgLB.Columns("colUseTaxAmt").Index).Value = _
                     String.Format("{0:##0.00}", _uAmount)
