@@ -380,11 +380,9 @@ Partial Public Class frmLBInfo
             ' Only a button that became enabled is checked. A disabled button stays disabled, and
             ' the menu items are not synced in that case.
             If toolStripButton.Enabled Then
-                Dim blnValue As Boolean = (_ApplicationWritable And _NodeWritable)
-
                 ' Enabled can only be turned off here, when the application or node is not
                 ' writable. It is never turned on.
-                toolStripButton.Enabled = blnValue
+                toolStripButton.Enabled = (_ApplicationWritable And _NodeWritable)
 
                 ' Add, Change, Delete, Inquiry
                 SaveAndStayMenuItem.Enabled = tsbSaveandStay.Enabled
@@ -414,11 +412,9 @@ Partial Public Class frmLBInfo
             If qgLB.SelectedRows.Count >= 1 Then
                 If MsgBox("Are you sure you want to delete this row?", MsgBoxStyle.Question Or MsgBoxStyle.YesNo, "Confirm Row Deletion") = MsgBoxResult.Yes Then
                     ' Remove the row from the grid
-                    Dim dgRow As DataGridViewRow
                     ' Only the first selected row is removed, even when more than one row is
                     ' selected.
-                    dgRow = qgLB.SelectedRows(0)
-                    qgLB.Rows.Remove(dgRow)
+                    qgLB.Rows.Remove(qgLB.SelectedRows(0))
                 End If
             End If
         End If
