@@ -498,12 +498,12 @@ Public Class BatchInfo
         ''' </summary>
         Public Overrides Function ToString() As String
             Dim sbResult = New System.Text.StringBuilder
-            sbResult.Append(Left(CStr(District & Space(2)), 2))
-            sbResult.Append(Left(CStr(Year & Space(2)), 2))
-            sbResult.Append(Left(CStr(BatchNo & Space(4)), 4))
-            sbResult.Append(Left(CStr(Description & Space(30)), 30))
-            sbResult.Append(Left(CStr(OpenDate & Space(8)), 8))
-            sbResult.Append(Left(CStr(UserId & Space(4)), 4))
+            sbResult.Append(Left(District & Space(2), 2))
+            sbResult.Append(Left(Year & Space(2), 2))
+            sbResult.Append(Left(BatchNo & Space(4), 4))
+            sbResult.Append(Left(Description & Space(30), 30))
+            sbResult.Append(Left(OpenDate & Space(8), 8))
+            sbResult.Append(Left(UserId & Space(4), 4))
             Return sbResult.ToString
         End Function
     End Structure
