@@ -719,7 +719,7 @@ Public Class LiabilitesInfo
                             Case "Y"
                                 ' The default rate is read as two integer digits and three
                                 ' decimals, so "07250" displays as "Y - 7.250".
-                                drPVInfoSearchRow.Item("colUseTax") = CStr("Y - " & CDec(Left(gDefaultTaxRate, 2) & "." & Right(gDefaultTaxRate, 3)))
+                                drPVInfoSearchRow.Item("colUseTax") = "Y - " & CDec(Left(gDefaultTaxRate, 2) & "." & Right(gDefaultTaxRate, 3))
                             Case "1"
                                 If _VendorData._SearchData.UseTaxRate1 IsNot Nothing Then
                                     _strUseTax1Rate = _VendorData._SearchData.UseTaxRate1
@@ -729,14 +729,14 @@ Public Class LiabilitesInfo
                                 ' A vendor rate has one integer digit and three decimals, so
                                 ' "7250" displays as "1 - 7.250". With no vendor rate, "0000" is
                                 ' used and displays as "1 - 0.000".
-                                drPVInfoSearchRow.Item("colUseTax") = CStr("1 - " & CDec(Left(_strUseTax1Rate, 1) & "." & Right(_strUseTax1Rate, 3)))
+                                drPVInfoSearchRow.Item("colUseTax") = "1 - " & CDec(Left(_strUseTax1Rate, 1) & "." & Right(_strUseTax1Rate, 3))
                             Case "2"
                                 If _VendorData._SearchData.UseTaxRate2 IsNot Nothing Then
                                     _strUseTax2Rate = _VendorData._SearchData.UseTaxRate2
                                 Else
                                     _strUseTax2Rate = "0000"
                                 End If
-                                drPVInfoSearchRow.Item("colUseTax") = CStr("2 - " & CDec(Left(_strUseTax2Rate, 1) & "." & Right(_strUseTax2Rate, 3)))
+                                drPVInfoSearchRow.Item("colUseTax") = "2 - " & CDec(Left(_strUseTax2Rate, 1) & "." & Right(_strUseTax2Rate, 3))
                             Case Else
                                 drPVInfoSearchRow.Item("colUseTax") = "N"
                         End Select
