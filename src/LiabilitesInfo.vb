@@ -480,9 +480,9 @@ Public Class LiabilitesInfo
 
     Protected Friend Sub AddDataToGrid()
 
-        Dim dtPurchOrdSearchData As New DataTable
-        Dim drPurchOrdSearchRow As DataRow
-        Dim dcPurchOrd As DataColumn
+        Dim dtLBSearchData As New DataTable
+        Dim drLBSearchRow As DataRow
+        Dim dcLB As DataColumn
 
         Dim intIndex As Integer
 
@@ -490,117 +490,117 @@ Public Class LiabilitesInfo
 
             _SearchData_DataSet = New DataSet
 
-            dcPurchOrd = New DataColumn
-            dcPurchOrd.ColumnName = "colFY"
-            dcPurchOrd.MaxLength = 2
-            dcPurchOrd.DataType = System.Type.GetType("System.String")
-            dtPurchOrdSearchData.Columns.Add(dcPurchOrd)
+            dcLB = New DataColumn
+            dcLB.ColumnName = "colFY"
+            dcLB.MaxLength = 2
+            dcLB.DataType = System.Type.GetType("System.String")
+            dtLBSearchData.Columns.Add(dcLB)
 
-            dcPurchOrd = New DataColumn
-            dcPurchOrd.ColumnName = "colTNXNumber"
-            dcPurchOrd.MaxLength = 6
-            dcPurchOrd.DataType = System.Type.GetType("System.String")
-            dtPurchOrdSearchData.Columns.Add(dcPurchOrd)
+            dcLB = New DataColumn
+            dcLB.ColumnName = "colTNXNumber"
+            dcLB.MaxLength = 6
+            dcLB.DataType = System.Type.GetType("System.String")
+            dtLBSearchData.Columns.Add(dcLB)
 
-            dcPurchOrd = New DataColumn
-            dcPurchOrd.ColumnName = "colDesc"
-            dcPurchOrd.MaxLength = 30
-            dcPurchOrd.DataType = System.Type.GetType("System.String")
-            dtPurchOrdSearchData.Columns.Add(dcPurchOrd)
+            dcLB = New DataColumn
+            dcLB.ColumnName = "colDesc"
+            dcLB.MaxLength = 30
+            dcLB.DataType = System.Type.GetType("System.String")
+            dtLBSearchData.Columns.Add(dcLB)
 
-            dcPurchOrd = New DataColumn
-            dcPurchOrd.ColumnName = "colVendor"
-            dcPurchOrd.MaxLength = 12
-            dcPurchOrd.DataType = System.Type.GetType("System.String")
-            dtPurchOrdSearchData.Columns.Add(dcPurchOrd)
+            dcLB = New DataColumn
+            dcLB.ColumnName = "colVendor"
+            dcLB.MaxLength = 12
+            dcLB.DataType = System.Type.GetType("System.String")
+            dtLBSearchData.Columns.Add(dcLB)
 
-            dcPurchOrd = New DataColumn
-            dcPurchOrd.ColumnName = "colVendorName"
-            dcPurchOrd.MaxLength = 30
-            dcPurchOrd.DataType = System.Type.GetType("System.String")
-            dtPurchOrdSearchData.Columns.Add(dcPurchOrd)
+            dcLB = New DataColumn
+            dcLB.ColumnName = "colVendorName"
+            dcLB.MaxLength = 30
+            dcLB.DataType = System.Type.GetType("System.String")
+            dtLBSearchData.Columns.Add(dcLB)
 
-            dcPurchOrd = New DataColumn
-            dcPurchOrd.ColumnName = "colBatch"
-            dcPurchOrd.MaxLength = 4
-            dcPurchOrd.DataType = System.Type.GetType("System.String")
-            dtPurchOrdSearchData.Columns.Add(dcPurchOrd)
+            dcLB = New DataColumn
+            dcLB.ColumnName = "colBatch"
+            dcLB.MaxLength = 4
+            dcLB.DataType = System.Type.GetType("System.String")
+            dtLBSearchData.Columns.Add(dcLB)
 
-            dcPurchOrd = New DataColumn
-            dcPurchOrd.ColumnName = "colDate"
-            dcPurchOrd.DataType = System.Type.GetType("System.DateTime")
-            dtPurchOrdSearchData.Columns.Add(dcPurchOrd)
+            dcLB = New DataColumn
+            dcLB.ColumnName = "colDate"
+            dcLB.DataType = System.Type.GetType("System.DateTime")
+            dtLBSearchData.Columns.Add(dcLB)
 
-            dcPurchOrd = New DataColumn
-            dcPurchOrd.ColumnName = "colDateEntered"
-            dcPurchOrd.DataType = System.Type.GetType("System.DateTime")
-            dtPurchOrdSearchData.Columns.Add(dcPurchOrd)
+            dcLB = New DataColumn
+            dcLB.ColumnName = "colDateEntered"
+            dcLB.DataType = System.Type.GetType("System.DateTime")
+            dtLBSearchData.Columns.Add(dcLB)
 
-            dcPurchOrd = New DataColumn
-            dcPurchOrd.ColumnName = "colDatePaid"
-            dcPurchOrd.DataType = System.Type.GetType("System.DateTime")
-            dtPurchOrdSearchData.Columns.Add(dcPurchOrd)
+            dcLB = New DataColumn
+            dcLB.ColumnName = "colDatePaid"
+            dcLB.DataType = System.Type.GetType("System.DateTime")
+            dtLBSearchData.Columns.Add(dcLB)
 
-            dcPurchOrd = New DataColumn
-            dcPurchOrd.ColumnName = "colWRNumber"
-            dcPurchOrd.MaxLength = 8
-            dcPurchOrd.DataType = System.Type.GetType("System.String")
-            dtPurchOrdSearchData.Columns.Add(dcPurchOrd)
+            dcLB = New DataColumn
+            dcLB.ColumnName = "colWRNumber"
+            dcLB.MaxLength = 8
+            dcLB.DataType = System.Type.GetType("System.String")
+            dtLBSearchData.Columns.Add(dcLB)
 
-            dcPurchOrd = New DataColumn
-            dcPurchOrd.ColumnName = "colAuditID"
-            dcPurchOrd.MaxLength = 4
-            dcPurchOrd.DataType = System.Type.GetType("System.String")
-            dtPurchOrdSearchData.Columns.Add(dcPurchOrd)
+            dcLB = New DataColumn
+            dcLB.ColumnName = "colAuditID"
+            dcLB.MaxLength = 4
+            dcLB.DataType = System.Type.GetType("System.String")
+            dtLBSearchData.Columns.Add(dcLB)
 
-            dcPurchOrd = New DataColumn
-            dcPurchOrd.ColumnName = "colAuditDate"
-            dcPurchOrd.DataType = System.Type.GetType("System.DateTime")
-            dtPurchOrdSearchData.Columns.Add(dcPurchOrd)
+            dcLB = New DataColumn
+            dcLB.ColumnName = "colAuditDate"
+            dcLB.DataType = System.Type.GetType("System.DateTime")
+            dtLBSearchData.Columns.Add(dcLB)
 
-            dcPurchOrd = New DataColumn
-            dcPurchOrd.ColumnName = "colHoldFlag"
-            dcPurchOrd.DataType = System.Type.GetType("System.String")
-            dtPurchOrdSearchData.Columns.Add(dcPurchOrd)
+            dcLB = New DataColumn
+            dcLB.ColumnName = "colHoldFlag"
+            dcLB.DataType = System.Type.GetType("System.String")
+            dtLBSearchData.Columns.Add(dcLB)
 
-            dcPurchOrd = New DataColumn
-            dcPurchOrd.ColumnName = "colPaymentDue"
-            dcPurchOrd.DataType = System.Type.GetType("System.DateTime")
-            dtPurchOrdSearchData.Columns.Add(dcPurchOrd)
+            dcLB = New DataColumn
+            dcLB.ColumnName = "colPaymentDue"
+            dcLB.DataType = System.Type.GetType("System.DateTime")
+            dtLBSearchData.Columns.Add(dcLB)
 
             ' One row is added per parsed result. If _SearchData is Nothing, the error is caught
             ' below and the dataset becomes Nothing.
             For intIndex = 0 To UBound(_SearchData)
-                drPurchOrdSearchRow = dtPurchOrdSearchData.NewRow()
+                drLBSearchRow = dtLBSearchData.NewRow()
 
-                drPurchOrdSearchRow.Item("colFY") = Trim(_SearchData(intIndex).FiscalYear)
-                drPurchOrdSearchRow.Item("colTNXNumber") = Trim(_SearchData(intIndex).PVNumber)
-                drPurchOrdSearchRow.Item("colDesc") = Trim(_SearchData(intIndex).InvDesc)
-                drPurchOrdSearchRow.Item("colVendor") = Trim(_SearchData(intIndex).VendorNumber)
-                drPurchOrdSearchRow.Item("colVendorName") = Trim(_SearchData(intIndex).VendorName)
-                drPurchOrdSearchRow.Item("colBatch") = Trim(_SearchData(intIndex).BatchNumber)
+                drLBSearchRow.Item("colFY") = Trim(_SearchData(intIndex).FiscalYear)
+                drLBSearchRow.Item("colTNXNumber") = Trim(_SearchData(intIndex).PVNumber)
+                drLBSearchRow.Item("colDesc") = Trim(_SearchData(intIndex).InvDesc)
+                drLBSearchRow.Item("colVendor") = Trim(_SearchData(intIndex).VendorNumber)
+                drLBSearchRow.Item("colVendorName") = Trim(_SearchData(intIndex).VendorName)
+                drLBSearchRow.Item("colBatch") = Trim(_SearchData(intIndex).BatchNumber)
                 ' Date columns are typed DateTime. A value that fails IsDate is not assigned, so
                 ' the cell stays DBNull instead of raising an error on assignment.
-                If IsDate(_SearchData(intIndex).InvoiceDate) Then drPurchOrdSearchRow.Item("colDate") = Trim(_SearchData(intIndex).InvoiceDate)
-                If IsDate(_SearchData(intIndex).DateEntered) Then drPurchOrdSearchRow.Item("colDateEntered") = Trim(_SearchData(intIndex).DateEntered)
-                If IsDate(_SearchData(intIndex).DatePaid) Then drPurchOrdSearchRow.Item("colDatePaid") = Trim(_SearchData(intIndex).DatePaid)
+                If IsDate(_SearchData(intIndex).InvoiceDate) Then drLBSearchRow.Item("colDate") = Trim(_SearchData(intIndex).InvoiceDate)
+                If IsDate(_SearchData(intIndex).DateEntered) Then drLBSearchRow.Item("colDateEntered") = Trim(_SearchData(intIndex).DateEntered)
+                If IsDate(_SearchData(intIndex).DatePaid) Then drLBSearchRow.Item("colDatePaid") = Trim(_SearchData(intIndex).DatePaid)
                 ' An all-zero warrant number is shown as a blank cell.
                 If _SearchData(intIndex).WarrantNo = "00000000" Then
-                    drPurchOrdSearchRow.Item("colWRNumber") = ""
+                    drLBSearchRow.Item("colWRNumber") = ""
                 Else
-                    drPurchOrdSearchRow.Item("colWRNumber") = Trim(_SearchData(intIndex).WarrantNo)
+                    drLBSearchRow.Item("colWRNumber") = Trim(_SearchData(intIndex).WarrantNo)
                 End If
-                drPurchOrdSearchRow.Item("colAuditID") = Trim(_SearchData(intIndex).AuditID)
-                If IsDate(_SearchData(intIndex).AuditDate) Then drPurchOrdSearchRow.Item("colAuditDate") = Trim(_SearchData(intIndex).AuditDate)
-                drPurchOrdSearchRow.Item("colHoldFlag") = Trim(_SearchData(intIndex).OnHoldFlag)
-                If IsDate(_SearchData(intIndex).PaymentDue) Then drPurchOrdSearchRow.Item("colPaymentDue") = Trim(_SearchData(intIndex).PaymentDue)
-                dtPurchOrdSearchData.Rows.Add(drPurchOrdSearchRow)
+                drLBSearchRow.Item("colAuditID") = Trim(_SearchData(intIndex).AuditID)
+                If IsDate(_SearchData(intIndex).AuditDate) Then drLBSearchRow.Item("colAuditDate") = Trim(_SearchData(intIndex).AuditDate)
+                drLBSearchRow.Item("colHoldFlag") = Trim(_SearchData(intIndex).OnHoldFlag)
+                If IsDate(_SearchData(intIndex).PaymentDue) Then drLBSearchRow.Item("colPaymentDue") = Trim(_SearchData(intIndex).PaymentDue)
+                dtLBSearchData.Rows.Add(drLBSearchRow)
 
             Next
 
-            dtPurchOrdSearchData.AcceptChanges()
+            dtLBSearchData.AcceptChanges()
 
-            _SearchData_DataSet.Tables.Add(dtPurchOrdSearchData)
+            _SearchData_DataSet.Tables.Add(dtLBSearchData)
 
         Catch
 
