@@ -629,7 +629,7 @@ S1:
         Dim ValueOfIndex As Integer
 
         Dim taxRate As String
-        Dim wfgVendor As String = ""
+        Dim prevWarrantNo As String = ""
         Dim Total1099Amt As Decimal = 0.0
 
         Try
@@ -708,9 +708,9 @@ S1:
                     ' A warrant number is added only when it differs from the previous line's.
                     ' Repeats next to each other collapse into one entry, but a number that comes
                     ' back after a different one is added again.
-                    If wfgVendor <> _PVDetailData(ValueOfIndex).PVDetail.ApdtWrNo Then
+                    If prevWarrantNo <> _PVDetailData(ValueOfIndex).PVDetail.ApdtWrNo Then
                         frmCMInfo.qcbWarrantNo.AddItem(_PVDetailData(ValueOfIndex).PVDetail.ApdtWrNo)
-                        wfgVendor = _PVDetailData(ValueOfIndex).PVDetail.ApdtWrNo
+                        prevWarrantNo = _PVDetailData(ValueOfIndex).PVDetail.ApdtWrNo
                     End If
                     dr = dt.NewRow()
                     dr.Item("colAcctNumber") = frmCMInfo.qacAccount.FormatAcct(_PVDetailData(ValueOfIndex).PVDetail.ApdtAcctclass)
