@@ -224,26 +224,26 @@ Public Class ucLiabilites
         Me.LBLoNumber.Text = SearchLBLBLoNumber
         ' A zero date stands for a saved blank. The picker is cleared rather than given that
         ' value.
-        Dim sTemp As Date = getDateFromDateString(SearchLBEnteredBegin)
-        If isZeroDate(sTemp) Then Me.EnteredBegin.ClearDate() Else Me.EnteredBegin.Value = sTemp
-        sTemp = getDateFromDateString(SearchLBEnteredEnd)
-        If isZeroDate(sTemp) Then Me.EnteredEnd.ClearDate() Else Me.EnteredEnd.Value = sTemp
-        sTemp = getDateFromDateString(SearchLBInvoiceBegin)
-        If isZeroDate(sTemp) Then Me.InvoiceBegin.ClearDate() Else Me.InvoiceBegin.Value = sTemp
-        sTemp = getDateFromDateString(SearchLBInvoiceEnd)
-        If isZeroDate(sTemp) Then Me.InvoiceEnd.ClearDate() Else Me.InvoiceEnd.Value = sTemp
-        sTemp = getDateFromDateString(SearchLBPaidBegin)
-        If isZeroDate(sTemp) Then Me.PaidBegin.ClearDate() Else Me.PaidBegin.Value = sTemp
-        sTemp = getDateFromDateString(SearchLBPaidEnd)
-        If isZeroDate(sTemp) Then Me.PaidEnd.ClearDate() Else Me.PaidEnd.Value = sTemp
+        Dim dtTemp As Date = getDateFromDateString(SearchLBEnteredBegin)
+        If isZeroDate(dtTemp) Then Me.EnteredBegin.ClearDate() Else Me.EnteredBegin.Value = dtTemp
+        dtTemp = getDateFromDateString(SearchLBEnteredEnd)
+        If isZeroDate(dtTemp) Then Me.EnteredEnd.ClearDate() Else Me.EnteredEnd.Value = dtTemp
+        dtTemp = getDateFromDateString(SearchLBInvoiceBegin)
+        If isZeroDate(dtTemp) Then Me.InvoiceBegin.ClearDate() Else Me.InvoiceBegin.Value = dtTemp
+        dtTemp = getDateFromDateString(SearchLBInvoiceEnd)
+        If isZeroDate(dtTemp) Then Me.InvoiceEnd.ClearDate() Else Me.InvoiceEnd.Value = dtTemp
+        dtTemp = getDateFromDateString(SearchLBPaidBegin)
+        If isZeroDate(dtTemp) Then Me.PaidBegin.ClearDate() Else Me.PaidBegin.Value = dtTemp
+        dtTemp = getDateFromDateString(SearchLBPaidEnd)
+        If isZeroDate(dtTemp) Then Me.PaidEnd.ClearDate() Else Me.PaidEnd.Value = dtTemp
 
         ' Saved payment-due dates are restored only when the payment-due pickers are enabled.
         ' Otherwise they stay cleared.
         If _APDCTLUserSec.Allow_a_Non_Zero_Batch_to_be_the_Revolving_Batch = True Then
-            sTemp = getDateFromDateString(SearchLBPaymentDueBegin)
-            If isZeroDate(sTemp) Then Me.PaymentDueBegin.ClearDate() Else Me.PaymentDueBegin.Value = sTemp
-            sTemp = getDateFromDateString(SearchLBPaymentDueEnd)
-            If isZeroDate(sTemp) Then Me.PaymentDueEnd.ClearDate() Else Me.PaymentDueEnd.Value = sTemp
+            dtTemp = getDateFromDateString(SearchLBPaymentDueBegin)
+            If isZeroDate(dtTemp) Then Me.PaymentDueBegin.ClearDate() Else Me.PaymentDueBegin.Value = dtTemp
+            dtTemp = getDateFromDateString(SearchLBPaymentDueEnd)
+            If isZeroDate(dtTemp) Then Me.PaymentDueEnd.ClearDate() Else Me.PaymentDueEnd.Value = dtTemp
         Else
             Me.PaymentDueEnd.ClearDate()
             Me.PaymentDueBegin.ClearDate()
