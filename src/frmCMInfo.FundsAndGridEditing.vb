@@ -104,9 +104,9 @@ Partial Public Class frmCMInfo
     Private Sub qgCM_Dirty(ByVal Reason As String) Handles qgCM.Dirty
         Try
             If qgCM.CurrentCell Is Nothing Then Return
-            If qgCM.GetCurrentColumn = 1 Then
+            If qgCM.GetCurrentColumn = COLI_ACCTNUMBER Then
                 booAcctClassChange = True
-            ElseIf qgCM.GetCurrentColumn = 2 Then
+            ElseIf qgCM.GetCurrentColumn = COLI_PAYMENT Then
                 booPaymentChange = True
             End If
         Catch ex As Exception
@@ -144,7 +144,7 @@ Partial Public Class frmCMInfo
                 End Try
                 Try
                     ' doing this prevents the sudden font change when one goes into edit mode. The fonts should match when populating
-                    accountClass.Font = New System.Drawing.Font(Me.qgCM.Columns(1).DefaultCellStyle.Font.Name, Me.qgCM.Columns(1).DefaultCellStyle.Font.SizeInPoints)
+                    accountClass.Font = New System.Drawing.Font(Me.qgCM.Columns(COLI_ACCTNUMBER).DefaultCellStyle.Font.Name, Me.qgCM.Columns(COLI_ACCTNUMBER).DefaultCellStyle.Font.SizeInPoints)
                     With accountClass
                         ' The MRU list is loaded only when it has entries.
                         If __mruAccounts IsNot Nothing AndAlso __mruAccounts.Length <> 0 Then .LoadList(__mruAccounts)

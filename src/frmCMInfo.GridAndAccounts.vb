@@ -76,7 +76,7 @@ Partial Public Class frmCMInfo
                     tsbSaveandStay.Enabled = SystemSecurityManager.IsApplicationWritable
 
 
-                    If e.ColumnIndex = 2 Then
+                    If e.ColumnIndex = COLI_PAYMENT Then
                         'CI5102 3/9/2017
 
                         If _ActBalFlag = "P" Then
@@ -320,10 +320,10 @@ Partial Public Class frmCMInfo
         Try
             ' Column 2 is read as the amount column here and in CellEnter. Moving grid columns
             ' changes what both places check.
-            If qgCM.GetCellValue(2, RowIndex) Is Nothing Then
+            If qgCM.GetCellValue(COLI_PAYMENT, RowIndex) Is Nothing Then
                 Exit Try
             End If
-            Dim amttopost As Decimal = CType(qgCM.GetCellValue(2, RowIndex).ToString, Decimal)
+            Dim amttopost As Decimal = CType(qgCM.GetCellValue(COLI_PAYMENT, RowIndex).ToString, Decimal)
             If System.Convert.ToDouble(amttopost) < -99999999.99 Or System.Convert.ToDouble(amttopost) > 99999999.99 Then
                 qgCM.Rows(RowIndex).ErrorText = "The amount must be from -99,999,999.99 to 99,999,999.99"
                 MsgBox(qgCM.Rows(RowIndex).ErrorText, MsgBoxStyle.OkOnly, "Check value entered")

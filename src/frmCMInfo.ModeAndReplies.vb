@@ -9,7 +9,7 @@ Partial Public Class frmCMInfo
     Protected Overrides Sub WndProc(ByRef m As Message)
         ' Closing through the system close command skips field validation, so an invalid field
         ' cannot hold the form open.
-        If m.Msg = &H10 Then ' WM_CLOSE
+        If m.Msg = WM_CLOSE Then
             _SkipValidation = True
         End If
         MyBase.WndProc(m)

@@ -336,7 +336,7 @@ Partial Public Class frmCMInfo
 
             thisContainer = New StringBuilder
 
-            If Not BlankStringValue(qgCM.GetCellValue(1, 0).ToString) Then
+            If Not BlankStringValue(qgCM.GetCellValue(COLI_ACCTNUMBER, 0).ToString) Then
                 thisContainer.Append(BuildPVTable)
             Else
                 ' This centres the placeholder in the 93-column page. The placeholder is 28

@@ -47,7 +47,7 @@ Partial Public Class frmCMInfo
 
         ' Close down the Accounts Grid
         qgCM.EndEdit()
-        qgCM.GotoCell(0, 1, True)
+        qgCM.GotoCell(0, COLI_ACCTNUMBER, True)
 
         Try
 

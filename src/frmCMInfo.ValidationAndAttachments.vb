@@ -57,7 +57,7 @@ Partial Public Class frmCMInfo
         Try
             For rowIdx As Integer = 0 To rows - 1
                 If GetAccountRowStatus(rowIdx) = AccountRowStatus.FullAccount Then 'account must be fully qualified
-                    acct = qgCM.GetCellValue(1, rowIdx).ToString()
+                    acct = qgCM.GetCellValue(COLI_ACCTNUMBER, rowIdx).ToString()
                     ' qacAccount is used as a scratch mask parser, so its Text is overwritten for
                     ' every row read.
                     qacAccount.Text = acct
@@ -73,11 +73,11 @@ Partial Public Class frmCMInfo
                     vLine.TransactionType = "CM"
                     vLine.AcctClass = clipText
 
-                    If (qgCM.Rows(rowIdx).Cells(2).Value Is Nothing) OrElse ((qgCM.Rows(rowIdx).Cells(2).Value Is DBNull.Value)) Then
+                    If (qgCM.Rows(rowIdx).Cells(COLI_PAYMENT).Value Is Nothing) OrElse ((qgCM.Rows(rowIdx).Cells(COLI_PAYMENT).Value Is DBNull.Value)) Then
                         vLine.Amount = "0"
                     Else
                         Dim testAmount As Decimal
-                        If Decimal.TryParse(qgCM.Rows(rowIdx).Cells(2).Value.ToString(), testAmount) Then
+                        If Decimal.TryParse(qgCM.Rows(rowIdx).Cells(COLI_PAYMENT).Value.ToString(), testAmount) Then
                             ' The amount is floored to whole cents, so 12.345 gives "1234" and
                             ' -12.345 gives "-1235". Blank or unparsable amounts are sent as "0".
                             vLine.Amount = Format(Math.Floor(testAmount * 100), "0") 'convert to cents
@@ -146,10 +146,10 @@ Partial Public Class frmCMInfo
                 Decimal.TryParse(vLine.ResponseAccountBalance, bal)
                 ' Balances come back in cents: 123456 is shown as "1,234.56" in column 9, with the
                 ' overdrawn amount in column 8. A value that fails to parse is shown as 0.00.
-                qgCM.Rows(CInt(vLine.LineNo)).Cells(9).Value = Format(bal / 100, "#,##0.00")
+                qgCM.Rows(CInt(vLine.LineNo)).Cells(COLI_REMAINBAL).Value = Format(bal / 100, "#,##0.00")
                 bal = 0
                 Decimal.TryParse(vLine.ResponseOverdrawnAmount, bal)
-                qgCM.Rows(CInt(vLine.LineNo)).Cells(8).Value = Format(bal / 100, "#,##0.00")
+                qgCM.Rows(CInt(vLine.LineNo)).Cells(COLI_OVERDRAWNAMT).Value = Format(bal / 100, "#,##0.00")
             Next
         Catch ex As Exception
 
@@ -172,10 +172,10 @@ Partial Public Class frmCMInfo
         Try
             ' On an exception the function returns the enum default, which is NoAccount, so that
             ' row is skipped.
-            If (qgCM.GetCellValue(1, rowidx) Is Nothing) OrElse (qgCM.GetCellValue(1, rowidx) Is DBNull.Value) Then
+            If (qgCM.GetCellValue(COLI_ACCTNUMBER, rowidx) Is Nothing) OrElse (qgCM.GetCellValue(COLI_ACCTNUMBER, rowidx) Is DBNull.Value) Then
                 Return AccountRowStatus.NoAccount
             End If
-            Dim acct = qgCM.GetCellValue(1, rowidx).ToString()
+            Dim acct = qgCM.GetCellValue(COLI_ACCTNUMBER, rowidx).ToString()
             qacAccount.Text = acct
             ' An empty ClipText means the mask held only literals, such as the bare dashes of an
             ' empty account.
@@ -190,13 +190,13 @@ Partial Public Class frmCMInfo
     Private Function GetUnformattedAcctClass(rowIndex As Integer) As String
         Dim retval = ""
         Try
-            Dim cell As TELTANORSystem.GUI.Controls.TELTANORAccountClassCell = TryCast(qgCM.Rows(rowIndex).Cells(1), TELTANORSystem.GUI.Controls.TELTANORAccountClassCell)
+            Dim cell As TELTANORSystem.GUI.Controls.TELTANORAccountClassCell = TryCast(qgCM.Rows(rowIndex).Cells(COLI_ACCTNUMBER), TELTANORSystem.GUI.Controls.TELTANORAccountClassCell)
             ' Pseudo-mode cells always give "".
             If cell Is Nothing OrElse cell.IsPseudoMode Then Exit Try
             Dim acct = ""
             Dim clipText As String = ""
-            If qgCM.GetCellValue(1, rowIndex) Is DBNull.Value Then Exit Try
-            acct = Trim(qgCM.GetCellValue(1, rowIndex))
+            If qgCM.GetCellValue(COLI_ACCTNUMBER, rowIndex) Is DBNull.Value Then Exit Try
+            acct = Trim(qgCM.GetCellValue(COLI_ACCTNUMBER, rowIndex))
             If acct = "" Then Exit Try
 
             qacAccount.Text = acct

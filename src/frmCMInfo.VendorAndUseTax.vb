@@ -284,8 +284,8 @@ Partial Public Class frmCMInfo
 		'prevent user from setting active cell other than first column
 		'if current row's first column is empty
 		Try
-            If qgCM.CurrentCell.ColumnIndex <> 1 AndAlso qgCM.CurrentRow.Cells(1).Value.ToString.Length() = 0 Then
-                qgCM.CurrentCell = qgCM.Rows(qgCM.GetCurrentRow()).Cells(1)
+            If qgCM.CurrentCell.ColumnIndex <> COLI_ACCTNUMBER AndAlso qgCM.CurrentRow.Cells(COLI_ACCTNUMBER).Value.ToString.Length() = 0 Then
+                qgCM.CurrentCell = qgCM.Rows(qgCM.GetCurrentRow()).Cells(COLI_ACCTNUMBER)
             End If
 		Catch
 			'it's ok to fail sometimes
