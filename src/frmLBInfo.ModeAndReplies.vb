@@ -36,7 +36,7 @@ Partial Public Class frmLBInfo
     ''' ALT+F4, so every close request skips validation.
     ''' </summary>
     Protected Overrides Sub WndProc(ByRef m As System.Windows.Forms.Message)
-        If m.Msg = 16 Then   'This is being done in reaction to the ALT+F4 key press.
+        If m.Msg = WM_CLOSE Then   'This is being done in reaction to the ALT+F4 key press.
             _SkipValidation = True
         End If
         MyBase.WndProc(m)
