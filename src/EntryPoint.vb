@@ -258,7 +258,7 @@ Module EntryPoint
         ' The main form is created and registered before the socket and XDS callbacks and before
         ' SetupComms, so callbacks raised during startup have a registered main form.
         _mainForm = New frmMain
-        TELTANORClass.RegisterMainForm(CType(_mainForm, Form))
+        TELTANORClass.RegisterMainForm(_mainForm)
         TELTANORGlobal.RegisterTerminator(_mainForm)
         TELTANORGlobal.RegisterSocketCallBack(_SCB)
         TELTANORGlobal.RegisterXDSCallBack(_XDSCB)
