@@ -813,13 +813,13 @@ Public Class AttachmentProcessing
                         'Only update progress bar every one percent drawing to the screen
                         m_IsViewFilesProcessing = True
 
-                        Dim z1 As Integer = 1
+                        Dim recordStart As Integer = 1
                         For z = 1 To intNum_Recs
                             If m_FirstReturn = True Then
                                 If z = intNum_Recs Then
-                                    Me.AddHeaderInformation(Mid$(strInfo, z1, intRec_Size).TrimEnd(" "c))
+                                    Me.AddHeaderInformation(Mid$(strInfo, recordStart, intRec_Size).TrimEnd(" "c))
                                 Else
-                                    Me.AddHeaderInformation(Mid$(strInfo, z1, intRec_Size))
+                                    Me.AddHeaderInformation(Mid$(strInfo, recordStart, intRec_Size))
                                 End If
                                 m_FirstReturn = False
                             Else
@@ -828,12 +828,12 @@ Public Class AttachmentProcessing
                            m_FileType = "XLS" Or
                            m_FileType = "XLSX" Then
                                     If z = intNum_Recs Then
-                                        AddFileString(Mid$(strInfo, z1, intRec_Size).TrimEnd(" "c))
+                                        AddFileString(Mid$(strInfo, recordStart, intRec_Size).TrimEnd(" "c))
                                     Else
-                                        AddFileString(Mid$(strInfo, z1, intRec_Size))
+                                        AddFileString(Mid$(strInfo, recordStart, intRec_Size))
                                     End If
                                 Else
-                                    AddFileString(Mid$(strInfo, z1, intRec_Size))
+                                    AddFileString(Mid$(strInfo, recordStart, intRec_Size))
                                 End If
                             End If
                             m_NumOfReturns = m_NumOfReturns + 1
@@ -842,7 +842,7 @@ Public Class AttachmentProcessing
                                 m_PrevPercent = PercentComplete(m_NumOfReturns)
                             End If
                             m_DBHadError = False
-                            z1 = z1 + intRec_Size
+                            recordStart = recordStart + intRec_Size
                         Next
                     Catch ex As Exception
                     End Try
@@ -925,13 +925,13 @@ Public Class AttachmentProcessing
                 Case "02" ' Data Start and Last
                     Try
                         m_IsViewFilesProcessing = True
-                        Dim z1 As Integer = 1
+                        Dim recordStart As Integer = 1
                         m_FileReceivedCount = intNum_Recs
                         For z = 1 To intNum_Recs
                             m_FileReceived = True
-                            AddAttachmentToDataset(Mid$(strInfo, z1, intRec_Size))
+                            AddAttachmentToDataset(Mid$(strInfo, recordStart, intRec_Size))
                             m_DBHadError = False
-                            z1 = z1 + intRec_Size
+                            recordStart = recordStart + intRec_Size
                         Next
                     Catch ex As Exception
                     End Try
