@@ -668,8 +668,7 @@ Public Class AttachmentProcessing
         'Define the command information and send the command
         m_mySocket = EntryPoint._MySocketProxy
         m_mySocket.TaskInfo = New TELTANORSystem.ConstantsAndStructures.TELTANORDataStructures.ServerTaskInfo("GLD", "GLPXCM", "GENERAL")
-        Dim z1 As New TELTANORSystem.ConstantsAndStructures.TELTANORDataStructures.ServerCommandInfo(m_mySocket.TaskInfo, "14", "04", "00", "N", stemp)
-        m_mySocket.CommandInfo = z1
+        m_mySocket.CommandInfo = New TELTANORSystem.ConstantsAndStructures.TELTANORDataStructures.ServerCommandInfo(m_mySocket.TaskInfo, "14", "04", "00", "N", stemp)
         m_mySocket.SendCommand(m_mySocket.TaskInfo, m_mySocket.CommandInfo)
 
         'Wait until we have gotten a reply from the server.
@@ -766,8 +765,7 @@ Public Class AttachmentProcessing
         'Define the command information and send the command
         m_mySocket = EntryPoint._MySocketProxy
         m_mySocket.TaskInfo = New TELTANORSystem.ConstantsAndStructures.TELTANORDataStructures.ServerTaskInfo("GLD", "GLPXCM", "GENERAL")
-        Dim z1 As New TELTANORSystem.ConstantsAndStructures.TELTANORDataStructures.ServerCommandInfo(m_mySocket.TaskInfo, "14", "02", "00", "N", stemp)
-        m_mySocket.CommandInfo = z1
+        m_mySocket.CommandInfo = New TELTANORSystem.ConstantsAndStructures.TELTANORDataStructures.ServerCommandInfo(m_mySocket.TaskInfo, "14", "02", "00", "N", stemp)
         m_mySocket.SendCommand(m_mySocket.TaskInfo, m_mySocket.CommandInfo)
 
         'Wait until we have gotten a reply from the server.
@@ -881,8 +879,7 @@ Public Class AttachmentProcessing
         'Define the command information and send the command
         m_mySocket = EntryPoint._MySocketProxy
         m_mySocket.TaskInfo = New TELTANORSystem.ConstantsAndStructures.TELTANORDataStructures.ServerTaskInfo("GLD", "GLPXCM", "GENERAL")
-        Dim z1 As New TELTANORSystem.ConstantsAndStructures.TELTANORDataStructures.ServerCommandInfo(m_mySocket.TaskInfo, "14", "01", "00", "N", stemp)
-        m_mySocket.CommandInfo = z1
+        m_mySocket.CommandInfo = New TELTANORSystem.ConstantsAndStructures.TELTANORDataStructures.ServerCommandInfo(m_mySocket.TaskInfo, "14", "01", "00", "N", stemp)
         m_mySocket.SendCommand(m_mySocket.TaskInfo, m_mySocket.CommandInfo)
 
         'Wait until we have gotten a reply from the server.
@@ -1028,8 +1025,7 @@ Public Class AttachmentProcessing
         'Define the command information and send the command
         m_mySocket = EntryPoint._MySocketProxy
         m_mySocket.TaskInfo = New TELTANORSystem.ConstantsAndStructures.TELTANORDataStructures.ServerTaskInfo("GLD", "GLPXCM", "GENERAL")
-        Dim z1 As New TELTANORSystem.ConstantsAndStructures.TELTANORDataStructures.ServerCommandInfo(m_mySocket.TaskInfo, "14", "03", "00", "N", stemp)
-        m_mySocket.CommandInfo = z1
+        m_mySocket.CommandInfo = New TELTANORSystem.ConstantsAndStructures.TELTANORDataStructures.ServerCommandInfo(m_mySocket.TaskInfo, "14", "03", "00", "N", stemp)
         m_mySocket.SendCommand(m_mySocket.TaskInfo, m_mySocket.CommandInfo)
 
         'Wait until we have gotten a reply from the server.
