@@ -155,8 +155,8 @@ Public Class MySocketCallBack
                     End Try
 
                     ' This holds the plural suffix for the status text.
-                    Dim i As String = "s"
-                    If _RecordsReceived = 1 Then i = ""
+                    Dim pluralSuffix As String = "s"
+                    If _RecordsReceived = 1 Then pluralSuffix = ""
 
                     _Records(_RecordsReceived - 1) = strInfo
 
@@ -164,7 +164,7 @@ Public Class MySocketCallBack
                     ' message.
                     If SuppressStatus Then Exit Sub
 
-                    _mainForm.DisplayStatus("Receiving " & _RecordsReceived.ToString & " record" & i & " ...")
+                    _mainForm.DisplayStatus("Receiving " & _RecordsReceived.ToString & " record" & pluralSuffix & " ...")
 
                 ' When the user stopped the search and completion was already raised from the "02"
                 ' branch, the flags are only cleared here, so it is not reported twice.
