@@ -1532,14 +1532,14 @@ Public NotInheritable Class UserSecurityManager
                     Else
                         For x As Integer = 0 To UBound(_validRanges)
                             ' Column 0 holds the low bound and column 1 the high bound, as Parse
-                            ' stores them, despite the local names here.
-                            Dim hiVal As String = _validRanges(x, 0)
-                            Dim lowVal As String = _validRanges(x, 1)
+                            ' stores them.
+                            Dim lowVal As String = _validRanges(x, 0)
+                            Dim hiVal As String = _validRanges(x, 1)
                             If _dataType = LocalUseDataType.Alpha Then
                                 ' Ordinary string comparison: the value passes when low <= value
                                 ' <= high, so A100 lies within A000 to A999.
-                                Dim lowcheck As Integer = String.Compare(hiVal, val)
-                                Dim hicheck As Integer = String.Compare(lowVal, val)
+                                Dim lowcheck As Integer = String.Compare(lowVal, val)
+                                Dim hicheck As Integer = String.Compare(hiVal, val)
                                 If lowcheck <= 0 AndAlso hicheck >= 0 Then
                                     Return True
                                 End If
@@ -1548,9 +1548,9 @@ Public NotInheritable Class UserSecurityManager
                                 Double.TryParse(val, numval)
                                 Dim numLow As Double = 0
                                 ' Bounds that do not parse count as 0.
-                                Double.TryParse(hiVal, numLow)
+                                Double.TryParse(lowVal, numLow)
                                 Dim numHi As Double = 0
-                                Double.TryParse(lowVal, numHi)
+                                Double.TryParse(hiVal, numHi)
                                 If numval >= numLow AndAlso numval <= numHi Then
                                     Return True
                                 End If
@@ -1559,9 +1559,9 @@ Public NotInheritable Class UserSecurityManager
                                 ' become the minimum date.
                                 Dim dateval As Date = CDate(val)
                                 Dim dateLow As Date
-                                Date.TryParse(hiVal, dateLow)
+                                Date.TryParse(lowVal, dateLow)
                                 Dim dateHi As Date
-                                Date.TryParse(lowVal, dateHi)
+                                Date.TryParse(hiVal, dateHi)
                                 If dateval >= dateLow AndAlso dateval <= dateHi Then
                                     Return True
                                 End If
