@@ -1026,8 +1026,8 @@ Public NotInheritable Class UserSecurityManager
                     ' E and Z take their flags from positions 23-24, so these two lines must stay
                     ' after the reads above. A record shorter than 26 characters throws before
                     ' this point, and E and Z then keep their defaults.
-                    PaymentActions(11).IsAllowed = _payActionEFlag
-                    PaymentActions(12).IsAllowed = _payActionZFlag
+                    PaymentActions(PaymentActionKeys.E).IsAllowed = _payActionEFlag
+                    PaymentActions(PaymentActionKeys.Z).IsAllowed = _payActionZFlag
                 Catch ex As Exception
 
                 End Try
