@@ -173,11 +173,9 @@ Partial Public NotInheritable Class GlobalServerCalls
                         Exit Sub
                     End If
 
-                    Dim Count As Integer = AccountRecord.SIZE
-
                     ' Records are split into AccountRecord.SIZE chunks, but only the first becomes
                     ' the result. Extra matches are ignored.
-                    Dim MyRecords() As String = SplitRecords(Recs, Count, False)
+                    Dim MyRecords() As String = SplitRecords(Recs, AccountRecord.SIZE, False)
                     _GetAccountRecordResult = New AccountRecord(MyRecords(0))
                 ' Status "04" ends the wait with no record. Any other status also falls through to
                 ' the Finally with the result still Nothing.
