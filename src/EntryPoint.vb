@@ -516,7 +516,6 @@ skipMFE:
                 For i = 0 To CInt(Math.Ceiling(A(n).Length / L)) - 1
                     c += 1
                     ReDim Preserve LR(c - 1)
-                    Dim Y As String = Mid(A(n), x, L)
                     LR(c - 1) = Mid(A(n), x, L)
                     x = x + L
                 Next
@@ -561,12 +560,10 @@ skipMFE:
     ''' empty string.
     ''' </summary>
     Private Function GetArrayOfQPColumnDictionaryKeys(ByVal pDicString As String) As String()
-        Dim retValue As String() = Nothing
         If pDicString Is Nothing Then
             Return Nothing
         Else
-            retValue = Split(pDicString, "|")
-            Return retValue
+            Return Split(pDicString, "|")
         End If
     End Function
 
