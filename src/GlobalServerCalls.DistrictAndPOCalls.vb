@@ -18,8 +18,8 @@ Partial Public NotInheritable Class GlobalServerCalls
     ''' </summary>
     Private Shared Sub ProcessCallForDistrictRecord(ByVal sender As Object, ByRef MH As TELTANORSocketProxy.MessageHeaderNET, _
                         ByVal strInfo As String, ByVal ServerReqStatus As TELTANORSocketProxy.ServerRequestStatus)
-        Dim CMDID_RECEIVE_VENDOR As String = "GLD.GLD.GENERAL.04.06"
-        If Trim(MH.strTask_App) & "." & Trim(MH.strTask_Module) & "." & Trim(MH.strTask_Task) & "." & MH.strCmd & "." & MH.strOption = CMDID_RECEIVE_VENDOR Then
+        Dim CMDID_RECEIVE As String = "GLD.GLD.GENERAL.04.06"
+        If Trim(MH.strTask_App) & "." & Trim(MH.strTask_Module) & "." & Trim(MH.strTask_Task) & "." & MH.strCmd & "." & MH.strOption = CMDID_RECEIVE Then
             If MH.strCmd = "04" And MH.strOption = "06" Then 'Our command to process
                 Try
                     RemoveHandler _SCB.NotifyReceiveComplete, AddressOf ProcessCallForDistrictRecord
@@ -63,24 +63,24 @@ Partial Public NotInheritable Class GlobalServerCalls
     ''' on a timeout.
     ''' </summary>
     Public Shared Function GetGLDSYSDistrictsDictionary(ByRef SearchSocket As TELTANORSocketProxy) As Dictionary(Of String, GlobalServerCalls.GLDSYSDistrict)
-        Dim APPLY_MODE_CMDID As String = "GlobalServerCalls.GetGLDSYSDistrictsDictionary GLD.WARR.GENERAL.10.05.00"
+        Dim CMDID_GET_DISTRICTS As String = "GlobalServerCalls.GetGLDSYSDistrictsDictionary GLD.WARR.GENERAL.10.05.00"
         If __ServerCallInProgress = True Then
             If DontWaitForServer OrElse _IsSearching OrElse _IsProcessing Then
                 Return Nothing
             Else
-                ServerCallInProgressLogger(APPLY_MODE_CMDID & " waiting for an in-progress server call to complete", False, True)
+                ServerCallInProgressLogger(CMDID_GET_DISTRICTS & " waiting for an in-progress server call to complete", False, True)
                 ' DoEvents keeps the UI thread pumping, so the call that owns
                 ' __ServerCallInProgress can get its reply and clear the flag.
                 Do While __ServerCallInProgress = True
                     Application.DoEvents()
                 Loop
-                ServerCallInProgressLogger(APPLY_MODE_CMDID & " is OK to continue", False, True)
+                ServerCallInProgressLogger(CMDID_GET_DISTRICTS & " is OK to continue", False, True)
             End If
         End If
         __ServerCallInProgress = True
 
-        ServerCallInProgressLogger(APPLY_MODE_CMDID, True, False)
-        Dim strErrMsg As String = ""
+        ServerCallInProgressLogger(CMDID_GET_DISTRICTS, True, False)
+        Dim strSendOutStr As String = ""
 
         _SCB.Caching = MySocketCallBack.CACHING_MODE.CACHE_RECORDS
         _SCB.ResetRecords()
@@ -96,7 +96,7 @@ Partial Public NotInheritable Class GlobalServerCalls
         _GetGLDSYSDistrictsDictionaryResult = New Dictionary(Of String, GLDSYSDistrict)
 
         Dim task_info As New ServerTaskInfo("GLD", "WARR", "GENERAL")
-        Dim command_info As New ServerCommandInfo(task_info, "10", "05", "00", "N", strErrMsg)
+        Dim command_info As New ServerCommandInfo(task_info, "10", "05", "00", "N", strSendOutStr)
 
         SearchSocket.SendCommand(task_info, command_info)
 
@@ -106,7 +106,7 @@ Partial Public NotInheritable Class GlobalServerCalls
         Loop
 
         __ServerCallInProgress = False
-        ServerCallInProgressLogger(APPLY_MODE_CMDID, False, False)
+        ServerCallInProgressLogger(CMDID_GET_DISTRICTS, False, False)
 
         Return _GetGLDSYSDistrictsDictionaryResult
     End Function
@@ -198,8 +198,8 @@ Partial Public NotInheritable Class GlobalServerCalls
 
     Protected Friend Shared Sub ProcessProgramOption(ByVal sender As Object, ByRef MH As TELTANORSocketProxy.MessageHeaderNET, _
                         ByVal strInfo As String, ByVal ServerReqStatus As TELTANORSocketProxy.ServerRequestStatus)
-        Dim CMDID_GET_PAYVEND_RECORD As String = "GLD.GLD.GENERAL.09.04"
-        If Trim(MH.strTask_App) & "." & Trim(MH.strTask_Module) & "." & Trim(MH.strTask_Task) & "." & MH.strCmd & "." & MH.strOption = CMDID_GET_PAYVEND_RECORD Then
+        Dim CMDID_RECEIVE As String = "GLD.GLD.GENERAL.09.04"
+        If Trim(MH.strTask_App) & "." & Trim(MH.strTask_Module) & "." & Trim(MH.strTask_Task) & "." & MH.strCmd & "." & MH.strOption = CMDID_RECEIVE Then
             Try
                 RemoveHandler _SCB.NotifyReceiveComplete, AddressOf ProcessProgramOption
                 _IsProcessing = True
