@@ -131,7 +131,6 @@ Partial Public NotInheritable Class GlobalServerCalls
                                 _IsProcessing = False
                                 Exit Sub
                             End If
-                            Dim theCount As Integer = strRecArray.Length
                             ' Records are cut into chunks of GLDSYSDistrict.SIZE before parsing.
                             Dim recordarray() As String = SplitRecords(strRecArray, GLDSYSDistrict.SIZE, False)
 
