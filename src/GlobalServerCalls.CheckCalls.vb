@@ -12,15 +12,15 @@ Partial Public NotInheritable Class GlobalServerCalls
     '----------------------------------------------------------------------------------------------------------
     Private Shared Sub ProcessGetSoftwareDate(ByVal sender As Object, ByRef MH As MessageHeaderNET, ByVal strInfo As String, ByVal ServerReqStatus As ServerRequestStatus)
 
-        Dim myStr As String
+        Dim requestName As String
 
-        myStr = "GLD.GLD.GENERAL.36.01"
+        requestName = "GLD.GLD.GENERAL.36.01"
 
         If Trim(MH.strTask_App) & "." &
            Trim(MH.strTask_Module) & "." &
            Trim(MH.strTask_Task) & "." &
            MH.strCmd & "." &
-           MH.strOption = myStr Then
+           MH.strOption = requestName Then
 
             If (MH.strCmd = "36" And MH.strOption = "01") Then
 
@@ -29,7 +29,7 @@ Partial Public NotInheritable Class GlobalServerCalls
                     RemoveHandler EntryPoint._SCB.NotifyReceiveComplete, AddressOf ProcessGetSoftwareDate
                     RemoveHandler EntryPoint._SCB.NotifyServerTimeout, AddressOf HandleTimeout
 
-                    Dim Response As String
+                    Dim fiscalYear As String
 
                     _IsProcessing = True
 
@@ -38,7 +38,7 @@ Partial Public NotInheritable Class GlobalServerCalls
 
                     ' The reply layout, using 1-based Mid positions, is: 1–2 fiscal year, 3–10
                     ' software date, 11–18 range start and 19–26 range end, each date as CCYYMMDD.
-                    Response = Mid(strInfo, 1, 2)
+                    fiscalYear = Mid(strInfo, 1, 2)
 
                     Dim curSoftwareDate As Date = getDateFromCCYYMMDDString(Mid(strInfo, 3, 8))
                     Dim curSoftwareDateFrom As Date = getDateFromCCYYMMDDString(Mid(strInfo, 11, 8))
@@ -50,12 +50,12 @@ Partial Public NotInheritable Class GlobalServerCalls
                         _getLoginSoftwareDateResult = curSoftwareDate
                         _getLoginSoftwareDateResultFrom = curSoftwareDateFrom
                         _getLoginSoftwareDateResultTo = curSoftwareDateTo
-                        _LoginFY = Response
+                        _LoginFY = fiscalYear
                     Else
                         _getSoftwareDateResult = curSoftwareDate
                         _getSoftwareDateResultFrom = curSoftwareDateFrom
                         _getSoftwareDateResultTo = curSoftwareDateTo
-                        _FY = Response
+                        _FY = fiscalYear
                     End If
 
                 Catch ex As Exception
@@ -143,9 +143,9 @@ Partial Public NotInheritable Class GlobalServerCalls
 
     Private Shared Sub ProcessCheckOdometer(ByVal sender As Object, ByRef MH As MessageHeaderNET, ByVal strInfo As String, ByVal ServerReqStatus As ServerRequestStatus)
 
-        Dim myStr As String
+        Dim requestName As String
 
-        myStr = "GLD.GLD.GENERAL.11.15"
+        requestName = "GLD.GLD.GENERAL.11.15"
 
         ' The header match covers app, module, task, command and first option only. Option2 ("00")
         ' is not compared.
@@ -153,7 +153,7 @@ Partial Public NotInheritable Class GlobalServerCalls
            Trim(MH.strTask_Module) & "." &
            Trim(MH.strTask_Task) & "." &
            MH.strCmd & "." &
-           MH.strOption = myStr Then
+           MH.strOption = requestName Then
 
             If (MH.strCmd = "11" And MH.strOption = "15") Then
 
@@ -249,15 +249,15 @@ Partial Public NotInheritable Class GlobalServerCalls
 
     Private Shared Sub ProcessCheckAutonumberAllowed(ByVal sender As Object, ByRef MH As MessageHeaderNET, ByVal strInfo As String, ByVal ServerReqStatus As ServerRequestStatus)
 
-        Dim myStr As String
+        Dim requestName As String
 
-        myStr = "GLD.GLD.GENERAL.09.04"
+        requestName = "GLD.GLD.GENERAL.09.04"
 
         If Trim(MH.strTask_App) & "." &
            Trim(MH.strTask_Module) & "." &
            Trim(MH.strTask_Task) & "." &
            MH.strCmd & "." &
-           MH.strOption = myStr Then
+           MH.strOption = requestName Then
 
             If (MH.strCmd = "09" And MH.strOption = "04") Then
 
@@ -389,15 +389,15 @@ Partial Public NotInheritable Class GlobalServerCalls
 
     Private Shared Sub ProcessPerformBudgetCheck(ByVal sender As Object, ByRef MH As MessageHeaderNET, ByVal strInfo As String, ByVal ServerReqStatus As ServerRequestStatus)
 
-        Dim myStr As String
+        Dim requestName As String
 
-        myStr = "GLD.GLD.GENERAL.32.03"
+        requestName = "GLD.GLD.GENERAL.32.03"
 
         If Trim(MH.strTask_App) & "." &
            Trim(MH.strTask_Module) & "." &
            Trim(MH.strTask_Task) & "." &
            MH.strCmd & "." &
-           MH.strOption = myStr Then
+           MH.strOption = requestName Then
 
             If (MH.strCmd = "32" And MH.strOption = "03") Then
 
@@ -431,15 +431,15 @@ Partial Public NotInheritable Class GlobalServerCalls
 
     Friend Shared Sub ProcessGetBalance(ByVal sender As Object, ByRef MH As MessageHeaderNET, ByVal strInfo As String, ByVal ServerReqStatus As ServerRequestStatus)
 
-        Dim myStr As String
+        Dim requestName As String
 
-        myStr = "GLD.AP.GENERAL.10.08"
+        requestName = "GLD.AP.GENERAL.10.08"
 
         If Trim(MH.strTask_App) & "." &
            Trim(MH.strTask_Module) & "." &
            Trim(MH.strTask_Task) & "." &
            MH.strCmd & "." &
-           MH.strOption = myStr Then
+           MH.strOption = requestName Then
 
             If (MH.strCmd = "10" And MH.strOption = "08") Then
 
@@ -502,7 +502,7 @@ Partial Public NotInheritable Class GlobalServerCalls
     '----------------------------------------------------------------------------------------------------------
     Public Shared Function CheckTNXDoesNotExist(ByRef SearchSocket As TELTANORProxy, ByVal TNXType As String, ByVal TNXNumber As String, ByRef InfoOut As String, Optional ByVal DiNo As String = "", Optional ByVal YrNo As String = "") As Boolean
 
-        Dim myStr As String
+        Dim RequestStr As String
         TNXType = TNXType.ToUpper
         ' This field has two roles. Until the reply arrives it holds the TNX type, so the reply
         ' handler knows which status indicator to update. The handler then overwrites it with the
@@ -574,7 +574,7 @@ Partial Public NotInheritable Class GlobalServerCalls
 
         ' With numeric inputs the request is 12 characters: district(2), year(2), type(2) and
         ' number(6). For example, "5", "24", "PV" and "42" give "0524PV000042".
-        myStr = DiNo & YrNo & TNXType & TNXNumber
+        RequestStr = DiNo & YrNo & TNXType & TNXNumber
 
         ' Only this call uses both flags. The caller waits on _IsSearching and then on
         ' _IsProcessing, and the reply handler clears both in its Finally block.
@@ -603,7 +603,7 @@ Partial Public NotInheritable Class GlobalServerCalls
                                                            Option1:="09",
                                                            Option2:="00",
                                                            WantsPaging:="N",
-                                                           Parameters:=myStr))
+                                                           Parameters:=RequestStr))
 
         While _IsSearching = True
             System.Windows.Forms.Application.DoEvents()
@@ -632,15 +632,15 @@ Partial Public NotInheritable Class GlobalServerCalls
     '----------------------------------------------------------------------------------------------------------
     Private Shared Sub ProcessCheckTNXDoesNotExist(ByVal sender As Object, ByRef MH As MessageHeaderNET, ByVal strInfo As String, ByVal ServerReqStatus As ServerRequestStatus)
 
-        Dim myStr As String
+        Dim requestName As String
 
-        myStr = "GLD.AP.GENERAL.10.09"
+        requestName = "GLD.AP.GENERAL.10.09"
 
         If Trim(MH.strTask_App) & "." & _
                    Trim(MH.strTask_Module) & "." & _
                    Trim(MH.strTask_Task) & "." & _
                    MH.strCmd & "." & _
-                   MH.strOption = myStr Then
+                   MH.strOption = requestName Then
 
             If (MH.strCmd = "10" And MH.strOption = "09") Then
 
@@ -742,7 +742,7 @@ Partial Public NotInheritable Class GlobalServerCalls
 
     Public Shared Function CallForDistrictRecord(ByVal Di As String, ByVal Yr As String) As TELTANORSystem.Databases.GLDSYS.DISTRICT
 
-        Dim myStr As String
+        Dim RequestStr As String
         Dim methodName = "GlobalServerCalls.CallForDistrictRecord GLD.GLD.GENERAL.04.06.00"
 
         If __ServerCallInProgress = True Then
@@ -776,7 +776,7 @@ Partial Public NotInheritable Class GlobalServerCalls
 
         ' The district is zero-padded to three characters, so "7" becomes "007", and
         ' GetFullYear(Yr) is appended.
-        myStr = Di.PadLeft(3, "0") & GetFullYear(Yr)
+        RequestStr = Di.PadLeft(3, "0") & GetFullYear(Yr)
 
         ' An empty record is created before sending. It is returned as it is unless the reply
         ' handler fills it.
@@ -791,7 +791,7 @@ Partial Public NotInheritable Class GlobalServerCalls
                                                                         Option1:="06",
                                                                         Option2:="00",
                                                                         WantsPaging:="N",
-                                                                        Parameters:=myStr))
+                                                                        Parameters:=RequestStr))
 
 
         While _IsProcessing = True
