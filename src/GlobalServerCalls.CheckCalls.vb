@@ -161,10 +161,7 @@ Partial Public NotInheritable Class GlobalServerCalls
 
                     RemoveHandler EntryPoint._SCB.NotifyReceiveComplete, AddressOf ProcessCheckOdometer
 
-                    Dim RtnStatus As String
-                    RtnStatus = MH.strStatus
-
-                    Select Case RtnStatus
+                    Select Case MH.strStatus
 
                         ' Status 03 means a counter is configured. Status 04 means it is not, and
                         ' the server's text is kept as the description.
@@ -448,12 +445,9 @@ Partial Public NotInheritable Class GlobalServerCalls
                     RemoveHandler EntryPoint._SCB.NotifyReceiveComplete, AddressOf ProcessGetBalance
                     RemoveHandler EntryPoint._SCB.NotifyServerTimeout, AddressOf HandleTimeout
 
-                    Dim RtnStatus As String
-
                     Dim Search() As String
 
-                    RtnStatus = MH.strStatus
-                    Select Case RtnStatus
+                    Select Case MH.strStatus
 
                         Case "03" 'Get Records
                             Try
@@ -689,10 +683,7 @@ Partial Public NotInheritable Class GlobalServerCalls
 
                     End If
 
-                    Dim RtnStatus As String
-                    RtnStatus = MH.strStatus
-
-                    Select Case RtnStatus
+                    Select Case MH.strStatus
 
                         Case "03" ' record does not exist yet, so ok
                             _CheckTNXDoesNotExistMsg = "does not exist"
