@@ -212,7 +212,7 @@ Partial Public NotInheritable Class GlobalServerCalls
                 Try
                     Dim dbFTAOPT As New TELTANORSystem.Databases.GLDSYS.PROGRAM_OPTION(Nothing)
                     dbFTAOPT = dbFTAOPT.FromString(SingleRecord, _MySocketProxy.ServerDataType)
-                    Dim TaxRate As String = dbFTAOPT.Data
+                    Dim OptionData As String = dbFTAOPT.Data
 
                     Dim TaxRateStr As String = Nothing
                     Try
@@ -220,7 +220,7 @@ Partial Public NotInheritable Class GlobalServerCalls
                         ' example, "071250" at offset 20 gives "07.1250", which is 7.125. If Data
                         ' is shorter than 26 characters, Substring throws and TaxRateStr stays
                         ' Nothing.
-                        TaxRateStr = TaxRate.Substring(20, 2) & "." & TaxRate.Substring(22, 4)
+                        TaxRateStr = OptionData.Substring(20, 2) & "." & OptionData.Substring(22, 4)
                     Catch Ex As Exception
 
                     End Try
