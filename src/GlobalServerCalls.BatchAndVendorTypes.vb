@@ -1078,22 +1078,22 @@ Partial Public NotInheritable Class GlobalServerCalls
         str = GetFixedLengthString(str, SIZE, " "c, True)
       End If
 
-      Dim bd As New VendorHoldMessageInfo()
+      Dim info As New VendorHoldMessageInfo()
 
 
       ' Offsets: district 0, year 2, security flags 4-34, 1099 data 35-52, default message 53-82,
       ' program option messages 83-382, object data 383-406. 383 + 24 = 407 = SIZE.
-      bd._district = str.Substring(0, 2)
-      bd._year = str.Substring(2, 2)
-      bd._securityFlags = str.Substring(4, 31)
-      bd._1099Stuff = str.Substring(35, 18)
-      bd._defaultMessage = str.Substring(53, 30)
+      info._district = str.Substring(0, 2)
+      info._year = str.Substring(2, 2)
+      info._securityFlags = str.Substring(4, 31)
+      info._1099Stuff = str.Substring(35, 18)
+      info._defaultMessage = str.Substring(53, 30)
       ' The 300-character block is split into 30-character pieces.
-      bd._progOptionMessages = SplitStringIntoFixedSizeStringArray(str.Substring(83, 300), 30)
+      info._progOptionMessages = SplitStringIntoFixedSizeStringArray(str.Substring(83, 300), 30)
 
-      bd._objectStuff = str.Substring(383, 24)
+      info._objectStuff = str.Substring(383, 24)
 
-      Return bd
+      Return info
     End Function
 
     Private _defaultMessage As String
@@ -1236,10 +1236,10 @@ Partial Public NotInheritable Class GlobalServerCalls
       ' 262 = 212 + 50, the first character after ParmData.
       retVal._auditDate = getDateFromCCYYMMDDString(theString.Substring(262, 8))
       retVal._auditID = theString.Substring(270, 4)
-      Dim dw As Integer
-      ' If the time is not numeric, TryParse leaves dw at 0, and 0 is what gets formatted.
-      Integer.TryParse(theString.Substring(274, 8), dw)
-      retVal._auditTime = HPTimetoStrMulti(dw, "HH:mm:ss")
+      Dim auditTimeValue As Integer
+      ' If the time is not numeric, TryParse leaves auditTimeValue at 0, and 0 is what gets formatted.
+      Integer.TryParse(theString.Substring(274, 8), auditTimeValue)
+      retVal._auditTime = HPTimetoStrMulti(auditTimeValue, "HH:mm:ss")
 
       Return retVal
     End Function
