@@ -627,7 +627,7 @@ Partial Public NotInheritable Class GlobalServerCalls
 
         Private _district As String
         Private _year As String
-        Private _unformattetAcctClassNumber As String
+        Private _unformattedAcctClassNumber As String
 
         ' The number of bytes of this structure once it is represented as
         ' a string in the buffer to be sent to/from the server.
@@ -640,7 +640,7 @@ Partial Public NotInheritable Class GlobalServerCalls
         Public Sub New(ByVal dist As String, ByVal year As String, ByVal unformattedAcctNumber As String)
             _district = dist
             _year = year
-            _unformattetAcctClassNumber = unformattedAcctNumber
+            _unformattedAcctClassNumber = unformattedAcctNumber
         End Sub
 
 #End Region
@@ -671,7 +671,7 @@ Partial Public NotInheritable Class GlobalServerCalls
 
         Public ReadOnly Property UnformattedAcctClassNumber() As String
             Get
-                Return _unformattetAcctClassNumber
+                Return _unformattedAcctClassNumber
             End Get
         End Property
 
