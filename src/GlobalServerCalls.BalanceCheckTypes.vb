@@ -334,15 +334,15 @@ Partial Public NotInheritable Class GlobalServerCalls
                 ' Blank or non-numeric text goes out as "+" followed by 15 zeros instead of
                 ' failing.
                 If IsNumeric(_Amount) Then
-                    Dim h As Decimal
-                    Decimal.TryParse(_Amount, h)
-                    If h >= 0 Then
+                    Dim amountValue As Decimal
+                    Decimal.TryParse(_Amount, amountValue)
+                    If amountValue >= 0 Then
                         ' Convert.ToInt32 rounds a Decimal to the nearest whole number, with ties
                         ' going to even. It throws OverflowException outside the Int32 range. So
                         ' Amount holds whole cents, which GetBudgetCheckMessage divides by 100.
-                        Amount = "+" & TELTANORNetBase.CoreRoutines.GetFixedLengthString(Convert.ToInt32(h), 15, "0", False)
+                        Amount = "+" & TELTANORNetBase.CoreRoutines.GetFixedLengthString(Convert.ToInt32(amountValue), 15, "0", False)
                     Else
-                        Amount = "-" & TELTANORNetBase.CoreRoutines.GetFixedLengthString(Convert.ToInt32(Math.Abs(h)), 15, "0", False)
+                        Amount = "-" & TELTANORNetBase.CoreRoutines.GetFixedLengthString(Convert.ToInt32(Math.Abs(amountValue)), 15, "0", False)
                     End If
                 Else
                     Amount = "+" & StrDup(15, "0")
@@ -728,26 +728,26 @@ Partial Public NotInheritable Class GlobalServerCalls
         ''' <remarks></remarks>
         Friend Sub GetBudgetCheckMessage(ByVal Districtin As TELTANORSystem.Databases.GLDSYS.DISTRICT, ByRef StatusMessage As String, ByRef IsWarning As Boolean, ByRef IsHardError As Boolean)
             Dim s As String = ""
-            Dim w As String = ""
+            Dim prefix As String = ""
             Dim lbl As String = ""
             Dim balStr As String = ""
             Dim overdraftStr As String = ""
             Dim remBalStr As String = ""
 
             Dim amt As Decimal = 0
-            Dim db As Decimal = 0
-            Dim od As Decimal = 0
+            Dim balance As Decimal = 0
+            Dim overdrawn As Decimal = 0
 
             ' Amount returns a sign plus 15 digits, and Decimal.TryParse accepts the leading sign.
             ' If any of these parses fails, its value stays 0.
             Decimal.TryParse(Me.Amount, amt)
-            Decimal.TryParse(Me.ResponseAccountBalance, db)
-            Decimal.TryParse(Me.ResponseOverdrawnAmount, od)
+            Decimal.TryParse(Me.ResponseAccountBalance, balance)
+            Decimal.TryParse(Me.ResponseOverdrawnAmount, overdrawn)
 
             ' All three amounts are in cents. For example, 12345 becomes $123.45.
             remBalStr = FormatNumericString(amt / 100, "$#,##0.00")
-            balStr = FormatNumericString(db / 100, "$#,##0.00")
-            overdraftStr = FormatNumericString(od / 100, "$#,##0.00")
+            balStr = FormatNumericString(balance / 100, "$#,##0.00")
+            overdraftStr = FormatNumericString(overdrawn / 100, "$#,##0.00")
 
             If (IsNumeric(Me.LineNo)) Then
                 lbl = "Line " & TELTANORNetBase.CoreRoutines.GetFixedLengthString(CInt(Me.LineNo) + 1, 4, "0", False) & ": "
@@ -815,13 +815,13 @@ Partial Public NotInheritable Class GlobalServerCalls
             ' Every branch above sets both flags. A hard error takes precedence over a warning in
             ' the prefix, and with neither flag set the message has no prefix.
             If (IsHardError) Then
-                w = "Error: "
+                prefix = "Error: "
             ElseIf (IsWarning) Then
-                w = "Warning: "
+                prefix = "Warning: "
             End If
 
-            If (s <> "" AndAlso w <> "") Then
-                s = w & s
+            If (s <> "" AndAlso prefix <> "") Then
+                s = prefix & s
             End If
 
             ' Removes a space that follows a dollar sign anywhere in the message.
