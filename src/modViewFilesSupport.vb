@@ -185,12 +185,12 @@ Module modViewFilesSupport
          End Select
 
          Dim strDescColumn As String = "Description"
-         Dim strSortColumn As String = " ASC"
+         Dim strSortDirection As String = " ASC"
          Dim strQSORTSTRING As String = "{0} {1}"
          Try
             ' Only DefaultView is sorted, while Rows keep insertion order. Descriptions start with
             ' the code, so the view reads PM, PO, POCO, RCT, REQ, WARR.
-            holdDT.DefaultView.Sort = String.Format(strQSORTSTRING, strDescColumn, strSortColumn)
+            holdDT.DefaultView.Sort = String.Format(strQSORTSTRING, strDescColumn, strSortDirection)
          Catch ex As Exception
          End Try
          BuildDataTableForDocType = holdDT
