@@ -15,8 +15,8 @@ Partial Public Class frmPOPaymentsX
     Public Function DeleteData() As Boolean Implements IDataForm.DeleteData
         ' Re-entry guard. A second delete started while one is still running returns False at
         ' once. The Finally block clears the flag on every exit, including the early Returns.
-        If dm Then Return False
-        dm = True
+        If _isDeleting Then Return False
+        _isDeleting = True
         Dim row As DataGridViewRow = Nothing
         Dim origBackcolor As Color = Color.Empty
         Dim priorModeOrig = Mode
@@ -224,7 +224,7 @@ Partial Public Class frmPOPaymentsX
             Me.DisplayStatus(ex.Message)
             Return False
         Finally
-            dm = False
+            _isDeleting = False
 
         End Try
 

@@ -591,15 +591,15 @@ Partial Public Class frmPOPaymentsX
                     End If
 
                     qgPOPayments.SetCellValue(e_POColumns.colPoaStatus, accountRowIndex, stat)
-                    Dim accountedFrm As frmPOInfo = Nothing
+                    Dim poInfoForm As frmPOInfo = Nothing
                     If CallingForm IsNot Nothing Then
                         ' The chosen status is mirrored to the current row of the calling
                         ' frmPOInfo, when there is one.
-                        accountedFrm = TryCast(CallingForm, frmPOInfo)
-                        If accountedFrm IsNot Nothing Then
-                            Dim accountRow As Integer = accountedFrm.qgPOPayments.GetCurrentRow()
+                        poInfoForm = TryCast(CallingForm, frmPOInfo)
+                        If poInfoForm IsNot Nothing Then
+                            Dim accountRow As Integer = poInfoForm.qgPOPayments.GetCurrentRow()
                             If accountRow >= 0 Then
-                                accountedFrm.qgPOPayments.SetCellValue(e_POColumns.colPoaStatus, accountRow, stat)
+                                poInfoForm.qgPOPayments.SetCellValue(e_POColumns.colPoaStatus, accountRow, stat)
                             End If
                         End If
                     End If
@@ -614,13 +614,13 @@ Partial Public Class frmPOPaymentsX
                             Try
                                 accountclassInfo.Status = colStatuses(index)
                                 qgPOPayments.SetCellValue(e_POColumns.colPoaStatus, accountRowIndex, colStatuses(index))
-                                Dim accountedFrm As frmPOInfo = Nothing
+                                Dim poInfoForm As frmPOInfo = Nothing
                                 If CallingForm IsNot Nothing Then
-                                    accountedFrm = TryCast(CallingForm, frmPOInfo)
-                                    If accountedFrm IsNot Nothing Then
-                                        Dim accountRow As Integer = accountedFrm.qgPOPayments.GetCurrentRow()
+                                    poInfoForm = TryCast(CallingForm, frmPOInfo)
+                                    If poInfoForm IsNot Nothing Then
+                                        Dim accountRow As Integer = poInfoForm.qgPOPayments.GetCurrentRow()
                                         If accountRow >= 0 Then
-                                            accountedFrm.qgPOPayments.SetCellValue(e_POColumns.colPoaStatus, accountRow, colStatuses(index))
+                                            poInfoForm.qgPOPayments.SetCellValue(e_POColumns.colPoaStatus, accountRow, colStatuses(index))
                                         End If
                                     End If
                                 End If

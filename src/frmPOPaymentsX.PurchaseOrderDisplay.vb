@@ -434,10 +434,10 @@ Partial Public Class frmPOPaymentsX
                     ' Keeps the selected line on frmPOInfo in step with this grid.
                     My.Forms.frmPOInfo.SelectPaymentLine(CurrAccountLineNumber)
                     Dim AI As PurchaseOrderInfo.AccountClassInfo = CType(grid.Rows(currentRowIndex).Tag, PurchaseOrderInfo.AccountClassInfo)
-                    Dim AAA As String = AI.AcctNumber
-                    qacAccount.Text = AAA
-                    AAA = qacAccount.ClipText
-                    CurrAccountRecord = GlobalServerCalls.GetAccountRecord(EntryPoint._MySocketProxy, New GlobalServerCalls.GetAccountRecordParms(UserDiNo, CurrFY, AAA))
+                    Dim accountClass As String = AI.AcctNumber
+                    qacAccount.Text = accountClass
+                    accountClass = qacAccount.ClipText
+                    CurrAccountRecord = GlobalServerCalls.GetAccountRecord(EntryPoint._MySocketProxy, New GlobalServerCalls.GetAccountRecordParms(UserDiNo, CurrFY, accountClass))
                 End If
 
             Catch ex As Exception

@@ -210,7 +210,7 @@ Partial Public Class frmPOPaymentsX
     ''' <summary>
     ''' Re-entry guard of DeleteData.
     ''' </summary>
-    Private dm As Boolean
+    Private _isDeleting As Boolean
 
     Private Const STR_CHANGE As String = "Change PO Payment [Ctrl+F9]"
 
