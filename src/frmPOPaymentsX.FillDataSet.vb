@@ -126,7 +126,7 @@ Partial Public Class frmPOPaymentsX
 
                         'these two values denote the beginning and end of the last record on the screen for the current pay proc 
                         If idxToChange >= CurrPOPaymentRecords.POPayments.Length Then Exit Try
-                        tmpqssBasePayment = CurrPOPaymentRecords.POPayments(CInt(idxToChange))
+                        tmpqssBasePayment = CurrPOPaymentRecords.POPayments(idxToChange)
                         If tmpqssBasePayment.Value.Tag IsNot Nothing Then
                             rowTag = ""
                             rowTag = TryCast(tmpqssBasePayment.Value.Tag, String)
@@ -142,7 +142,7 @@ Partial Public Class frmPOPaymentsX
                     ElseIf AddOne > 0 Then
                         ' For appends, the last payment decides: "A" adds rows in place, any other
                         ' tag clears the table.
-                        tmpqssBasePayment = CurrPOPaymentRecords.POPayments(CInt(CurrPOPaymentRecords.POPayments.Length - 1))
+                        tmpqssBasePayment = CurrPOPaymentRecords.POPayments(CurrPOPaymentRecords.POPayments.Length - 1)
                         If tmpqssBasePayment.Value.Tag IsNot Nothing Then
                             rowTag = ""
                             rowTag = TryCast(tmpqssBasePayment.Value.Tag, String)

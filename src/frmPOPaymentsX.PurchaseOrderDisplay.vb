@@ -178,7 +178,7 @@ Partial Public Class frmPOPaymentsX
                                                 CurrAccountLineNumber, CurrPOPaymentRecords, CurrPOPaymentRecord,
                                                 CurrVendorRecord, CurrVendorAddtlAddresses, CurrAccountRecord,
                                                 CurrBalance, resetAmountsInChangeMode,
-                                                CurrDefaultDiscountPct, CType(tsmAllowChangeToPaymentLinesPriorToTheLastLine.CheckState = CheckState.Checked, Boolean), budgetAmount, isLastPaymentLine, isPaymentLinePriorToCFX)
+                                                CurrDefaultDiscountPct, tsmAllowChangeToPaymentLinesPriorToTheLastLine.CheckState = CheckState.Checked, budgetAmount, isLastPaymentLine, isPaymentLinePriorToCFX)
                 ElseIf Mode = TELTANOREnumerations.DATA_FORM_MODE.TRANSACTION_MODE_CHANGE Then
                     _frmChangePOPaymentsX =
                         New frmChangePOPaymentX(CurrTransactionLineIdx,
@@ -186,7 +186,7 @@ Partial Public Class frmPOPaymentsX
                                                 CurrAccountLineNumber, CurrPOPaymentRecords, CurrPOPaymentRecord,
                                                 CurrVendorRecord, CurrVendorAddtlAddresses, CurrAccountRecord,
                                                 CurrBalanceAtChangePoint, resetAmountsInChangeMode,
-                                                CurrDefaultDiscountPct, CType(tsmAllowChangeToPaymentLinesPriorToTheLastLine.CheckState = CheckState.Checked, Boolean), budgetAmount, isLastPaymentLine, isPaymentLinePriorToCFX)
+                                                CurrDefaultDiscountPct, tsmAllowChangeToPaymentLinesPriorToTheLastLine.CheckState = CheckState.Checked, budgetAmount, isLastPaymentLine, isPaymentLinePriorToCFX)
                 Else
                     _frmChangePOPaymentsX =
                        New frmChangePOPaymentX(CurrTransactionLineIdx,
