@@ -34,16 +34,16 @@ Partial Public Class frmPOPaymentsX
             If _UsePOPaymentsDataset Then
                 ' Cell 25 holds the key used to look up the payment record. An empty cell means no
                 ' payment line is selected.
-                If (row.Cells(25).Value Is Nothing) OrElse (row.Cells(25).Value Is DBNull.Value) Then
+                If (row.Cells(Paycols.colRecnum).Value Is Nothing) OrElse (row.Cells(Paycols.colRecnum).Value Is DBNull.Value) Then
                     Me.DisplayStatus("Please select a payment line to delete")
                     Return False
                 End If
-                Dim rowKeyFlag As String = row.Cells(25).Value.ToString
+                Dim rowKeyFlag As String = row.Cells(Paycols.colRecnum).Value.ToString
                 Dim rowTransOrPayIdx As Integer = -1
                 ' A missing or non-numeric index in cell 26 is stored as -1.
-                If (row.Cells(26).Value Is Nothing) OrElse (row.Cells(26).Value Is DBNull.Value) Then
+                If (row.Cells(Paycols.colPaymentIndex).Value Is Nothing) OrElse (row.Cells(Paycols.colPaymentIndex).Value Is DBNull.Value) Then
                     rowTransOrPayIdx = -1
-                ElseIf Not (Integer.TryParse(row.Cells(26).Value.ToString, rowTransOrPayIdx)) Then
+                ElseIf Not (Integer.TryParse(row.Cells(Paycols.colPaymentIndex).Value.ToString, rowTransOrPayIdx)) Then
                     rowTransOrPayIdx = -1
                 End If
                 Dim bogusIndexInPORecs As Integer

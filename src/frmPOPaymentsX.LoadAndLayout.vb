@@ -65,7 +65,7 @@ Partial Public Class frmPOPaymentsX
         If UserSecurityManager.USERSEC_APYSEPCK.POSepCheckVisible = False Then
             ' Column 20 is also hidden by position, only when separate checks are not visible to
             ' the user.
-            qgPOPaymentDetail.Columns.Item(20).Visible = False
+            qgPOPaymentDetail.Columns.Item(Paycols.SepCheck).Visible = False
         End If
         WindowMenu_Add(Me, "PO Payment", False)
 

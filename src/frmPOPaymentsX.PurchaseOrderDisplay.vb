@@ -387,14 +387,14 @@ Partial Public Class frmPOPaymentsX
                     ' Balances are keyed by the line number padded to four digits, for example
                     ' "7" becomes "0007". Column 5 holds the line number and column 4 receives
                     ' the balance.
-                    Dim line As String = "colLineNumber = " & qgPOPayments.Item(5, i).Value.ToString.PadLeft(4, "0"c)
+                    Dim line As String = "colLineNumber = " & qgPOPayments.Item(AcctCols.LineNo, i).Value.ToString.PadLeft(4, "0"c)
                     CurrPurchaseOrderRecord.POPaymentBalance.Select(line)
                     Dim BalRow As DataRow
                     ' Rows.Find matches on the table's primary key. When no row is found, or a
                     ' placeholder row has no line number, the exception is swallowed and the
                     ' balance cell stays as it was.
-                    BalRow = CurrPurchaseOrderRecord.POPaymentBalance.Rows.Find(qgPOPayments.Item(5, i).Value.ToString.PadLeft(4, "0"c))
-                    qgPOPayments.Item(4, i).Value = BalRow.Item("colBalance").ToString
+                    BalRow = CurrPurchaseOrderRecord.POPaymentBalance.Rows.Find(qgPOPayments.Item(AcctCols.LineNo, i).Value.ToString.PadLeft(4, "0"c))
+                    qgPOPayments.Item(AcctCols.Balance, i).Value = BalRow.Item("colBalance").ToString
                 Catch ex As Exception
                 End Try
             Next

@@ -201,12 +201,12 @@ Partial Public Class frmPOPaymentsX
                 Try
                     ' Column 5 holds the line number and column 4 the balance. The line is padded
                     ' to four digits to match the balance table's keys, so 12 becomes "0012".
-                    Dim paymentbalancerowfilter As String = "colLineNumber = " & qgPOPayments.Item(5, I).Value.ToString.PadLeft(4, "0"c)
+                    Dim paymentbalancerowfilter As String = "colLineNumber = " & qgPOPayments.Item(AcctCols.LineNo, I).Value.ToString.PadLeft(4, "0"c)
                     Me.CurrPurchaseOrderRecord.POPaymentBalance.Select(paymentbalancerowfilter)
-                    Dim paymentbalancerow As DataRow = CurrPurchaseOrderRecord.POPaymentBalance.Rows.Find(qgPOPayments.Item(5, I).Value.ToString.PadLeft(4, "0"c))
+                    Dim paymentbalancerow As DataRow = CurrPurchaseOrderRecord.POPaymentBalance.Rows.Find(qgPOPayments.Item(AcctCols.LineNo, I).Value.ToString.PadLeft(4, "0"c))
                     ' If Find returns no row, the exception is caught for that row only; its
                     ' balance cell keeps its old value and the loop goes on.
-                    qgPOPayments.Item(4, I).Value = paymentbalancerow.Item("colBalance").ToString
+                    qgPOPayments.Item(AcctCols.Balance, I).Value = paymentbalancerow.Item("colBalance").ToString
                 Catch ex As Exception
 
                 End Try
