@@ -247,8 +247,8 @@ HandleREQ:
     ''' </summary>
     Private Sub QuickViewRecordsChangedPO(ByVal booHasAttach As Boolean)
 
-        Dim PoHanlde As String = "N"
-        If booHasAttach = True Then PoHanlde = "Y"
+        Dim yn As String = "N"
+        If booHasAttach = True Then yn = "Y"
 
 
         Dim parts() As String = Split(lnkAttachments.Text, ",")
@@ -261,9 +261,9 @@ HandleREQ:
                 If booHasAttach = True Then
                     ' The count comes from the PO viewer, which must already exist. That holds
                     ' because only that viewer raises this event.
-                    parts(i) = pre & PoHanlde & " (" & CStr(_VFQ_PO.FileReceivedCount) & ")"
+                    parts(i) = pre & yn & " (" & CStr(_VFQ_PO.FileReceivedCount) & ")"
                 Else
-                    parts(i) = pre & PoHanlde
+                    parts(i) = pre & yn
                 End If
                 Exit For
             End If
@@ -275,8 +275,8 @@ HandleREQ:
 
     Private Sub QuickViewRecordsChangedPM(ByVal booHasAttach As Boolean)
 
-        Dim PoHanlde As String = "N"
-        If booHasAttach = True Then PoHanlde = "Y"
+        Dim yn As String = "N"
+        If booHasAttach = True Then yn = "Y"
 
 
         Dim parts() As String = Split(lnkAttachments.Text, ",")
@@ -285,9 +285,9 @@ HandleREQ:
                 ' The same layout as the PO segment: "PM: N" gives pre "PM: ".
                 Dim pre As String = parts(i).Substring(0, InStr(parts(i), "PM:") + 3)
                 If booHasAttach = True Then
-                    parts(i) = pre & PoHanlde & " (" & CStr(_VFQ_PM.FileReceivedCount) & ")"
+                    parts(i) = pre & yn & " (" & CStr(_VFQ_PM.FileReceivedCount) & ")"
                 Else
-                    parts(i) = pre & PoHanlde
+                    parts(i) = pre & yn
                 End If
                 Exit For
             End If
@@ -299,8 +299,8 @@ HandleREQ:
 
     Private Sub QuickViewRecordsChangedREQ(ByVal booHasAttach As Boolean)
 
-        Dim PoHanlde As String = "N"
-        If booHasAttach = True Then PoHanlde = "Y"
+        Dim yn As String = "N"
+        If booHasAttach = True Then yn = "Y"
 
 
         Dim parts() As String = Split(lnkAttachments.Text, ",")
@@ -309,9 +309,9 @@ HandleREQ:
                 ' "REQ:" is one character longer, hence +4. For "REQ: N", pre is "REQ: ".
                 Dim pre As String = parts(i).Substring(0, InStr(parts(i), "REQ:") + 4)
                 If booHasAttach = True Then
-                    parts(i) = pre & PoHanlde & " (" & CStr(_VFQ_REQ.FileReceivedCount) & ")"
+                    parts(i) = pre & yn & " (" & CStr(_VFQ_REQ.FileReceivedCount) & ")"
                 Else
-                    parts(i) = pre & PoHanlde
+                    parts(i) = pre & yn
                 End If
                 Exit For
             End If

@@ -134,19 +134,19 @@ Partial Public Class frmPOPaymentsInvoice
         ' Payment records go to the server two per command, so five records take Ceiling(5 / 2) =
         ' 3 sends of 2, 2 and 1.
         _intLoopCounter = CInt(Math.Ceiling(_POPRecords.Length / 2))
-        Dim myVar As Integer
-        myVar = 0
+        Dim recordIndex As Integer
+        recordIndex = 0
 
         For x As Integer = 0 To _intLoopCounter - 1 Step 1
-            VendorNumber = _POPRecords(myVar).AsString(EntryPoint._MySocketProxy.ServerDataType)
-            myVar += 1
-            ' The second record is appended only when index myVar exists, so an odd count ends
+            VendorNumber = _POPRecords(recordIndex).AsString(EntryPoint._MySocketProxy.ServerDataType)
+            recordIndex += 1
+            ' The second record is appended only when index recordIndex exists, so an odd count ends
             ' with a single-record send.
-            If myVar + 1 <= _POPRecords.Length Then
+            If recordIndex + 1 <= _POPRecords.Length Then
                 'build the second record
-                VendorNumber &= _POPRecords(myVar).AsString(EntryPoint._MySocketProxy.
+                VendorNumber &= _POPRecords(recordIndex).AsString(EntryPoint._MySocketProxy.
                                     ServerDataType)
-                myVar += 1
+                recordIndex += 1
             End If
             EntryPoint._SCB.Caching = MySocketCallBack.CACHING_MODE.CACHE_RECORDS
             EntryPoint._SCB.ResetRecords()
@@ -160,9 +160,9 @@ Partial Public Class frmPOPaymentsInvoice
             Dim infoCommand As New TELTANORSystem.ConstantsAndStructures.TELTANORDataStructures.ServerCommandInfo(infoServerTaskInfoA, VendorName,
                                                                                           InvoiceNumber, Filler, "N",
                                                                                           VendorNumber)
-            ' myVar is even only after a pair was sent; with five records the sends are flagged
+            ' recordIndex is even only after a pair was sent; with five records the sends are flagged
             ' "2", "2" and then "1".
-            infoCommand.NumberOfRecords = IIf(myVar Mod 2 = 0, 2, 1).ToString
+            infoCommand.NumberOfRecords = IIf(recordIndex Mod 2 = 0, 2, 1).ToString
             With EntryPoint._MySocketProxy
                 .CommandInfo = infoCommand
                 .SendCommand(infoServerTaskInfoA, .CommandInfo)
@@ -222,10 +222,10 @@ Partial Public Class frmPOPaymentsInvoice
 
                         Dim m As String = ""
                         Dim RestCallSendReceiveVendor As TELTANORNetRestClients.WebApiSyncCalls(Of TELTANORNetRestClients.DTO.Finance.AccountsPayable.APAuditDto) = New TELTANORNetRestClients.WebApiSyncCalls(Of TELTANORNetRestClients.DTO.Finance.AccountsPayable.APAuditDto)
-                        Dim brr As TELTANORNetRestClients.DTO.Finance.AccountsPayable.APAuditDto = Nothing
+                        Dim auditResult As TELTANORNetRestClients.DTO.Finance.AccountsPayable.APAuditDto = Nothing
 
-                        If RestCallSendReceiveVendor.UpDateSingleRecord("/accountspayable/APAuditEvaluate", brr, m, ae) Then
-                            If brr.Qualified = True Then
+                        If RestCallSendReceiveVendor.UpDateSingleRecord("/accountspayable/APAuditEvaluate", auditResult, m, ae) Then
+                            If auditResult.Qualified = True Then
                                 DisplayStatus("Apy Audit required.")
                                 MsgBox("Item flagged for audit.", MsgBoxStyle.Information, "APY Audit")
                                 ' Each response sets the label, so its final state follows the
@@ -235,7 +235,7 @@ Partial Public Class frmPOPaymentsInvoice
                                 lblAudit.Visible = False
                             End If
                         Else
-                            ' When the call fails, m holds the message and brr is not read.
+                            ' When the call fails, m holds the message and auditResult is not read.
                             DisplayStatus(m)
                         End If
 
