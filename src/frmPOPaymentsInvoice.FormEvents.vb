@@ -272,10 +272,10 @@ Partial Public Class frmPOPaymentsInvoice
                 ' Math.Round uses banker's rounding by default. For example, 1,250.00 at 2% gives
                 ' 25.00 and a net of 1,225.00. But 12.50 at 1% is 0.125, which rounds to 0.12, not
                 ' 0.13.
-                Dim DiscAmount As Decimal = Math.Round(CDec(PaymentAmount * (DiscountPercentage / 100)), 2)
+                Dim DiscAmount As Decimal = Math.Round(PaymentAmount * (DiscountPercentage / 100), 2)
                 qlDiscountAmount.Text = FormatNumericString(DiscAmount, "$#,##0.00")
 
-                qlNetAmount.Text = FormatNumericString(CDec(PaymentAmount - DiscAmount), "$#,##0.00")
+                qlNetAmount.Text = FormatNumericString(PaymentAmount - DiscAmount, "$#,##0.00")
                 End If
             Else
                 'set disc amount to 0, net = payment amount
