@@ -376,9 +376,9 @@ Public Class frmPOPayments
 
    Private Sub lnkAttachments_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lnkAttachments.LinkClicked
       Try
-         Dim arMileBuilder As New frmViewFilesQuick
-         arMileBuilder.GetAttachmentData(1, qtbPONumber.Text, UserDiNo, UserYear)
-         arMileBuilder.Show()
+         Dim viewFilesForm As New frmViewFilesQuick
+         viewFilesForm.GetAttachmentData(1, qtbPONumber.Text, UserDiNo, UserYear)
+         viewFilesForm.Show()
       Catch ex As Exception
 
       End Try
