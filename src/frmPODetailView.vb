@@ -704,13 +704,13 @@ Public Class frmPODetailView
 
         End If
 
-        Dim gridCTYPE As System.Type = qgPOPaymentDetail.Columns(e.Column.Index).[GetType]()
+        Dim columnType As System.Type = qgPOPaymentDetail.Columns(e.Column.Index).[GetType]()
         'If the line types are equal, sort on the clicked column.
         If (e.SortResult = 0) Then
             ' Rows marked "T" are never compared by the clicked column, so their empty cells are
             ' never parsed.
             If qgPOPaymentDetail.Item("colLineType", e.RowIndex1).Value.ToString <> "T" Then
-                If gridCTYPE Is GetType(TELTANORDateTimePicker2Column) Then
+                If columnType Is GetType(TELTANORDateTimePicker2Column) Then
                     ' Date cells are compared with CDate on their text. Each payment row therefore
                     ' holds a formatted date or ZERO_DATE, never an empty string.
                     e.SortResult = Date.Compare(CDate(qgPOPaymentDetail.Item(e.Column.Index, e.RowIndex1).Value.ToString), _
