@@ -276,7 +276,7 @@ Public Class dlgPOLookup
 
         End Try
 
-        Dim EmpList As String = TELTANORClass.UserDiNo
+        Dim districtNo As String = TELTANORClass.UserDiNo
         Dim FY As String = TELTANORClass.UserYear
         ' FY is passed ByRef and is overwritten with the highlighted row's fiscal year. It keeps
         ' the user's year only when no row is current, and in that case TNXNO is "".
@@ -284,10 +284,10 @@ Public Class dlgPOLookup
 
         Dim result As String() = Nothing
         'Run the DA program to get the data
-        result = _POData.PurchaseOrder(EntryPoint._MySocketProxy, EmpList, FY, TNXNO, "")
+        result = _POData.PurchaseOrder(EntryPoint._MySocketProxy, districtNo, FY, TNXNO, "")
         If result Is Nothing Then
             ' The "Y" call runs only when the first call returns Nothing.
-            result = _POData.PurchaseOrder(EntryPoint._MySocketProxy, EmpList, FY, TNXNO, "Y")
+            result = _POData.PurchaseOrder(EntryPoint._MySocketProxy, districtNo, FY, TNXNO, "Y")
         End If
         'Pick up errors if they exist.
         If result IsNot Nothing Then
