@@ -288,14 +288,14 @@ Public Class POManager
     ''' Nothing by a blank input show as "Line: 0    (0)".
     ''' </summary>
     Overrides Function ToString() As String
-      Dim Err As New StringBuilder
+      Dim errorText As New StringBuilder
 
-      Err.Append("Line: ")
-      Err.Append($"{Val(Trim(_lineNumber)):0}" & " ")
-      Err.Append(Trim(ShrinkMessage(_errorMessage)))
-      Err.Append("   (" & $"{Val(Trim(_errorNumber)):0}" & ")")
+      errorText.Append("Line: ")
+      errorText.Append($"{Val(Trim(_lineNumber)):0}" & " ")
+      errorText.Append(Trim(ShrinkMessage(_errorMessage)))
+      errorText.Append("   (" & $"{Val(Trim(_errorNumber)):0}" & ")")
 
-      Return Err.ToString
+      Return errorText.ToString
     End Function
 
     ''' <summary>
