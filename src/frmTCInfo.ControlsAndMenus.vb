@@ -239,14 +239,14 @@ Partial Public Class frmTCInfo
     ''' </summary>
     Private Sub PopulateWarrantNumbers()
         Dim req As New GetWarrantsRequestBuffer(UserDiNo, UserYear, "TC", _TCData._PVHeaderData.PVHeader.AphdNo)
-        Dim wars As Dictionary(Of String, WarrantInfo) = GetWarrants(_MySocketProxy, req)
+        Dim warrants As Dictionary(Of String, WarrantInfo) = GetWarrants(_MySocketProxy, req)
         With qcbWarrantNo
             .Clear()
             ' The extra info is reset before loading, so no earlier warrant's details remain when
             ' nothing comes back.
             DisplayExtraInfo("not supplied", qcbWarrantNo.Text, "not supplied", "not supplied")
-            If wars IsNot Nothing AndAlso wars.Count > 0 Then
-                For Each kvp As KeyValuePair(Of String, WarrantInfo) In wars
+            If warrants IsNot Nothing AndAlso warrants.Count > 0 Then
+                For Each kvp As KeyValuePair(Of String, WarrantInfo) In warrants
                     Dim key As String = kvp.Key
                     Dim value As String = kvp.Value.ToString()
 

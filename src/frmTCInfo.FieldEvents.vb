@@ -247,7 +247,7 @@ Partial Public Class frmTCInfo
     End Sub
 
     Private Function GetUnformattedAcctClass(ByVal rowIndex As Integer) As String
-        Dim bu As String = ""
+        Dim clipText As String = ""
         Dim acctNo As String = ""
         Dim result As String = ""
 
@@ -260,7 +260,7 @@ Partial Public Class frmTCInfo
             If acctCell Is Nothing Then Exit Try
             If acctCell.IsPseudoMode Then Exit Try
 
-            bu = ""
+            clipText = ""
             acctNo = ""
             If Me.qgTC.GetCellValue(1, rowIndex) Is DBNull.Value Then Exit Try
 
@@ -268,10 +268,10 @@ Partial Public Class frmTCInfo
             If acctNo = "" Then Exit Try
 
             qacAccount.Text = acctNo
-            bu = qacAccount.ClipText()
-            If BlankStringValue(bu) Then Exit Try
+            clipText = qacAccount.ClipText()
+            If BlankStringValue(clipText) Then Exit Try
 
-            result = bu
+            result = clipText
 
         Catch ex As Exception
 

@@ -58,8 +58,8 @@ Partial Public Class frmTCInfo
         End If
 
         ' The open batch list is fetched only on first use, and later selections reuse it.
-        If ef Is Nothing Then
-            ef = GlobalServerCalls.GetOpenBatches(EntryPoint._MySocketProxy, New GlobalServerCalls.GetOpenBatchesParms(UserDiNo, UserYear))
+        If _OpenBatches Is Nothing Then
+            _OpenBatches = GlobalServerCalls.GetOpenBatches(EntryPoint._MySocketProxy, New GlobalServerCalls.GetOpenBatchesParms(UserDiNo, UserYear))
         End If
         'Enable the payment due date column if this is an X batch
         qdpPaymentDue.Enabled = False
@@ -78,7 +78,7 @@ Partial Public Class frmTCInfo
                     MyBatch = GetFixedLengthString(MyBatch, 4, "0"c, False)
 
                     'Check for a revolving batch
-                    For Each b As GlobalServerCalls.BatchMetaData In ef
+                    For Each b As GlobalServerCalls.BatchMetaData In _OpenBatches
                     Dim BN As String = GetFixedLengthString(b.BatchNumber, 4, "0"c, False)
                     If MyBatch = BN Then
                         Dim s As String = BN & " - " & Trim(b.Description)

@@ -258,7 +258,7 @@ Partial Public Class frmTCInfo
         End If
 
         Const ACCTCLASS As Integer = 1
-        Const ACCOUNT As Integer = 2
+        Const PAYMENT As Integer = 2
         Const BUDGETLEFT As Integer = 8
 
         Dim strMethod As String = "frmTCInfo.qgTC_CellValidated[" & e.ColumnIndex.ToString & ", " & e.RowIndex.ToString & "]"
@@ -386,15 +386,15 @@ Partial Public Class frmTCInfo
 
                             PopulateAccountClassCombo(qacAccount, accClass, False)
 
-                            Dim PrrgrowVal As Double
+                            Dim netPayment As Double
                             ' A null or non-numeric net payment counts as 0.
                             If Not qgTC.GetCellValue(7, e.RowIndex) Is DBNull.Value AndAlso IsNumeric(qgTC.GetCellValue(7, e.RowIndex).ToString) Then
-                                PrrgrowVal = CDbl(qgTC.GetCellValue(7, e.RowIndex))
+                                netPayment = CDbl(qgTC.GetCellValue(7, e.RowIndex))
                             Else
-                                PrrgrowVal = 0
+                                netPayment = 0
                             End If
 
-                            qgTC.SetCellValue(BUDGETLEFT, e.RowIndex, "$" & String.Format("{0:#,###.00}", dblCurBal - PrrgrowVal))
+                            qgTC.SetCellValue(BUDGETLEFT, e.RowIndex, "$" & String.Format("{0:#,###.00}", dblCurBal - netPayment))
                         End If
                     Catch ex As Exception
                         DisplayStatus("An error occurred validating account class: " + ex.Message)
@@ -406,7 +406,7 @@ L3:
                         DisplayStatus("")
                     End If
 
-                Case ACCOUNT
+                Case PAYMENT
                     Dim accClass As String = GetUnformattedAcctClass(e.RowIndex)
 
                     ' Payment is copied into net payment whenever the two differ as text.
@@ -421,13 +421,13 @@ L3:
                         qgTC.SetCellValue(BUDGETLEFT, e.RowIndex, "")
                     Else
                         Dim LineBudgetVal As Double = _ValidAcctBals(accClass)
-                        Dim PrrgrowVal As Double
+                        Dim netPayment As Double
                         If Not qgTC.GetCellValue(7, e.RowIndex).Equals(DBNull.Value) Then
-                            PrrgrowVal = CDbl(qgTC.GetCellValue(7, e.RowIndex))
+                            netPayment = CDbl(qgTC.GetCellValue(7, e.RowIndex))
                         Else
-                            PrrgrowVal = 0
+                            netPayment = 0
                         End If
-                        qgTC.SetCellValue(BUDGETLEFT, e.RowIndex, "$" & String.Format("{0:#,###.00}", LineBudgetVal - PrrgrowVal))
+                        qgTC.SetCellValue(BUDGETLEFT, e.RowIndex, "$" & String.Format("{0:#,###.00}", LineBudgetVal - netPayment))
                     End If
             End Select
 

@@ -338,10 +338,10 @@ Partial Public Class frmTCInfo
         Dim i As Integer
         Dim g As TELTANORGridNET
 
-        Dim ht As Dictionary(Of Integer, Integer)
-        Dim hc As Dictionary(Of Integer, Drawing.Color)
-        Dim hf As Dictionary(Of Integer, Drawing.Font)
-        Dim tf As New Font("Courier New", 8, FontStyle.Bold)
+        Dim rowHeights As Dictionary(Of Integer, Integer)
+        Dim rowColors As Dictionary(Of Integer, Drawing.Color)
+        Dim rowFonts As Dictionary(Of Integer, Drawing.Font)
+        Dim boldFont As New Font("Courier New", 8, FontStyle.Bold)
 
         g = ucInst.grdPVInstaprint
         BuildBindPVINSPTable(g, dt)
@@ -372,17 +372,17 @@ Partial Public Class frmTCInfo
         r = dt.NewRow
         dt.Rows.Add(r)
 
-        ht = New Dictionary(Of Integer, Integer)
-        hc = New Dictionary(Of Integer, Drawing.Color)
-        hf = New Dictionary(Of Integer, Drawing.Font)
+        rowHeights = New Dictionary(Of Integer, Integer)
+        rowColors = New Dictionary(Of Integer, Drawing.Color)
+        rowFonts = New Dictionary(Of Integer, Drawing.Font)
 
         ' Rows.Count - 1 addresses that trailing row, since adding rows is turned off and no
         ' new-row placeholder exists.
-        ht(ucInst.grdPVInstaprint.Rows.Count - 1) = 3
-        hc(ucInst.grdPVInstaprint.Rows.Count - 1) = Drawing.Color.Black
+        rowHeights(ucInst.grdPVInstaprint.Rows.Count - 1) = 3
+        rowColors(ucInst.grdPVInstaprint.Rows.Count - 1) = Drawing.Color.Black
 
-        ucInst.SetRowHeights(ht)
-        ucInst.SetRowColors(hc)
+        ucInst.SetRowHeights(rowHeights)
+        ucInst.SetRowColors(rowColors)
         ucInst.grdPVInstaprint.HeaderFont = f
 
         ucInst.grdPVInstaprint.ColumnHeadersDefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter

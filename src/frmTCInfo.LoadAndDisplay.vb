@@ -555,11 +555,11 @@ Partial Public Class frmTCInfo
                 'add this in for lower_map_dispay to display the vendor TAXID
 
                 If Not CurrVendorRecord Is Nothing Then
-                    Dim tn As GlobalServerCalls.TaxIDDisplayInfo = GlobalServerCalls.GetTaxIDDisplayInfo(EntryPoint._MySocketProxy, New GlobalServerCalls.TaxIDDisplayInfoRequestBuffer(UserDiNo, CurrVendorRecord))
+                    Dim taxIdInfo As GlobalServerCalls.TaxIDDisplayInfo = GlobalServerCalls.GetTaxIDDisplayInfo(EntryPoint._MySocketProxy, New GlobalServerCalls.TaxIDDisplayInfoRequestBuffer(UserDiNo, CurrVendorRecord))
                     ' The tax ID is shown only when the server says it may be displayed.
-                    If tn IsNot Nothing Then
-                        If tn.ShowTaxID Then
-                            DisplayExtraInfo(tn.TaxID, "not supplied", "not supplied", "not supplied")
+                    If taxIdInfo IsNot Nothing Then
+                        If taxIdInfo.ShowTaxID Then
+                            DisplayExtraInfo(taxIdInfo.TaxID, "not supplied", "not supplied", "not supplied")
                         End If
                     End If
                 End If

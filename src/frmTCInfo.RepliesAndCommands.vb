@@ -284,7 +284,7 @@ Partial Public Class frmTCInfo
     ''' <summary>
     ''' True while cmdCentral runs a command.
     ''' </summary>
-    Private ec As Boolean
+    Private _RunningCommand As Boolean
 
     ''' <summary>
     ''' Runs one toolbar or menu command by name. Unknown names do nothing.
@@ -297,11 +297,11 @@ Partial Public Class frmTCInfo
         'RETURNS:      
         '**************************************************************************
 
-        If ec Then Exit Sub
+        If _RunningCommand Then Exit Sub
 
-        ' ec blocks re-entry while a command runs. It is cleared in Finally, so every path that
-        ' leaves, including an exception, allows later commands again.
-        ec = True
+        ' _RunningCommand blocks re-entry while a command runs. It is cleared in Finally, so every
+        ' path that leaves, including an exception, allows later commands again.
+        _RunningCommand = True
 
         Try
         Select Case strCommand
@@ -372,7 +372,7 @@ Partial Public Class frmTCInfo
         End Select
 
         Finally
-            ec = False
+            _RunningCommand = False
         End Try
 
     End Sub

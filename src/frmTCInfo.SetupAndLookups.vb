@@ -211,7 +211,7 @@ Partial Public Class frmTCInfo
     End Sub
     'Show all lines for selected document.
     Public Sub ShowTCDetailResults()
-        Dim Bstr As String
+        Dim flag1099 As String
 
         Try
 
@@ -252,16 +252,16 @@ Partial Public Class frmTCInfo
                 qgTC.Columns(1).HeaderText = objDistrict.AcctTitle.Trim
                 qgTC.Columns(COL_Seq_1).HeaderCell.Style.Font = New System.Drawing.Font("Courier New", 9.0!, System.Drawing.FontStyle.Regular)
                 qgTC.Columns(COL_Seq_1).HeaderCell.Style.Alignment = DataGridViewContentAlignment.MiddleLeft
-                Bstr = Space(1)
+                flag1099 = Space(1)
                 ' The result is one 1099 value, either the vendor preset or a blank.
-                Bstr = Populate1099Flags(CType(qgTC.Columns(COL_Seq_6), DataGridViewComboBoxColumn))
+                flag1099 = Populate1099Flags(CType(qgTC.Columns(COL_Seq_6), DataGridViewComboBoxColumn))
 
                 'Put vendor preset variable in column
                 Dim X As Integer
                 ' Every loaded line is overwritten with that same 1099 value.
                 For X = 0 To qgTC.RowCount - 1
                     Try
-                        qgTC.SetCellValue(COL_Seq_6, X, Bstr)
+                        qgTC.SetCellValue(COL_Seq_6, X, flag1099)
                     Catch ex As Exception
                         'Prevent error since we are trying to save to a column of type string and
                         'sometimes an object event is being fired because that colum in infact a
@@ -329,17 +329,17 @@ Partial Public Class frmTCInfo
         Cursor.Current = Cursors.WaitCursor
 
         ' setup use tax flag column
-        Dim comFlag As DataGridViewComboBoxColumn = CType(qgTC.Columns(COL_Seq_4), DataGridViewComboBoxColumn)
-        comFlag.Items.Clear()
+        Dim useTaxFlagColumn As DataGridViewComboBoxColumn = CType(qgTC.Columns(COL_Seq_4), DataGridViewComboBoxColumn)
+        useTaxFlagColumn.Items.Clear()
 
-        comFlag.Items.Add("N")
+        useTaxFlagColumn.Items.Add("N")
         If CoreRoutines.BlankStringValue(gDefaultTaxRate) Then
-            comFlag.Items.Add("Y - 0.000")
+            useTaxFlagColumn.Items.Add("Y - 0.000")
         Else
             ' gDefaultTaxRate is read as five digits: the first two are whole units and the last
             ' three are decimals. For example, "07250" becomes 07.250, a rate of 7.25. Only the
             ' first two and last three characters are used.
-            comFlag.Items.Add("Y - " & CDec(Microsoft.VisualBasic.Left(gDefaultTaxRate, 2) & "." & Microsoft.VisualBasic.Right(gDefaultTaxRate, 3)))
+            useTaxFlagColumn.Items.Add("Y - " & CDec(Microsoft.VisualBasic.Left(gDefaultTaxRate, 2) & "." & Microsoft.VisualBasic.Right(gDefaultTaxRate, 3)))
         End If
 
         ' try vendor to get use tax rates for combobox if any
@@ -357,8 +357,8 @@ Partial Public Class frmTCInfo
             GetUseTax()
             ' Rate 1 is listed only when it is above zero. Rate 2 is listed whenever it is
             ' non-zero, because the decimal is tested as a Boolean.
-            If _UseTax1 > 0 Then comFlag.Items.Add("1 - " & Format(_UseTax1, STR_00))
-            If _UseTax2 Then comFlag.Items.Add("2 - " & Format(_UseTax2, STR_00))
+            If _UseTax1 > 0 Then useTaxFlagColumn.Items.Add("1 - " & Format(_UseTax1, STR_00))
+            If _UseTax2 Then useTaxFlagColumn.Items.Add("2 - " & Format(_UseTax2, STR_00))
 
         Catch ex As Exception
         End Try

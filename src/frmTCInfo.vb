@@ -46,7 +46,7 @@ Partial Public Class frmTCInfo
     ''' <summary>
     ''' The open batches, fetched on first use by the batch selection and reused after.
     ''' </summary>
-    Private ef As GlobalServerCalls.BatchMetaData()
+    Private _OpenBatches As GlobalServerCalls.BatchMetaData()
 
 #Region "Private constants"
     ' Used to disable the "X"
