@@ -75,13 +75,13 @@ Partial Public Class frmSetupPayables
     ''' way to end a lookup that returns nothing.
     ''' </summary>
     Private Sub BackgroundWorker2_DoWork(sender As Object, e As System.ComponentModel.DoWorkEventArgs) Handles BackgroundWorker2.DoWork
-        Dim gla As String = ""
-        While gla.Trim.Length <= 0
+        Dim clipText As String = ""
+        While clipText.Trim.Length <= 0
             If BackgroundWorker2.CancellationPending Then Exit Sub
-            gla = TELTANORSystem.TELTANORNetBase.GLLookupWrapper.AccountReturned
+            clipText = TELTANORSystem.TELTANORNetBase.GLLookupWrapper.AccountReturned
             System.Threading.Thread.Sleep(100)
         End While
-        UpdateAccountClass(gla)
+        UpdateAccountClass(clipText)
     End Sub
     ''' <summary>
     ''' Runs on the UI thread after either a returned account or a cancel, and restores the cursors

@@ -440,14 +440,14 @@ Cancel:
     End Sub
 
     Friend Sub ShowForm(ByVal caller As Object) Implements IDataForm.ShowForm
-        Dim cf As System.Windows.Forms.Form = TryCast(caller, System.Windows.Forms.Form)
+        Dim callerForm As System.Windows.Forms.Form = TryCast(caller, System.Windows.Forms.Form)
 
-        If Not cf Is Nothing Then
-            _callingForm = cf
+        If Not callerForm Is Nothing Then
+            _callingForm = callerForm
 
             ' Showing with the caller as owner keeps this form above the caller and closes and
             ' minimizes it along with the caller.
-            Me.Show(cf)
+            Me.Show(callerForm)
         Else
             _callingForm = Nothing
 
