@@ -262,7 +262,7 @@ Public Class AccountsValidator
     End Function
 
     Public Sub UpdateBalances()
-        Dim sl As SortedList(Of String, ACSBALCHK_CONTROL_LineItem), decFloor As Decimal
+        Dim sl As SortedList(Of String, ACSBALCHK_CONTROL_LineItem), decValue As Decimal
         Try
             ' Nothing to write until GetMassValidations has run at least once.
             If _AccountsBulkValidation Is Nothing Then Exit Sub
@@ -271,14 +271,14 @@ Public Class AccountsValidator
             For Each item As ACSBALCHK_CONTROL_LineItem In sl.Values
                 ' Balances come back in cents, e.g. "304156" shows as "3,041.56". A value that
                 ' fails to parse is written as "0.00".
-                Decimal.TryParse(item.ResponseAccountBalance, decFloor)
+                Decimal.TryParse(item.ResponseAccountBalance, decValue)
                 If RemainingBalanceColumnIndex >= 0 Then
-                    qg.Rows(CInt(item.LineNo)).Cells(Me.RemainingBalanceColumnIndex).Value = Format(decFloor / 100, "#,##0.00")
+                    qg.Rows(CInt(item.LineNo)).Cells(Me.RemainingBalanceColumnIndex).Value = Format(decValue / 100, "#,##0.00")
                 End If
-                decFloor = Nothing
-                Decimal.TryParse(item.ResponseOverdrawnAmount, decFloor)
+                decValue = Nothing
+                Decimal.TryParse(item.ResponseOverdrawnAmount, decValue)
                 If OverdrawnAmountColumnIndex >= 0 Then
-                    qg.Rows(CInt(item.LineNo)).Cells(Me.OverdrawnAmountColumnIndex).Value = Format(decFloor / 100, "#,##0.00")
+                    qg.Rows(CInt(item.LineNo)).Cells(Me.OverdrawnAmountColumnIndex).Value = Format(decValue / 100, "#,##0.00")
                 End If
             Next
         Catch ex As Exception
@@ -308,8 +308,8 @@ Public Class AccountsValidator
                 Exit Sub
             End If
 
-            For Each mnh As ValidationError In colErrorsNonAccount
-                colErrors.Add(mnh)
+            For Each vErr As ValidationError In colErrorsNonAccount
+                colErrors.Add(vErr)
             Next
             colErrorsNonAccount = Nothing
         Catch ex As Exception
