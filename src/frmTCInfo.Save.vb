@@ -650,7 +650,7 @@ RetryBudgetCheck:
                         Try
                             arrTCDetail(lngSequenceIndex).ApdtUAmount = CType(qgTC.GetCellValue(5, lngCtr), Double)
                         Catch ex As Exception
-                            arrTCDetail(lngSequenceIndex).ApdtUAmount = CType(0.0, Double)
+                            arrTCDetail(lngSequenceIndex).ApdtUAmount = 0.0
                         End Try
                     End If
                     Try
@@ -711,11 +711,11 @@ RetryBudgetCheck:
                         ' rate is taken from the column 4 text starting at the fifth character.
                         ' Text shorter than five characters gives an empty string, which is not
                         ' numeric, so the rate is 0.
-                        If Not IsNumeric(Mid(CType(qgTC.GetCellValue(4, lngCtr), Object).ToString, 5)) Then
+                        If Not IsNumeric(Mid(qgTC.GetCellValue(4, lngCtr).ToString, 5)) Then
                             arrTCDetail(lngSequenceIndex).ApdtUTrate = 0.0
                         Else
                             Try
-                                Decimal.TryParse(Mid(CType(qgTC.GetCellValue(4, lngCtr), Object).ToString, 5), arrTCDetail(lngSequenceIndex).ApdtUTrate)
+                                Decimal.TryParse(Mid(qgTC.GetCellValue(4, lngCtr).ToString, 5), arrTCDetail(lngSequenceIndex).ApdtUTrate)
                             Catch ex As Exception
                             End Try
                         End If
