@@ -30,7 +30,7 @@ Public Class ucTravelclaims
     End Sub
     Public ReadOnly Property TCFY() As String
         Get
-            Return CStr(qcbFY.Text)
+            Return qcbFY.Text
         End Get
     End Property
     ''' <summary>
