@@ -839,8 +839,7 @@ Partial Public Class frmTCInfo
                         AP_DETAIL(APDetailCount).ApdtUTrate = 0 'in case there is no percentage of use tax in line
                     Else
                         Try
-                            Dim uptxtrateamt As String = Mid(qgTC.GetCellValue(4, Line).ToString, 5)
-                            Decimal.TryParse(uptxtrateamt, AP_DETAIL(APDetailCount).ApdtUTrate)
+                            Decimal.TryParse(Mid(qgTC.GetCellValue(4, Line).ToString, 5), AP_DETAIL(APDetailCount).ApdtUTrate)
                         Catch exxxx As Exception
                         End Try
                     End If

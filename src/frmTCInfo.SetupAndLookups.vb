@@ -406,8 +406,7 @@ Partial Public Class frmTCInfo
     Private Sub SetAccountQ(ByVal row As Integer)
         Dim str As String = ""
 
-        Dim Tmp As Integer = objDistrict.AcctclassLen
-        str = New String(" "c, Tmp)
+        str = New String(" "c, objDistrict.AcctclassLen)
 
         qgTC.Columns(COL_Seq_0).Visible = True
 
