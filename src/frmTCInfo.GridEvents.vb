@@ -287,7 +287,7 @@ Partial Public Class frmTCInfo
                 Case ACCTCLASS
                     ' In pseudo mode the cell holds a pseudo code, not an account class.
                     ' HandlePseudoModeChanged resolves it instead.
-                    If CType(qgTC.Rows(e.RowIndex).Cells(1), TELTANORAccountClassCell).IsPseudoMode Then
+                    If CType(qgTC.Rows(e.RowIndex).Cells(ACCTCLASS), TELTANORAccountClassCell).IsPseudoMode Then
                         Exit Sub
                     End If
 
@@ -329,16 +329,16 @@ Partial Public Class frmTCInfo
                                 'update colNetPayment - only on Line Account change, not Payment change
                                 Dim AllowNet As String = ""
                                 Dim OrigNet As String = ""
-                                If Not qgTC.Rows(rowIndex).Cells(2).Value Is DBNull.Value Then
-                                    AllowNet = qgTC.Rows(rowIndex).Cells(2).Value.ToString
+                                If Not qgTC.Rows(rowIndex).Cells(PAYMENT).Value Is DBNull.Value Then
+                                    AllowNet = qgTC.Rows(rowIndex).Cells(PAYMENT).Value.ToString
                                 End If
-                                If Not qgTC.Rows(rowIndex).Cells(7).Value Is DBNull.Value Then
-                                    OrigNet = qgTC.Rows(rowIndex).Cells(7).Value.ToString
+                                If Not qgTC.Rows(rowIndex).Cells(C_COL_NETPAYMENT).Value Is DBNull.Value Then
+                                    OrigNet = qgTC.Rows(rowIndex).Cells(C_COL_NETPAYMENT).Value.ToString
                                 End If
 
                                 If OrigNet <> AllowNet Then
                                     If IsNumeric(AllowNet) Then
-                                        qgTC.Rows(rowIndex).Cells(7).Value = qgTC.Rows(rowIndex).Cells(2).Value
+                                        qgTC.Rows(rowIndex).Cells(C_COL_NETPAYMENT).Value = qgTC.Rows(rowIndex).Cells(PAYMENT).Value
                                         OrigNet = AllowNet
                                     End If
                                 End If
@@ -388,8 +388,8 @@ Partial Public Class frmTCInfo
 
                             Dim netPayment As Double
                             ' A null or non-numeric net payment counts as 0.
-                            If Not qgTC.GetCellValue(7, e.RowIndex) Is DBNull.Value AndAlso IsNumeric(qgTC.GetCellValue(7, e.RowIndex).ToString) Then
-                                netPayment = CDbl(qgTC.GetCellValue(7, e.RowIndex))
+                            If Not qgTC.GetCellValue(C_COL_NETPAYMENT, e.RowIndex) Is DBNull.Value AndAlso IsNumeric(qgTC.GetCellValue(C_COL_NETPAYMENT, e.RowIndex).ToString) Then
+                                netPayment = CDbl(qgTC.GetCellValue(C_COL_NETPAYMENT, e.RowIndex))
                             Else
                                 netPayment = 0
                             End If
@@ -410,8 +410,8 @@ L3:
                     Dim accClass As String = GetUnformattedAcctClass(e.RowIndex)
 
                     ' Payment is copied into net payment whenever the two differ as text.
-                    If qgTC.Rows(e.RowIndex).Cells(7).Value.ToString <> qgTC.Rows(e.RowIndex).Cells(2).Value.ToString Then
-                        qgTC.Rows(e.RowIndex).Cells(7).Value = qgTC.Rows(e.RowIndex).Cells(2).Value
+                    If qgTC.Rows(e.RowIndex).Cells(C_COL_NETPAYMENT).Value.ToString <> qgTC.Rows(e.RowIndex).Cells(PAYMENT).Value.ToString Then
+                        qgTC.Rows(e.RowIndex).Cells(C_COL_NETPAYMENT).Value = qgTC.Rows(e.RowIndex).Cells(PAYMENT).Value
                     End If
 
                     ' Budget left stays blank until the class has been validated and cached.
@@ -422,8 +422,8 @@ L3:
                     Else
                         Dim LineBudgetVal As Double = _ValidAcctBals(accClass)
                         Dim netPayment As Double
-                        If Not qgTC.GetCellValue(7, e.RowIndex).Equals(DBNull.Value) Then
-                            netPayment = CDbl(qgTC.GetCellValue(7, e.RowIndex))
+                        If Not qgTC.GetCellValue(C_COL_NETPAYMENT, e.RowIndex).Equals(DBNull.Value) Then
+                            netPayment = CDbl(qgTC.GetCellValue(C_COL_NETPAYMENT, e.RowIndex))
                         Else
                             netPayment = 0
                         End If
@@ -454,15 +454,15 @@ L3:
             ' Payment (2) and use tax (4) change the row's use tax amount before the totals are
             ' recomputed. Columns 5 and 7 only change the totals.
             Select Case e.ColumnIndex
-                Case 2
+                Case C_COL_PAYMENT
                     CalculateUseTaxAmtByRow(e.RowIndex)
                     DisplayTotals()
-                Case 4
+                Case C_COL_USETAX
                     CalculateUseTaxAmtByRow(e.RowIndex)
                     DisplayTotals()
-                Case 7
+                Case C_COL_NETPAYMENT
                     DisplayTotals()
-                Case 5
+                Case C_COL_USETAXAMT
                     DisplayTotals()
             End Select
 

@@ -249,7 +249,7 @@ Partial Public Class frmTCInfo
                 End If
 
                 qgTC.DataSource = _PVDetailBindingSource
-                qgTC.Columns(1).HeaderText = objDistrict.AcctTitle.Trim
+                qgTC.Columns(COL_Seq_1).HeaderText = objDistrict.AcctTitle.Trim
                 qgTC.Columns(COL_Seq_1).HeaderCell.Style.Font = New System.Drawing.Font("Courier New", 9.0!, System.Drawing.FontStyle.Regular)
                 qgTC.Columns(COL_Seq_1).HeaderCell.Style.Alignment = DataGridViewContentAlignment.MiddleLeft
                 flag1099 = Space(1)
