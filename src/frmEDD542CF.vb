@@ -847,7 +847,7 @@ Public Class frmEDD542CF
             Dim dtPV As New DataTable
             Dim labelfont As New Font("Courier New", 8)
             Dim biggerfont As Font
-            Dim rowstestinsp As Dictionary(Of Integer, Integer)
+            Dim rowheightsinsp As Dictionary(Of Integer, Integer)
             Dim rowcolorsinsp As Dictionary(Of Integer, Color)
             Dim rowfontsinsp As Dictionary(Of Integer, Font)
             Dim newResubmitPVRow As DataRow
@@ -862,16 +862,16 @@ Public Class frmEDD542CF
             dtPV.Rows.Add(newResubmitPVRow)
 
             'Sets the font and background colors for cell text and rows
-            rowstestinsp = New Dictionary(Of Integer, Integer) 'rowid, fontsize
+            rowheightsinsp = New Dictionary(Of Integer, Integer) 'rowid, fontsize
             rowcolorsinsp = New Dictionary(Of Integer, Color) 'rowid, color
             rowfontsinsp = New Dictionary(Of Integer, Font)
             biggerfont = New Font("Courier New", 8, FontStyle.Bold)
 
             'First method of setting row properties, in a dictionary
-            rowstestinsp(ucPV.grdPVInstaprint.Rows.Count - 1) = 3
+            rowheightsinsp(ucPV.grdPVInstaprint.Rows.Count - 1) = 3
             rowcolorsinsp(ucPV.grdPVInstaprint.Rows.Count - 1) = Color.Black
 
-            ucPV.SetRowHeights(rowstestinsp)
+            ucPV.SetRowHeights(rowheightsinsp)
             ucPV.SetRowColors(rowcolorsinsp)
 
             'Second method of setting row properties, using individual properties
@@ -1227,14 +1227,14 @@ Public Class frmEDD542CF
         End If
     End Sub
 
-    Private cl As Boolean
+    Private _RevertingDiNo As Boolean
 
     'selection change
     Private Sub qcbDiNo_SelectionChangeCommitted(ByVal sender As Object, ByVal e As System.EventArgs) Handles qcbDiNo.SelectionChangeCommitted
 
-        ' cl blocks re-entry while the selection is being reverted below. The KeyDown flag defers
+        ' _RevertingDiNo blocks re-entry while the selection is being reverted below. The KeyDown flag defers
         ' keyboard changes to KeyUp.
-        If (Me.cl) OrElse (Me._qcbDiNo_KeyDown) Then Return
+        If (Me._RevertingDiNo) OrElse (Me._qcbDiNo_KeyDown) Then Return
 
         Me.Mode = DATA_FORM_MODE.InspectMode
 
@@ -1244,9 +1244,9 @@ Public Class frmEDD542CF
             If Me._E542CFRecord IsNot Nothing Then
                 Dim strOldDino As String
                 strOldDino = Me._E542CFRecord.E542CF_DI_NO
-                cl = True
+                _RevertingDiNo = True
                 SelectItemByTag(Me.qcbDiNo, strOldDino)
-                cl = False
+                _RevertingDiNo = False
                 Return
             End If
         End If

@@ -149,16 +149,16 @@ Public Class ucTMMoveHoldPaymentsResults
         _APTMNTData.SearchParms.TNXHiNumber = _APTMNTData.SearchParms.TNXLoNumber
 
         If (TNXType = "PO") Then
-            Dim _MyDistrict As String = TELTANORClass.UserDiNo
-            Dim _MyFiscalYear As String = TELTANORClass.UserYear
-            Dim _MyPONumber As String = qgResults.GetCellValue(ECOL.colItemNo, qgResults.GetCurrentRow)
+            Dim poDistrict As String = TELTANORClass.UserDiNo
+            Dim poFiscalYear As String = TELTANORClass.UserYear
+            Dim poNumber As String = qgResults.GetCellValue(ECOL.colItemNo, qgResults.GetCurrentRow)
             Dim errorParams() As String = Nothing
 
-            errorParams = _APTMNTData.APTMNTForm.PurchaseOrderRecord.PurchaseOrder(_MySocketProxy, _MyDistrict, _MyFiscalYear, _MyPONumber)
+            errorParams = _APTMNTData.APTMNTForm.PurchaseOrderRecord.PurchaseOrder(_MySocketProxy, poDistrict, poFiscalYear, poNumber)
 
             'Retry with no accounting and without deactivated records if record is not found
             If (errorParams Is Nothing) Then
-                errorParams = _APTMNTData.APTMNTForm.PurchaseOrderRecord.PurchaseOrder(_MySocketProxy, _MyDistrict, _MyFiscalYear, _MyPONumber, "Y")
+                errorParams = _APTMNTData.APTMNTForm.PurchaseOrderRecord.PurchaseOrder(_MySocketProxy, poDistrict, poFiscalYear, poNumber, "Y")
             End If
 
             ' A non-Nothing result is treated as a list of messages, shown joined with single
@@ -176,10 +176,10 @@ Public Class ucTMMoveHoldPaymentsResults
             ' The claim year is the last two digits of the fiscal year selected on the main form,
             ' and the original year is the one before it. For example, 2024 gives "24" and "23",
             ' and 2000 gives "00" and "99". This assumes a four-digit year.
-            Dim nMSG As Integer = _mainForm.tcbFY.SelectedItem
-            Dim nCLSE As Integer = nMSG - 1
-            ClaimYear = nMSG.ToString.Substring(2)
-            OriginalYear = nCLSE.ToString.Substring(2)
+            Dim fiscalYear As Integer = _mainForm.tcbFY.SelectedItem
+            Dim priorFiscalYear As Integer = fiscalYear - 1
+            ClaimYear = fiscalYear.ToString.Substring(2)
+            OriginalYear = priorFiscalYear.ToString.Substring(2)
 
             If (Not _APTMNTData.ShowEMDetail(ClaimNo, ClaimYear, OriginalYear)) Then
                 Exit Sub
@@ -187,8 +187,7 @@ Public Class ucTMMoveHoldPaymentsResults
         Else
             ' Any type other than PO and CL goes through the generic search keyed by its type
             ' command.
-            Dim typeCmd As String = _APTMNTData.GetTypeCmd(TNXType)
-            _APTMNTData.Search(_MySocketProxy, typeCmd, "01")
+            _APTMNTData.Search(_MySocketProxy, _APTMNTData.GetTypeCmd(TNXType), "01")
         End If
 
         If _APTMNTData IsNot Nothing Then
