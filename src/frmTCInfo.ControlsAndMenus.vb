@@ -286,7 +286,7 @@ Partial Public Class frmTCInfo
         ChangeMenuItem.Enabled = tsbChange.Enabled
         InspectMenuItem.Enabled = tsbInspect.Enabled
         DeleteRecordMenuItem.Enabled = tsbDelete.Enabled
-        qgTC.Columns(0).Visible = True
+        qgTC.Columns(C_COL_ACCTLOOKUP).Visible = True
     End Sub
 
     Private Function ValidAccount(ByVal UnformattedAcctClass As String) As Boolean
@@ -327,7 +327,7 @@ Partial Public Class frmTCInfo
             For i As Integer = 0 To qgTC.Rows.Count - 1
                 ' Setting Text on qacAccount and reading ClipText yields the account without its
                 ' display formatting.
-                qacAccount.Text = Convert.ToString(qgTC.GetCellValue(1, i))
+                qacAccount.Text = Convert.ToString(qgTC.GetCellValue(C_COL_ACCTNUMBER, i))
                 If Not BlankStringValue(qacAccount.ClipText) Then
                     If ValidAccount(qacAccount.ClipText) Then
                         acctsFilled += 1
@@ -345,9 +345,9 @@ Partial Public Class frmTCInfo
                     ' Runs after a save, so the balance already holds the saved lines' amounts.
                     Dim balance As Double = 0
                     If Double.TryParse(balances(i).Trim, balance) Then
-                        qgTC.SetCellValue(8, iRows(i), "$" & String.Format("{0:#,###.00}", balance))
+                        qgTC.SetCellValue(C_COL_BDGBAL, iRows(i), "$" & String.Format("{0:#,###.00}", balance))
                     Else
-                        qgTC.SetCellValue(8, iRows(i), "")
+                        qgTC.SetCellValue(C_COL_BDGBAL, iRows(i), "")
                     End If
                 Next
             End If
@@ -364,8 +364,8 @@ Partial Public Class frmTCInfo
         Dim acctsFilled As Integer = 0
         Dim Amount As Double = 0
         Try
-            qgTC.SetCellValue(8, iRow, "")
-            qacAccount.Text = CStr(qgTC.GetCellValue(1, iRow))
+            qgTC.SetCellValue(C_COL_BDGBAL, iRow, "")
+            qacAccount.Text = CStr(qgTC.GetCellValue(C_COL_ACCTNUMBER, iRow))
             If Not BlankStringValue(qacAccount.ClipText) Then
                 ' Callers that already validated pass alreadyValidated to skip a second server
                 ' check.
@@ -377,14 +377,14 @@ Partial Public Class frmTCInfo
             If acctsFilled > 0 Then
                 Dim balances() As String = BalanceAmt.GetBalance("TC", UserDiNo, UserYear, acctClasses)
 
-                If qgTC.GetCellValue(7, iRow) IsNot Nothing AndAlso Not (qgTC.GetCellValue(7, iRow)).Equals(DBNull.Value) Then Amount = CDbl(qgTC.GetCellValue(7, iRow)) Else Amount = 0
+                If qgTC.GetCellValue(C_COL_NETPAYMENT, iRow) IsNot Nothing AndAlso Not (qgTC.GetCellValue(C_COL_NETPAYMENT, iRow)).Equals(DBNull.Value) Then Amount = CDbl(qgTC.GetCellValue(C_COL_NETPAYMENT, iRow)) Else Amount = 0
                 Dim balance As Double = 0
                 If Double.TryParse(balances(0).Trim, balance) Then
                     ' The shown balance is the returned balance minus this row's amount. A balance
                     ' of 500 and amount 120.50 shows "$379.50". A DBNull amount counts as 0, and
                     ' "#,###.00" shows 0.5 as "$.50".
                     balance -= Amount
-                    qgTC.SetCellValue(8, iRow, "$" & String.Format("{0:#,###.00}", balance))
+                    qgTC.SetCellValue(C_COL_BDGBAL, iRow, "$" & String.Format("{0:#,###.00}", balance))
                 End If
             End If
         Catch ex As Exception
@@ -581,9 +581,9 @@ Partial Public Class frmTCInfo
                 DisplayMode(Mode, "")
             End If
             For I As Integer = 0 To qgTC.RowCount - 1
-                If qgTC.Rows(I).Cells(11).Value IsNot DBNull.Value Then
-                    If qgTC.Rows(I).Cells(11).Value = "BE" Then
-                        qgTC.Rows(I).Cells(2).Style.BackColor = Color.Pink
+                If qgTC.Rows(I).Cells(C_COL_FUNDSTATUS).Value IsNot DBNull.Value Then
+                    If qgTC.Rows(I).Cells(C_COL_FUNDSTATUS).Value = "BE" Then
+                        qgTC.Rows(I).Cells(C_COL_PAYMENT).Style.BackColor = Color.Pink
                     End If
                 End If
             Next
@@ -633,8 +633,8 @@ Partial Public Class frmTCInfo
                 Dim j As Integer = qgTC.SelectedRows.Item(0).Index
                 Dim districtInfo As District = objDistrict
                 Dim strAcctClass As String = ""
-                If qgTC.Rows(j).Cells(1).Value IsNot DBNull.Value Then
-                    strAcctClass = qgTC.Rows(j).Cells(1).Value.ToString.Trim
+                If qgTC.Rows(j).Cells(C_COL_ACCTNUMBER).Value IsNot DBNull.Value Then
+                    strAcctClass = qgTC.Rows(j).Cells(C_COL_ACCTNUMBER).Value.ToString.Trim
                     If strAcctClass = "" Then
                         bBlankAcct = True
                     Else
