@@ -416,12 +416,11 @@ Partial Public Class frmTCInfo
     Private Sub tmrGridAcctFocus_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles tmrGridAcctFocus.Tick
         With qgTC
             Try
-                Dim iCol As Integer = 1
                 tmrGridAcctFocus.Enabled = False
                 If _CurrentGridRow >= 0 AndAlso _
                     _CurrentGridRow <= .RowCount - 1 Then
                     If Not .Focused Then .Focus()
-                    .CurrentCell = .Rows(_CurrentGridRow).Cells(iCol)
+                    .CurrentCell = .Rows(_CurrentGridRow).Cells(C_COL_ACCTNUMBER)
 
                     .CurrentCell.Selected = True
                     Dim cbo As TELTANORAccountClassEditingControl
@@ -546,23 +545,19 @@ Partial Public Class frmTCInfo
     End Sub
 
     Private Sub FirstRecordMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles FirstRecordMenuItem.Click
-        Dim dir As String = "First"
-        MoveCursor(dir)
+        MoveCursor("First")
     End Sub
 
     Private Sub PreviousRecordMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles PreviousRecordMenuItem.Click
-        Dim dir As String = "Prev"
-        MoveCursor(dir)
+        MoveCursor("Prev")
     End Sub
 
     Private Sub NextRecordMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles NextRecordMenuItem.Click
-        Dim dir As String = "Next"
-        MoveCursor(dir)
+        MoveCursor("Next")
     End Sub
 
     Private Sub LastRecordMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles LastRecordMenuItem.Click
-        Dim dir As String = "Last"
-        MoveCursor(dir)
+        MoveCursor("Last")
     End Sub
 
 
@@ -631,7 +626,6 @@ Partial Public Class frmTCInfo
             If qgTC.SelectedRows Is Nothing OrElse qgTC.SelectedRows.Count = 0 Then Exit Sub
             If qgTC.SelectedRows IsNot Nothing AndAlso qgTC.SelectedRows.Count >= 1 Then
                 Dim j As Integer = qgTC.SelectedRows.Item(0).Index
-                Dim districtInfo As District = objDistrict
                 Dim strAcctClass As String = ""
                 If qgTC.Rows(j).Cells(C_COL_ACCTNUMBER).Value IsNot DBNull.Value Then
                     strAcctClass = qgTC.Rows(j).Cells(C_COL_ACCTNUMBER).Value.ToString.Trim
