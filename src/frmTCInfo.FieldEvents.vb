@@ -94,7 +94,7 @@ Partial Public Class frmTCInfo
                 ' stops at index 1, so row 0 is never removed even when blank. qacAccount.Text is
                 ' overwritten with each row's value.
                 For Index = (qgTC.Rows.Count - 1) To 1 Step -1
-                    qacAccount.Text = Convert.ToString(qgTC.GetCellValue(1, Index))
+                    qacAccount.Text = Convert.ToString(qgTC.GetCellValue(C_COL_ACCTNUMBER, Index))
                     If (BlankStringValue((qacAccount.ClipText))) Then
                         If Not Me.qgTC.Rows(Index).IsNewRow Then
                             ' The new-row placeholder cannot be removed, so it is skipped. Any
@@ -120,14 +120,14 @@ Partial Public Class frmTCInfo
         ' currency format.
         For intIndex As Integer = 0 To qgTC.RowCount - 1
 
-            If qgTC.Rows(intIndex).Cells(2).Value IsNot DBNull.Value Then
-                PaymentTotal = PaymentTotal + CDec(qgTC.Rows(intIndex).Cells(2).Value)
+            If qgTC.Rows(intIndex).Cells(C_COL_PAYMENT).Value IsNot DBNull.Value Then
+                PaymentTotal = PaymentTotal + CDec(qgTC.Rows(intIndex).Cells(C_COL_PAYMENT).Value)
             End If
-            If qgTC.Rows(intIndex).Cells(7).Value IsNot DBNull.Value Then
-                NetTotal = NetTotal + CDec(Me.qgTC.Rows(intIndex).Cells(7).Value)
+            If qgTC.Rows(intIndex).Cells(C_COL_NETPAYMENT).Value IsNot DBNull.Value Then
+                NetTotal = NetTotal + CDec(Me.qgTC.Rows(intIndex).Cells(C_COL_NETPAYMENT).Value)
             End If
-            If qgTC.Rows(intIndex).Cells(5).Value IsNot DBNull.Value Then
-                UseTaxTotal = UseTaxTotal + CDec(Me.qgTC.Rows(intIndex).Cells(5).Value)
+            If qgTC.Rows(intIndex).Cells(C_COL_USETAXAMT).Value IsNot DBNull.Value Then
+                UseTaxTotal = UseTaxTotal + CDec(Me.qgTC.Rows(intIndex).Cells(C_COL_USETAXAMT).Value)
             End If
         Next
         qtbpymTotal.Text = PaymentTotal.ToString("C")
@@ -256,15 +256,15 @@ Partial Public Class frmTCInfo
             ' Returns "" for a non-account cell, pseudo mode, DBNull, a blank value, a blank
             ' ClipText or any exception. qacAccount is used to strip the formatting, so its Text
             ' is overwritten.
-            Dim acctCell As TELTANORAccountClassCell = TryCast(Me.qgTC.Rows(rowIndex).Cells(1), TELTANORAccountClassCell)
+            Dim acctCell As TELTANORAccountClassCell = TryCast(Me.qgTC.Rows(rowIndex).Cells(C_COL_ACCTNUMBER), TELTANORAccountClassCell)
             If acctCell Is Nothing Then Exit Try
             If acctCell.IsPseudoMode Then Exit Try
 
             clipText = ""
             acctNo = ""
-            If Me.qgTC.GetCellValue(1, rowIndex) Is DBNull.Value Then Exit Try
+            If Me.qgTC.GetCellValue(C_COL_ACCTNUMBER, rowIndex) Is DBNull.Value Then Exit Try
 
-            acctNo = Trim(CType(Me.qgTC.GetCellValue(1, rowIndex), String))
+            acctNo = Trim(CType(Me.qgTC.GetCellValue(C_COL_ACCTNUMBER, rowIndex), String))
             If acctNo = "" Then Exit Try
 
             qacAccount.Text = acctNo
@@ -452,7 +452,7 @@ Partial Public Class frmTCInfo
     Private Sub frmTCInfo_PreviewKeyDown(sender As Object, e As System.Windows.Forms.PreviewKeyDownEventArgs) Handles Me.PreviewKeyDown
         'RENRATRO-5149 Handle numpad divide key for pseudo edit
 
-        If Me.ActiveControl Is qgTC AndAlso Me.qgTC.RowIndex >= 0 AndAlso Me.qgTC.ColIndex = 1 AndAlso e.KeyCode = Keys.Divide Then
+        If Me.ActiveControl Is qgTC AndAlso Me.qgTC.RowIndex >= 0 AndAlso Me.qgTC.ColIndex = C_COL_ACCTNUMBER AndAlso e.KeyCode = Keys.Divide Then
             Me._PseudoToggling = True
         Else
             Me._PseudoToggling = False
