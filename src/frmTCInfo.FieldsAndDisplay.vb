@@ -317,7 +317,7 @@ Partial Class frmTCInfo
             NextRecordMenuItem.Enabled = tsbNext.Enabled
             LastRecordMenuItem.Enabled = tsbLast.Enabled
 
-         qgTC.Columns(0).Visible = True
+         qgTC.Columns(C_COL_ACCTLOOKUP).Visible = True
       End If
    End Sub
 
