@@ -154,7 +154,7 @@ Partial Class frmTCInfo
     Protected Overrides Sub WndProc(ByRef m As System.Windows.Forms.Message)
         ' &H10 is the Windows WM_CLOSE message. The flag is set before the base class handles it,
         ' so it is already true by the time the close is processed.
-        If m.Msg = &H10 Then
+        If m.Msg = WM_CLOSE Then
             _SkipValidation = True
         End If
         MyBase.WndProc(m)
