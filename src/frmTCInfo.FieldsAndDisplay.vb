@@ -241,8 +241,6 @@ Partial Class frmTCInfo
             ' a clean form.
             If value <> _mode AndAlso _mode <> DATA_FORM_MODE.INSPECT_MODE Then
                 If _isDirty Then
-                    Dim s1 As String = modGlobal.ModeString(_mode)
-                    Dim s2 As String = modGlobal.ModeString(value)
                     ' If the user declines, the setter exits with the mode and the form left as
                     ' they were.
                     AllowChange = modGlobal.ConfirmChangeOfMode(_mode, value)
