@@ -171,7 +171,7 @@ Partial Class frmTCInfo
             Try
                 .GlobalGLDSYSDistrict = DirectCast(objDistrict, IMasterfileRetriever)
                 .Columns.Item("colAcctNumber").HeaderText = objDistrict.AcctTitle.Trim
-                .Columns.Item("colAcctNumber").HeaderCell.Style.Font = New Font("Courier New", CSng(9), FontStyle.Regular)
+                .Columns.Item("colAcctNumber").HeaderCell.Style.Font = New Font("Courier New", 9.0!, FontStyle.Regular)
                 .Columns.Item("colAcctNumber").HeaderCell.Style.Alignment = DataGridViewContentAlignment.MiddleLeft
             Catch ex As Exception
             End Try
