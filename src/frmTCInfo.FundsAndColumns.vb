@@ -314,10 +314,10 @@ Partial Public Class frmTCInfo
                     tsbSaveandReturn.Enabled = _ApplicationWritable
                     tsbSaveandStay.Enabled = _ApplicationWritable
 
-                    qgTC.Rows(qgTC.GetCurrentRow).Cells(11).Value = strFundStatus
+                    qgTC.Rows(qgTC.GetCurrentRow).Cells(C_COL_FUNDSTATUS).Value = strFundStatus
                     Select Case strFundStatus
                 Case "OK"
-                        qgTC.Rows(qgTC.GetCurrentRow).Cells(9).Value = "" 'Plat-52
+                        qgTC.Rows(qgTC.GetCurrentRow).Cells(C_COL_OVERDRAWNAMT).Value = "" 'Plat-52
                         qgTC.Rows(qgTC.GetCurrentRow).Cells(C_COL_REMAINBAL).Value = strAmount
                         DisplayStatus("Your remaining balance is " & qgTC.Rows(qgTC.GetCurrentRow).Cells(C_COL_REMAINBAL).Value)
                         ' Even rows get the default colour and odd rows the alternating one, which
@@ -327,23 +327,23 @@ Partial Public Class frmTCInfo
                         Else
                             qgTC.Rows(qgTC.GetCurrentRow).Cells(qgTC.GetCurrentColumn).Style.BackColor = qgTC.AlternatingRowsDefaultCellStyle.BackColor
                         End If
-                        qgTC.Rows(qgTC.GetCurrentRow).Cells(9).Style.BackColor = qgTC.Rows(qgTC.GetCurrentRow).Cells(qgTC.GetCurrentColumn).Style.BackColor
+                        qgTC.Rows(qgTC.GetCurrentRow).Cells(C_COL_OVERDRAWNAMT).Style.BackColor = qgTC.Rows(qgTC.GetCurrentRow).Cells(qgTC.GetCurrentColumn).Style.BackColor
 
                 Case "BW"
-                        qgTC.Rows(qgTC.GetCurrentRow).Cells(9).Value = strTransAmount
+                        qgTC.Rows(qgTC.GetCurrentRow).Cells(C_COL_OVERDRAWNAMT).Value = strTransAmount
                         qgTC.Rows(qgTC.GetCurrentRow).Cells(C_COL_REMAINBAL).Value = strAmount
                         strFundErrorMsg = "Warning: insufficient funds, you are overdrawn by " &
-                                        qgTC.Rows(qgTC.GetCurrentRow).Cells(9).Value & ", your remaining balance is " &
+                                        qgTC.Rows(qgTC.GetCurrentRow).Cells(C_COL_OVERDRAWNAMT).Value & ", your remaining balance is " &
                                         qgTC.Rows(qgTC.GetCurrentRow).Cells(C_COL_REMAINBAL).Value
 
                         qgTC.Rows(qgTC.GetCurrentRow).Cells(qgTC.GetCurrentColumn).Style.BackColor = Color.Yellow
                         DisplayStatus(strFundErrorMsg)
 
                 Case "BE", "SE"
-                        qgTC.Rows(qgTC.GetCurrentRow).Cells(9).Value = strTransAmount
+                        qgTC.Rows(qgTC.GetCurrentRow).Cells(C_COL_OVERDRAWNAMT).Value = strTransAmount
                         qgTC.Rows(qgTC.GetCurrentRow).Cells(C_COL_REMAINBAL).Value = strAmount
                         strFundErrorMsg = "Error: insufficient funds, you are overdrawn by " &
-                                        qgTC.Rows(qgTC.GetCurrentRow).Cells(9).Value & ", your remaining balance is " &
+                                        qgTC.Rows(qgTC.GetCurrentRow).Cells(C_COL_OVERDRAWNAMT).Value & ", your remaining balance is " &
                                         qgTC.Rows(qgTC.GetCurrentRow).Cells(C_COL_REMAINBAL).Value
                         tsbSaveandReturn.Enabled = False
                         tsbSaveandStay.Enabled = False
@@ -359,13 +359,13 @@ Partial Public Class frmTCInfo
                 Case "LE"
                         strFundErrorMsg = "Lockout found for account class - cannot post"
                         ' "LE" and "NA" colour cell 9, not the current cell, and write no amounts.
-                        qgTC.Rows(qgTC.GetCurrentRow).Cells(9).Style.BackColor = Color.Red
+                        qgTC.Rows(qgTC.GetCurrentRow).Cells(C_COL_OVERDRAWNAMT).Style.BackColor = Color.Red
                         DisplayStatus(strFundErrorMsg)
 
                 Case "NA"
                         strFundErrorMsg = "Budget blocking not installed/active for this district " &
                         UserDiNo & ", and year " & UserYear
-                        qgTC.Rows(qgTC.GetCurrentRow).Cells(9).Style.BackColor = Color.Red
+                        qgTC.Rows(qgTC.GetCurrentRow).Cells(C_COL_OVERDRAWNAMT).Style.BackColor = Color.Red
                         DisplayStatus(strFundErrorMsg)
                     End Select
                     booFirstMsg = True
