@@ -436,9 +436,9 @@ Partial Public Class frmTCInfo
                     Dim f As Font = .Columns.Item(iCol).InheritedStyle.Font
                     ' The account column is sized from its text width instead of auto-size,
                     ' overriding what AutoResizeColumns gave it.
-                    Dim iTC_DueDateColumnWidth As Integer = GetGridColumnHeaderTextWidth(qgTC, "", iCol, f, 3, "X"c)
-                    If .Columns.Item("colAcctNumber").Width <> iTC_DueDateColumnWidth Then
-                        .Columns.Item("colAcctNumber").Width = iTC_DueDateColumnWidth
+                    Dim accountColumnWidth As Integer = GetGridColumnHeaderTextWidth(qgTC, "", iCol, f, 3, "X"c)
+                    If .Columns.Item("colAcctNumber").Width <> accountColumnWidth Then
+                        .Columns.Item("colAcctNumber").Width = accountColumnWidth
                     End If
                 End If
                 .ColumnHeadersHeightSizeMode = DataGridViewColumnHeadersHeightSizeMode.AutoSize
@@ -459,9 +459,9 @@ Partial Public Class frmTCInfo
                 If .CurrentCell.OwningColumn.Name = "colAcctNumber" Then
                     Dim iCol As Integer = .Columns.Item("colAcctNumber").Index
                     Dim f As Font = .Columns.Item(iCol).InheritedStyle.Font
-                    Dim iTC_DueDateColumnWidth As Integer = GetGridColumnHeaderTextWidth(qgTC, "", iCol, f, 3, "X"c)
-                    If .Columns.Item(iCol).Width <> iTC_DueDateColumnWidth Then
-                        .Columns.Item(iCol).Width = iTC_DueDateColumnWidth
+                    Dim accountColumnWidth As Integer = GetGridColumnHeaderTextWidth(qgTC, "", iCol, f, 3, "X"c)
+                    If .Columns.Item(iCol).Width <> accountColumnWidth Then
+                        .Columns.Item(iCol).Width = accountColumnWidth
                     End If
                 Else
                     .AutoResizeColumn(.CurrentCell.ColumnIndex, DataGridViewAutoSizeColumnMode.AllCells)
