@@ -81,7 +81,6 @@ Partial Public Class frmTCInfo
                     For Each b As GlobalServerCalls.BatchMetaData In _OpenBatches
                     Dim BN As String = GetFixedLengthString(b.BatchNumber, 4, "0"c, False)
                     If MyBatch = BN Then
-                        Dim s As String = BN & " - " & Trim(b.Description)
                         'Plat-146 Enable the revolving effective date if this is an X type of batch.
                         If b.BatchType = "X" AndAlso _APDCTLUserSec.Allow_a_Non_Zero_Batch_to_be_the_Revolving_Batch = True Then
 
