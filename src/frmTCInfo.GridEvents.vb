@@ -11,7 +11,7 @@ Partial Public Class frmTCInfo
 
     Private Sub qgTC_CellContentClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles qgTC.CellContentClick
         ' Only the button column opens the lookup. Header cells report -1.
-        If e.ColumnIndex >= 0 AndAlso e.ColumnIndex = 0 Then
+        If e.ColumnIndex >= 0 AndAlso e.ColumnIndex = C_COL_ACCTLOOKUP Then
             ' A valid vendor is required before the lookup opens, except in NONE_MODE.
             If Not UcVendorDisplay1.IsVendorValid AndAlso Mode <> DATA_FORM_MODE.NONE_MODE Then
                 DisplayStatus("Please select a valid vendor first")
@@ -71,10 +71,10 @@ Partial Public Class frmTCInfo
             _SSManager.clearStatusMessage()
 
             ' The row's current account class seeds the lookup. DBNull passes Nothing.
-            If qgTC.GetCellValue(1, qgTC.GetCurrentRow()) Is DBNull.Value Then
+            If qgTC.GetCellValue(C_COL_ACCTNUMBER, qgTC.GetCurrentRow()) Is DBNull.Value Then
                 GLLookupWrapper.ShowLookUp(Nothing)
             Else
-                GLLookupWrapper.ShowLookUp(CStr(qgTC.GetCellValue(1, qgTC.GetCurrentRow())))
+                GLLookupWrapper.ShowLookUp(CStr(qgTC.GetCellValue(C_COL_ACCTNUMBER, qgTC.GetCurrentRow())))
             End If
             tsbStopAccountLookup.Visible = True
 
@@ -169,45 +169,45 @@ Partial Public Class frmTCInfo
                     booFirstMsg = False
                     ' Budget messages appear only on entering the payment column, and only for the
                     ' P balance flag with budget check S or H.
-                    If e.ColumnIndex = 2 Then
+                    If e.ColumnIndex = C_COL_PAYMENT Then
                         If _ActBalFlag = "P" Then
                             If _BudCheckFlag.Trim = "S" OrElse _BudCheckFlag.Trim = "H" Then
                                 Try
-                                    If qgTC.Rows(qgTC.GetCurrentRow()).Cells(11).Value IsNot DBNull.Value Then
+                                    If qgTC.Rows(qgTC.GetCurrentRow()).Cells(C_COL_FUNDSTATUS).Value IsNot DBNull.Value Then
                                         ' Column 11 holds the budget status code. OK shows the
                                         ' balance. BW is a warning shown in yellow. BE and SE are
                                         ' errors shown in red, or pink in override mode. LE is a
                                         ' lockout and NA means blocking is not active. An empty
                                         ' code shows nothing.
-                                        Select Case qgTC.Rows(qgTC.GetCurrentRow()).Cells(11).Value
+                                        Select Case qgTC.Rows(qgTC.GetCurrentRow()).Cells(C_COL_FUNDSTATUS).Value
                                             Case ""
 
                                             Case "OK"
                                                 strFundErrorMsg = "Your remaining balance is " & qgTC.Rows(qgTC.GetCurrentRow()).Cells(C_COL_REMAINBAL).Value
 
                                             Case "BW"
-                                                If qgTC.Rows(qgTC.GetCurrentRow()).Cells(9).Value <> 0 Then
-                                                    qgTC.Rows(qgTC.GetCurrentRow()).Cells(2).Style.BackColor = Color.Yellow
-                                                    strFundErrorMsg = "Warning: insufficient funds, you are overdrawn by " & qgTC.Rows(qgTC.GetCurrentRow()).Cells(9).Value & ", your remaining balance is " & qgTC.Rows(qgTC.GetCurrentRow()).Cells(C_COL_REMAINBAL).Value
+                                                If qgTC.Rows(qgTC.GetCurrentRow()).Cells(C_COL_OVERDRAWNAMT).Value <> 0 Then
+                                                    qgTC.Rows(qgTC.GetCurrentRow()).Cells(C_COL_PAYMENT).Style.BackColor = Color.Yellow
+                                                    strFundErrorMsg = "Warning: insufficient funds, you are overdrawn by " & qgTC.Rows(qgTC.GetCurrentRow()).Cells(C_COL_OVERDRAWNAMT).Value & ", your remaining balance is " & qgTC.Rows(qgTC.GetCurrentRow()).Cells(C_COL_REMAINBAL).Value
                                                 End If
                                             Case Is = "BE", "SE"
-                                                If qgTC.Rows(qgTC.GetCurrentRow()).Cells(2).Value <> 0 Then
+                                                If qgTC.Rows(qgTC.GetCurrentRow()).Cells(C_COL_PAYMENT).Value <> 0 Then
                                                     If _IsOverrideMode Then
-                                                        qgTC.Rows(qgTC.GetCurrentRow()).Cells(9).Style.BackColor = Color.Pink
+                                                        qgTC.Rows(qgTC.GetCurrentRow()).Cells(C_COL_OVERDRAWNAMT).Style.BackColor = Color.Pink
                                                     Else
-                                                        qgTC.Rows(qgTC.GetCurrentRow()).Cells(9).Style.BackColor = Color.Red
+                                                        qgTC.Rows(qgTC.GetCurrentRow()).Cells(C_COL_OVERDRAWNAMT).Style.BackColor = Color.Red
                                                     End If
-                                                    strFundErrorMsg = "Error: insufficient funds, you are overdrawn by " & qgTC.Rows(qgTC.GetCurrentRow()).Cells(9).Value & ", your remaining balance is " & qgTC.Rows(qgTC.GetCurrentRow()).Cells(C_COL_REMAINBAL).Value
+                                                    strFundErrorMsg = "Error: insufficient funds, you are overdrawn by " & qgTC.Rows(qgTC.GetCurrentRow()).Cells(C_COL_OVERDRAWNAMT).Value & ", your remaining balance is " & qgTC.Rows(qgTC.GetCurrentRow()).Cells(C_COL_REMAINBAL).Value
 
                                                 End If
 
                                             Case "LE"
                                                 strFundErrorMsg = "Lockout found for account class - cannot post"
-                                                qgTC.Rows(qgTC.GetCurrentRow()).Cells(9).Style.BackColor = Color.Red
+                                                qgTC.Rows(qgTC.GetCurrentRow()).Cells(C_COL_OVERDRAWNAMT).Style.BackColor = Color.Red
 
                                             Case "NA"
                                                 strFundErrorMsg = "Budget blocking not installed/active for this district " & TELTANORClass.UserDiNo & ", and year " & TELTANORClass.UserYear
-                                                qgTC.Rows(qgTC.GetCurrentRow()).Cells(9).Style.BackColor = Color.Red
+                                                qgTC.Rows(qgTC.GetCurrentRow()).Cells(C_COL_OVERDRAWNAMT).Style.BackColor = Color.Red
 
                                         End Select
 
@@ -217,7 +217,7 @@ Partial Public Class frmTCInfo
                                     ' overdrawn cell (column 9) is red. Nothing in this handler turns
                                     ' the save buttons back on.
                                     For i As Integer = 0 To qgTC.RowCount - 1
-                                        If qgTC.Rows(i).Cells(2).Style.BackColor = Color.Red OrElse qgTC.Rows(i).Cells(9).Style.BackColor = Color.Red Then
+                                        If qgTC.Rows(i).Cells(C_COL_PAYMENT).Style.BackColor = Color.Red OrElse qgTC.Rows(i).Cells(C_COL_OVERDRAWNAMT).Style.BackColor = Color.Red Then
                                             tsbSaveandReturn.Enabled = False
                                             tsbSaveandStay.Enabled = False
                                             Exit For
@@ -227,7 +227,7 @@ Partial Public Class frmTCInfo
                                     ' The same scan runs on failure, so an error while reading the
                                     ' budget status still leaves saving blocked.
                                     For i As Integer = 0 To qgTC.RowCount - 1
-                                        If qgTC.Rows(i).Cells(2).Style.BackColor = Color.Red OrElse qgTC.Rows(i).Cells(9).Style.BackColor = Color.Red Then
+                                        If qgTC.Rows(i).Cells(C_COL_PAYMENT).Style.BackColor = Color.Red OrElse qgTC.Rows(i).Cells(C_COL_OVERDRAWNAMT).Style.BackColor = Color.Red Then
                                             tsbSaveandReturn.Enabled = False
                                             tsbSaveandStay.Enabled = False
                                             Exit For
@@ -490,9 +490,9 @@ L3:
             End If
 
             ' Records whether the class (1) or the payment (2) column was edited.
-            If qgTC.GetCurrentColumn() = 1 Then
+            If qgTC.GetCurrentColumn() = C_COL_ACCTNUMBER Then
                 booAcctClassChange = True
-            ElseIf qgTC.GetCurrentColumn() = 2 Then
+            ElseIf qgTC.GetCurrentColumn() = C_COL_PAYMENT Then
                 booPaymentChange = True
             End If
 
@@ -526,7 +526,7 @@ L3:
 
             End Try
             Try
-                accountClass.Font = New Font(Me.qgTC.Columns(1).DefaultCellStyle.Font.Name, Me.qgTC.Columns(1).DefaultCellStyle.Font.SizeInPoints)
+                accountClass.Font = New Font(Me.qgTC.Columns(C_COL_ACCTNUMBER).DefaultCellStyle.Font.Name, Me.qgTC.Columns(C_COL_ACCTNUMBER).DefaultCellStyle.Font.SizeInPoints)
 
                 With accountClass
                     ' The recent-accounts list is loaded only when it has entries.
