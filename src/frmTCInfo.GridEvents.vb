@@ -115,18 +115,18 @@ Partial Public Class frmTCInfo
                     rowv.Item("colBdgBal") = DBNull.Value
                     rowv.Item("colDescription") = ""
                     rowv.Item("colAcctNumber") = ""
-                    Dim strA As String = ""
+                    Dim defaultAcct As String = ""
 
                     Dim AcctclassLen As Integer
 
                     AcctclassLen = objDistrict.AcctclassLen
-                    strA = New String(" "c, AcctclassLen)
+                    defaultAcct = New String(" "c, AcctclassLen)
 
                     If Not qacAccount.CurrGLDSYSDistrict.AcctPreset Is Nothing Then
-                        strA = qacAccount.CurrGLDSYSDistrict.AcctPreset
+                        defaultAcct = qacAccount.CurrGLDSYSDistrict.AcctPreset
                     End If
 
-                    rowv.Item("colAcctNumber") = qacAccount.FormatAcct(strA)
+                    rowv.Item("colAcctNumber") = qacAccount.FormatAcct(defaultAcct)
                     Dim useTaxFlag As String
 
                     ' Vendors flagged for 1099 get their preset code when it is non-blank,
