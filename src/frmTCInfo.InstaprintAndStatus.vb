@@ -293,7 +293,7 @@ Partial Public Class frmTCInfo
 
             sLine = New System.Text.StringBuilder()
             ' A blank first cell in grid column 1 is taken to mean the claim has no lines.
-            If Not BlankStringValue(qgTC.GetCellValue(1, 0).ToString) Then
+            If Not BlankStringValue(qgTC.GetCellValue(C_COL_ACCTNUMBER, 0).ToString) Then
                 sLine.Append(BuildPVTable())
             Else
                 ' 46.5 is half the 93-column width and the banner is 29 characters, so 46.5 - 14.5
