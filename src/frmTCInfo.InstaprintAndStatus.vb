@@ -438,7 +438,6 @@ Partial Public Class frmTCInfo
 
     Private Sub BuildBindPVINSPTable(ByRef gGrid As TELTANORGridNET, ByRef dt As DataTable)
         Dim cols As DataColumnCollection
-        Dim c As DataColumn
 
         ' Clearing first lets the table be rebuilt on each call without duplicate columns.
         dt.Clear()
@@ -447,14 +446,14 @@ Partial Public Class frmTCInfo
         cols = dt.Columns
         ' Column names must match the keys used when rows are filled: the trimmed account title
         ' and the FLDN_ constants.
-        c = cols.Add(objDistrict.AcctTitle.Trim, GetType(String))
-        c = cols.Add(FLDN_PAYMENT, GetType(System.Double))
-        c = cols.Add(FLDN_DESCRIPTION, GetType(System.String))
-        c = cols.Add(FLDN_USETAXFLAG, GetType(System.String))
-        c = cols.Add(FLDN_1099Flag, GetType(System.String))
-        c = cols.Add(FLDN_DISCOUNTFLAG, GetType(System.String))
-        c = cols.Add(FLDN_NETPYMT, GetType(System.Double))
-        c = cols.Add(FLDN_BDGTBALANCE, GetType(System.Double))
+        cols.Add(objDistrict.AcctTitle.Trim, GetType(String))
+        cols.Add(FLDN_PAYMENT, GetType(System.Double))
+        cols.Add(FLDN_DESCRIPTION, GetType(System.String))
+        cols.Add(FLDN_USETAXFLAG, GetType(System.String))
+        cols.Add(FLDN_1099Flag, GetType(System.String))
+        cols.Add(FLDN_DISCOUNTFLAG, GetType(System.String))
+        cols.Add(FLDN_NETPYMT, GetType(System.Double))
+        cols.Add(FLDN_BDGTBALANCE, GetType(System.Double))
 
         gGrid.DataSource = dt
         gGrid.AllowAddNew = False
