@@ -144,7 +144,7 @@ Partial Public Class frmTCInfo
                     strPresetAccount = New String(" "c, iMaxLen)
                     ' Guards against the row already being gone when the event arrives.
                     If qgTC.Rows.Count > e.RowIndex Then
-                        qgTC.SetCellValue(1, e.RowIndex, qacAccount.FormatAcct(strPresetAccount))
+                        qgTC.SetCellValue(C_COL_ACCTNUMBER, e.RowIndex, qacAccount.FormatAcct(strPresetAccount))
                     End If
                 End If
             End If
@@ -303,7 +303,7 @@ Partial Public Class frmTCInfo
             tsbPrevious.Visible = False
             tsbNext.Visible = False
             tsbLast.Visible = False
-            qgTC.Columns(0).Visible = True
+            qgTC.Columns(C_COL_ACCTLOOKUP).Visible = True
 
             tsbDeleteRow.Enabled = _ApplicationWritable
             tsbDelete.Enabled = False
@@ -332,7 +332,7 @@ Partial Public Class frmTCInfo
             tsbPrevious.Visible = False
             tsbNext.Visible = False
             tsbLast.Visible = False
-            qgTC.Columns(0).Visible = True
+            qgTC.Columns(C_COL_ACCTLOOKUP).Visible = True
             tsbDeleteRow.Enabled = False
             tsbSaveandStay.Enabled = _ApplicationWritable
             tsbSaveandReturn.Enabled = False
@@ -347,7 +347,7 @@ Partial Public Class frmTCInfo
             EnableDelete()
         Else
             lblAuditInfo.Visible = True
-            qgTC.Columns(0).Visible = False
+            qgTC.Columns(C_COL_ACCTLOOKUP).Visible = False
             tsbDeleteRow.Enabled = False
             tsbSaveandStay.Enabled = False
             tsbSaveandReturn.Enabled = False
@@ -492,7 +492,7 @@ Partial Public Class frmTCInfo
                 'SetUp the dropdown list for Use Tax out here as opposed to the one place
                 ' showing on the grid
 
-                Dim cboTaxItem As DataGridViewComboBoxColumn = qgTC.Columns(4)
+                Dim cboTaxItem As DataGridViewComboBoxColumn = qgTC.Columns(C_COL_USETAX)
                 ' Column 4 is rebuilt for each vendor: "N", then "Y" with the default rate, then
                 ' "1" and "2" only when those use tax rates are above zero.
                 cboTaxItem.Items.Clear()
@@ -517,19 +517,19 @@ Partial Public Class frmTCInfo
 
                 Try
                     For iRow As Integer = 0 To qgTC.RowCount - 1
-                        If qgTC.GetCellValue(1, iRow) IsNot Nothing AndAlso qgTC.GetCellValue(1, iRow) IsNot DBNull.Value Then
-                            qacAccount.FormattedText = qgTC.GetCellValue(1, iRow).ToString
+                        If qgTC.GetCellValue(C_COL_ACCTNUMBER, iRow) IsNot Nothing AndAlso qgTC.GetCellValue(C_COL_ACCTNUMBER, iRow) IsNot DBNull.Value Then
+                            qacAccount.FormattedText = qgTC.GetCellValue(C_COL_ACCTNUMBER, iRow).ToString
                             ' Rows whose account has no entered characters are skipped, so they
                             ' keep whatever tax flag and balance they already had.
                             If qacAccount.ClipText = "" Then Continue For
                             'mark as no use tax.
                             'SDBE 3948 - move this up to resolve issue with running the accounts class in the account balance.
                             'since this is about the tax problem, it's safe to do it here
-                            qgTC.SetCellValue(4, iRow, "N")
+                            qgTC.SetCellValue(C_COL_USETAX, iRow, "N")
                             System.Windows.Forms.Application.DoEvents()
                             'use current row's account text 
 
-                            qacAccount.Text = qgTC.GetCellValue(1, iRow).ToString
+                            qacAccount.Text = qgTC.GetCellValue(C_COL_ACCTNUMBER, iRow).ToString
                             If Not (BlankStringValue(qacAccount.ClipText)) Then
                                 'get use tax rate base on account
                                 CalculateUseTaxAmtByRow(iRow)
@@ -582,7 +582,7 @@ Partial Public Class frmTCInfo
         For iRow As Integer = iStartRow To iLastRow
             ' Only rows with no account, or with no 1099 value yet, are preset, so flags the user
             ' already changed are left alone.
-            If qgTC.GetCellValue(1, iRow) Is Nothing OrElse qgTC.GetCellValue(6, iRow) Is DBNull.Value OrElse BlankStringValue(qgTC.GetCellValue(1, iRow).ToString) Then
+            If qgTC.GetCellValue(C_COL_ACCTNUMBER, iRow) Is Nothing OrElse qgTC.GetCellValue(C_COL_1099, iRow) Is DBNull.Value OrElse BlankStringValue(qgTC.GetCellValue(C_COL_ACCTNUMBER, iRow).ToString) Then
                 If Not CurrVendorRecord Is Nothing Then
                     Dim vendorRec As VENDOR = CurrVendorRecord.Value
                     Dim str1099Flag As String = vendorRec.Ve1099Flag
@@ -591,15 +591,15 @@ Partial Public Class frmTCInfo
                     ' Any other vendor, or no vendor, gets a single space.
                     If str1099Flag = "Y" Then
                         If Trim(str1099Preset) <> "" Then
-                            qgTC.SetCellValue(6, iRow, str1099Preset)
+                            qgTC.SetCellValue(C_COL_1099, iRow, str1099Preset)
                         Else
-                            qgTC.SetCellValue(6, iRow, str1099Flag)
+                            qgTC.SetCellValue(C_COL_1099, iRow, str1099Flag)
                         End If
                     Else
-                        qgTC.SetCellValue(6, iRow, " ")
+                        qgTC.SetCellValue(C_COL_1099, iRow, " ")
                     End If
                 Else
-                    qgTC.SetCellValue(6, iRow, " ")
+                    qgTC.SetCellValue(C_COL_1099, iRow, " ")
                 End If
             End If
         Next
