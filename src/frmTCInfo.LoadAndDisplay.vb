@@ -422,11 +422,10 @@ Partial Public Class frmTCInfo
             With qgTC
                 If (.Columns IsNot Nothing) AndAlso (Not (.Columns("colAcctNumber") Is Nothing)) Then
                     Dim minAcctLblWidth As Integer
-                    Dim idxTextCol As Integer = 1
-                    minAcctLblWidth = GetGridColumnHeaderTextWidth(qgTC, "", idxTextCol, .Columns(idxTextCol).InheritedStyle.Font, 0, "X"c)
+                    minAcctLblWidth = GetGridColumnHeaderTextWidth(qgTC, "", C_COL_ACCTNUMBER, .Columns(C_COL_ACCTNUMBER).InheritedStyle.Font, 0, "X"c)
                     'if minimum width is bigger than crave width, use it
-                    If .Columns(idxTextCol).Width < minAcctLblWidth + 20 Then
-                        .Columns(idxTextCol).Width = minAcctLblWidth + 20
+                    If .Columns(C_COL_ACCTNUMBER).Width < minAcctLblWidth + 20 Then
+                        .Columns(C_COL_ACCTNUMBER).Width = minAcctLblWidth + 20
                     End If
                 End If
             End With
