@@ -142,7 +142,7 @@ Partial Public Class frmTCInfo
         PreviousRecordMenuItem.Enabled = tsbPrevious.Enabled
         LastRecordMenuItem.Enabled = tsbLast.Enabled
 
-        qgTC.Columns(0).Visible = False
+        qgTC.Columns(C_COL_ACCTLOOKUP).Visible = False
         tsbDeleteRow.Enabled = False
 
         SetFY()
@@ -181,7 +181,7 @@ Partial Public Class frmTCInfo
                 For X As Integer = qgTC.RowCount - 2 To 0 Step -1
                     Try
                         If X <= UBound(_TCData._PVDetailData) Then
-                            qgTC.Rows(X).Cells(1).Value = qacAccount.FormatAcct(_TCData._PVDetailData(X).PVDetail.ApdtAcctclass)
+                            qgTC.Rows(X).Cells(C_COL_ACCTNUMBER).Value = qacAccount.FormatAcct(_TCData._PVDetailData(X).PVDetail.ApdtAcctclass)
                         Else
                             qgTC.RemoveRow(X)
                         End If
@@ -199,7 +199,7 @@ Partial Public Class frmTCInfo
                         If qacAccount.CurrGLDSYSDistrict.AcFieldId Is Nothing Then
                             SetUpAccountClass(qacAccount, GetDistrict(TELTANORClass.UserDiNo, TELTANORClass.UserYear), True)
                         End If
-                        qgTC.Rows(X).Cells(1).Value = qacAccount.FormatAcct(_TCData._PVDetailData(X).PVDetail.ApdtAcctclass)
+                        qgTC.Rows(X).Cells(C_COL_ACCTNUMBER).Value = qacAccount.FormatAcct(_TCData._PVDetailData(X).PVDetail.ApdtAcctclass)
                     End If
                 Next
             End If
@@ -236,7 +236,7 @@ Partial Public Class frmTCInfo
             PreviousRecordMenuItem.Enabled = tsbPrevious.Enabled
             LastRecordMenuItem.Enabled = tsbLast.Enabled
 
-            qgTC.Columns(0).Visible = True
+            qgTC.Columns(C_COL_ACCTLOOKUP).Visible = True
             tsbDeleteRow.Enabled = False
 
             ' Snapshot of vendor, description and batch index taken when editing starts.
