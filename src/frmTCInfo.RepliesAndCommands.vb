@@ -214,7 +214,7 @@ Partial Public Class frmTCInfo
                                 tsbPrevious.Visible = False
                                 tsbNext.Visible = False
                                 tsbLast.Visible = False
-                                qgTC.Columns(0).Visible = True
+                                qgTC.Columns(C_COL_ACCTLOOKUP).Visible = True
                                 tsbDeleteRow.Enabled = (Mode = TELTANOREnumerations.DATA_FORM_MODE.dfAdd) AndAlso _ApplicationWritable
                                 tsbChange.Visible = False
                                 tsbInspect.Visible = False
