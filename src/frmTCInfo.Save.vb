@@ -77,7 +77,7 @@ Partial Public Class frmTCInfo
         ' Commit the pending grid edit before any cell is read.
         qgTC.EndEdit()
 
-        qgTC.GotoCell(0, 1, True)
+        qgTC.GotoCell(0, C_COL_ACCTNUMBER, True)
         DisplayStatus("validating data ...")
 
         If modGlobal.isZeroDate(qdpInvoiceDate.DateOnScreen) Then
@@ -242,7 +242,7 @@ Partial Public Class frmTCInfo
 
                 ' Loading the cell into the account control lets ClipText give the account class
                 ' without mask characters. Lines with a blank account skip every check below.
-                Me.qacAccount.Text = CType(qgTC.GetCellValue(1, lngCtr), String)
+                Me.qacAccount.Text = CType(qgTC.GetCellValue(C_COL_ACCTNUMBER, lngCtr), String)
                 If TELTANORSystem.TELTANORNetBase.CoreRoutines.BlankStringValue(Me.qacAccount.ClipText) Then
                 Else
                     'okay verify that the data is good
@@ -250,7 +250,7 @@ Partial Public Class frmTCInfo
                         DisplayStatus("Invalid account class in line " & (lngCtr + 1).ToString)
                         _KeepDisplayedMsg = True
                         Try
-                            qgTC.GotoCell(lngCtr, 1, True)
+                            qgTC.GotoCell(lngCtr, C_COL_ACCTNUMBER, True)
                         Catch ex As Exception
 
                         End Try
@@ -258,18 +258,18 @@ Partial Public Class frmTCInfo
                         Exit Sub
                     End If
 
-                    strCurrAcctClass = CType(qgTC.GetCellValue(1, lngCtr), String)
+                    strCurrAcctClass = CType(qgTC.GetCellValue(C_COL_ACCTNUMBER, lngCtr), String)
 
                     ' A payment must be present (not DBNull, not empty) and greater than 0. Each
                     ' failure puts the cursor in that line's payment cell and stops the save.
-                    If qgTC.GetCellValue(2, lngCtr) Is DBNull.Value Then
+                    If qgTC.GetCellValue(C_COL_PAYMENT, lngCtr) Is DBNull.Value Then
                         DisplayStatus("Invalid payment in line " & (lngCtr + 1).ToString)
                         _KeepDisplayedMsg = True
 
                         Try
                             qgTC.Focus()
                             qgTC.CurrentCell = Nothing
-                            qgTC.CurrentCell = qgTC.Rows(lngCtr).Cells(2)
+                            qgTC.CurrentCell = qgTC.Rows(lngCtr).Cells(C_COL_PAYMENT)
                             qgTC.BeginEdit(True)
                         Catch ex As Exception
 
@@ -277,14 +277,14 @@ Partial Public Class frmTCInfo
                         _KeepDisplayedMsg = False
 
                         Exit Sub
-                    ElseIf String.IsNullOrEmpty(CType(qgTC.GetCellValue(2, lngCtr), String)) Then
+                    ElseIf String.IsNullOrEmpty(CType(qgTC.GetCellValue(C_COL_PAYMENT, lngCtr), String)) Then
                         DisplayStatus("Invalid payment in line " & (lngCtr + 1).ToString)
                         _KeepDisplayedMsg = True
 
                         Try
                             qgTC.Focus()
                             qgTC.CurrentCell = Nothing
-                            qgTC.CurrentCell = qgTC.Rows(lngCtr).Cells(2)
+                            qgTC.CurrentCell = qgTC.Rows(lngCtr).Cells(C_COL_PAYMENT)
                             qgTC.BeginEdit(True)
                         Catch ex As Exception
 
@@ -292,14 +292,14 @@ Partial Public Class frmTCInfo
                         _KeepDisplayedMsg = False
 
                         Exit Sub
-                    ElseIf CType(qgTC.GetCellValue(2, lngCtr), Double) <= 0.0 Then
+                    ElseIf CType(qgTC.GetCellValue(C_COL_PAYMENT, lngCtr), Double) <= 0.0 Then
                         DisplayStatus("Payment amount must be greater than 0 in line " & (lngCtr + 1).ToString)
                         _KeepDisplayedMsg = True
 
                         Try
                             qgTC.Focus()
                             qgTC.CurrentCell = Nothing
-                            qgTC.CurrentCell = qgTC.Rows(lngCtr).Cells(2)
+                            qgTC.CurrentCell = qgTC.Rows(lngCtr).Cells(C_COL_PAYMENT)
                             qgTC.BeginEdit(True)
                         Catch ex As Exception
 
@@ -316,14 +316,14 @@ Partial Public Class frmTCInfo
                     Try
                         ' A value that cannot be read or tested lands in the Catch below, with the
                         ' same cursor handling.
-                        strAmount = qgTC.GetCellValue(2, lngCtr).ToString
+                        strAmount = qgTC.GetCellValue(C_COL_PAYMENT, lngCtr).ToString
                         If Not IsNumeric(strAmount) Then
                             DisplayStatus("Amount must be numeric")
                             _KeepDisplayedMsg = True
                             Try
                                 qgTC.Focus()
                                 qgTC.CurrentCell = Nothing
-                                qgTC.CurrentCell = qgTC.Rows(lngCtr).Cells(2)
+                                qgTC.CurrentCell = qgTC.Rows(lngCtr).Cells(C_COL_PAYMENT)
                                 qgTC.BeginEdit(True)
                             Catch ex As Exception
 
@@ -338,7 +338,7 @@ Partial Public Class frmTCInfo
                         Try
                             qgTC.Focus()
                             qgTC.CurrentCell = Nothing
-                            qgTC.CurrentCell = qgTC.Rows(lngCtr).Cells(2)
+                            qgTC.CurrentCell = qgTC.Rows(lngCtr).Cells(C_COL_PAYMENT)
                             qgTC.BeginEdit(True)
                         Catch ex2 As Exception
 
@@ -571,7 +571,7 @@ RetryBudgetCheck:
                 ' with a blank account cell are never added. Once the chunk is full or the buffer
                 ' has reached 7952 characters, the next row sends the chunk, the index restarts
                 ' at 0 and that row is read again.
-                If (lngSequenceIndex <= 27) And Not (String.IsNullOrEmpty(CType(qgTC.GetCellValue(1, lngCtr), String))) Then
+                If (lngSequenceIndex <= 27) And Not (String.IsNullOrEmpty(CType(qgTC.GetCellValue(C_COL_ACCTNUMBER, lngCtr), String))) Then
                     ReDim Preserve arrTCDetail(lngSequenceIndex)
                     arrTCDetail(lngSequenceIndex).ApdtRefDist = TELTANORClass.UserDiNo
                     arrTCDetail(lngSequenceIndex).ApdtRefYear = TELTANORClass.UserYear
@@ -630,13 +630,13 @@ RetryBudgetCheck:
                     End If
 
                     Try
-                        qacAccount.FormattedText = CType(qgTC.GetCellValue(1, lngCtr), String)
+                        qacAccount.FormattedText = CType(qgTC.GetCellValue(C_COL_ACCTNUMBER, lngCtr), String)
                     Catch ex As Exception
 
                     End Try
                     arrTCDetail(lngSequenceIndex).ApdtAcctclass = qacAccount.ClipText
-                    If CType(qgTC.GetCellValue(5, lngCtr), Object).Equals(DBNull.Value) Then
-                        If Not (qgTC.GetCellValue(4, lngCtr) Is DBNull.Value) AndAlso Microsoft.VisualBasic.Left(CType(qgTC.GetCellValue(4, lngCtr), String), 1) = "Y" Then
+                    If CType(qgTC.GetCellValue(C_COL_USETAXAMT, lngCtr), Object).Equals(DBNull.Value) Then
+                        If Not (qgTC.GetCellValue(C_COL_USETAX, lngCtr) Is DBNull.Value) AndAlso Microsoft.VisualBasic.Left(CType(qgTC.GetCellValue(C_COL_USETAX, lngCtr), String), 1) = "Y" Then
                             Dim intLineNumber As Integer = lngCtr + 1
                             MsgBox("UseTax value needed on line " & intLineNumber.ToString, MsgBoxStyle.Exclamation, "Save")
                             EndCancelledSave()
@@ -648,44 +648,44 @@ RetryBudgetCheck:
                     Else
                         ' A use-tax amount that cannot be converted is sent as 0.
                         Try
-                            arrTCDetail(lngSequenceIndex).ApdtUAmount = CType(qgTC.GetCellValue(5, lngCtr), Double)
+                            arrTCDetail(lngSequenceIndex).ApdtUAmount = CType(qgTC.GetCellValue(C_COL_USETAXAMT, lngCtr), Double)
                         Catch ex As Exception
                             arrTCDetail(lngSequenceIndex).ApdtUAmount = 0.0
                         End Try
                     End If
                     Try
-                        arrTCDetail(lngSequenceIndex).ApdtAmount = CType(qgTC.GetCellValue(2, lngCtr), Decimal)
+                        arrTCDetail(lngSequenceIndex).ApdtAmount = CType(qgTC.GetCellValue(C_COL_PAYMENT, lngCtr), Decimal)
 
-                        arrTCDetail(lngSequenceIndex).ApdtAddtlDesc = Convert.ToString(qgTC.GetCellValue(3, lngCtr))
+                        arrTCDetail(lngSequenceIndex).ApdtAddtlDesc = Convert.ToString(qgTC.GetCellValue(C_COL_DESCRIPTION, lngCtr))
                         arrTCDetail(lngSequenceIndex).ApdtCustomerAcct = Space(30)
                         ' A null or empty 1099 cell is sent as "N".
-                        If CType(qgTC.GetCellValue(6, lngCtr), Object) Is DBNull.Value Then
+                        If CType(qgTC.GetCellValue(C_COL_1099, lngCtr), Object) Is DBNull.Value Then
                             arrTCDetail(lngSequenceIndex).Apdt1099 = "N"
                         Else
-                            If String.IsNullOrEmpty(CType(qgTC.GetCellValue(6, lngCtr), String)) Then
+                            If String.IsNullOrEmpty(CType(qgTC.GetCellValue(C_COL_1099, lngCtr), String)) Then
                                 arrTCDetail(lngSequenceIndex).Apdt1099 = "N"
                             Else
-                                arrTCDetail(lngSequenceIndex).Apdt1099 = CType(qgTC.GetCellValue(6, lngCtr), String)
+                                arrTCDetail(lngSequenceIndex).Apdt1099 = CType(qgTC.GetCellValue(C_COL_1099, lngCtr), String)
                             End If
                         End If
-                        If CType(qgTC.GetCellValue(4, lngCtr), Object) Is DBNull.Value Then
+                        If CType(qgTC.GetCellValue(C_COL_USETAX, lngCtr), Object) Is DBNull.Value Then
                             arrTCDetail(lngSequenceIndex).ApdtUFlag = " "
                         Else
                             ' Only the first character of column 4 is kept as the use-tax flag.
-                            arrTCDetail(lngSequenceIndex).ApdtUFlag = Microsoft.VisualBasic.Left(CType(qgTC.GetCellValue(4, lngCtr), String), 1)
+                            arrTCDetail(lngSequenceIndex).ApdtUFlag = Microsoft.VisualBasic.Left(CType(qgTC.GetCellValue(C_COL_USETAX, lngCtr), String), 1)
                         End If
 
                         Try
-                            If CType(qgTC.GetCellValue(4, lngCtr), Object) Is DBNull.Value Then
+                            If CType(qgTC.GetCellValue(C_COL_USETAX, lngCtr), Object) Is DBNull.Value Then
                                 arrTCDetail(lngSequenceIndex).ApdtUTrate = 0.0
                             Else
                                 ' Right returns the whole string when it is shorter than five
                                 ' characters, so a cell holding just "N" gives a rate of 0 here.
-                                If Microsoft.VisualBasic.Right(CType(qgTC.GetCellValue(4, lngCtr), String), 5) = "N" Then
+                                If Microsoft.VisualBasic.Right(CType(qgTC.GetCellValue(C_COL_USETAX, lngCtr), String), 5) = "N" Then
                                     'fix for 142866
                                     arrTCDetail(lngSequenceIndex).ApdtUTrate = 0.0
                                 Else
-                                    arrTCDetail(lngSequenceIndex).ApdtUTrate = CType(Microsoft.VisualBasic.Right(CType(qgTC.GetCellValue(4, lngCtr), String), 5), Decimal)
+                                    arrTCDetail(lngSequenceIndex).ApdtUTrate = CType(Microsoft.VisualBasic.Right(CType(qgTC.GetCellValue(C_COL_USETAX, lngCtr), String), 5), Decimal)
                                 End If
                             End If
 
@@ -711,11 +711,11 @@ RetryBudgetCheck:
                         ' rate is taken from the column 4 text starting at the fifth character.
                         ' Text shorter than five characters gives an empty string, which is not
                         ' numeric, so the rate is 0.
-                        If Not IsNumeric(Mid(qgTC.GetCellValue(4, lngCtr).ToString, 5)) Then
+                        If Not IsNumeric(Mid(qgTC.GetCellValue(C_COL_USETAX, lngCtr).ToString, 5)) Then
                             arrTCDetail(lngSequenceIndex).ApdtUTrate = 0.0
                         Else
                             Try
-                                Decimal.TryParse(Mid(qgTC.GetCellValue(4, lngCtr).ToString, 5), arrTCDetail(lngSequenceIndex).ApdtUTrate)
+                                Decimal.TryParse(Mid(qgTC.GetCellValue(C_COL_USETAX, lngCtr).ToString, 5), arrTCDetail(lngSequenceIndex).ApdtUTrate)
                             Catch ex As Exception
                             End Try
                         End If
