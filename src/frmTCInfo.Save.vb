@@ -600,10 +600,10 @@ RetryBudgetCheck:
                         ' Moving the binding source to the grid row is how that row's state is
                         ' read.
                         _PVDetailBindingSource.Position = lngCtr
-                        Dim m_Row As System.Data.DataRowView = TryCast(_PVDetailBindingSource.Current, System.Data.DataRowView)
+                        Dim rowView As System.Data.DataRowView = TryCast(_PVDetailBindingSource.Current, System.Data.DataRowView)
 
-                        If m_Row IsNot Nothing Then
-                            If m_Row.Row.RowState = DataRowState.Added Then
+                        If rowView IsNot Nothing Then
+                            If rowView.Row.RowState = DataRowState.Added Then
                                 ' Rows still in the Added state go with sequence 0. Other rows
                                 ' take their grid position plus one, e.g. the third grid row gets
                                 ' 3.
