@@ -36,7 +36,7 @@ Partial Public Class frmTCInfo
         Try
             'save changes in progress in the grid
             qgTC.EndEdit()
-            qgTC.GotoCell(0, 1, False)
+            qgTC.GotoCell(0, C_COL_ACCTNUMBER, False)
 
             If Mode = TELTANORSystem.ConstantsAndStructures.TELTANOREnumerations.DATA_FORM_MODE.DATA_FORM_ADD_MODE Then
                 ' check for duplicate record num is the edited num = one stored in a Warrants
@@ -321,7 +321,7 @@ Partial Public Class frmTCInfo
 
                         If Not massValidDone Then 'This HAS to be an else
                             'Account number
-                            qacAccount.Text = qgTC.GetCellValue(1, Line)
+                            qacAccount.Text = qgTC.GetCellValue(C_COL_ACCTNUMBER, Line)
                             If BlankStringValue(qacAccount.ClipText) Then
                                 Continue For                                    ' go to next loop iteration if no account
                             Else
@@ -334,7 +334,7 @@ Partial Public Class frmTCInfo
                                     ' is reset even when GotoCell throws.
                                     _KeepDisplayedMsg = True
                                     Try
-                                        qgTC.GotoCell(Line, 1, True)
+                                        qgTC.GotoCell(Line, C_COL_ACCTNUMBER, True)
                                     Catch ex As Exception
 
                                     End Try
@@ -342,21 +342,21 @@ Partial Public Class frmTCInfo
                                     _KeepDisplayedMsg = False
                                     Exit Sub
                                 Else
-                                    acctline = CStr(qgTC.GetCellValue(1, Line))
+                                    acctline = CStr(qgTC.GetCellValue(C_COL_ACCTNUMBER, Line))
                                 End If
                             End If
                         End If
 
                         ' Check Payment amount
-                        If qgTC.GetCellValue(2, Line) Is Nothing OrElse qgTC.GetCellValue(2, Line) Is System.DBNull.Value OrElse
-                                     Not (IsNumeric(qgTC.GetCellValue(2, Line).ToString)) Then
+                        If qgTC.GetCellValue(C_COL_PAYMENT, Line) Is Nothing OrElse qgTC.GetCellValue(C_COL_PAYMENT, Line) Is System.DBNull.Value OrElse
+                                     Not (IsNumeric(qgTC.GetCellValue(C_COL_PAYMENT, Line).ToString)) Then
                             ' Payment errors are collected and the loop continues, so all bad
                             ' lines are reported together. Zero and negative amounts get their own
                             ' message.
                             Dim Message As String = "Payment required"
                             DisplayStatus(Message & " in line " & (Line + 1).ToString())
                             _AccountsValidator.AddValidationErrorNonAccount((Line + 1).ToString, Message, "payment error", False, True)
-                        ElseIf CDbl(qgTC.GetCellValue(2, Line)) <= 0 Then
+                        ElseIf CDbl(qgTC.GetCellValue(C_COL_PAYMENT, Line)) <= 0 Then
                             Dim Message As String = "Payment amount must be greater than 0"
                             DisplayStatus(Message & " in line " & (Line + 1).ToString())
                             _AccountsValidator.AddValidationErrorNonAccount((Line + 1).ToString, Message, "payment error", False, True)
@@ -675,7 +675,7 @@ Partial Public Class frmTCInfo
             ' At most 28 detail records (APDetailCount 0 to 27) go into one buffer. A line without
             ' an account, or one arriving when the buffer is full, goes to the Else branch instead
             ' of being added; a full buffer is sent there and the line is read again.
-            If APDetailCount <= 27 And Not String.IsNullOrEmpty(CStr(qgTC.GetCellValue(1, Line))) Then
+            If APDetailCount <= 27 And Not String.IsNullOrEmpty(CStr(qgTC.GetCellValue(C_COL_ACCTNUMBER, Line))) Then
                 ReDim Preserve AP_DETAIL(APDetailCount)
                 AP_DETAIL(APDetailCount) = New TELTANORSystem.Databases.GLDSYS.D_AP_DETAIL(Nothing)
                 AP_DETAIL(APDetailCount).ApdtRefDist = TELTANORSystem.TELTANORNetBase.TELTANORClass.UserDiNo
@@ -746,13 +746,13 @@ Partial Public Class frmTCInfo
                 Try
                     ' The account passes through qacAccount so that ClipText yields the
                     ' unformatted account for ApdtAcctclass.
-                    qacAccount.FormattedText = qgTC.GetCellValue(1, Line)
+                    qacAccount.FormattedText = qgTC.GetCellValue(C_COL_ACCTNUMBER, Line)
                 Catch ex As Exception
                 End Try
 
                 AP_DETAIL(APDetailCount).ApdtAcctclass = qacAccount.ClipText
-                If qgTC.GetCellValue(5, Line) Is Nothing OrElse qgTC.GetCellValue(5, Line).Equals(DBNull.Value) Then
-                    If Strings.Left(Convert.ToString(qgTC.GetCellValue(4, Line)), 1) = "Y" Then
+                If qgTC.GetCellValue(C_COL_USETAXAMT, Line) Is Nothing OrElse qgTC.GetCellValue(C_COL_USETAXAMT, Line).Equals(DBNull.Value) Then
+                    If Strings.Left(Convert.ToString(qgTC.GetCellValue(C_COL_USETAX, Line)), 1) = "Y" Then
                         MsgBox("UseTax value needed on line " & (Line + 1).ToString(), MsgBoxStyle.Exclamation, "Save")
                         EndCancelledSave()
                         Exit Sub
@@ -762,7 +762,7 @@ Partial Public Class frmTCInfo
                 Else
                     Try
                         ' A value that cannot convert sends a use-tax amount of 0.
-                        AP_DETAIL(APDetailCount).ApdtUAmount = CDbl(qgTC.GetCellValue(5, Line))
+                        AP_DETAIL(APDetailCount).ApdtUAmount = CDbl(qgTC.GetCellValue(C_COL_USETAXAMT, Line))
                     Catch ex As Exception
                         AP_DETAIL(APDetailCount).ApdtUAmount = 0
                         'handle exception here
@@ -772,16 +772,16 @@ Partial Public Class frmTCInfo
                 Try
                     ' An exception anywhere in this block skips the remaining assignments in it,
                     ' including the 1099 check and the use-tax flag and rate.
-                    AP_DETAIL(APDetailCount).ApdtAmount = CDec(qgTC.GetCellValue(2, Line))
-                    AP_DETAIL(APDetailCount).ApdtAddtlDesc = Convert.ToString(qgTC.GetCellValue(3, Line))
+                    AP_DETAIL(APDetailCount).ApdtAmount = CDec(qgTC.GetCellValue(C_COL_PAYMENT, Line))
+                    AP_DETAIL(APDetailCount).ApdtAddtlDesc = Convert.ToString(qgTC.GetCellValue(C_COL_DESCRIPTION, Line))
                     AP_DETAIL(APDetailCount).ApdtCustomerAcct = Space(30)
 
                     ' A blank 1099 column is sent as N.
-                    If qgTC.GetCellValue(6, Line) Is DBNull.Value OrElse
-                        String.IsNullOrEmpty(qgTC.GetCellValue(6, Line)) Then
+                    If qgTC.GetCellValue(C_COL_1099, Line) Is DBNull.Value OrElse
+                        String.IsNullOrEmpty(qgTC.GetCellValue(C_COL_1099, Line)) Then
                         AP_DETAIL(APDetailCount).Apdt1099 = "N"
                     Else
-                        AP_DETAIL(APDetailCount).Apdt1099 = qgTC.GetCellValue(6, Line)
+                        AP_DETAIL(APDetailCount).Apdt1099 = qgTC.GetCellValue(C_COL_1099, Line)
                     End If
 
                     ' The 1099 prompt appears at most once per save. After one Yes, later lines
@@ -799,21 +799,21 @@ Partial Public Class frmTCInfo
                         End If
                     End If
 
-                    If qgTC.GetCellValue(4, Line) Is DBNull.Value Then
+                    If qgTC.GetCellValue(C_COL_USETAX, Line) Is DBNull.Value Then
                         AP_DETAIL(APDetailCount).ApdtUFlag = " "
                     Else
-                        AP_DETAIL(APDetailCount).ApdtUFlag = Strings.Left(CStr(qgTC.GetCellValue(4, Line)), 1)
+                        AP_DETAIL(APDetailCount).ApdtUFlag = Strings.Left(CStr(qgTC.GetCellValue(C_COL_USETAX, Line)), 1)
                     End If
                     Try
-                        If qgTC.GetCellValue(4, Line) Is DBNull.Value Then
+                        If qgTC.GetCellValue(C_COL_USETAX, Line) Is DBNull.Value Then
                             AP_DETAIL(APDetailCount).ApdtUTrate = 0
                         Else
                             ' This equals N only when the whole text is N. Otherwise the last five
                             ' characters are parsed as the rate.
-                            If Strings.Right(CStr(qgTC.GetCellValue(4, Line)), 5) = "N" Then
+                            If Strings.Right(CStr(qgTC.GetCellValue(C_COL_USETAX, Line)), 5) = "N" Then
                                 AP_DETAIL(APDetailCount).ApdtUTrate = 0
                             Else
-                                AP_DETAIL(APDetailCount).ApdtUTrate = CDec(Strings.Right(CStr(qgTC.GetCellValue(4, Line)), 5))
+                                AP_DETAIL(APDetailCount).ApdtUTrate = CDec(Strings.Right(CStr(qgTC.GetCellValue(C_COL_USETAX, Line)), 5))
                             End If
                         End If
                     Catch ex As Exception
@@ -835,11 +835,11 @@ Partial Public Class frmTCInfo
                     ' This replaces the rate set above with the text from the fifth character on.
                     ' A DBNull cell gives an empty string, which is not numeric, so the rate is 0.
                     ' Decimal.TryParse writes 0 when the text does not parse.
-                    If Not IsNumeric(Mid(qgTC.GetCellValue(4, Line).ToString, 5)) Then
+                    If Not IsNumeric(Mid(qgTC.GetCellValue(C_COL_USETAX, Line).ToString, 5)) Then
                         AP_DETAIL(APDetailCount).ApdtUTrate = 0 'in case there is no percentage of use tax in line
                     Else
                         Try
-                            Decimal.TryParse(Mid(qgTC.GetCellValue(4, Line).ToString, 5), AP_DETAIL(APDetailCount).ApdtUTrate)
+                            Decimal.TryParse(Mid(qgTC.GetCellValue(C_COL_USETAX, Line).ToString, 5), AP_DETAIL(APDetailCount).ApdtUTrate)
                         Catch exxxx As Exception
                         End Try
                     End If
