@@ -4,8 +4,8 @@ Partial Public Class frmTCInfo
     Inherits System.Windows.Forms.Form
 
     Private Sub GetUserSecurity()
-        Dim Astr As String
-        Dim BStr As String
+        Dim blankLine As String
+        Dim usersecName As String
         Dim x As Integer
 
         'Get user sec for the PVLU program
@@ -19,18 +19,18 @@ Partial Public Class frmTCInfo
         ' validation over four lines.
         If _PVLUUserSec.validate_dataentry = "R" Then
             For x = 1 To 3
-                BStr = "PVLU" & String.Format("{0:00}", x)
+                usersecName = "PVLU" & String.Format("{0:00}", x)
                 'Get user sec for all three range lines
                 With _PVLURangeUserSec
                     ' all_data is blanked before each load. A line that loads nothing then
                     ' compares equal to the 48-space string below and is skipped.
                     .all_data = New String(" "c, 48)
-                    .LoadUserSec(TELTANORSystem.TELTANORNetBase.TELTANORClass.ProcessRequestForUSERSEC(BStr, 1, 70))
+                    .LoadUserSec(TELTANORSystem.TELTANORNetBase.TELTANORClass.ProcessRequestForUSERSEC(usersecName, 1, 70))
                 End With
 
-                Astr = New String(" "c, 48)
+                blankLine = New String(" "c, 48)
                 'Check to see if we have a 'blank' line of PVLURangeUserSec.
-                If _PVLURangeUserSec.ToString = Astr Then
+                If _PVLURangeUserSec.ToString = blankLine Then
                     'We have a blank line so don't load range values.
                     '   (Note that range_one will still have some values entered by
                     '     the software.)
@@ -75,18 +75,18 @@ Partial Public Class frmTCInfo
         Else
             '***  List Validation.  ***
             For x = 1 To 4
-                BStr = "PVLU" & String.Format("{0:00}", x)
+                usersecName = "PVLU" & String.Format("{0:00}", x)
                 'Get user sec for all four list sec lines
                 With _PVLUListUserSec
                     ' List lines are 56 characters, not 48, so they need their own blank
                     ' comparison string.
                     .all_data = New String(" "c, 56)
-                    .LoadUserSec(TELTANORSystem.TELTANORNetBase.TELTANORClass.ProcessRequestForUSERSEC(BStr, 1, 70))
+                    .LoadUserSec(TELTANORSystem.TELTANORNetBase.TELTANORClass.ProcessRequestForUSERSEC(usersecName, 1, 70))
                 End With
-                Astr = New String(" "c, 56)
+                blankLine = New String(" "c, 56)
 
                 'Check to see if we have a 'blank' line of PVLUListUserSec.
-                If _PVLUListUserSec.ToString = Astr Then
+                If _PVLUListUserSec.ToString = blankLine Then
                     'We have a blank line so don't load range values.
                     '   (Note that range_one will still have some values entered by
                     '     the software.)
@@ -404,9 +404,9 @@ Partial Public Class frmTCInfo
     End Sub
 
     Private Sub SetAccountQ(ByVal row As Integer)
-        Dim str As String = ""
+        Dim presetAcct As String = ""
 
-        str = New String(" "c, objDistrict.AcctclassLen)
+        presetAcct = New String(" "c, objDistrict.AcctclassLen)
 
         qgTC.Columns(COL_Seq_0).Visible = True
 
@@ -416,10 +416,10 @@ Partial Public Class frmTCInfo
             SetUpAccountClass(qacAccount, objDistrict, True)
         End If
 
-        str = qacAccount.CurrGLDSYSDistrict.AcctPreset
+        presetAcct = qacAccount.CurrGLDSYSDistrict.AcctPreset
         ' The new line's account cell starts from the district's preset account, formatted for
         ' display.
-        qgTC.SetCellValue(COL_Seq_1, row, qacAccount.FormatAcct(str))
+        qgTC.SetCellValue(COL_Seq_1, row, qacAccount.FormatAcct(presetAcct))
 
     End Sub
     Private Sub SetupIcons()
@@ -486,13 +486,13 @@ Partial Public Class frmTCInfo
             End If
 
             'Calculate the tax amount.
-            Dim ptmp As New TELTANORSystem.Databases.GLDSYS.PO_PAYMENT("")
+            Dim linePayment As New TELTANORSystem.Databases.GLDSYS.PO_PAYMENT("")
             ' Only the first character of the choice ("Y", "1" or "2") goes to ComputeUTaxPO. The
             ' rate text after it is for display only.
-            ptmp.Flag = qgTC.Rows(RowIndex).Cells(COL_Seq_4).Value.ToString.Substring(0, 1)
-            ptmp.Amount = CType(qgTC.Rows(RowIndex).Cells(COL_Seq_2).Value, Double)
-            ComputeUTaxPO(ptmp, CurrVendorRecord)
-            qgTC.Rows(RowIndex).Cells(COL_Seq_5).Value = ptmp.UAmount.ToString("C")
+            linePayment.Flag = qgTC.Rows(RowIndex).Cells(COL_Seq_4).Value.ToString.Substring(0, 1)
+            linePayment.Amount = CType(qgTC.Rows(RowIndex).Cells(COL_Seq_2).Value, Double)
+            ComputeUTaxPO(linePayment, CurrVendorRecord)
+            qgTC.Rows(RowIndex).Cells(COL_Seq_5).Value = linePayment.UAmount.ToString("C")
         Catch ex As Exception
             'Protect error
         End Try
@@ -514,18 +514,18 @@ Partial Public Class frmTCInfo
 
         ' Needs a current row with a numeric payment cell. There is no guard here, so call it only
         ' after a row is selected.
-        Dim ndx As Decimal = CDec(qgTC.Rows(qgTC.CurrentRow.Index).Cells(COL_Seq_2).Value)
+        Dim lineAmount As Decimal = CDec(qgTC.Rows(qgTC.CurrentRow.Index).Cells(COL_Seq_2).Value)
 
         If EntryPoint.APYUTXUserSec = "Y" Then
             ' Straight percentage of the line amount. For example, a rate of 7.25 on 100.00 gives
             ' 7.25.
-            _uAmount = _uTrate / 100 * ndx
+            _uAmount = _uTrate / 100 * lineAmount
         Else
             ' When the APYUTX setting is not "Y", the amount is scaled down by the gap between the
             ' default rate and the line rate. For example, with a default of "08000" (8.000), a
             ' rate of 7.25 and an amount of 100, the result is 7.25 / 1.0075, about 7.20. A line
             ' rate equal to the default gives the same result as the "Y" branch.
-            _uAmount = _uTrate / 100 * ndx / (1.0 + (CDec(Microsoft.VisualBasic.Left(gDefaultTaxRate, 2) & "." & Microsoft.VisualBasic.Right(gDefaultTaxRate, 3)) - _uTrate) / 100)
+            _uAmount = _uTrate / 100 * lineAmount / (1.0 + (CDec(Microsoft.VisualBasic.Left(gDefaultTaxRate, 2) & "." & Microsoft.VisualBasic.Right(gDefaultTaxRate, 3)) - _uTrate) / 100)
         End If
         qgTC.Rows(qgTC.CurrentRow.Index).Cells(COL_Seq_5).Value = _uAmount.ToString("C")
     End Sub
