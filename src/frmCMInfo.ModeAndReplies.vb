@@ -86,7 +86,7 @@ Partial Public Class frmCMInfo
         If _SSManager IsNot Nothing Then
             Try
                 _SSManager.setStatusMessage(message)
-            Catch buggy As Exception
+            Catch ex As Exception
                 'just try and put something there
             End Try
         End If
@@ -115,7 +115,7 @@ Partial Public Class frmCMInfo
             End If
 
 
-        Catch taxerror As Exception
+        Catch ex As Exception
 
         End Try
     End Sub
@@ -127,7 +127,7 @@ Partial Public Class frmCMInfo
                 ' extraMessage is appended directly after the mode text, so it must bring its own
                 ' spacing.
                 Me._SSManager.DataAccessModePanel.Text = ModeString(theMode) + extraMessage
-            Catch buggy As Exception
+            Catch ex As Exception
                 'just try and put something there
             End Try
         End If
@@ -161,7 +161,7 @@ Partial Public Class frmCMInfo
                     RecordArry = EntryPoint.SplitRecords(EntryPoint._Records, 86, False)
                     Dim desc As String = ""
                     EntryPoint.strRetMsg = ""
-                    Dim bprint As Boolean
+                    Dim bOverdrawn As Boolean
                     desc = "The following error occurred: "
 
                     ' The wording is plural only when there is more than one error entry.
@@ -172,7 +172,7 @@ Partial Public Class frmCMInfo
                         ' A single overdrawn line anywhere in the reply, in any letter case, is
                         ' enough to add the override hint.
                         If RecordArry(ind).ToString().ToUpper().Contains("ACCOUNT OVERDRAWN") Then
-                            bprint = True
+                            bOverdrawn = True
                         End If
                         If IsNumeric(Mid(RecordArry(ind), 1, 4).Trim.TrimStart("0"c)) Then
                             EntryPoint.strRetMsg &= vbCrLf + "Line " + Mid(RecordArry(ind), 1, 4).Trim.TrimStart("0"c) + ": " + Mid(RecordArry(ind), 7).Trim + ", "
@@ -188,7 +188,7 @@ Partial Public Class frmCMInfo
 
                     Loop
                     Dim messageOverDraw As String = ""
-                    If (bprint = True) Then
+                    If (bOverdrawn = True) Then
                         messageOverDraw = vbCrLf + vbCrLf + "To authorize this transaction, use the override password for your district.  "
                     End If
                     ' The dialog removes every comma from the text, while the status line below
