@@ -193,7 +193,7 @@ Partial Public Class frmCMInfo
                     End If
                     ' The dialog removes every comma from the text, while the status line below
                     ' keeps the separators.
-                    MsgBox(desc + vbCrLf + Replace(EntryPoint.strRetMsg, CChar(",").ToString(), "") + messageOverDraw, MsgBoxStyle.Critical, "Error saving data")
+                    MsgBox(desc + vbCrLf + Replace(EntryPoint.strRetMsg, ",", "") + messageOverDraw, MsgBoxStyle.Critical, "Error saving data")
                     If Me.Mode = TELTANOREnumerations.DATA_FORM_MODE.COPY_FROM_MODE Then
                         EntryPoint.strRetMsg = "Cannot add Credit Memo because " & EntryPoint.strRetMsg
                     ElseIf Me.Mode = TELTANOREnumerations.DATA_FORM_MODE.CHANGE_MODE Then
