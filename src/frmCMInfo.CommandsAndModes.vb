@@ -276,29 +276,29 @@ Partial Public Class frmCMInfo
             Console.WriteLine("CMDeleteButton: row " & lngCurRow.ToString & " column count " & EntryPoint._mainForm.ucCreditMemosResults.qgResults.Columns.Count.ToString)
 
             Dim try2delete As Boolean = True
-            Dim str As String = ""
+            Dim reason As String = ""
             Dim lngSearchDataIDX As Integer = EntryPoint._mainForm.ucCreditMemosResults.GetSearchDataIndex(EntryPoint._mainForm.ucCreditMemosResults.qgResults.GetCellValue(1, lngCurRow))
 
             If EntryPoint._mainForm.ucCreditMemosResults.GetCurrentFY(False) <> TELTANORClass.UserYear Then
                 try2delete = False
-                str = "Cannot delete this Pay Voucher because it is not in " & GetFullYear(TELTANORClass.UserYear)
+                reason = "Cannot delete this Pay Voucher because it is not in " & GetFullYear(TELTANORClass.UserYear)
             ElseIf _CMPYMTUserSec.delete_CM = "N" Then
                 try2delete = False
-                str = "CRMEMO UserSec does not allow delete"
+                reason = "CRMEMO UserSec does not allow delete"
             ElseIf EntryPoint._mainForm.ucCreditMemosResults.qgResults.GetCellValue(8, lngCurRow) IsNot DBNull.Value Then
                 try2delete = False
-                str = "Credit Memo has been paid"
+                reason = "Credit Memo has been paid"
             ElseIf EntryPoint._mainForm.ucCreditMemosResults.qgResults.GetCellValue(12, lngCurRow) = "Y" Then
                 try2delete = False
-                str = "Credit Memo is on hold"
+                reason = "Credit Memo is on hold"
             ElseIf _BatchData.booEnvironmentSet = True And _BatchData._SearchData Is Nothing Then
                 try2delete = False
             ElseIf _BatchData._SearchData IsNot Nothing AndAlso _BatchData._batchStatus = BatchInfo.BatchStatus.CLOSED Then
                 try2delete = False
-                str = "Batch is closed"
+                reason = "Batch is closed"
             ElseIf Not CoreRoutines.BlankStringValue(cmBatchNo.Trim) AndAlso CInt(cmBatchNo) > 8999 AndAlso _BCUPDTUserSec.super_user_flag <> "Y" Then
                 try2delete = False
-                str = "Cannot delete transactions using a batch in the 9000 range unless you are a 'SuperUser'"
+                reason = "Cannot delete transactions using a batch in the 9000 range unless you are a 'SuperUser'"
             ElseIf Not CoreRoutines.BlankStringValue(cmBatchNo.Trim) Then
                 ' When the district batch type is blank or "S", the batch type must also be "S" in
                 ' either case. When the environment is set, the batch must also be open ("O"). If
@@ -308,14 +308,14 @@ Partial Public Class frmCMInfo
                     If Not CoreRoutines.BlankStringValue(_BatchData._batchType) Then
                         If _BatchData._batchType <> "S" And _BatchData._batchType <> "s" Then
                             try2delete = False
-                            str = "Batch type '" & _BatchData._batchType & "' does not match district batch type '" & _BatchData._distBatchType & "'"
+                            reason = "Batch type '" & _BatchData._batchType & "' does not match district batch type '" & _BatchData._distBatchType & "'"
                         End If
                     End If
 
                     If _BatchData.booEnvironmentSet Then
                         If _BatchData._batchOpen <> "O" Then
                             try2delete = False
-                            str = "Batch is not open"
+                            reason = "Batch is not open"
                         End If
                     End If
 
@@ -324,13 +324,13 @@ Partial Public Class frmCMInfo
             End If
             If try2delete = False Then
                 tsbDelete.Enabled = False
-                tsbDelete.ToolTipText = str
+                tsbDelete.ToolTipText = reason
             Else
                 ' IsDeleteModeAllowed runs only after every local rule passes, and the tooltip it
                 ' sets is kept.
                 If Not IsDeleteModeAllowed() Then
                     tsbDelete.Enabled = False
-                    str = tsbDelete.ToolTipText
+                    reason = tsbDelete.ToolTipText
                 End If
             End If
             DeleteRecordMenuItem.Enabled = tsbDelete.Enabled
