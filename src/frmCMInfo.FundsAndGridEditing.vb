@@ -195,7 +195,7 @@ Partial Public Class frmCMInfo
                 End If
 
                 Dim rowNum = accountClass.EditingControlRowIndex ' Will return the "current row"; 1 row at a time; need to verif. acct num/fund/budget
-                Dim set_to = qacAccount.FldPresetAllFields
+                Dim presetAllFields = qacAccount.FldPresetAllFields
                 If Not String.IsNullOrEmpty(acctNum) Then
                     ' Set to -1 before writing so the formatter does not run on a value that is
                     ' already formatted.
@@ -203,7 +203,7 @@ Partial Public Class frmCMInfo
                     qgCM.SetCellValue(qgCM.Columns("colAcctNumber").Index, rowNum, acctNum)
                 Else
                     ' With no account number, the cell gets the formatted preset value instead.
-                    qgCM.SetCellValue(qgCM.Columns("colAcctNumber").Index, rowNum, qacAccount.FormatAcct(set_to))
+                    qgCM.SetCellValue(qgCM.Columns("colAcctNumber").Index, rowNum, qacAccount.FormatAcct(presetAllFields))
                 End If
             End If
         Catch
