@@ -188,7 +188,6 @@ Partial Public Class frmCMInfo
     End Sub
 
     Private Sub UpdateClipText(ByVal clipText As String)
-        Dim qssacAcct As TELTANORSystem.GUI.Controls.TELTANORAccountClass
         If clipText = "Stop now" Then
             DisplayStatus("Account lookup canceled")
             Me.tsbStopAccountLookup.Visible = False
@@ -204,9 +203,7 @@ Partial Public Class frmCMInfo
             qgCM.Focus()
             qgCM.CurrentCell.Selected = True
             qgCM.BeginEdit(True)
-            qssacAcct = qacAccount
-            PopulateAccountClassCombo(qssacAcct, clipText, False)
-            qacAccount = qssacAcct
+            PopulateAccountClassCombo(qacAccount, clipText, False)
         End If
     End Sub
 
