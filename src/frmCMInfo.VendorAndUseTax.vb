@@ -48,9 +48,9 @@ Partial Public Class frmCMInfo
         qgCM.GlobalGLDSYSDistrict = objDistrict
 
         ' Both the toolbar and the menu attachment entries follow the "CM" module access.
-        Dim attx As AttachmentsManager.AttachmentAccess = AttachmentsManager.GetAttachmentAccessForModule("CM")
-        tsbAttachments.Enabled = attx.HasAccess
-        tsmAttachments.Enabled = attx.HasAccess
+        Dim moduleAccess As AttachmentsManager.AttachmentAccess = AttachmentsManager.GetAttachmentAccessForModule("CM")
+        tsbAttachments.Enabled = moduleAccess.HasAccess
+        tsmAttachments.Enabled = moduleAccess.HasAccess
 	End Sub
 	''' <summary>
 	''' Read once when the form is created, so later security changes are not picked up by this
@@ -204,16 +204,16 @@ Partial Public Class frmCMInfo
         End If
         Dim objVend As D_AP_INFO = CurrVendorRecord.Value
 
-        Dim gridC As DataGridViewComboBoxColumn = CType(qgCM.Columns.Item(qgCM.Columns.Item("colUseTax").Index), DataGridViewComboBoxColumn)
-        gridC.Items.Clear()
-        gridC.Items.Add("N")
+        Dim useTaxColumn As DataGridViewComboBoxColumn = CType(qgCM.Columns.Item(qgCM.Columns.Item("colUseTax").Index), DataGridViewComboBoxColumn)
+        useTaxColumn.Items.Clear()
+        useTaxColumn.Items.Add("N")
         ' A blank default rate still offers a Y choice, shown at zero.
         If BlankStringValue(gDefaultTaxRate) = True Then
-            gridC.Items.Add("Y - 0.000")
+            useTaxColumn.Items.Add("Y - 0.000")
         Else
             ' Reads gDefaultTaxRate as two whole digits then three decimals, so "06000" shows as
             ' "Y - 6.000". This assumes a five-character value.
-            gridC.Items.Add("Y - " & CDec(Microsoft.VisualBasic.Left(gDefaultTaxRate, 2) & "." & Microsoft.VisualBasic.Right(gDefaultTaxRate, 3)))
+            useTaxColumn.Items.Add("Y - " & CDec(Microsoft.VisualBasic.Left(gDefaultTaxRate, 2) & "." & Microsoft.VisualBasic.Right(gDefaultTaxRate, 3)))
         End If
 
         If UcVendorDisplay1.IsVendorValid = False Then
@@ -232,10 +232,10 @@ Partial Public Class frmCMInfo
             GetUseTax()
             ' Vendor rates 1 and 2 are offered only when they are above zero.
             If _UseTax1 > 0 Then
-                If Not gridC Is Nothing Then gridC.Items.Add("1 - " & Format(_UseTax1, STR_00))
+                If Not useTaxColumn Is Nothing Then useTaxColumn.Items.Add("1 - " & Format(_UseTax1, STR_00))
             End If
             If _UseTax2 > 0 Then
-                If Not gridC Is Nothing Then gridC.Items.Add("2 - " & Format(_UseTax2, STR_00))
+                If Not useTaxColumn Is Nothing Then useTaxColumn.Items.Add("2 - " & Format(_UseTax2, STR_00))
             End If
 
             'fix up the grid so default values displayed properly
@@ -252,9 +252,9 @@ Partial Public Class frmCMInfo
             DisplayExtraInfo("", "not supplied", "not supplied", "not supplied")
 
             If Not CurrVendorRecord Is Nothing Then
-                Dim objtxinfo As TaxIDDisplayInfo = GetTaxIDDisplayInfo(_MySocketProxy, New TaxIDDisplayInfoRequestBuffer(TELTANORClass.UserDiNo, CurrVendorRecord))
-                If objtxinfo IsNot Nothing AndAlso objtxinfo.ShowTaxID Then
-                    DisplayExtraInfo(objtxinfo.TaxID, "not supplied", "not supplied", "not supplied")
+                Dim taxIdInfo As TaxIDDisplayInfo = GetTaxIDDisplayInfo(_MySocketProxy, New TaxIDDisplayInfoRequestBuffer(TELTANORClass.UserDiNo, CurrVendorRecord))
+                If taxIdInfo IsNot Nothing AndAlso taxIdInfo.ShowTaxID Then
+                    DisplayExtraInfo(taxIdInfo.TaxID, "not supplied", "not supplied", "not supplied")
                 End If
             End If
         Catch ex As Exception
@@ -432,19 +432,19 @@ Partial Public Class frmCMInfo
                 .ApdtUTrate = dblDefaultTaxRate
                 ' Default rate 6 on an amount of 100 gives 6.
                 .ApdtUAmount = .ApdtUTrate * .ApdtAmount / 100
-                Dim strCMFOData As CSSFOptionRecord = GetCSSFOptionRecord(_MySocketProxy)
+                Dim cssfOptions As CSSFOptionRecord = GetCSSFOptionRecord(_MySocketProxy)
                 Try
-                    .ApdtUOb4 = strCMFOData.Value.UtLiabOb
-                    .ApdtUOb2 = strCMFOData.Value.UtLiabSo
+                    .ApdtUOb4 = cssfOptions.Value.UtLiabOb
+                    .ApdtUOb2 = cssfOptions.Value.UtLiabSo
                 Catch ex As Exception
                     'not worried about an error here
                 End Try
             ElseIf .ApdtUFlag = "1" OrElse .ApdtUFlag = "2" Then
                 .ApdtUTrate = 0
-                Dim strCMFOData As CSSFOptionRecord = GetCSSFOptionRecord(_MySocketProxy)
+                Dim cssfOptions As CSSFOptionRecord = GetCSSFOptionRecord(_MySocketProxy)
                 Try
-                    .ApdtUOb4 = strCMFOData.Value.UtLiabOb
-                    .ApdtUOb2 = strCMFOData.Value.UtLiabSo
+                    .ApdtUOb4 = cssfOptions.Value.UtLiabOb
+                    .ApdtUOb2 = cssfOptions.Value.UtLiabSo
                 Catch ex As Exception
                     'not worried about an error here
                 End Try
