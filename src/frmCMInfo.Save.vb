@@ -21,7 +21,7 @@ Partial Public Class frmCMInfo
         If Not _SaveEnabled Then
             Exit Sub
         End If
-        Dim err2 As Boolean
+        Dim validationFailed As Boolean
         Dim procName As String = "frmCMInfo.cmdSaveCMInfo[" + SaveOption + "]"
         _SaveEnabled = False
         Dim tmpPVHeaderRecord As New GLDSYS.D_AP_HEADER(Nothing)
@@ -55,16 +55,16 @@ Partial Public Class frmCMInfo
                 ' Validate Transaction Number
                 If BlankStringValue(qtbInvoiceNo.Text) Then
                     DisplayStatus("Credit Memo number cannot be blank")
-                    err2 = True
+                    validationFailed = True
                 ElseIf qtbInvoiceNo.Text.PadLeft(6, "0"c) = "000000" Then
                     DisplayStatus("Credit Memo number cannot be zero")
-                    err2 = True
+                    validationFailed = True
                 ElseIf Not IsNumeric(qtbInvoiceNo.Text) Then
                     DisplayStatus("Invalid Credit Memo number")
-                    err2 = True
+                    validationFailed = True
                 End If
 
-                If err2 Then
+                If validationFailed Then
                     qtbInvoiceNo.Focus()
                     Exit Sub
                 Else
@@ -170,7 +170,7 @@ Partial Public Class frmCMInfo
 
                 ' Only the first line's account class is checked here.
                 If Not ValidateAccountClass(TELTANORClass.UserDiNo, TELTANORClass.UserYear, "CM", acctclass, tmpMsg, False, 0, "-1", Nothing, procName) Then
-                    err2 = True
+                    validationFailed = True
                     AddValidationError("1", tmpMsg, "invalid Account", False, True)
 
                     qgCM.Focus()
@@ -212,7 +212,7 @@ Partial Public Class frmCMInfo
                 AddValidationError("1", tmpPayment, "", False, True)
                 ' When an account error already has focus, the payment error is only queued. Both
                 ' then appear in the message form below.
-                If err2 = False Then
+                If validationFailed = False Then
                     qgCM.Focus()
 
                     While qgCM.SelectedCells IsNot Nothing AndAlso qgCM.SelectedCells.Count > 0
