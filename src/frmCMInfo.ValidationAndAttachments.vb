@@ -295,19 +295,19 @@ Partial Public Class frmCMInfo
     Private Sub SetLefts()
         Try
             'need to do this programatically -- user preferences can affect the designer layout
-            Dim ct As Integer
+            Dim nextLeft As Integer
 
             'INC0037412- Due date is out of alignment 
             'the "correct due date" label is within the 'warning due date changed' label
-            ct = qcbBatchNumber.Left + qcbBatchNumber.Width
+            nextLeft = qcbBatchNumber.Left + qcbBatchNumber.Width
             ' Each control starts where the previous one ends. The designer positions cannot be
             ' relied on because user preferences change control widths.
-            UcBatchInfoLabel1.Left = ct
-            ct += UcBatchInfoLabel1.Width
-            qlPaymentDue.Left = ct
-            ct += qlPaymentDue.Width
-            qdpPaymentDue.Left = ct
-            ct += qdpPaymentDue.Width
+            UcBatchInfoLabel1.Left = nextLeft
+            nextLeft += UcBatchInfoLabel1.Width
+            qlPaymentDue.Left = nextLeft
+            nextLeft += qlPaymentDue.Width
+            qdpPaymentDue.Left = nextLeft
+            nextLeft += qdpPaymentDue.Width
 
         Catch ex As Exception
 
