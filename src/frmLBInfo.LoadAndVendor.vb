@@ -191,16 +191,16 @@ Partial Public Class frmLBInfo
         Try
             With qgLB
                 If Not .Columns Is Nothing AndAlso .Columns("colAcctNumber") IsNot Nothing Then
-                    Dim x As Integer
-                    x = .Columns("colAcctNumber").Index
+                    Dim intColIndex As Integer
+                    intColIndex = .Columns("colAcctNumber").Index
                     Dim fnt As Font
-                    fnt = .Columns(x).InheritedStyle.Font
-                    Dim w As Integer
-                    w = GetGridColumnHeaderTextWidth(qgLB, "", x, fnt, 0, "X"c)
+                    fnt = .Columns(intColIndex).InheritedStyle.Font
+                    Dim intAcctColWidth As Integer
+                    intAcctColWidth = GetGridColumnHeaderTextWidth(qgLB, "", intColIndex, fnt, 0, "X"c)
                     ' Only widens the account column, to the measured header width plus a 10
                     ' pixel margin. It never shrinks it.
-                    If .Columns(x).Width < (w + 10) Then
-                        .Columns(x).Width = (w + 10)
+                    If .Columns(intColIndex).Width < (intAcctColWidth + 10) Then
+                        .Columns(intColIndex).Width = (intAcctColWidth + 10)
                     End If
                 End If
             End With
@@ -365,10 +365,10 @@ Partial Public Class frmLBInfo
         ' Sets a default invoice date at construction. Load may replace it in add mode.
         UpdateSoftwareDate(qdpInvoiceDate, _currFY)
 
-        Dim avt As AttachmentsManager.AttachmentAccess = AttachmentsManager.GetAttachmentAccessForModule("LB")
+        Dim moduleAccess As AttachmentsManager.AttachmentAccess = AttachmentsManager.GetAttachmentAccessForModule("LB")
         ' Both attachment entry points follow the same module access.
-        tsbAttachments.Enabled = avt.HasAccess
-        tsmAttachments.Enabled = avt.HasAccess
+        tsbAttachments.Enabled = moduleAccess.HasAccess
+        tsmAttachments.Enabled = moduleAccess.HasAccess
 
     End Sub
 
@@ -401,18 +401,18 @@ Partial Public Class frmLBInfo
             ' The vendor's discount is applied only to new records; existing records keep
             ' their stored discount.
             If Mode = DATA_FORM_MODE.ADD_MODE Then qtbDiscount.Text = Format(UcVendorDisplay1.VendorDiscountPct, STR_00)
-            Dim ucUseTax As DataGridViewComboBoxColumn = CType(qgLB.Columns(qgLB.Columns("colUseTax").Index), DataGridViewComboBoxColumn)
+            Dim useTaxColumn As DataGridViewComboBoxColumn = CType(qgLB.Columns(qgLB.Columns("colUseTax").Index), DataGridViewComboBoxColumn)
             ' Use-tax choices are rebuilt for each vendor. "N" is always the first option.
-            ucUseTax.Items.Clear()
-            ucUseTax.Items.Add("N")
+            useTaxColumn.Items.Clear()
+            useTaxColumn.Items.Add("N")
 
             If BlankStringValue(gDefaultTaxRate) Then
-                ucUseTax.Items.Add("Y - 0.000")
+                useTaxColumn.Items.Add("Y - 0.000")
             Else
                 ' The default rate is read as two integer digits and three decimals, e.g.
                 ' "07250" gives "07.250", shown as "Y - 7.250". This assumes a five-character
                 ' value.
-                ucUseTax.Items.Add("Y - " & CStr(CDec(Strings.Left(gDefaultTaxRate, 2) & "." & Strings.Right(gDefaultTaxRate, 3))))
+                useTaxColumn.Items.Add("Y - " & CStr(CDec(Strings.Left(gDefaultTaxRate, 2) & "." & Strings.Right(gDefaultTaxRate, 3))))
             End If
             Try
                 Application.DoEvents()
@@ -425,8 +425,8 @@ Partial Public Class frmLBInfo
                     GetUseTax()
 
                     ' Vendor use-tax options are offered only for positive rates.
-                    If (_UseTax1 > 0) Then ucUseTax.Items.Add("1 - " & Format(_UseTax1, STR_00))
-                    If (_UseTax2 > 0) Then ucUseTax.Items.Add("2 - " & Format(_UseTax2, STR_00))
+                    If (_UseTax1 > 0) Then useTaxColumn.Items.Add("1 - " & Format(_UseTax1, STR_00))
+                    If (_UseTax2 > 0) Then useTaxColumn.Items.Add("2 - " & Format(_UseTax2, STR_00))
 
                     With qgLB
                         For iX As Int32 = 0 To .RowCount - 1
@@ -454,9 +454,9 @@ Partial Public Class frmLBInfo
 
 
             If CurrVendorRecord IsNot Nothing Then
-                Dim ti As GlobalServerCalls.TaxIDDisplayInfo = GlobalServerCalls.GetTaxIDDisplayInfo(EntryPoint._MySocketProxy, New GlobalServerCalls.TaxIDDisplayInfoRequestBuffer(UserDiNo, CurrVendorRecord))
-                If ti IsNot Nothing AndAlso ti.ShowTaxID = True Then
-                    DisplayExtraInfo(ti.TaxID, "not supplied", "not supplied", "not supplied")
+                Dim taxIdInfo As GlobalServerCalls.TaxIDDisplayInfo = GlobalServerCalls.GetTaxIDDisplayInfo(EntryPoint._MySocketProxy, New GlobalServerCalls.TaxIDDisplayInfoRequestBuffer(UserDiNo, CurrVendorRecord))
+                If taxIdInfo IsNot Nothing AndAlso taxIdInfo.ShowTaxID = True Then
+                    DisplayExtraInfo(taxIdInfo.TaxID, "not supplied", "not supplied", "not supplied")
                 End If
             End If
 
@@ -516,21 +516,21 @@ Partial Public Class frmLBInfo
             GLLookupWrapper.UserSite = UserSite
             GLLookupWrapper.DATAName = "AccountEntryList" & String.Format("{0:00}", CInt(objDistrict.No)) & String.Format("{0:00}", CInt(UserYear))
 
-            Dim intX As Integer
+            Dim intReturnCode As Integer
             Try
-                intX = GLLookupWrapper.InitLookup()
+                intReturnCode = GLLookupWrapper.InitLookup()
             Catch ex As Exception
                 ' An exception from InitLookup is handled the same as a cancelled lookup. Any
                 ' other non-zero result means the lookup is already open.
-                intX = 12321
+                intReturnCode = 12321
             End Try
 
-            If intX = 12321 Then
+            If intReturnCode = 12321 Then
                 DisplayStatus("Account Lookup cancelled")
                 Me.Cursor = Cursors.Default
                 qgLB.Cursor = Cursors.Default
                 Exit Sub
-            ElseIf intX <> 0 Then
+            ElseIf intReturnCode <> 0 Then
                 MsgBox("QSSGLAccountLookup is currently in use - Please close current QSSGLAccountLookup screen")
                 Me.Cursor = Cursors.Default
                 qgLB.Cursor = Cursors.Default
