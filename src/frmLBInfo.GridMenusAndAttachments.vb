@@ -404,14 +404,14 @@ Partial Public Class frmLBInfo
 
             ' Each control starts where the previous one ends. For example, a combo box at Left
             ' 100 with Width 150 puts the batch label at 250.
-            Dim x As Integer = Me.qcbBatchNumber.Left + Me.qcbBatchNumber.Width
-            Me.UcBatchInfoLabel1.Left = x
+            Dim nextLeft As Integer = Me.qcbBatchNumber.Left + Me.qcbBatchNumber.Width
+            Me.UcBatchInfoLabel1.Left = nextLeft
 
-            x = x + Me.UcBatchInfoLabel1.Width
-            Me.qlPaymentDue.Left = x
+            nextLeft = nextLeft + Me.UcBatchInfoLabel1.Width
+            Me.qlPaymentDue.Left = nextLeft
 
-            x = x + Me.qlPaymentDue.Width
-            Me.qdpPaymentDue.Left = x
+            nextLeft = nextLeft + Me.qlPaymentDue.Width
+            Me.qdpPaymentDue.Left = nextLeft
         Catch ex As Exception
 
         End Try
