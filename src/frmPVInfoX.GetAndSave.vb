@@ -161,7 +161,7 @@ RetryBatch:
             End If
             ' The local use value comes from the text box, then the combo tag, and otherwise stays
             ' Nothing. Nothing is replaced by 8 spaces below.
-            currHdr.AphdLocalUse = CType(tLocalUseValue, String)
+            currHdr.AphdLocalUse = tLocalUseValue
 
             Try
                 ' Discount text that cannot be parsed is stored as 0.
