@@ -311,7 +311,7 @@ Partial Public Class frmAPTMNT
         ccPVLines.Clear()
         ' ccPVLines was just cleared, so the text returned below holds only this panel. Building
         ' the header therefore replaces whatever that container showed before.
-        ccPVLines.AddRow((CType(PVTable, System.Windows.Forms.Control)))
+        ccPVLines.AddRow(PVTable)
         ccPVLines.BackColor = System.Drawing.Color.FromArgb(184, 177, 163)
         boldFont.Dispose()
         Return ccPVLines.ToString()
