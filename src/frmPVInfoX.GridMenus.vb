@@ -528,9 +528,8 @@ Partial Public Class frmPVInfoX
         'Walk through the grid, looking for a row that has no data (
         'account number = Nothing, or account number = "").
         Try
-            Dim qg As TELTANORGridNET = qgPV
             Dim sVal As String = ""
-            With qg
+            With qgPV
                 For j As Integer = 0 To .RowCount - 1
                     If .GetCellValue(.Columns(COLN_AcctNumber).Index, j) Is Nothing Then
                         Return j
