@@ -77,15 +77,15 @@ Partial Public Class frmRevCash
 
     Private Sub tsbAttachments_Click(sender As Object, e As EventArgs) Handles tsbAttachments.Click, tsmAttachments.Click
 
-        Dim rtc As String = String.Empty
+        Dim rcNo As String = String.Empty
 
         Try
-            rtc = qtbTNXNo.Text
+            rcNo = qtbTNXNo.Text
         Catch ex As Exception
 
         End Try
 
-        If String.IsNullOrWhiteSpace(rtc) Then
+        If String.IsNullOrWhiteSpace(rcNo) Then
             DisplayStatus("The RC # could not be resolved.")
             Exit Sub
         End If
@@ -99,14 +99,14 @@ Partial Public Class frmRevCash
         End If
 
         If Not UserSecurityManager.USERSEC_ATCHNEW.UseAPIAttachments Then
-            AttachmentsManager.LaunchAttachmentTool(TELTANORSystem.WCFServices.Wrappers.MarshallerObjects.AttachmentDocType.RC, diNo, year, rtc)
+            AttachmentsManager.LaunchAttachmentTool(TELTANORSystem.WCFServices.Wrappers.MarshallerObjects.AttachmentDocType.RC, diNo, year, rcNo)
         Else
             Dim parmsfs As New List(Of TELTANORSystem.ModGlobal.AttachmemtParms)
             Dim existing As List(Of TELTANORSystem.ModGlobal.AttachmemtParms) = New List(Of TELTANORSystem.ModGlobal.AttachmemtParms)
             Dim parms As New TELTANORSystem.ModGlobal.AttachmemtParms
             parms = New TELTANORSystem.ModGlobal.AttachmemtParms
             parms.DocType = "RC"
-            parms.DocRef = rtc
+            parms.DocRef = rcNo
             parmsfs.Add(parms)
             ' When access is read-only, existing stays empty, so the attachments form gets no
             ' upload size.
@@ -118,7 +118,7 @@ Partial Public Class frmRevCash
                 Dim strFSRstPerX70 As String = TELTANORClass.ProcessRequestForUSERSEC("ATTFSRC", 1, 70).PadRight(72, " ")
                 Dim parms1 As New TELTANORSystem.ModGlobal.AttachmemtParms
                 parms1.DocType = "RC"
-                parms1.DocRef = rtc
+                parms1.DocRef = rcNo
                 ' The first six characters hold the size limit. ATTFSRC is used when set; a blank
                 ' value falls back to ATTCHFS.
                 If Mid(strFSRstPerX70, 1, 6).Trim <> "" Then   'use user specific if less than max file size
