@@ -341,14 +341,14 @@ Partial Public Class frmRevCash
         If _SkipValidation = True Then
             Exit Sub
         End If
-        Dim tb As String
-        tb = Trim(qtbDiscount.Text)
+        Dim enteredDiscount As String
+        enteredDiscount = Trim(qtbDiscount.Text)
         DisplayStatus("")
-        If Not CoreRoutines.BlankStringValue(tb) Then
+        If Not CoreRoutines.BlankStringValue(enteredDiscount) Then
             ' Valid range is 0 up to but not including 100; OrElse keeps CDec from running on
             ' non-numeric text. Out-of-range input only sets the status text and the event is not
             ' cancelled.
-            If Not IsNumeric(tb) OrElse CDec(tb) >= 100 OrElse CDec(tb) < 0 Then
+            If Not IsNumeric(enteredDiscount) OrElse CDec(enteredDiscount) >= 100 OrElse CDec(enteredDiscount) < 0 Then
                 DisplayStatus("Discount percentage must be blank or a positive number less than 100")
             End If
         End If
