@@ -246,11 +246,11 @@ Partial Public Class frmRevCash
                         OrElse qgPV.Rows(rIDX).Cells(COLI_PAYMENT).Value Is DBNull.Value Then
                         acb.Amount = "0"
                     Else
-                        Dim tc As Decimal
-                        If Decimal.TryParse(qgPV.Rows(rIDX).Cells(COLI_PAYMENT).Value.ToString, tc) Then
+                        Dim paymentAmount As Decimal
+                        If Decimal.TryParse(qgPV.Rows(rIDX).Cells(COLI_PAYMENT).Value.ToString, paymentAmount) Then
                             ' The amount is sent as whole cents. Math.Floor rounds toward negative
                             ' infinity, so 12.345 becomes "1234" and -1.005 becomes "-101".
-                            acb.Amount = Format(Math.Floor(tc * 100), "0")
+                            acb.Amount = Format(Math.Floor(paymentAmount * 100), "0")
                         Else
                             acb.Amount = "0"
                         End If
@@ -408,13 +408,13 @@ Partial Public Class frmRevCash
             If balChecksLines Is Nothing OrElse balChecksLines.Count = 0 Then Exit Sub
             For Each kvp As KeyValuePair(Of String, GlobalServerCalls.ACSBALCHK_CONTROL_LineItem) In balChecksLines
                 Dim line = kvp.Value
-                Dim ec As Integer, f As Integer
+                Dim errorCode As Integer, errorFlag As Integer
                 ' A non-zero error code or error flag counts as True here. In that case the row's
                 ' balance cells are blanked instead of showing a figure.
-                If Integer.TryParse(line.ResponseErrorCode, ec) AndAlso ec Then
+                If Integer.TryParse(line.ResponseErrorCode, errorCode) AndAlso errorCode Then
                     qgPV.Rows(line.LineNo).Cells(COLI_REMAINBAL).Value = ""
                     qgPV.Rows(line.LineNo).Cells(COLI_OVERDRAWNAMT).Value = ""
-                ElseIf Integer.TryParse(line.ResponseErrorFlag, f) AndAlso f Then
+                ElseIf Integer.TryParse(line.ResponseErrorFlag, errorFlag) AndAlso errorFlag Then
                     qgPV.Rows(line.LineNo).Cells(COLI_REMAINBAL).Value = ""
                     qgPV.Rows(line.LineNo).Cells(COLI_OVERDRAWNAMT).Value = ""
                 Else
