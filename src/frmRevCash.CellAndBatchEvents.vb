@@ -68,34 +68,34 @@ Partial Public Class frmRevCash
     End Sub
 
     Private Sub qgPV_EditingControlShowing(sender As Object, e As DataGridViewEditingControlShowingEventArgs) Handles qgPV.EditingControlShowing
-        Dim a As TELTANORSystem.GUI.Controls.TELTANORAccountClass
-        a = TryCast(e.Control, TELTANORSystem.GUI.Controls.TELTANORAccountClass)
+        Dim acctclass As TELTANORSystem.GUI.Controls.TELTANORAccountClass
+        acctclass = TryCast(e.Control, TELTANORSystem.GUI.Controls.TELTANORAccountClass)
 
-        If a Is Nothing Then
+        If acctclass Is Nothing Then
             Return
         End If
 
         ' Every new edit starts outside pseudo mode, with the indicator hidden, whatever state the
         ' last edit left.
-        a.PseudoMode = False
+        acctclass.PseudoMode = False
         tslPseudoMode.Visible = False
 
         Try
             ' The editing control can be reused between edits. Removing the handler before adding
             ' it keeps PseudoModeChanged from being handled more than once per change.
-            RemoveHandler a.PseudoModeChanged, AddressOf HandlePseudoModeChanged
+            RemoveHandler acctclass.PseudoModeChanged, AddressOf HandlePseudoModeChanged
         Catch ex As Exception
         End Try
 
         Try
-            AddHandler a.PseudoModeChanged, AddressOf HandlePseudoModeChanged
+            AddHandler acctclass.PseudoModeChanged, AddressOf HandlePseudoModeChanged
         Catch ex As Exception
         End Try
 
         Try
-            a.Font = New Font(Me.qgPV.Columns.Item(COLI_ACCTNUMBER).DefaultCellStyle.Font.Name, Me.qgPV.Columns.Item(COLI_ACCTNUMBER).DefaultCellStyle.Font.SizeInPoints)
+            acctclass.Font = New Font(Me.qgPV.Columns.Item(COLI_ACCTNUMBER).DefaultCellStyle.Font.Name, Me.qgPV.Columns.Item(COLI_ACCTNUMBER).DefaultCellStyle.Font.SizeInPoints)
 
-            With a
+            With acctclass
                 ' Font has already been applied. Only the MRU list load is skipped when there are
                 ' no recent accounts.
                 If __mruAccounts Is Nothing OrElse __mruAccounts.Length = 0 Then
