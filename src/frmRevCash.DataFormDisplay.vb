@@ -443,8 +443,6 @@ Partial Public Class frmRevCash
             If value <> _mode Then
                 If _mode <> DATA_FORM_MODE.NO_FORM_MODE Then
                     If _IsDirty = True Then
-                        Dim ms As String = ModeString(_mode)
-                        Dim mst As String = ModeString(value)
                         ' A declined change leaves both the mode and the dirty flag as they were.
                         If ConfirmChangeOfMode(_mode, value) = False Then Exit Property
                     End If
