@@ -399,8 +399,6 @@ RetryBatch:
             If value <> _mode AndAlso _mode <> TELTANOREnumerations.DATA_FORM_MODE.NO_DISP_MODE Then
                 If _isDirty Then
 
-                    Dim tMode As String = ModeString(_mode)
-                    Dim nMode As String = ModeString(value)
                     If Not ConfirmChangeOfMode(_mode, value) Then Exit Property
                     ' After a confirmed switch the record is redisplayed, which discards the
                     ' edits.
