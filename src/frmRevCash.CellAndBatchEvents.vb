@@ -291,9 +291,9 @@ Partial Public Class frmRevCash
                     ' Decimal so the total sums the parsed value.
                     If Not Me.qgPV.Rows.Item(e.RowIndex).Cells.Item(e.ColumnIndex).EditedFormattedValue Is Nothing _
                     AndAlso IsNumeric(Me.qgPV.Rows.Item(e.RowIndex).Cells.Item(e.ColumnIndex).EditedFormattedValue.ToString) Then
-                        Dim vl As Double = CDbl(Me.qgPV.Rows.Item(e.RowIndex).Cells.Item(e.ColumnIndex).EditedFormattedValue.ToString)
+                        Dim enteredPayment As Double = CDbl(Me.qgPV.Rows.Item(e.RowIndex).Cells.Item(e.ColumnIndex).EditedFormattedValue.ToString)
                         With Me.qgPV
-                            Me.qgPV.SetCellValue(e.ColumnIndex, e.RowIndex, CDec(vl))
+                            Me.qgPV.SetCellValue(e.ColumnIndex, e.RowIndex, CDec(enteredPayment))
                         End With
                     End If
 
