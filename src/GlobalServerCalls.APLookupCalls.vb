@@ -164,7 +164,7 @@ Partial Public NotInheritable Class GlobalServerCalls
 
         _SCB.Caching = MySocketCallBack.CACHING_MODE.CACHE_RECORDS
         _SCB.ResetRecords()
-        AddHandler _SCB.NotifyReceiveComplete, AddressOf ProcessGetDefaultDiscountPercentage
+        AddHandler _SCB.NotifyReceiveComplete, AddressOf ProcessGetDefaultTaxRate_PXENCM
         AddHandler _SCB.NotifyServerTimeout, AddressOf HandleTimeout
         _IsProcessing = True
         Dim objFTSTI As New ServerTaskInfo("GLD", "GLD", "GENERAL")
@@ -182,7 +182,7 @@ Partial Public NotInheritable Class GlobalServerCalls
         End Try
         Return _GetDefaultTaxRateResult_PXENCM
     End Function
-    Private Shared Sub ProcessGetDefaultDiscountPercentage(ByVal sender As Object,
+    Private Shared Sub ProcessGetDefaultTaxRate_PXENCM(ByVal sender As Object,
                                                            ByRef MH As MessageHeaderNET,
                                                            ByVal strInfo As String,
                                                            ByVal ServerReqStatus As ServerRequestStatus)
@@ -193,7 +193,7 @@ Partial Public NotInheritable Class GlobalServerCalls
          MH.strCmd & "." &
          MH.strOption = RequestName AndAlso (MH.strCmd = "09" And MH.strOption = "04") Then
             Try
-                RemoveHandler _SCB.NotifyReceiveComplete, AddressOf ProcessGetDefaultDiscountPercentage
+                RemoveHandler _SCB.NotifyReceiveComplete, AddressOf ProcessGetDefaultTaxRate_PXENCM
                 _IsProcessing = True
 
 
