@@ -560,7 +560,7 @@ Partial Public NotInheritable Class GlobalServerCalls
             Dim CurrentInvalidFieldName As String = ""
             Dim CurrentInvalidFieldVal As String = ""
             Dim CurrentInvalidFieldType As String = ""
-            Dim SearchFieldType As String = Trim(Me.AcctClass)
+            Dim AcctClassText As String = Trim(Me.AcctClass)
 
             ' Any exception ends the sub silently. The outputs keep whatever was last assigned,
             ' which is empty if the failure came before the Select.
@@ -590,7 +590,7 @@ Partial Public NotInheritable Class GlobalServerCalls
                             If -CInt(ResponseErrorFlag) = -4 Then
                                 ' Only flag 4 gets this lookup. For other flags the description is
                                 ' the parsed flag text alone.
-                                If (i >= 0 OrElse CurrentInvalidFieldName = "") AndAlso GetAccountFieldSpecs(Districtin, ieleout, ifound, CurrentInvalidFieldVal, i, CurrentInvalidFieldName, SearchFieldType) Then
+                                If (i >= 0 OrElse CurrentInvalidFieldName = "") AndAlso GetAccountFieldSpecs(Districtin, ieleout, ifound, CurrentInvalidFieldVal, i, CurrentInvalidFieldName, AcctClassText) Then
                                     v.InvalidFieldName = CurrentInvalidFieldName
                                     ErrorTitle = "Account error"
                                     ErrorDescription = v.ToString
@@ -600,7 +600,7 @@ Partial Public NotInheritable Class GlobalServerCalls
                     Case "01"
                         ' Here the index comes from ResponseFieldNo. If the lookup fails, the
                         ' description carries neither the value nor the field name.
-                        If GetAccountFieldSpecs(Districtin, ieleout, ifound, CurrentInvalidFieldVal, i, CurrentInvalidFieldName, SearchFieldType) Then
+                        If GetAccountFieldSpecs(Districtin, ieleout, ifound, CurrentInvalidFieldVal, i, CurrentInvalidFieldName, AcctClassText) Then
                             ErrorTitle = "Invalid Field Value"
                             ErrorDescription = "Cannot use the value " & CurrentInvalidFieldVal & " for " & CurrentInvalidFieldName
                         Else
@@ -618,7 +618,7 @@ Partial Public NotInheritable Class GlobalServerCalls
                         ' through the district's ObjectLoc, which is also 1-based.
                         i = Districtin.ObjectLoc
                         i -= 1
-                        If GetAccountFieldSpecs(Districtin, ieleout, ifound, CurrentInvalidFieldVal, i, CurrentInvalidFieldName, SearchFieldType) Then
+                        If GetAccountFieldSpecs(Districtin, ieleout, ifound, CurrentInvalidFieldVal, i, CurrentInvalidFieldName, AcctClassText) Then
                             ErrorTitle = "Not in Valid ranges"
                             ErrorDescription = "Invalid object for payment (Usersec): " & CurrentInvalidFieldVal
                         Else
@@ -628,7 +628,7 @@ Partial Public NotInheritable Class GlobalServerCalls
                     Case "05"
                         i = Districtin.ObjectLoc
                         i -= 1
-                        If GetAccountFieldSpecs(Districtin, ieleout, ifound, CurrentInvalidFieldVal, i, CurrentInvalidFieldName, SearchFieldType) Then
+                        If GetAccountFieldSpecs(Districtin, ieleout, ifound, CurrentInvalidFieldVal, i, CurrentInvalidFieldName, AcctClassText) Then
                             ErrorTitle = "Object is a ctrl object"
                             ErrorDescription = "Cannot use control object:" & CurrentInvalidFieldVal
                         Else
@@ -638,7 +638,7 @@ Partial Public NotInheritable Class GlobalServerCalls
                     Case "06"
                         i = Districtin.ObjectLoc
                         i -= 1
-                        If GetAccountFieldSpecs(Districtin, ieleout, ifound, CurrentInvalidFieldVal, i, CurrentInvalidFieldName, SearchFieldType) Then
+                        If GetAccountFieldSpecs(Districtin, ieleout, ifound, CurrentInvalidFieldVal, i, CurrentInvalidFieldName, AcctClassText) Then
                             ErrorTitle = "Object is a cash object"
                             ErrorDescription = "Cannot use cash object:" & CurrentInvalidFieldVal
                         Else
@@ -650,7 +650,7 @@ Partial Public NotInheritable Class GlobalServerCalls
                         ErrorDescription = "  "
                         i = Districtin.ObjectLoc
                         i -= 1
-                        If GetAccountFieldSpecs(Districtin, ieleout, ifound, CurrentInvalidFieldVal, i, CurrentInvalidFieldName, SearchFieldType) Then
+                        If GetAccountFieldSpecs(Districtin, ieleout, ifound, CurrentInvalidFieldVal, i, CurrentInvalidFieldName, AcctClassText) Then
                             ErrorTitle = "Object Field type is CT"
                             ErrorDescription = "Cannot use control [" & CurrentInvalidFieldName & "]:" & CurrentInvalidFieldVal
                         Else
@@ -662,7 +662,7 @@ Partial Public NotInheritable Class GlobalServerCalls
                         ErrorDescription = "                 "
                         i = Districtin.ObjectLoc
                         i -= 1
-                        If GetAccountFieldSpecs(Districtin, ieleout, ifound, CurrentInvalidFieldVal, i, CurrentInvalidFieldName, SearchFieldType) Then
+                        If GetAccountFieldSpecs(Districtin, ieleout, ifound, CurrentInvalidFieldVal, i, CurrentInvalidFieldName, AcctClassText) Then
                             ErrorTitle = "Undefined object"
                             ErrorDescription = "Cannot use undefined object:" & CurrentInvalidFieldVal
                         Else
@@ -677,7 +677,7 @@ Partial Public NotInheritable Class GlobalServerCalls
                         Dim v As PCL010Manager.AcctClassValidationInfo = New PCL010Manager.AcctClassValidationInfo(PCL010Manager.AcctClassValidationInfo.AcctClassValidations.AccountInformationUninitialized)
                         v.Parse("-" & ResponseErrorFlag)
                         ErrorDescription = v.ToString
-                        If GetAccountFieldSpecs(Districtin, ieleout, ifound, CurrentInvalidFieldVal, i, CurrentInvalidFieldName, SearchFieldType) Then
+                        If GetAccountFieldSpecs(Districtin, ieleout, ifound, CurrentInvalidFieldVal, i, CurrentInvalidFieldName, AcctClassText) Then
                             v.InvalidFieldName = CurrentInvalidFieldName
                             ErrorTitle = "Account error"
                             ErrorDescription = v.ToString
@@ -732,7 +732,7 @@ Partial Public NotInheritable Class GlobalServerCalls
             Dim lbl As String = ""
             Dim balStr As String = ""
             Dim overdraftStr As String = ""
-            Dim remBalStr As String = ""
+            Dim amountStr As String = ""
 
             Dim amt As Decimal = 0
             Dim balance As Decimal = 0
@@ -745,7 +745,7 @@ Partial Public NotInheritable Class GlobalServerCalls
             Decimal.TryParse(Me.ResponseOverdrawnAmount, overdrawn)
 
             ' All three amounts are in cents. For example, 12345 becomes $123.45.
-            remBalStr = FormatNumericString(amt / 100, "$#,##0.00")
+            amountStr = FormatNumericString(amt / 100, "$#,##0.00")
             balStr = FormatNumericString(balance / 100, "$#,##0.00")
             overdraftStr = FormatNumericString(overdrawn / 100, "$#,##0.00")
 
