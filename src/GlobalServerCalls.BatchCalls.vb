@@ -604,7 +604,7 @@ ByVal ServerReqStatus As TELTANORSystem.TELTANORNetBase.TELTANORSocketProxy.Serv
             Dim P = ""
 
             ' Single-element arrays are used because SplitRecords takes an array of strings.
-            Dim RemoteAddRecordHeaders(0) As String
+            Dim RemoteAddRecordChunks(0) As String
             Dim RemoteAddRecord(0) As String
             Dim APPTCDUpdateItem As APPTCDInfo.APPTCDUpdateItem
             ' At least one item is required. Item 0 supplies both the APPTCD header text and the
@@ -648,14 +648,14 @@ ByVal ServerReqStatus As TELTANORSystem.TELTANORNetBase.TELTANORSocketProxy.Serv
             ' 53, and 53 * 150 = 7950.
             Dim chunkSize As Integer = Math.Floor(8000 / RecLen) * RecLen
             ' When the whole text fits in one chunk, it is sent as a single piece without splitting.
-            If RemoteAddRecord(0).Length > chunkSize Then RemoteAddRecordHeaders = SplitRecords(RemoteAddRecord, chunkSize, False) _
-                Else ReDim RemoteAddRecordHeaders(0) : RemoteAddRecordHeaders(0) = RemoteAddRecord(0)
-            For Idx = 0 To RemoteAddRecordHeaders.Length - 1
-                P = RemoteAddRecordHeaders(Idx)
+            If RemoteAddRecord(0).Length > chunkSize Then RemoteAddRecordChunks = SplitRecords(RemoteAddRecord, chunkSize, False) _
+                Else ReDim RemoteAddRecordChunks(0) : RemoteAddRecordChunks(0) = RemoteAddRecord(0)
+            For Idx = 0 To RemoteAddRecordChunks.Length - 1
+                P = RemoteAddRecordChunks(Idx)
                 ServerCommand = New ServerCommandInfo(ServerInfo, "14", "02", OpType, "N", P)
                 ' Rows in this chunk equal its length over RecLen. A 1200-character chunk with RecLen
                 ' 150 gives 8 rows, sent as "0008".
-                Dim NumRows = CInt(RemoteAddRecordHeaders(Idx).Length / RecLen)
+                Dim NumRows = CInt(RemoteAddRecordChunks(Idx).Length / RecLen)
                 ServerCommand.NumberOfRecords = Format(NumRows, "0000")
                 SearchSocket.SendCommand(ServerInfo, ServerCommand)
             Next
