@@ -272,14 +272,14 @@ Partial Public NotInheritable Class GlobalServerCalls
                     End If
 
                     Dim SingleRecord As New GLDSYS.PROGRAM_OPTION
-                    Dim SearchData As String
+                    Dim OptionData As String
 
                     SingleRecord = SingleRecord.FromString(R(0), EntryPoint._MySocketProxy.ServerDataType)
 
-                    SearchData = SingleRecord.Data
+                    OptionData = SingleRecord.Data
 
                     ' The flag is the second character of Data (zero-based index 1).
-                    _CheckAutonumberAllowedResult.IsAutonumberAllowed = HPYesNoToBoolean(SearchData.Substring(1, 1))
+                    _CheckAutonumberAllowedResult.IsAutonumberAllowed = HPYesNoToBoolean(OptionData.Substring(1, 1))
 
                 Catch ex As Exception
                 Finally
@@ -445,13 +445,13 @@ Partial Public NotInheritable Class GlobalServerCalls
                     RemoveHandler EntryPoint._SCB.NotifyReceiveComplete, AddressOf ProcessGetBalance
                     RemoveHandler EntryPoint._SCB.NotifyServerTimeout, AddressOf HandleTimeout
 
-                    Dim Search() As String
+                    Dim Records() As String
 
                     Select Case MH.strStatus
 
                         Case "03" 'Get Records
                             Try
-                                Search = EntryPoint._SCB.Records
+                                Records = EntryPoint._SCB.Records
                                 Dim fieldIndex As Integer = 57
                                 Dim declength As Integer = 77
                                 _BalanceAmt = New BalanceAmt
@@ -467,7 +467,7 @@ Partial Public NotInheritable Class GlobalServerCalls
                                     ' entry 2 is 211–230. A record too short for _detailRcdNum
                                     ' entries throws here, and the inner Catch then leaves a
                                     ' partly filled array.
-                                    _BalanceAmt.BalanceRt(ndx) = Search(0).Substring(fieldIndex, 20)
+                                    _BalanceAmt.BalanceRt(ndx) = Records(0).Substring(fieldIndex, 20)
                                     fieldIndex = fieldIndex + declength
 
                                 Next
