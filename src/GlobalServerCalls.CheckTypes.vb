@@ -295,15 +295,15 @@ Partial Public NotInheritable Class GlobalServerCalls
                         Case "BW"
                             _isHardError = False
                             _isWarning = True
-                            message = lineText & " account balance " & balanceText.ToString() & " will be overdrawn by " & overdrawnText & "."
+                            message = lineText & " account balance " & balanceText & " will be overdrawn by " & overdrawnText & "."
                         Case "OW"
                             _isHardError = False
                             _isWarning = True
-                            message = lineText & " account balance " & balanceText.ToString() & " will be overdrawn by " & overdrawnText & ".   (Valid override found - posting permitted.)"
+                            message = lineText & " account balance " & balanceText & " will be overdrawn by " & overdrawnText & ".   (Valid override found - posting permitted.)"
                         Case "BE"
                             _isHardError = True
                             _isWarning = False
-                            message = lineText & " account balance " & balanceText.ToString() & " will be overdrawn by " & overdrawnText & "."
+                            message = lineText & " account balance " & balanceText & " will be overdrawn by " & overdrawnText & "."
                         Case "SE"
                             ' SE depends on the budget check flag. "H" makes it a hard error, "S"
                             ' a warning, and any other value neither, so the message goes out with
@@ -318,7 +318,7 @@ Partial Public NotInheritable Class GlobalServerCalls
                                 _isHardError = False
                                 _isWarning = False
                             End If
-                            message = lineText & " account balance " & balanceText.ToString() & " will be overdrawn by " & overdrawnText & "."
+                            message = lineText & " account balance " & balanceText & " will be overdrawn by " & overdrawnText & "."
                         Case "LE"
                             _isHardError = True
                             _isWarning = False
