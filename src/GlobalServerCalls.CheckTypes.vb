@@ -161,7 +161,6 @@ Partial Public NotInheritable Class GlobalServerCalls
 
         Public Sub New(ByVal ip2digitYear As String, ByVal ip2charDist As String, ByVal ipUnformattedAcctNumber As String, ByVal ipPaymentAmount As String, ByVal ipBudgetTypeFlag As String, ByVal ipProgramName As String)
             Dim distNumber As Integer = 0
-            Dim distText As String = Nothing
 
             ' A non-numeric year falls back to TELTANORClass.UserYear.
             If Not IsNumeric(ip2digitYear) Then
@@ -174,8 +173,7 @@ Partial Public NotInheritable Class GlobalServerCalls
             ' A district that is not a whole number parses to 0 and is sent as "000". "7" is sent
             ' as "007".
             Integer.TryParse(ip2charDist, distNumber)
-            distText = Format(distNumber, "000")
-            _dist = distText
+            _dist = Format(distNumber, "000")
 
             ' The account number goes in a 50-character space-filled field.
             _unformattedAcctNumber = GetFixedLengthString(ipUnformattedAcctNumber, 50, " "c, True)
