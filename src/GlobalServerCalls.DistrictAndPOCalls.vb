@@ -136,12 +136,12 @@ Partial Public NotInheritable Class GlobalServerCalls
 
                             _GetGLDSYSDistrictsDictionaryResult = New Dictionary(Of String, GLDSYSDistrict)
                             For i As Integer = 0 To recordarray.Length - 1
-                                Dim x As GlobalServerCalls.GLDSYSDistrict = GlobalServerCalls.GLDSYSDistrict.Parse(recordarray(i))
+                                Dim districtEntry As GlobalServerCalls.GLDSYSDistrict = GlobalServerCalls.GLDSYSDistrict.Parse(recordarray(i))
                                 ' The key is the district number followed by the fiscal year. A
                                 ' duplicate pair makes Add throw; the Catch swallows it and keeps
                                 ' the entries added before it.
-                                Dim theDictionaryKey As String = x.DistNo & x.FY
-                                _GetGLDSYSDistrictsDictionaryResult.Add(theDictionaryKey, x)
+                                Dim theDictionaryKey As String = districtEntry.DistNo & districtEntry.FY
+                                _GetGLDSYSDistrictsDictionaryResult.Add(theDictionaryKey, districtEntry)
                             Next
                             _IsProcessing = False
                         Case "04" 'No Records
