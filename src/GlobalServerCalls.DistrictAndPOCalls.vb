@@ -140,8 +140,7 @@ Partial Public NotInheritable Class GlobalServerCalls
                                 ' The key is the district number followed by the fiscal year. A
                                 ' duplicate pair makes Add throw; the Catch swallows it and keeps
                                 ' the entries added before it.
-                                Dim theDictionaryKey As String = districtEntry.DistNo & districtEntry.FY
-                                _GetGLDSYSDistrictsDictionaryResult.Add(theDictionaryKey, districtEntry)
+                                _GetGLDSYSDistrictsDictionaryResult.Add(districtEntry.DistNo & districtEntry.FY, districtEntry)
                             Next
                             _IsProcessing = False
                         Case "04" 'No Records
