@@ -515,7 +515,7 @@ Partial Public NotInheritable Class GlobalServerCalls
         Dim iLineItem As Integer
         Dim iRecordNumber As Integer
 
-        Dim RecordSize As Integer = 160
+        Dim RecordSize As Integer = ACSBALCHK_CONTROL_LineItem.LENGTH
 
         ' RecordSize 160 gives iBatchSize = floor(8000 / 160) = 50 line items per batch, so each
         ' option 02 send carries at most 50 × 160 = 8000 characters when every line item's
