@@ -46,7 +46,7 @@ Partial Public NotInheritable Class GlobalServerCalls
             strSearchParms = parms.AsString()
 
             'Send the data 8000/257 = 31 recs max
-            Dim intChars As Integer = 257
+            Dim intChars As Integer = PVImport.LENGTH
             ' Floor(8000 / 257) = 31 records per data buffer, so each buffer holds 31 × 257 = 7967
             ' characters, within 8000.
             intMaxNumberOfRecs = CInt(Math.Floor(8000D / intChars))
