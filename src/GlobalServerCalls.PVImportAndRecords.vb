@@ -67,24 +67,24 @@ Partial Public NotInheritable Class GlobalServerCalls
             'Package the records to be sent in datasets
             Dim bldg As New StringBuilder()
             Dim strData As String = ""
-            Dim TotalLenOfRecordsSent As Integer = 0
+            Dim NumberOfRecsInBuffer As Integer = 0
             While intRec < PVImportRecords.Length
                 bldg = New StringBuilder(intChars * intMaxNumberOfRecs)
-                TotalLenOfRecordsSent = 0
+                NumberOfRecsInBuffer = 0
                 ' Resumes at the record after the last one packed. Exit For skips the loop's own
                 ' increment, hence intRec += 1 below. When the loop runs to the end it leaves
                 ' intRec equal to Length, which ends the While.
                 For intRec = intRec To (PVImportRecords.Length - 1)
                     strData = PVImportRecords(intRec).AsString(True)
                     bldg.Append(strData)
-                    TotalLenOfRecordsSent += 1
-                    If TotalLenOfRecordsSent = intMaxNumberOfRecs Then
+                    NumberOfRecsInBuffer += 1
+                    If NumberOfRecsInBuffer = intMaxNumberOfRecs Then
                         intRec += 1
                         Exit For
                     End If
                 Next
                 strArray(intL) = bldg.ToString
-                strNum_Of_Recs(intL) = TotalLenOfRecordsSent.ToString
+                strNum_Of_Recs(intL) = NumberOfRecsInBuffer.ToString
                 intL += 1
             End While
 
