@@ -66,7 +66,6 @@ Partial Public NotInheritable Class GlobalServerCalls
 
             'Package the records to be sent in datasets
             Dim bldg As New StringBuilder()
-            Dim strData As String = ""
             Dim NumberOfRecsInBuffer As Integer = 0
             While intRec < PVImportRecords.Length
                 bldg = New StringBuilder(intChars * intMaxNumberOfRecs)
@@ -75,8 +74,7 @@ Partial Public NotInheritable Class GlobalServerCalls
                 ' increment, hence intRec += 1 below. When the loop runs to the end it leaves
                 ' intRec equal to Length, which ends the While.
                 For intRec = intRec To (PVImportRecords.Length - 1)
-                    strData = PVImportRecords(intRec).AsString(True)
-                    bldg.Append(strData)
+                    bldg.Append(PVImportRecords(intRec).AsString(True))
                     NumberOfRecsInBuffer += 1
                     If NumberOfRecsInBuffer = intMaxNumberOfRecs Then
                         intRec += 1
