@@ -242,13 +242,13 @@ Partial Public NotInheritable Class GlobalServerCalls
                             ReDim _GetPVImportVerifyResult(SplitStrings.Length - 1)
 
                             'This data is a little wonky as it comes back as info and not models.
-                            Dim RfTrans As PVImport
+                            Dim PVImportRecord As PVImport
                             For I As Integer = 0 To SplitStrings.Length - 1
-                                RfTrans = New PVImport
+                                PVImportRecord = New PVImport
                                 ' FromString receives a 1-based sequence number, one per split
                                 ' record.
-                                RfTrans = RfTrans.FromString(SplitStrings(I), (I + 1))
-                                _GetPVImportVerifyResult(I) = RfTrans
+                                PVImportRecord = PVImportRecord.FromString(SplitStrings(I), (I + 1))
+                                _GetPVImportVerifyResult(I) = PVImportRecord
                             Next
 
                         End If
@@ -387,11 +387,11 @@ Partial Public NotInheritable Class GlobalServerCalls
                             ReDim _UpdatePVImportVerifyResult(SplitStrings.Length - 1)
 
                             'This data is a little wonky as it comes back as info and not models.
-                            Dim RfTrans As PVImport
+                            Dim PVImportRecord As PVImport
                             For I As Integer = 0 To SplitStrings.Length - 1
-                                RfTrans = New PVImport
-                                RfTrans = RfTrans.FromString(SplitStrings(I), (I + 1))
-                                _UpdatePVImportVerifyResult(I) = RfTrans
+                                PVImportRecord = New PVImport
+                                PVImportRecord = PVImportRecord.FromString(SplitStrings(I), (I + 1))
+                                _UpdatePVImportVerifyResult(I) = PVImportRecord
                             Next
 
                         End If
