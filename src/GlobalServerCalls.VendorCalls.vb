@@ -390,10 +390,10 @@ Partial Public NotInheritable Class GlobalServerCalls
 
 		' A result that came back is kept with the request that produced it, and a later call
 		' with the same request returns it without contacting the server again.
-		Static rv As String = Nothing
-		If rv IsNot Nothing AndAlso rv = Spec.ToString Then Return _GetVendorHoldMessageInfoResult
+		Static cachedReqString As String = Nothing
+		If cachedReqString IsNot Nothing AndAlso cachedReqString = Spec.ToString Then Return _GetVendorHoldMessageInfoResult
 
-		rv = Nothing
+		cachedReqString = Nothing
 
 		_GetVendorHoldMessageInfoResult = Nothing
 
@@ -434,7 +434,7 @@ Partial Public NotInheritable Class GlobalServerCalls
 		While _IsProcessing
 			Application.DoEvents()
 		End While
-		If _GetVendorHoldMessageInfoResult IsNot Nothing Then rv = ReqString
+		If _GetVendorHoldMessageInfoResult IsNot Nothing Then cachedReqString = ReqString
 
 		EntryPoint.__ServerCallInProgress = False
 		ServerCallInProgressLogger(CallerIdentification, False, False)
@@ -604,10 +604,10 @@ Partial Public NotInheritable Class GlobalServerCalls
 
 		' This latches on the first call, so the logon fiscal year's date is fetched once per
 		' process.
-		Static rv As Boolean = False
-		If rv Then Return _getSoftwareDateForLogonFYResult
+		Static alreadyFetched As Boolean = False
+		If alreadyFetched Then Return _getSoftwareDateForLogonFYResult
 
-		rv = True
+		alreadyFetched = True
 
 		GettingLoginDate = True
 		' If UserYear is already cached, GetSoftwareDate returns the cached value before
