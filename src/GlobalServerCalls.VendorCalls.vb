@@ -372,11 +372,11 @@ Partial Public NotInheritable Class GlobalServerCalls
 		Else
 
 			' Other years are fetched on every call and are not cached here.
-			Dim HF As VendorHoldMessageInfo = _
+			Dim yearHoldMsgInfo As VendorHoldMessageInfo = _
 			 GetVendorHoldMessageInfo(EntryPoint._MySocketProxy,
 			  New VendorHoldMessageInfoRequestBuffer(UserDiNo, FY2))
 
-			If HF IsNot Nothing AndAlso HF.The1099Stuff IsNot Nothing Then Return HF.The1099Stuff
+			If yearHoldMsgInfo IsNot Nothing AndAlso yearHoldMsgInfo.The1099Stuff IsNot Nothing Then Return yearHoldMsgInfo.The1099Stuff
 
 		End If
 
