@@ -23,7 +23,7 @@ Partial Public NotInheritable Class GlobalServerCalls
         Public Property UseTaxFlag() As String
             Get
                 'Populate the property from the string.
-                Return GetFixedLengthString(Trim(_UseTaxFlag), 1, " "c, True)
+                Return GetFixedLengthString(Trim(_UseTaxFlag), _C_USETAXFLAG_LEN, " "c, True)
             End Get
             Set(ByVal value As String)
                 ' Stored as given, untrimmed and unchecked. The width is applied only when the
@@ -43,7 +43,7 @@ Partial Public NotInheritable Class GlobalServerCalls
         Public Property DatePosted() As String
             Get
                 'Populate the property from the string.
-                Return GetFixedLengthString(Trim(_DatePosted), 8, " "c, True)
+                Return GetFixedLengthString(Trim(_DatePosted), _C_DATEPOSTED_LEN, " "c, True)
             End Get
             Set(ByVal value As String)
                 _DatePosted = value
@@ -70,7 +70,7 @@ Partial Public NotInheritable Class GlobalServerCalls
         Public Property SeparateCheck() As String
             Get
                 'Populate the property from the string.
-                Return GetFixedLengthString(Trim(_SeparateCheck), 1, " "c, True)
+                Return GetFixedLengthString(Trim(_SeparateCheck), _C_SEPARATECHECK_LEN, " "c, True)
             End Get
             Set(ByVal value As String)
                 _SeparateCheck = value
@@ -79,7 +79,7 @@ Partial Public NotInheritable Class GlobalServerCalls
         Public Property PaymentDueDateX() As String
             Get
                 'Populate the property from the string.
-                Return GetFixedLengthString(Trim(_PaymentDueDateX), 8, " "c, True)
+                Return GetFixedLengthString(Trim(_PaymentDueDateX), _C_PAYMENTDUEDATEX_LEN, " "c, True)
             End Get
             Set(ByVal value As String)
                 _PaymentDueDateX = value
@@ -88,7 +88,7 @@ Partial Public NotInheritable Class GlobalServerCalls
         Public Property XDDStatus() As String
             Get
                 'Populate the property from the string.
-                Return GetFixedLengthString(Trim(_XDDStatus), 1, " "c, True)
+                Return GetFixedLengthString(Trim(_XDDStatus), _C_XDDSTATUS_LEN, " "c, True)
             End Get
             Set(ByVal value As String)
                 _XDDStatus = value
@@ -97,7 +97,7 @@ Partial Public NotInheritable Class GlobalServerCalls
         Public Property XDDAuditID() As String
             Get
                 'Populate the property from the string.
-                Return GetFixedLengthString(Trim(_XDDAuditID), 8, " "c, True)
+                Return GetFixedLengthString(Trim(_XDDAuditID), _C_XDDAUDITID_LEN, " "c, True)
             End Get
             Set(ByVal value As String)
                 _XDDAuditID = value
@@ -106,7 +106,7 @@ Partial Public NotInheritable Class GlobalServerCalls
         Public Property XDDAuditDate() As String
             Get
                 'Populate the property from the string.
-                Return GetFixedLengthString(Trim(_XDDAuditDate), 8, " "c, True)
+                Return GetFixedLengthString(Trim(_XDDAuditDate), _C_XDDAUDITDATE_LEN, " "c, True)
             End Get
             Set(ByVal value As String)
                 _XDDAuditDate = value
@@ -115,7 +115,7 @@ Partial Public NotInheritable Class GlobalServerCalls
         Public Property XDDAuditTime() As String
             Get
                 'Populate the property from the string.
-                Return GetFixedLengthString(Trim(_XDDAuditTime), 8, " "c, True)
+                Return GetFixedLengthString(Trim(_XDDAuditTime), _C_XDDAUDITTIME_LEN, " "c, True)
             End Get
             Set(ByVal value As String)
                 _XDDAuditTime = value
@@ -137,7 +137,7 @@ Partial Public NotInheritable Class GlobalServerCalls
         Public Property ErrorFlag1() As String
             Get
                 'Populate the property from the string.
-                Return GetFixedLengthString(Trim(_ErrorFlag1), 1, " "c, True)
+                Return GetFixedLengthString(Trim(_ErrorFlag1), _C_ERRORFLAG1_LEN, " "c, True)
             End Get
             Set(ByVal value As String)
                 _ErrorFlag1 = value
@@ -146,7 +146,7 @@ Partial Public NotInheritable Class GlobalServerCalls
         Public Property ErrorFlag2() As String
             Get
                 'Populate the property from the string.
-                Return GetFixedLengthString(Trim(_ErrorFlag2), 1, " "c, True)
+                Return GetFixedLengthString(Trim(_ErrorFlag2), _C_ERRORFLAG2_LEN, " "c, True)
             End Get
             Set(ByVal value As String)
                 _ErrorFlag2 = value
@@ -155,7 +155,7 @@ Partial Public NotInheritable Class GlobalServerCalls
         Public Property ErrorFlag3() As String
             Get
                 'Populate the property from the string.
-                Return GetFixedLengthString(Trim(_ErrorFlag3), 1, " "c, True)
+                Return GetFixedLengthString(Trim(_ErrorFlag3), _C_ERRORFLAG3_LEN, " "c, True)
             End Get
             Set(ByVal value As String)
                 _ErrorFlag3 = value
@@ -164,7 +164,7 @@ Partial Public NotInheritable Class GlobalServerCalls
         Public Property ErrorFlag4() As String
             Get
                 'Populate the property from the string.
-                Return GetFixedLengthString(Trim(_ErrorFlag4), 1, " "c, True)
+                Return GetFixedLengthString(Trim(_ErrorFlag4), _C_ERRORFLAG4_LEN, " "c, True)
             End Get
             Set(ByVal value As String)
                 _ErrorFlag4 = value
@@ -173,7 +173,7 @@ Partial Public NotInheritable Class GlobalServerCalls
         Public Property ErrorFlag5() As String
             Get
                 'Populate the property from the string.
-                Return GetFixedLengthString(Trim(_ErrorFlag5), 1, " "c, True)
+                Return GetFixedLengthString(Trim(_ErrorFlag5), _C_ERRORFLAG5_LEN, " "c, True)
             End Get
             Set(ByVal value As String)
                 _ErrorFlag5 = value
@@ -182,7 +182,7 @@ Partial Public NotInheritable Class GlobalServerCalls
         Public Property ErrorFlag6() As String
             Get
                 'Populate the property from the string.
-                Return GetFixedLengthString(Trim(_ErrorFlag6), 1, " "c, True)
+                Return GetFixedLengthString(Trim(_ErrorFlag6), _C_ERRORFLAG6_LEN, " "c, True)
             End Get
             Set(ByVal value As String)
                 _ErrorFlag6 = value
@@ -191,7 +191,7 @@ Partial Public NotInheritable Class GlobalServerCalls
         Public Property ErrorFlag7() As String
             Get
                 'Populate the property from the string.
-                Return GetFixedLengthString(Trim(_ErrorFlag7), 1, " "c, True)
+                Return GetFixedLengthString(Trim(_ErrorFlag7), _C_ERRORFLAG7_LEN, " "c, True)
             End Get
             Set(ByVal value As String)
                 _ErrorFlag7 = value
@@ -200,7 +200,7 @@ Partial Public NotInheritable Class GlobalServerCalls
         Public Property ErrorFlag8() As String
             Get
                 'Populate the property from the string.
-                Return GetFixedLengthString(Trim(_ErrorFlag8), 1, " "c, True)
+                Return GetFixedLengthString(Trim(_ErrorFlag8), _C_ERRORFLAG8_LEN, " "c, True)
             End Get
             Set(ByVal value As String)
                 _ErrorFlag8 = value
@@ -209,7 +209,7 @@ Partial Public NotInheritable Class GlobalServerCalls
         Public Property ErrorFlag9() As String
             Get
                 'Populate the property from the string.
-                Return GetFixedLengthString(Trim(_ErrorFlag9), 1, " "c, True)
+                Return GetFixedLengthString(Trim(_ErrorFlag9), _C_ERRORFLAG9_LEN, " "c, True)
             End Get
             Set(ByVal value As String)
                 _ErrorFlag9 = value
@@ -218,7 +218,7 @@ Partial Public NotInheritable Class GlobalServerCalls
         Public Property ErrorFlag10() As String
             Get
                 'Populate the property from the string.
-                Return GetFixedLengthString(Trim(_ErrorFlag10), 1, " "c, True)
+                Return GetFixedLengthString(Trim(_ErrorFlag10), _C_ERRORFLAG10_LEN, " "c, True)
             End Get
             Set(ByVal value As String)
                 _ErrorFlag10 = value
@@ -227,7 +227,7 @@ Partial Public NotInheritable Class GlobalServerCalls
         Public Property ErrorFlag11() As String
             Get
                 'Populate the property from the string.
-                Return GetFixedLengthString(Trim(_ErrorFlag11), 1, " "c, True)
+                Return GetFixedLengthString(Trim(_ErrorFlag11), _C_ERRORFLAG11_LEN, " "c, True)
             End Get
             Set(ByVal value As String)
                 _ErrorFlag11 = value
@@ -236,7 +236,7 @@ Partial Public NotInheritable Class GlobalServerCalls
         Public Property ErrorFlag12() As String
             Get
                 'Populate the property from the string.
-                Return GetFixedLengthString(Trim(_ErrorFlag12), 1, " "c, True)
+                Return GetFixedLengthString(Trim(_ErrorFlag12), _C_ERRORFLAG12_LEN, " "c, True)
             End Get
             Set(ByVal value As String)
                 _ErrorFlag12 = value
@@ -245,7 +245,7 @@ Partial Public NotInheritable Class GlobalServerCalls
         Public Property ErrorFlag13() As String
             Get
                 'Populate the property from the string.
-                Return GetFixedLengthString(Trim(_ErrorFlag13), 1, " "c, True)
+                Return GetFixedLengthString(Trim(_ErrorFlag13), _C_ERRORFLAG13_LEN, " "c, True)
             End Get
             Set(ByVal value As String)
                 _ErrorFlag13 = value
@@ -254,7 +254,7 @@ Partial Public NotInheritable Class GlobalServerCalls
         Public Property ErrorFlag14() As String
             Get
                 'Populate the property from the string.
-                Return GetFixedLengthString(Trim(_ErrorFlag14), 1, " "c, True)
+                Return GetFixedLengthString(Trim(_ErrorFlag14), _C_ERRORFLAG14_LEN, " "c, True)
             End Get
             Set(ByVal value As String)
                 _ErrorFlag14 = value
@@ -263,7 +263,7 @@ Partial Public NotInheritable Class GlobalServerCalls
         Public Property ErrorFlag15() As String
             Get
                 'Populate the property from the string.
-                Return GetFixedLengthString(Trim(_ErrorFlag15), 1, " "c, True)
+                Return GetFixedLengthString(Trim(_ErrorFlag15), _C_ERRORFLAG15_LEN, " "c, True)
             End Get
             Set(ByVal value As String)
                 _ErrorFlag15 = value
@@ -272,7 +272,7 @@ Partial Public NotInheritable Class GlobalServerCalls
         Public Property ErrorFlag16() As String
             Get
                 'Populate the property from the string.
-                Return GetFixedLengthString(Trim(_ErrorFlag16), 1, " "c, True)
+                Return GetFixedLengthString(Trim(_ErrorFlag16), _C_ERRORFLAG16_LEN, " "c, True)
             End Get
             Set(ByVal value As String)
                 _ErrorFlag16 = value
@@ -281,7 +281,7 @@ Partial Public NotInheritable Class GlobalServerCalls
         Public Property ErrorFlag17() As String
             Get
                 'Populate the property from the string.
-                Return GetFixedLengthString(Trim(_ErrorFlag17), 1, " "c, True)
+                Return GetFixedLengthString(Trim(_ErrorFlag17), _C_ERRORFLAG17_LEN, " "c, True)
             End Get
             Set(ByVal value As String)
                 _ErrorFlag17 = value
@@ -290,7 +290,7 @@ Partial Public NotInheritable Class GlobalServerCalls
         Public Property ErrorFlag18() As String
             Get
                 'Populate the property from the string.
-                Return GetFixedLengthString(Trim(_ErrorFlag18), 1, " "c, True)
+                Return GetFixedLengthString(Trim(_ErrorFlag18), _C_ERRORFLAG18_LEN, " "c, True)
             End Get
             Set(ByVal value As String)
                 _ErrorFlag18 = value
@@ -299,7 +299,7 @@ Partial Public NotInheritable Class GlobalServerCalls
         Public Property ErrorFlag19() As String
             Get
                 'Populate the property from the string.
-                Return GetFixedLengthString(Trim(_ErrorFlag19), 1, " "c, True)
+                Return GetFixedLengthString(Trim(_ErrorFlag19), _C_ERRORFLAG19_LEN, " "c, True)
             End Get
             Set(ByVal value As String)
                 _ErrorFlag19 = value
@@ -308,7 +308,7 @@ Partial Public NotInheritable Class GlobalServerCalls
         Public Property ErrorFlag20() As String
             Get
                 'Populate the property from the string.
-                Return GetFixedLengthString(Trim(_ErrorFlag20), 1, " "c, True)
+                Return GetFixedLengthString(Trim(_ErrorFlag20), _C_ERRORFLAG20_LEN, " "c, True)
             End Get
             Set(ByVal value As String)
                 _ErrorFlag20 = value
