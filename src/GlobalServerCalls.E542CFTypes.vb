@@ -200,7 +200,7 @@ Partial Public NotInheritable Class GlobalServerCalls
             Get
                 ' Trim turns Nothing into an empty string before sizing, so an unset field and a
                 ' blank field are treated the same way.
-                Return CoreRoutines.GetFixedLengthString(Trim(_WS_E542CF_IN_DI_NO), 2, " "c, True)
+                Return CoreRoutines.GetFixedLengthString(Trim(_WS_E542CF_IN_DI_NO), _C_WS_E542CF_IN_DI_NO_LEN, " "c, True)
             End Get
             Set(ByVal Value As String)
                 _WS_E542CF_IN_DI_NO = Value
@@ -209,7 +209,7 @@ Partial Public NotInheritable Class GlobalServerCalls
 
         Public Property WS_E542CF_IN_FEIN() As String
             Get
-                Return CoreRoutines.GetFixedLengthString(Trim(_WS_E542CF_IN_FEIN), 9, " "c, True)
+                Return CoreRoutines.GetFixedLengthString(Trim(_WS_E542CF_IN_FEIN), _C_WS_E542CF_IN_FEIN_LEN, " "c, True)
             End Get
             Set(ByVal Value As String)
                 _WS_E542CF_IN_FEIN = Value
@@ -218,7 +218,7 @@ Partial Public NotInheritable Class GlobalServerCalls
 
         Public Property WS_E542CF_IN_EDD_EMP_ACCT_NO() As String
             Get
-                Return CoreRoutines.GetFixedLengthString(Trim(_WS_E542CF_IN_EDD_EMP_ACCT_NO), 8, " "c, True)
+                Return CoreRoutines.GetFixedLengthString(Trim(_WS_E542CF_IN_EDD_EMP_ACCT_NO), _C_WS_E542CF_IN_EDD_EMP_ACCT_NO_LEN, " "c, True)
             End Get
             Set(ByVal Value As String)
                 _WS_E542CF_IN_EDD_EMP_ACCT_NO = Value
@@ -227,7 +227,7 @@ Partial Public NotInheritable Class GlobalServerCalls
 
         Public Property WS_E542CF_IN_SSN() As String
             Get
-                Return CoreRoutines.GetFixedLengthString(Trim(_WS_E542CF_IN_SSN), 9, " "c, True)
+                Return CoreRoutines.GetFixedLengthString(Trim(_WS_E542CF_IN_SSN), _C_WS_E542CF_IN_SSN_LEN, " "c, True)
             End Get
             Set(ByVal Value As String)
                 _WS_E542CF_IN_SSN = Value
@@ -266,7 +266,7 @@ Partial Public NotInheritable Class GlobalServerCalls
 
         Public Property WS_E542CF_IN_STATE() As String
             Get
-                Return CoreRoutines.GetFixedLengthString(Trim(_WS_E542CF_IN_STATE), 2, " "c, True)
+                Return CoreRoutines.GetFixedLengthString(Trim(_WS_E542CF_IN_STATE), _C_WS_E542CF_IN_STATE_LEN, " "c, True)
             End Get
             Set(ByVal Value As String)
                 _WS_E542CF_IN_STATE = Value
@@ -275,7 +275,7 @@ Partial Public NotInheritable Class GlobalServerCalls
 
         Public Property WS_E542CF_IN_ZIP() As String
             Get
-                Return CoreRoutines.GetFixedLengthString(Trim(_WS_E542CF_IN_ZIP), 5, " "c, True)
+                Return CoreRoutines.GetFixedLengthString(Trim(_WS_E542CF_IN_ZIP), _C_WS_E542CF_IN_ZIP_LEN, " "c, True)
             End Get
             Set(ByVal Value As String)
                 _WS_E542CF_IN_ZIP = Value
@@ -284,7 +284,7 @@ Partial Public NotInheritable Class GlobalServerCalls
 
         Public Property WS_E542CF_IN_ZIP_EXT() As String
             Get
-                Return CoreRoutines.GetFixedLengthString(Trim(_WS_E542CF_IN_ZIP_EXT), 4, " "c, True)
+                Return CoreRoutines.GetFixedLengthString(Trim(_WS_E542CF_IN_ZIP_EXT), _C_WS_E542CF_IN_ZIP_EXT_LEN, " "c, True)
             End Get
             Set(ByVal Value As String)
                 _WS_E542CF_IN_ZIP_EXT = Value
@@ -293,7 +293,7 @@ Partial Public NotInheritable Class GlobalServerCalls
 
         Public Property WS_E542CF_IN_AREA_CODE() As String
             Get
-                Return CoreRoutines.GetFixedLengthString(Trim(_WS_E542CF_IN_AREA_CODE), 3, " "c, True)
+                Return CoreRoutines.GetFixedLengthString(Trim(_WS_E542CF_IN_AREA_CODE), _C_WS_E542CF_IN_AREA_CODE_LEN, " "c, True)
             End Get
             Set(ByVal Value As String)
                 _WS_E542CF_IN_AREA_CODE = Value
@@ -302,7 +302,7 @@ Partial Public NotInheritable Class GlobalServerCalls
 
         Public Property WS_E542CF_IN_PHONE() As String
             Get
-                Return CoreRoutines.GetFixedLengthString(Trim(_WS_E542CF_IN_PHONE), 7, " "c, True)
+                Return CoreRoutines.GetFixedLengthString(Trim(_WS_E542CF_IN_PHONE), _C_WS_E542CF_IN_PHONE_LEN, " "c, True)
             End Get
             Set(ByVal Value As String)
                 _WS_E542CF_IN_PHONE = Value
