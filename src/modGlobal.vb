@@ -395,8 +395,7 @@ End Module
                     If String.IsNullOrEmpty(Trim(enabledFlag)) Then
                         enabledFlag = "N"
                     End If
-                    Dim isEnabled As Boolean = HPYesNoToBoolean(enabledFlag)
-                    .Add(kvp.Key, isEnabled)
+                    .Add(kvp.Key, HPYesNoToBoolean(enabledFlag))
                 Next
             End With
         End Sub
