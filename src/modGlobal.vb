@@ -406,13 +406,13 @@ End Module
             With __Node2WritableMap
                 .Clear()
                 For Each kvp In __Node2TaskMap
-                    Dim isWritableFlag As String = QSSXDSProxy.SecurityRetrieveAccessFlag("QFINANCE", "APPAYMENT", kvp.Value)
-                    If String.IsNullOrEmpty(Trim(isWritableFlag)) Then
-                        isWritableFlag = "R"
+                    Dim accessFlag As String = QSSXDSProxy.SecurityRetrieveAccessFlag("QFINANCE", "APPAYMENT", kvp.Value)
+                    If String.IsNullOrEmpty(Trim(accessFlag)) Then
+                        accessFlag = "R"
                     End If
                     ' Only an exact, case-sensitive "W" is writable; blank or any other value is
                     ' read-only.
-                    Dim isWritable As Boolean = IIf(isWritableFlag = "W", True, False)
+                    Dim isWritable As Boolean = IIf(accessFlag = "W", True, False)
                     .Add(kvp.Key, isWritable)
                 Next
             End With
