@@ -31,11 +31,11 @@ Partial Public NotInheritable Class GlobalServerCalls
     Private _APRecordType As String
     Private _APNumber As String
 
-    Public Sub New(ByVal dist As String, ByVal ipYear As String, ByVal _recordType As String, ByVal _number As String)
+    Public Sub New(ByVal dist As String, ByVal ipYear As String, ByVal ipRecordType As String, ByVal ipNumber As String)
       _district = dist
       _year = ipYear
-      _APRecordType = _recordType
-      _APNumber = _number
+      _APRecordType = ipRecordType
+      _APNumber = ipNumber
     End Sub
 
 
