@@ -982,10 +982,10 @@ Partial Public NotInheritable Class GlobalServerCalls
 
         End Sub
 
-        Public Sub New(ByVal dist As String, ByVal ipYear As String, ByVal _recordType As String, ByVal unformattedAcctNo As String)
+        Public Sub New(ByVal dist As String, ByVal ipYear As String, ByVal ipRecordType As String, ByVal unformattedAcctNo As String)
             _district = dist
             _year = ipYear
-            _APRecordType = _recordType
+            _APRecordType = ipRecordType
             _UnformattedAcctClassNumber = unformattedAcctNo
         End Sub
 
