@@ -792,7 +792,7 @@ Public Class PCL010Manager
         Public Shared Function FromString(theString As String) As PayablesSearchResult
             If String.IsNullOrEmpty(theString) Then
                 Return Nothing
-            ElseIf theString.Length < 196 Then
+            ElseIf theString.Length < SIZE Then
                 Return Nothing
             End If
             Dim pret = New PayablesSearchResult
