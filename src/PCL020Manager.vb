@@ -86,10 +86,10 @@ Public Class PCL020Manager
             .Append(BooleanToHPYesNo(override, False))
             .Append(Space(46))
         End With
-        Dim st As String = sb.ToString()
+        Dim headerText As String = sb.ToString()
 
         Dim serverTask As New ServerTaskInfo("GLD", "AP", "GENERAL")
-        _MySocketProxy.SendCommand(serverTask, New ServerCommandInfo(serverTask, "08", "02", "01", "N", st))
+        _MySocketProxy.SendCommand(serverTask, New ServerCommandInfo(serverTask, "08", "02", "01", "N", headerText))
 
         'Now send the payables records(includes the payments too)
         sb = New Text.StringBuilder()
@@ -100,23 +100,23 @@ Public Class PCL020Manager
             ' which is EMPaymentRecord.SIZE. The chunk size and record count below depend on that.
             sb.Append(Space(49))
         Next
-        Dim str1 As String = sb.ToString
+        Dim recordsText As String = sb.ToString
 
         ' Each chunk holds only whole records, so no record is cut across two commands. For
         ' example, with a SIZE of 250 this gives 32 records and an 8000-character chunk, and 70
         ' records then go out as chunks of 32, 32 and 6.
         Dim numberOfRecordsPerLine As Integer = Math.Floor(8000 / EMPaymentRecord.SIZE)
         Dim lengthOfLine As Integer = EMPaymentRecord.SIZE * numberOfRecordsPerLine
-        Dim lines() As String = SplitStringIntoFixedSizeStringArray(str1, lengthOfLine)
+        Dim lines() As String = SplitStringIntoFixedSizeStringArray(recordsText, lengthOfLine)
         Dim serverCmd As New ServerCommandInfo
         For Each ln As String In lines
             'c = type
             'nn = # of records
             'records
-            Dim i As Integer = ln.Length / EMPaymentRecord.SIZE
+            Dim recordCount As Integer = ln.Length / EMPaymentRecord.SIZE
             serverCmd = New ServerCommandInfo(serverTask, "08", "02", "02", "N", ln)
             ' The count travels as a four-character field padded with "0".
-            serverCmd.NumberOfRecords = GetFixedLengthString(i.ToString, 4, "0"c, False)
+            serverCmd.NumberOfRecords = GetFixedLengthString(recordCount.ToString, 4, "0"c, False)
             _MySocketProxy.SendCommand(serverTask, serverCmd)
         Next
         ' The reply cache is reset and the handlers attached after the data chunks are sent but
@@ -318,10 +318,10 @@ Public Class PCL020Manager
             .Append(BooleanToHPYesNo(override, False))
             .Append(Space(42))
         End With
-        Dim st As String = sb.ToString()
+        Dim headerText As String = sb.ToString()
 
         Dim serverTask As New ServerTaskInfo("GLD", "AP", "GENERAL")
-        _MySocketProxy.SendCommand(serverTask, New ServerCommandInfo(serverTask, "08", "03", "01", "N", st))
+        _MySocketProxy.SendCommand(serverTask, New ServerCommandInfo(serverTask, "08", "03", "01", "N", headerText))
 
         'Now send the payables records(includes the payments too)
         sb = New Text.StringBuilder()
@@ -330,19 +330,19 @@ Public Class PCL020Manager
             sb.Append(BooleanToHPYesNo(em.ChangeFlag, False))
             sb.Append(Space(49))
         Next
-        Dim str1 As String = sb.ToString
+        Dim recordsText As String = sb.ToString
 
         Dim numberOfRecordsPerLine As Integer = Math.Floor(8000 / EMPaymentRecord.SIZE)
         Dim lengthOfLine As Integer = EMPaymentRecord.SIZE * numberOfRecordsPerLine
-        Dim lines() As String = SplitStringIntoFixedSizeStringArray(str1, lengthOfLine)
+        Dim lines() As String = SplitStringIntoFixedSizeStringArray(recordsText, lengthOfLine)
         Dim serverCmd As New ServerCommandInfo
         For Each ln As String In lines
             'c = type
             'nn = # of records
             'records
-            Dim i As Integer = ln.Length / EMPaymentRecord.SIZE
+            Dim recordCount As Integer = ln.Length / EMPaymentRecord.SIZE
             serverCmd = New ServerCommandInfo(serverTask, "08", "03", "02", "N", ln)
-            serverCmd.NumberOfRecords = GetFixedLengthString(i.ToString, 4, "0"c, False)
+            serverCmd.NumberOfRecords = GetFixedLengthString(recordCount.ToString, 4, "0"c, False)
             _MySocketProxy.SendCommand(serverTask, serverCmd)
         Next
         _SCB.Caching = MySocketCallBack.CACHING_MODE.CACHE_RECORDS
@@ -425,10 +425,10 @@ Public Class PCL020Manager
             .Append(dist)
             .Append(Space(48))
         End With
-        Dim st As String = sb.ToString()
+        Dim headerText As String = sb.ToString()
 
         Dim serverTask As New ServerTaskInfo("GLD", "AP", "GENERAL")
-        _MySocketProxy.SendCommand(serverTask, New ServerCommandInfo(serverTask, "08", "04", "01", "N", st))
+        _MySocketProxy.SendCommand(serverTask, New ServerCommandInfo(serverTask, "08", "04", "01", "N", headerText))
 
         'Now send the payables records(includes the payments too)
         sb = New Text.StringBuilder()
@@ -440,19 +440,19 @@ Public Class PCL020Manager
             sb.Append(em.RecordNumber)
             sb.Append(Space(40))
         Next
-        Dim str1 As String = sb.ToString
+        Dim recordsText As String = sb.ToString
 
         Dim numberOfRecordsPerLine As Integer = Math.Floor(8000 / EMPaymentRecord.SIZE)
         Dim lengthOfLine As Integer = EMPaymentRecord.SIZE * numberOfRecordsPerLine
-        Dim lines() As String = SplitStringIntoFixedSizeStringArray(str1, lengthOfLine)
+        Dim lines() As String = SplitStringIntoFixedSizeStringArray(recordsText, lengthOfLine)
         Dim serverCmd As New ServerCommandInfo
         For Each ln As String In lines
             'c = type
             'nn = # of records
             'records
-            Dim i As Integer = ln.Length / EMPaymentRecord.SIZE
+            Dim recordCount As Integer = ln.Length / EMPaymentRecord.SIZE
             serverCmd = New ServerCommandInfo(serverTask, "08", "04", "02", "N", ln)
-            serverCmd.NumberOfRecords = GetFixedLengthString(i.ToString, 4, "0"c, False)
+            serverCmd.NumberOfRecords = GetFixedLengthString(recordCount.ToString, 4, "0"c, False)
             _MySocketProxy.SendCommand(serverTask, serverCmd)
         Next
         _SCB.Caching = MySocketCallBack.CACHING_MODE.CACHE_RECORDS
