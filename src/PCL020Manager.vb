@@ -639,21 +639,21 @@ Public Class PCL020Manager
         ''' </summary>
         Private Function ShrinkMessage(ByVal mess As String) As String
 
-            Dim st As String = ""
-            Dim b As Boolean = False
+            Dim newMess As String = ""
+            Dim SpaceFlag As Boolean = False
             Try
                 For i As Integer = 0 To mess.Length - 1
                     If Not mess.Substring(i, 1) = " " Then
-                        st += mess.Substring(i, 1)
-                        b = False
+                        newMess += mess.Substring(i, 1)
+                        SpaceFlag = False
                     Else
-                        If b = False Then
-                            st += " "
+                        If SpaceFlag = False Then
+                            newMess += " "
                         End If
-                        b = True
+                        SpaceFlag = True
                     End If
                 Next
-                Return st
+                Return newMess
             Catch ex As Exception
                 Return mess
             End Try
