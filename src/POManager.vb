@@ -741,9 +741,9 @@ Public Class POManager
         .POPayments = Nothing
       End With
 
-      Dim t As New ServerTaskInfo("GLD", "AP", "GENERAL")
+      Dim serverTask As New ServerTaskInfo("GLD", "AP", "GENERAL")
       ' The command goes out on the socket passed in, but the reply is read through _SCB.
-      SearchSocket.SendCommand(t, New ServerCommandInfo(t, C_CMD_PO, C_OPTION_RECORD, "00", "N", query))
+      SearchSocket.SendCommand(serverTask, New ServerCommandInfo(serverTask, C_CMD_PO, C_OPTION_RECORD, "00", "N", query))
       While _IsProcessing = True
         Application.DoEvents()
       End While
@@ -893,11 +893,11 @@ Public Class POManager
     ServerCallInProgressLogger(ServerCallInProgressText, True, False)
     Try
 
-      Dim t As New ServerTaskInfo("GLD", "AP", "GENERAL")
+      Dim serverTask As New ServerTaskInfo("GLD", "AP", "GENERAL")
       ' The add runs in three steps under command 07, option 02. Subcommand 01 sends the header
       ' query, subcommand 02 sends the record batches, and subcommand 03 with a blank body asks
       ' for the result. Only the reply to the last step is handled.
-      _MySocketProxy.SendCommand(t, New ServerCommandInfo(t, C_CMD_PO, C_OPTION_ADD, C_OPTION_RECORD, "N", query))
+      _MySocketProxy.SendCommand(serverTask, New ServerCommandInfo(serverTask, C_CMD_PO, C_OPTION_ADD, C_OPTION_RECORD, "N", query))
 
 
       sendText = New StringBuilder
@@ -924,9 +924,9 @@ Public Class POManager
         ' Each chunk holds whole records, so the length divides evenly by SIZE. The count is sent
         ' as a four-character field padded with "0".
         Dim NumberOfRecords As Integer = recBatch.Length / POManager.POPaymentRecord.SIZE
-        FinalServerCmd = New ServerCommandInfo(t, C_CMD_PO, C_OPTION_ADD, C_OPTION_ADD, "N", recBatch)
+        FinalServerCmd = New ServerCommandInfo(serverTask, C_CMD_PO, C_OPTION_ADD, C_OPTION_ADD, "N", recBatch)
         FinalServerCmd.NumberOfRecords = TELTANORNetBase.CoreRoutines.GetFixedLengthString(NumberOfRecords.ToString(), 4, "0"c, False)
-        _MySocketProxy.SendCommand(t, FinalServerCmd)
+        _MySocketProxy.SendCommand(serverTask, FinalServerCmd)
       Next
 
       ' The cache reset and the handlers are set up after the batches and before the final
@@ -941,7 +941,7 @@ Public Class POManager
       _AddPORecordResult = Nothing
 
       _IsProcessing = True
-      _MySocketProxy.SendCommand(t, New ServerCommandInfo(t, C_CMD_PO, C_OPTION_ADD, C_OPTION_CHANGE, "N", " "))
+      _MySocketProxy.SendCommand(serverTask, New ServerCommandInfo(serverTask, C_CMD_PO, C_OPTION_ADD, C_OPTION_CHANGE, "N", " "))
       ' Loops until ProcessAddPORecord or HandleTimeout clears _IsProcessing, while DoEvents keeps
       ' the message loop running. If neither of them runs, this loop does not end.
       While _IsProcessing = True : Application.DoEvents() : End While
@@ -1046,7 +1046,7 @@ Public Class POManager
     End With
 
     Dim query As String = sendText.ToString()
-    Dim t As New ServerTaskInfo("GLD", "AP", "GENERAL")
+    Dim serverTask As New ServerTaskInfo("GLD", "AP", "GENERAL")
 
     Const ServerCallInProgressText As String = "POManager.ChangePORecord GLD.AP.GENERAL.07.03.01"
 
@@ -1067,7 +1067,7 @@ Public Class POManager
     ServerCallInProgressLogger(ServerCallInProgressText, True, False)
     Try
 
-      _MySocketProxy.SendCommand(t, New ServerCommandInfo(t, C_CMD_PO, C_OPTION_CHANGE, C_OPTION_RECORD, "N", query))
+      _MySocketProxy.SendCommand(serverTask, New ServerCommandInfo(serverTask, C_CMD_PO, C_OPTION_CHANGE, C_OPTION_RECORD, "N", query))
       sendText = New StringBuilder
       For Each rec As POPaymentRecord In thePOPaymentsRecords.POPayments
         sendText.Append(rec.Value.AsString(_MySocketProxy.ServerDataType))
@@ -1087,9 +1087,9 @@ Public Class POManager
 
       For Each recBatch As String In subText
         Dim NumberOfRecords As Integer = recBatch.Length / POManager.POPaymentRecord.SIZE
-        FinalServerCmd = New ServerCommandInfo(t, C_CMD_PO, C_OPTION_CHANGE, C_OPTION_ADD, "N", recBatch)
+        FinalServerCmd = New ServerCommandInfo(serverTask, C_CMD_PO, C_OPTION_CHANGE, C_OPTION_ADD, "N", recBatch)
         FinalServerCmd.NumberOfRecords = TELTANORNetBase.CoreRoutines.GetFixedLengthString(NumberOfRecords.ToString(), 4, "0"c, False)
-        _MySocketProxy.SendCommand(t, FinalServerCmd)
+        _MySocketProxy.SendCommand(serverTask, FinalServerCmd)
       Next
 
       _SCB.Caching = MySocketCallBack.CACHING_MODE.CACHE_RECORDS
@@ -1103,8 +1103,8 @@ Public Class POManager
       _ChangePORecordResult = Nothing
 
       _IsProcessing = True
-      _MySocketProxy.SendCommand(t, _
-                                  New ServerCommandInfo(t, C_CMD_PO, C_OPTION_CHANGE, C_OPTION_CHANGE, "N", " "))
+      _MySocketProxy.SendCommand(serverTask, _
+                                  New ServerCommandInfo(serverTask, C_CMD_PO, C_OPTION_CHANGE, C_OPTION_CHANGE, "N", " "))
       While _IsProcessing = True : Application.DoEvents() : End While
 
     Catch ex As Exception
@@ -1201,7 +1201,7 @@ Public Class POManager
     End With
 
     Dim query As String = sendText.ToString()
-    Dim t As New ServerTaskInfo("GLD", "AP", "GENERAL")
+    Dim serverTask As New ServerTaskInfo("GLD", "AP", "GENERAL")
 
     Const ServerCallInProgressText As String = "POManager.DeletePORecord GLD.AP.GENERAL.07.04.01"
 
@@ -1222,7 +1222,7 @@ Public Class POManager
     ServerCallInProgressLogger(ServerCallInProgressText, True, False)
     Try
 
-      _MySocketProxy.SendCommand(t, New ServerCommandInfo(t, C_CMD_PO, C_OPTION_DELETE, C_OPTION_RECORD, "N", query))
+      _MySocketProxy.SendCommand(serverTask, New ServerCommandInfo(serverTask, C_CMD_PO, C_OPTION_DELETE, C_OPTION_RECORD, "N", query))
       sendText = New StringBuilder
       ' Delete records keep the SIZE layout, but the tail holds a blank, the 9-character record
       ' number and 40 spaces instead of the change flag.
@@ -1252,9 +1252,9 @@ Public Class POManager
 
       For Each recBatch As String In subText
         Dim NumberOfRecords As Integer = recBatch.Length / POManager.POPaymentRecord.SIZE
-        FinalServerCmd = New ServerCommandInfo(t, C_CMD_PO, C_OPTION_DELETE, C_OPTION_ADD, "N", recBatch)
+        FinalServerCmd = New ServerCommandInfo(serverTask, C_CMD_PO, C_OPTION_DELETE, C_OPTION_ADD, "N", recBatch)
         FinalServerCmd.NumberOfRecords = TELTANORNetBase.CoreRoutines.GetFixedLengthString(NumberOfRecords.ToString(), 4, "0"c, False)
-        _MySocketProxy.SendCommand(t, FinalServerCmd)
+        _MySocketProxy.SendCommand(serverTask, FinalServerCmd)
       Next
 
       _SCB.Caching = MySocketCallBack.CACHING_MODE.CACHE_RECORDS
@@ -1268,8 +1268,8 @@ Public Class POManager
       _DeletePORecordResult = Nothing
 
       _IsProcessing = True
-      _MySocketProxy.SendCommand(t, _
-                                  New ServerCommandInfo(t, C_CMD_PO, C_OPTION_DELETE, C_OPTION_CHANGE, "N", " "))
+      _MySocketProxy.SendCommand(serverTask, _
+                                  New ServerCommandInfo(serverTask, C_CMD_PO, C_OPTION_DELETE, C_OPTION_CHANGE, "N", " "))
       While _IsProcessing = True : Application.DoEvents() : End While
 
     Catch ex As Exception
@@ -1384,8 +1384,8 @@ Public Class POManager
       _IsProcessing = True
       _GetPOReqHeaderRecordResult = Nothing
 
-      Dim t As New ServerTaskInfo("GLD", "AP", "GENERAL")
-      SearchSocket.SendCommand(t, New ServerCommandInfo(t, C_CMD_PO, C_OPTION_SEARCH, "00", "N", query))
+      Dim serverTask As New ServerTaskInfo("GLD", "AP", "GENERAL")
+      SearchSocket.SendCommand(serverTask, New ServerCommandInfo(serverTask, C_CMD_PO, C_OPTION_SEARCH, "00", "N", query))
       While _IsProcessing = True
         Application.DoEvents()
       End While
