@@ -1476,15 +1476,15 @@ Public Class POManager
     ''' PO_REQ_HEADER made by the constructor.
     ''' </summary>
     Public Shared Function Parse(ByVal theString As String) As POReqHeaderRecord
-      Dim u As New POReqHeaderRecord
+      Dim headerRecord As New POReqHeaderRecord
       Try
-        With u
+        With headerRecord
           .Value = .Value.FromString(theString.Substring(0, SIZE), _MySocketProxy.ServerDataType)
 
         End With
       Catch ex As Exception
       End Try
-      Return u
+      Return headerRecord
     End Function
   End Class
 
