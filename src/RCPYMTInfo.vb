@@ -1643,9 +1643,9 @@ Public Class RCPYMTInfo
         Return strInfoOut = "OK"
     End Function
     Private Sub ProcessDeleteRevCash(ByVal sender As Object, ByRef MH As TELTANORSocketProxy.MessageHeaderNET, ByVal strInfo As String, ByVal ServerReqStatus As TELTANORSocketProxy.ServerRequestStatus)
-        Dim BL_DELETE_RESULTS As String = "GLD.AP.GENERAL.11.04"
+        Dim RC_DELETE_RESULTS As String = "GLD.AP.GENERAL.11.04"
 
-        If Trim(MH.strTask_App) & "." & Trim(MH.strTask_Module) & "." & Trim(MH.strTask_Task) & "." & MH.strCmd & "." & MH.strOption = BL_DELETE_RESULTS Then
+        If Trim(MH.strTask_App) & "." & Trim(MH.strTask_Module) & "." & Trim(MH.strTask_Task) & "." & MH.strCmd & "." & MH.strOption = RC_DELETE_RESULTS Then
             If MH.strCmd = C_CMD_RC And MH.strOption = C_OPTION_DELETE Then
                 Try
                     RemoveHandler _SCB.NotifyReceiveComplete, AddressOf ProcessDeleteRevCash
