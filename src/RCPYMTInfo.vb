@@ -1507,9 +1507,7 @@ Public Class RCPYMTInfo
             column.DataType = System.Type.GetType("System.String")
             _data_table.Columns.Add(column)
 
-            Dim f As frmRevCash
-            f = RevCashForm
-            SetUpAccountClass(f.qacAccount, objDistrict, True)
+            SetUpAccountClass(RevCashForm.qacAccount, objDistrict, True)
 
             _WarrantNumbers.Clear()
             If Not _RevCashRCDetailData Is Nothing Then
