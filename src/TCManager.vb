@@ -571,7 +571,7 @@ Public Class TCManager
                     ._auditDate = getDateFromCCYYMMDDString(theString.Substring(120, 8))
                     ._TCPaymentDue = getDateFromCCYYMMDDString(theString.Substring(128, 8))
                 End With
-            Catch generatedExceptionName As Exception
+            Catch ex As Exception
             End Try
 
             Return theTravelClaim
