@@ -613,7 +613,7 @@ Public Class TCManager
         AddHandler _SCB.NotifyServerTimeout, AddressOf HandleTimeout
 
         _IsSearching = True
-        _SearchPayablesResult = Nothing
+        _TravelClaimsResult = Nothing
 
         ' Task GLD.AP.GENERAL and command 04.05 must stay in step with the text ProcessTCSearch
         ' compares, "GLD.AP.GENERAL.04.05".
@@ -640,12 +640,12 @@ Public Class TCManager
         __ServerCallInProgress = False
         ServerCallInProgressLogger(calledBy, False, False)
 
-        Return _SearchPayablesResult
+        Return _TravelClaimsResult
     End Function
 
     Private Shared _IsSearching As Boolean
     Private Shared _IsProcessing As Boolean
-    Private Shared _SearchPayablesResult As TravelClaimResult()
+    Private Shared _TravelClaimsResult As TravelClaimResult()
 
     Private Shared Sub ProcessTCSearch( _
             ByVal sender As Object, _
@@ -693,13 +693,13 @@ Public Class TCManager
                 ' Lets the status text repaint; the caller is still held by _IsProcessing.
                 System.Windows.Forms.Application.DoEvents()
 
-                ReDim _SearchPayablesResult(0)
+                ReDim _TravelClaimsResult(0)
 
                 For i As Integer = LBound(Records) To UBound(Records)
 
                     ' The array grows by one slot per record and ends with one entry per split
                     ' record, in the order received.
-                    ReDim Preserve _SearchPayablesResult(i)
+                    ReDim Preserve _TravelClaimsResult(i)
 
                     _mainForm.DisplayStatus("Processing " & CStr(i + 1) & _
                                             " of " & CStr(UBound(Records) + 1) & _
@@ -707,7 +707,7 @@ Public Class TCManager
                                             "", False, False)
                     System.Windows.Forms.Application.DoEvents()
 
-                    _SearchPayablesResult(i) = TravelClaimResult.FromString(Records(i))
+                    _TravelClaimsResult(i) = TravelClaimResult.FromString(Records(i))
 
                 Next
             End If
@@ -1193,7 +1193,7 @@ Public Class TCManager
         AddHandler _SCB.NotifyServerTimeout, AddressOf HandleTimeout
 
         _IsSearching = True
-        _GetPayablesDetailResult = Nothing
+        _GetTCHeaderResult = Nothing
 
         ' Command 04.01 must stay in step with the text ProcessGetTCHeader compares,
         ' "GLD.AP.GENERAL.04.01".
@@ -1215,11 +1215,11 @@ Public Class TCManager
         __ServerCallInProgress = False
         ServerCallInProgressLogger(calledBy, False, False)
 
-        Return _GetPayablesDetailResult
+        Return _GetTCHeaderResult
     End Function
 
 
-    Private Shared _GetPayablesDetailResult As TCHeader
+    Private Shared _GetTCHeaderResult As TCHeader
 
     Private Shared Sub ProcessGetTCHeader(ByVal sender As Object, _
             ByRef MH As TELTANORSocketProxy.MessageHeaderNET, _
@@ -1253,7 +1253,7 @@ Public Class TCManager
                 Dim Records As String() = SplitRecords(.Records, TCHeader.SIZE, False)
 
                 ' Only the first record is used; any further records are ignored.
-                _GetPayablesDetailResult = New TCHeader(Records(0))
+                _GetTCHeaderResult = New TCHeader(Records(0))
 
             End If
         End With
