@@ -653,7 +653,7 @@ Public Class TCManager
             ByVal strInfo As String, _
             ByVal ServerReqStatus As ServerRequestStatus)
 
-        Dim objectSTR As String = "GLD.AP.GENERAL.04.05"
+        Dim expectedCommand As String = "GLD.AP.GENERAL.04.05"
 
         Dim theCommand As String = Trim(MH.strTask_App) + "." + _
                                    Trim(MH.strTask_Module) + "." + _
@@ -664,7 +664,7 @@ Public Class TCManager
         ' Replies for other commands are ignored and this handler stays attached. Only App, Module
         ' and Task are trimmed. The compared text has no third command part, although the command
         ' was sent with "00".
-        If theCommand <> objectSTR Then
+        If theCommand <> expectedCommand Then
             Exit Sub
         End If
 
@@ -1226,7 +1226,7 @@ Public Class TCManager
             ByVal strInfo As String, _
             ByVal ServerReqStatus As ServerRequestStatus)
 
-        Dim objectSTR As String = "GLD.AP.GENERAL.04.01"
+        Dim expectedCommand As String = "GLD.AP.GENERAL.04.01"
 
         Dim theCommand As String = Trim(MH.strTask_App) + "." + _
                                    Trim(MH.strTask_Module) + "." + _
@@ -1234,7 +1234,7 @@ Public Class TCManager
                                    MH.strCmd + "." + _
                                    MH.strOption
 
-        If theCommand <> objectSTR Then
+        If theCommand <> expectedCommand Then
             Exit Sub
         End If
 
@@ -1657,7 +1657,7 @@ Public Class TCManager
             ByVal strInfo As String, _
             ByVal ServerReqStatus As ServerRequestStatus)
 
-        Dim objectSTR As String = "GLD.GLD.GENERAL.50.21"
+        Dim expectedCommand As String = "GLD.GLD.GENERAL.50.21"
 
         Dim theCommand As String = Trim(MH.strTask_App) + "." + _
                                    Trim(MH.strTask_Module) + "." + _
@@ -1665,7 +1665,7 @@ Public Class TCManager
                                    MH.strCmd + "." + _
                                    MH.strOption
 
-        If theCommand <> objectSTR Then
+        If theCommand <> expectedCommand Then
             Exit Sub
         End If
 
@@ -1692,7 +1692,7 @@ Public Class TCManager
     End Sub
 
     Private Shared Sub ProcessGetVendorAddtlAddressRecords(sender As Object, ByRef MH As TELTANORSocketProxy.MessageHeaderNET, strInfo As String, ServerReqStatus As ServerRequestStatus)
-        Dim objectSTR As String = "GLD.GLD.GENERAL.50.04"
+        Dim expectedCommand As String = "GLD.GLD.GENERAL.50.04"
 
         Dim theCommand As String = Trim(MH.strTask_App) + "." + _
                                    Trim(MH.strTask_Module) + "." + _
@@ -1700,7 +1700,7 @@ Public Class TCManager
                                    MH.strCmd + "." + _
                                    MH.strOption
 
-        If theCommand <> objectSTR Then
+        If theCommand <> expectedCommand Then
             Exit Sub
         End If
 
@@ -1733,7 +1733,7 @@ Public Class TCManager
             ByVal strInfo As String, _
             ByVal ServerReqStatus As ServerRequestStatus)
 
-        Dim objectSTR As String = "GLD.AP.GENERAL.09.02"
+        Dim expectedCommand As String = "GLD.AP.GENERAL.09.02"
 
         Dim theCommand As String = Trim(MH.strTask_App) + "." + _
                                    Trim(MH.strTask_Module) + "." + _
@@ -1741,7 +1741,7 @@ Public Class TCManager
                                    MH.strCmd + "." + _
                                    MH.strOption
 
-        If theCommand <> objectSTR Then
+        If theCommand <> expectedCommand Then
             Exit Sub
         End If
 
