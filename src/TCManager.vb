@@ -1286,13 +1286,13 @@ Public Class TCManager
         End Sub
 
         Public Sub Parse(str As String)
-            Dim numstr As Integer = 0
+            Dim validationCode As Integer = 0
             _info = AcctClassValidations.AccountInformationUninitialized
-            If Not Integer.TryParse(str, numstr) Then Return
+            If Not Integer.TryParse(str, validationCode) Then Return
             Try
                 ' Casting an Integer to an enum does not check that the value is defined. An
                 ' unlisted code is stored as is, and ToString reports it through Case Else.
-                _info = CType(numstr, AcctClassValidations)
+                _info = CType(validationCode, AcctClassValidations)
             Catch ex As Exception
                 _info = AcctClassValidations.AccountUnknownError
             End Try
