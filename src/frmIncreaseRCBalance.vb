@@ -252,7 +252,7 @@ Public Class frmIncreaseRCBalance
 
     Public Function SaveData() As Boolean Implements IDataForm.SaveData
         Dim status As String = ""
-        Dim newInt As Integer = -1
+        Dim newRowIndex As Integer = -1
         Dim newTnx As String = ""
         Dim Saved As Boolean = False
 
@@ -333,13 +333,13 @@ Public Class frmIncreaseRCBalance
                             tempRCData.Search(_MySocketProxy, tempRCData.GetTypeCmd, "05")
 
                             If (Not tempRCData._SearchData Is Nothing) Then
-                                newInt = .GetRowIndex(newTnx)
+                                newRowIndex = .GetRowIndex(newTnx)
                                 Dim newDataIndex As Integer = .GetSearchDataIndex(newTnx)
                                 ' The record is appended when either the grid row or the
                                 ' search-data entry for newTnx is missing. It is updated in place
                                 ' only when an entry already exists. Both lookups return -1 when
                                 ' nothing matches.
-                                If (newInt = -1) Or (newDataIndex = -1) Then
+                                If (newRowIndex = -1) Or (newDataIndex = -1) Then
                                     ' add a new row to the results
                                     ReDim Preserve _RCData._SearchData(_RCData._SearchData.Length)
                                     _RCData._SearchData(_RCData._SearchData.Length - 1) = New RCPYMTInfo.RevCashSearchResults
@@ -386,7 +386,7 @@ Public Class frmIncreaseRCBalance
                                     ' The grid index is looked up again after the row is added,
                                     ' because the first lookup returned -1 for a row that did not
                                     ' exist yet.
-                                    newInt = .GetRowIndex(newTnx)
+                                    newRowIndex = .GetRowIndex(newTnx)
                                 End If
                                 If (newDataIndex > -1) Then
                                     _RCData._SearchData(newDataIndex).AuditID = tempRCData._SearchData(0).AuditID
@@ -411,14 +411,14 @@ Public Class frmIncreaseRCBalance
                                 ' counts as a pending change in the results dataset.
                                 _RCData.SearchDataAsDataset.AcceptChanges()
                                 Try
-                                    If (newInt > -1) Then
+                                    If (newRowIndex > -1) Then
                                         ' An existing row is recoloured blue to show it was
                                         ' touched. A newly added row is instead selected with
                                         ' GoToRow.
                                         If (newDataIndex > -1) Then
-                                            .qgResults.ChangeARowsForeColor(newInt, Color.Blue)
+                                            .qgResults.ChangeARowsForeColor(newRowIndex, Color.Blue)
                                         Else
-                                            .qgResults.GoToRow(newInt)
+                                            .qgResults.GoToRow(newRowIndex)
                                         End If
                                     End If
                                 Catch ex As Exception
