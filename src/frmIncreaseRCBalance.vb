@@ -918,12 +918,12 @@ Public Class frmIncreaseRCBalance
     ''' </summary>
     Private Function ValidateRC() As Boolean
         Dim errorMsg As String = ""
-        ' Despite its name, this flag ends up meaning the transaction number is acceptable. It is
+        ' This flag means the transaction number is acceptable. It is
         ' True under autonumbering, and otherwise True only when the server reports that the
         ' number is not already used.
-        Dim validAutonumber As Boolean = _AutonumberOn
+        Dim validTnxNo As Boolean = _AutonumberOn
 
-        If Not validAutonumber Then
+        If Not validTnxNo Then
             Dim tempStr As String = qtbTNXNo.Text
             If Not IsNumeric(tempStr) Then
                 errorMsg &= "Transaction number is required when Autonumbering is off.  "
@@ -934,7 +934,7 @@ Public Class frmIncreaseRCBalance
                 End If
             End If
             If errorMsg = "" Then
-                validAutonumber = Not RCExists(tempStr)
+                validTnxNo = Not RCExists(tempStr)
             End If
         End If
 
@@ -968,7 +968,7 @@ Public Class frmIncreaseRCBalance
             UcVendorDisplay1.FocusVendorNumber()
         End If
 
-        If Not errorMsg = "" Or Not validAutonumber Then
+        If Not errorMsg = "" Or Not validTnxNo Then
             DisplayStatus(errorMsg)
             Return False
         Else
