@@ -863,19 +863,19 @@ Public Class frmIncreaseRCBalance
                     .Append(".  [Batch: ")
                     .Append(batchNumber)
                     .Append("; Status: ")
-                    Dim st As GlobalServerCalls.BatchRecord.BatchStatus = GlobalServerCalls.BatchRecord.BatchStatus.UNKNOWN
+                    Dim batchStatus As GlobalServerCalls.BatchRecord.BatchStatus = GlobalServerCalls.BatchRecord.BatchStatus.UNKNOWN
                     Try
                         _currBatch = GlobalServerCalls.GetBatchRecord(_MySocketProxy,
                                         New GlobalServerCalls.GetBatchRecordParms(TELTANORNetBase.TELTANORClass.UserDiNo,
                                                         TELTANORNetBase.TELTANORClass.UserYear,
                                             _RCData._RevCashRCHeaderData.RevCashRCHeader.Batch.ToString))
                         If Not _currBatch Is Nothing Then
-                            st = _currBatch.Status
+                            batchStatus = _currBatch.Status
                         End If
                     Catch ex As Exception
                         Console.WriteLine(ex.Message)
                     End Try
-                    .Append(st.ToString)
+                    .Append(batchStatus.ToString)
                     .Append("]")
 
                 End If
