@@ -417,17 +417,17 @@ Public Class frmViewFilesUploadQuick
                     _AttachmentProcessing.FileString = ByteArrayToString(b)
                     _holdFileName = .FileName
                     lblFile.Text = "File : " & .FileName
-                    ' holdI is the 1-based position of the last dot. For "C:\docs\a.pdf", holdI =
-                    ' 10, and Mid(s, 11, 3) gives "pdf". With no dot, holdI = 0 and the whole path
+                    ' extPos is the 1-based position of the last dot. For "C:\docs\a.pdf", extPos =
+                    ' 10, and Mid(s, 11, 3) gives "pdf". With no dot, extPos = 0 and the whole path
                     ' is taken.
-                    Dim holdI As Integer = _holdFileName.LastIndexOf(".") + 1
-                    Dim fileExt As String = Mid(_holdFileName, holdI + 1, Len(_holdFileName) - holdI).Trim
+                    Dim extPos As Integer = _holdFileName.LastIndexOf(".") + 1
+                    Dim fileExt As String = Mid(_holdFileName, extPos + 1, Len(_holdFileName) - extPos).Trim
                     ' Upper-cased to match the dropdown values, for example "pdf" becomes "PDF".
                     cboFileType.SelectedValue = fileExt.ToUpper
                     ' The description defaults to the file name with its extension. For
-                    ' "C:\docs\a.pdf", holdP = 8, and Mid(s, 9, 5) gives "a.pdf".
-                    Dim holdP As Integer = _holdFileName.LastIndexOf("\") + 1
-                    Dim fileDesc As String = Mid(_holdFileName, holdP + 1, Len(_holdFileName) - holdP).Trim
+                    ' "C:\docs\a.pdf", descPos = 8, and Mid(s, 9, 5) gives "a.pdf".
+                    Dim descPos As Integer = _holdFileName.LastIndexOf("\") + 1
+                    Dim fileDesc As String = Mid(_holdFileName, descPos + 1, Len(_holdFileName) - descPos).Trim
                     txtDesc.Text = fileDesc
                     End Using
 
