@@ -303,13 +303,13 @@ Public Class frmViewFilesUploadQuick
 
             ' then validate all of the input fields in the UI
             If cboFileType.SelectedValue.ToString.Trim = "" Then
-                MsgBox("A file type must be selected.", 0, "Upload File")
+                MsgBox("A file type must be selected.", MsgBoxStyle.OkOnly, "Upload File")
 
                 Exit Sub
             End If
 
             If txtDesc.Text.Trim = "" Then
-                MsgBox("A description must be selected.", 0, "Upload File")
+                MsgBox("A description must be selected.", MsgBoxStyle.OkOnly, "Upload File")
 
                 Exit Sub
             End If
@@ -332,12 +332,12 @@ Public Class frmViewFilesUploadQuick
                 Me.Close()
             Else
                 Me.Enabled = True
-                MsgBox(_AttachmentProcessing.DBError, 0, "Upload Attachment")
+                MsgBox(_AttachmentProcessing.DBError, MsgBoxStyle.OkOnly, "Upload Attachment")
             End If
 
 
         Catch ex As Exception
-            MsgBox(ex.Message, 0, "Upload Attachment")
+            MsgBox(ex.Message, MsgBoxStyle.OkOnly, "Upload Attachment")
         Finally
             Me.Enabled = True
         End Try
@@ -376,7 +376,7 @@ Public Class frmViewFilesUploadQuick
                             Else
                                 If fileReader.Length > UserSecurityManager.USERSEC_ATTFS.RQFileSize Then
                                     'disallowed
-                                    MsgBox("The file length exceeds the maximum allowed size.", 0, "Upload Attachment")
+                                    MsgBox("The file length exceeds the maximum allowed size.", MsgBoxStyle.OkOnly, "Upload Attachment")
                                     ' Exit Try jumps to EnableDisableFields. FileString is still
                                     ' empty, so Upload stays disabled.
                                     Exit Try
@@ -388,7 +388,7 @@ Public Class frmViewFilesUploadQuick
                             Else
                                 If fileReader.Length > UserSecurityManager.USERSEC_ATTFS.PMFileSize Then
                                     'disallowed
-                                    MsgBox("The file length exceeds the maximum allowed size.", 0, "Upload Attachment")
+                                    MsgBox("The file length exceeds the maximum allowed size.", MsgBoxStyle.OkOnly, "Upload Attachment")
                                     Exit Try
                                 End If
                             End If
@@ -399,7 +399,7 @@ Public Class frmViewFilesUploadQuick
 
                                 If fileReader.Length > UserSecurityManager.USERSEC_ATTFS.POFileSize Then
                                     'disallowed
-                                    MsgBox("The file length exceeds the maximum allowed size.", 0, "Upload Attachment")
+                                    MsgBox("The file length exceeds the maximum allowed size.", MsgBoxStyle.OkOnly, "Upload Attachment")
                                     Exit Try
                                 End If
                             End If
