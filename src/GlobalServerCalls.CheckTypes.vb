@@ -161,7 +161,6 @@ Partial Public NotInheritable Class GlobalServerCalls
 
         Public Sub New(ByVal ip2digitYear As String, ByVal ip2charDist As String, ByVal ipUnformattedAcctNumber As String, ByVal ipPaymentAmount As String, ByVal ipBudgetTypeFlag As String, ByVal ipProgramName As String)
             Dim distNumber As Integer = 0
-            Dim distText As String = Nothing
 
             ' A non-numeric year falls back to TELTANORClass.UserYear.
             If Not IsNumeric(ip2digitYear) Then
@@ -174,8 +173,7 @@ Partial Public NotInheritable Class GlobalServerCalls
             ' A district that is not a whole number parses to 0 and is sent as "000". "7" is sent
             ' as "007".
             Integer.TryParse(ip2charDist, distNumber)
-            distText = Format(distNumber, "000")
-            _dist = distText
+            _dist = Format(distNumber, "000")
 
             ' The account number goes in a 50-character space-filled field.
             _unformattedAcctNumber = GetFixedLengthString(ipUnformattedAcctNumber, 50, " "c, True)
@@ -295,15 +293,15 @@ Partial Public NotInheritable Class GlobalServerCalls
                         Case "BW"
                             _isHardError = False
                             _isWarning = True
-                            message = lineText & " account balance " & balanceText.ToString() & " will be overdrawn by " & overdrawnText & "."
+                            message = lineText & " account balance " & balanceText & " will be overdrawn by " & overdrawnText & "."
                         Case "OW"
                             _isHardError = False
                             _isWarning = True
-                            message = lineText & " account balance " & balanceText.ToString() & " will be overdrawn by " & overdrawnText & ".   (Valid override found - posting permitted.)"
+                            message = lineText & " account balance " & balanceText & " will be overdrawn by " & overdrawnText & ".   (Valid override found - posting permitted.)"
                         Case "BE"
                             _isHardError = True
                             _isWarning = False
-                            message = lineText & " account balance " & balanceText.ToString() & " will be overdrawn by " & overdrawnText & "."
+                            message = lineText & " account balance " & balanceText & " will be overdrawn by " & overdrawnText & "."
                         Case "SE"
                             ' SE depends on the budget check flag. "H" makes it a hard error, "S"
                             ' a warning, and any other value neither, so the message goes out with
@@ -318,7 +316,7 @@ Partial Public NotInheritable Class GlobalServerCalls
                                 _isHardError = False
                                 _isWarning = False
                             End If
-                            message = lineText & " account balance " & balanceText.ToString() & " will be overdrawn by " & overdrawnText & "."
+                            message = lineText & " account balance " & balanceText & " will be overdrawn by " & overdrawnText & "."
                         Case "LE"
                             _isHardError = True
                             _isWarning = False

@@ -46,7 +46,7 @@ Partial Public NotInheritable Class GlobalServerCalls
             strSearchParms = parms.AsString()
 
             'Send the data 8000/257 = 31 recs max
-            Dim intChars As Integer = 257
+            Dim intChars As Integer = PVImport.LENGTH
             ' Floor(8000 / 257) = 31 records per data buffer, so each buffer holds 31 × 257 = 7967
             ' characters, within 8000.
             intMaxNumberOfRecs = CInt(Math.Floor(8000D / intChars))
@@ -66,25 +66,23 @@ Partial Public NotInheritable Class GlobalServerCalls
 
             'Package the records to be sent in datasets
             Dim bldg As New StringBuilder()
-            Dim strData As String = ""
-            Dim TotalLenOfRecordsSent As Integer = 0
+            Dim NumberOfRecsInBuffer As Integer = 0
             While intRec < PVImportRecords.Length
                 bldg = New StringBuilder(intChars * intMaxNumberOfRecs)
-                TotalLenOfRecordsSent = 0
+                NumberOfRecsInBuffer = 0
                 ' Resumes at the record after the last one packed. Exit For skips the loop's own
                 ' increment, hence intRec += 1 below. When the loop runs to the end it leaves
                 ' intRec equal to Length, which ends the While.
                 For intRec = intRec To (PVImportRecords.Length - 1)
-                    strData = PVImportRecords(intRec).AsString(True)
-                    bldg.Append(strData)
-                    TotalLenOfRecordsSent += 1
-                    If TotalLenOfRecordsSent = intMaxNumberOfRecs Then
+                    bldg.Append(PVImportRecords(intRec).AsString(True))
+                    NumberOfRecsInBuffer += 1
+                    If NumberOfRecsInBuffer = intMaxNumberOfRecs Then
                         intRec += 1
                         Exit For
                     End If
                 Next
                 strArray(intL) = bldg.ToString
-                strNum_Of_Recs(intL) = TotalLenOfRecordsSent.ToString
+                strNum_Of_Recs(intL) = NumberOfRecsInBuffer.ToString
                 intL += 1
             End While
 
@@ -244,13 +242,13 @@ Partial Public NotInheritable Class GlobalServerCalls
                             ReDim _GetPVImportVerifyResult(SplitStrings.Length - 1)
 
                             'This data is a little wonky as it comes back as info and not models.
-                            Dim RfTrans As PVImport
+                            Dim PVImportRecord As PVImport
                             For I As Integer = 0 To SplitStrings.Length - 1
-                                RfTrans = New PVImport
+                                PVImportRecord = New PVImport
                                 ' FromString receives a 1-based sequence number, one per split
                                 ' record.
-                                RfTrans = RfTrans.FromString(SplitStrings(I), (I + 1))
-                                _GetPVImportVerifyResult(I) = RfTrans
+                                PVImportRecord = PVImportRecord.FromString(SplitStrings(I), (I + 1))
+                                _GetPVImportVerifyResult(I) = PVImportRecord
                             Next
 
                         End If
@@ -389,11 +387,11 @@ Partial Public NotInheritable Class GlobalServerCalls
                             ReDim _UpdatePVImportVerifyResult(SplitStrings.Length - 1)
 
                             'This data is a little wonky as it comes back as info and not models.
-                            Dim RfTrans As PVImport
+                            Dim PVImportRecord As PVImport
                             For I As Integer = 0 To SplitStrings.Length - 1
-                                RfTrans = New PVImport
-                                RfTrans = RfTrans.FromString(SplitStrings(I), (I + 1))
-                                _UpdatePVImportVerifyResult(I) = RfTrans
+                                PVImportRecord = New PVImport
+                                PVImportRecord = PVImportRecord.FromString(SplitStrings(I), (I + 1))
+                                _UpdatePVImportVerifyResult(I) = PVImportRecord
                             Next
 
                         End If
@@ -984,10 +982,10 @@ Partial Public NotInheritable Class GlobalServerCalls
 
         End Sub
 
-        Public Sub New(ByVal dist As String, ByVal ipYear As String, ByVal _recordType As String, ByVal unformattedAcctNo As String)
+        Public Sub New(ByVal dist As String, ByVal ipYear As String, ByVal ipRecordType As String, ByVal unformattedAcctNo As String)
             _district = dist
             _year = ipYear
-            _APRecordType = _recordType
+            _APRecordType = ipRecordType
             _UnformattedAcctClassNumber = unformattedAcctNo
         End Sub
 

@@ -571,7 +571,7 @@ Public Class TCManager
                     ._auditDate = getDateFromCCYYMMDDString(theString.Substring(120, 8))
                     ._TCPaymentDue = getDateFromCCYYMMDDString(theString.Substring(128, 8))
                 End With
-            Catch generatedExceptionName As Exception
+            Catch ex As Exception
             End Try
 
             Return theTravelClaim
@@ -613,7 +613,7 @@ Public Class TCManager
         AddHandler _SCB.NotifyServerTimeout, AddressOf HandleTimeout
 
         _IsSearching = True
-        _SearchPayablesResult = Nothing
+        _TravelClaimsResult = Nothing
 
         ' Task GLD.AP.GENERAL and command 04.05 must stay in step with the text ProcessTCSearch
         ' compares, "GLD.AP.GENERAL.04.05".
@@ -640,12 +640,12 @@ Public Class TCManager
         __ServerCallInProgress = False
         ServerCallInProgressLogger(calledBy, False, False)
 
-        Return _SearchPayablesResult
+        Return _TravelClaimsResult
     End Function
 
     Private Shared _IsSearching As Boolean
     Private Shared _IsProcessing As Boolean
-    Private Shared _SearchPayablesResult As TravelClaimResult()
+    Private Shared _TravelClaimsResult As TravelClaimResult()
 
     Private Shared Sub ProcessTCSearch( _
             ByVal sender As Object, _
@@ -653,7 +653,7 @@ Public Class TCManager
             ByVal strInfo As String, _
             ByVal ServerReqStatus As ServerRequestStatus)
 
-        Dim objectSTR As String = "GLD.AP.GENERAL.04.05"
+        Dim expectedCommand As String = "GLD.AP.GENERAL.04.05"
 
         Dim theCommand As String = Trim(MH.strTask_App) + "." + _
                                    Trim(MH.strTask_Module) + "." + _
@@ -664,7 +664,7 @@ Public Class TCManager
         ' Replies for other commands are ignored and this handler stays attached. Only App, Module
         ' and Task are trimmed. The compared text has no third command part, although the command
         ' was sent with "00".
-        If theCommand <> objectSTR Then
+        If theCommand <> expectedCommand Then
             Exit Sub
         End If
 
@@ -693,13 +693,13 @@ Public Class TCManager
                 ' Lets the status text repaint; the caller is still held by _IsProcessing.
                 System.Windows.Forms.Application.DoEvents()
 
-                ReDim _SearchPayablesResult(0)
+                ReDim _TravelClaimsResult(0)
 
                 For i As Integer = LBound(Records) To UBound(Records)
 
                     ' The array grows by one slot per record and ends with one entry per split
                     ' record, in the order received.
-                    ReDim Preserve _SearchPayablesResult(i)
+                    ReDim Preserve _TravelClaimsResult(i)
 
                     _mainForm.DisplayStatus("Processing " & CStr(i + 1) & _
                                             " of " & CStr(UBound(Records) + 1) & _
@@ -707,7 +707,7 @@ Public Class TCManager
                                             "", False, False)
                     System.Windows.Forms.Application.DoEvents()
 
-                    _SearchPayablesResult(i) = TravelClaimResult.FromString(Records(i))
+                    _TravelClaimsResult(i) = TravelClaimResult.FromString(Records(i))
 
                 Next
             End If
@@ -1193,7 +1193,7 @@ Public Class TCManager
         AddHandler _SCB.NotifyServerTimeout, AddressOf HandleTimeout
 
         _IsSearching = True
-        _GetPayablesDetailResult = Nothing
+        _GetTCHeaderResult = Nothing
 
         ' Command 04.01 must stay in step with the text ProcessGetTCHeader compares,
         ' "GLD.AP.GENERAL.04.01".
@@ -1215,18 +1215,18 @@ Public Class TCManager
         __ServerCallInProgress = False
         ServerCallInProgressLogger(calledBy, False, False)
 
-        Return _GetPayablesDetailResult
+        Return _GetTCHeaderResult
     End Function
 
 
-    Private Shared _GetPayablesDetailResult As TCHeader
+    Private Shared _GetTCHeaderResult As TCHeader
 
     Private Shared Sub ProcessGetTCHeader(ByVal sender As Object, _
             ByRef MH As TELTANORSocketProxy.MessageHeaderNET, _
             ByVal strInfo As String, _
             ByVal ServerReqStatus As ServerRequestStatus)
 
-        Dim objectSTR As String = "GLD.AP.GENERAL.04.01"
+        Dim expectedCommand As String = "GLD.AP.GENERAL.04.01"
 
         Dim theCommand As String = Trim(MH.strTask_App) + "." + _
                                    Trim(MH.strTask_Module) + "." + _
@@ -1234,7 +1234,7 @@ Public Class TCManager
                                    MH.strCmd + "." + _
                                    MH.strOption
 
-        If theCommand <> objectSTR Then
+        If theCommand <> expectedCommand Then
             Exit Sub
         End If
 
@@ -1253,7 +1253,7 @@ Public Class TCManager
                 Dim Records As String() = SplitRecords(.Records, TCHeader.SIZE, False)
 
                 ' Only the first record is used; any further records are ignored.
-                _GetPayablesDetailResult = New TCHeader(Records(0))
+                _GetTCHeaderResult = New TCHeader(Records(0))
 
             End If
         End With
@@ -1286,13 +1286,13 @@ Public Class TCManager
         End Sub
 
         Public Sub Parse(str As String)
-            Dim numstr As Integer = 0
+            Dim validationCode As Integer = 0
             _info = AcctClassValidations.AccountInformationUninitialized
-            If Not Integer.TryParse(str, numstr) Then Return
+            If Not Integer.TryParse(str, validationCode) Then Return
             Try
                 ' Casting an Integer to an enum does not check that the value is defined. An
                 ' unlisted code is stored as is, and ToString reports it through Case Else.
-                _info = CType(numstr, AcctClassValidations)
+                _info = CType(validationCode, AcctClassValidations)
             Catch ex As Exception
                 _info = AcctClassValidations.AccountUnknownError
             End Try
@@ -1657,7 +1657,7 @@ Public Class TCManager
             ByVal strInfo As String, _
             ByVal ServerReqStatus As ServerRequestStatus)
 
-        Dim objectSTR As String = "GLD.GLD.GENERAL.50.21"
+        Dim expectedCommand As String = "GLD.GLD.GENERAL.50.21"
 
         Dim theCommand As String = Trim(MH.strTask_App) + "." + _
                                    Trim(MH.strTask_Module) + "." + _
@@ -1665,7 +1665,7 @@ Public Class TCManager
                                    MH.strCmd + "." + _
                                    MH.strOption
 
-        If theCommand <> objectSTR Then
+        If theCommand <> expectedCommand Then
             Exit Sub
         End If
 
@@ -1692,7 +1692,7 @@ Public Class TCManager
     End Sub
 
     Private Shared Sub ProcessGetVendorAddtlAddressRecords(sender As Object, ByRef MH As TELTANORSocketProxy.MessageHeaderNET, strInfo As String, ServerReqStatus As ServerRequestStatus)
-        Dim objectSTR As String = "GLD.GLD.GENERAL.50.04"
+        Dim expectedCommand As String = "GLD.GLD.GENERAL.50.04"
 
         Dim theCommand As String = Trim(MH.strTask_App) + "." + _
                                    Trim(MH.strTask_Module) + "." + _
@@ -1700,7 +1700,7 @@ Public Class TCManager
                                    MH.strCmd + "." + _
                                    MH.strOption
 
-        If theCommand <> objectSTR Then
+        If theCommand <> expectedCommand Then
             Exit Sub
         End If
 
@@ -1733,7 +1733,7 @@ Public Class TCManager
             ByVal strInfo As String, _
             ByVal ServerReqStatus As ServerRequestStatus)
 
-        Dim objectSTR As String = "GLD.AP.GENERAL.09.02"
+        Dim expectedCommand As String = "GLD.AP.GENERAL.09.02"
 
         Dim theCommand As String = Trim(MH.strTask_App) + "." + _
                                    Trim(MH.strTask_Module) + "." + _
@@ -1741,7 +1741,7 @@ Public Class TCManager
                                    MH.strCmd + "." + _
                                    MH.strOption
 
-        If theCommand <> objectSTR Then
+        If theCommand <> expectedCommand Then
             Exit Sub
         End If
 

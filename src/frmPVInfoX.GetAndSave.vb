@@ -161,7 +161,7 @@ RetryBatch:
             End If
             ' The local use value comes from the text box, then the combo tag, and otherwise stays
             ' Nothing. Nothing is replaced by 8 spaces below.
-            currHdr.AphdLocalUse = CType(tLocalUseValue, String)
+            currHdr.AphdLocalUse = tLocalUseValue
 
             Try
                 ' Discount text that cannot be parsed is stored as 0.
@@ -399,8 +399,6 @@ RetryBatch:
             If value <> _mode AndAlso _mode <> TELTANOREnumerations.DATA_FORM_MODE.NO_DISP_MODE Then
                 If _isDirty Then
 
-                    Dim tMode As String = ModeString(_mode)
-                    Dim nMode As String = ModeString(value)
                     If Not ConfirmChangeOfMode(_mode, value) Then Exit Property
                     ' After a confirmed switch the record is redisplayed, which discards the
                     ' edits.

@@ -154,7 +154,7 @@ Partial Class frmTCInfo
     Protected Overrides Sub WndProc(ByRef m As System.Windows.Forms.Message)
         ' &H10 is the Windows WM_CLOSE message. The flag is set before the base class handles it,
         ' so it is already true by the time the close is processed.
-        If m.Msg = &H10 Then
+        If m.Msg = WM_CLOSE Then
             _SkipValidation = True
         End If
         MyBase.WndProc(m)
@@ -171,7 +171,7 @@ Partial Class frmTCInfo
             Try
                 .GlobalGLDSYSDistrict = DirectCast(objDistrict, IMasterfileRetriever)
                 .Columns.Item("colAcctNumber").HeaderText = objDistrict.AcctTitle.Trim
-                .Columns.Item("colAcctNumber").HeaderCell.Style.Font = New Font("Courier New", CSng(9), FontStyle.Regular)
+                .Columns.Item("colAcctNumber").HeaderCell.Style.Font = New Font("Courier New", 9.0!, FontStyle.Regular)
                 .Columns.Item("colAcctNumber").HeaderCell.Style.Alignment = DataGridViewContentAlignment.MiddleLeft
             Catch ex As Exception
             End Try
@@ -241,8 +241,6 @@ Partial Class frmTCInfo
             ' a clean form.
             If value <> _mode AndAlso _mode <> DATA_FORM_MODE.INSPECT_MODE Then
                 If _isDirty Then
-                    Dim s1 As String = modGlobal.ModeString(_mode)
-                    Dim s2 As String = modGlobal.ModeString(value)
                     ' If the user declines, the setter exits with the mode and the form left as
                     ' they were.
                     AllowChange = modGlobal.ConfirmChangeOfMode(_mode, value)
@@ -317,7 +315,7 @@ Partial Class frmTCInfo
             NextRecordMenuItem.Enabled = tsbNext.Enabled
             LastRecordMenuItem.Enabled = tsbLast.Enabled
 
-         qgTC.Columns(0).Visible = True
+         qgTC.Columns(C_COL_ACCTLOOKUP).Visible = True
       End If
    End Sub
 

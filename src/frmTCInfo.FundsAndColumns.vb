@@ -81,7 +81,6 @@ Partial Public Class frmTCInfo
                     For Each b As GlobalServerCalls.BatchMetaData In _OpenBatches
                     Dim BN As String = GetFixedLengthString(b.BatchNumber, 4, "0"c, False)
                     If MyBatch = BN Then
-                        Dim s As String = BN & " - " & Trim(b.Description)
                         'Plat-146 Enable the revolving effective date if this is an X type of batch.
                         If b.BatchType = "X" AndAlso _APDCTLUserSec.Allow_a_Non_Zero_Batch_to_be_the_Revolving_Batch = True Then
 
@@ -314,10 +313,10 @@ Partial Public Class frmTCInfo
                     tsbSaveandReturn.Enabled = _ApplicationWritable
                     tsbSaveandStay.Enabled = _ApplicationWritable
 
-                    qgTC.Rows(qgTC.GetCurrentRow).Cells(11).Value = strFundStatus
+                    qgTC.Rows(qgTC.GetCurrentRow).Cells(C_COL_FUNDSTATUS).Value = strFundStatus
                     Select Case strFundStatus
                 Case "OK"
-                        qgTC.Rows(qgTC.GetCurrentRow).Cells(9).Value = "" 'Plat-52
+                        qgTC.Rows(qgTC.GetCurrentRow).Cells(C_COL_OVERDRAWNAMT).Value = "" 'Plat-52
                         qgTC.Rows(qgTC.GetCurrentRow).Cells(C_COL_REMAINBAL).Value = strAmount
                         DisplayStatus("Your remaining balance is " & qgTC.Rows(qgTC.GetCurrentRow).Cells(C_COL_REMAINBAL).Value)
                         ' Even rows get the default colour and odd rows the alternating one, which
@@ -327,23 +326,23 @@ Partial Public Class frmTCInfo
                         Else
                             qgTC.Rows(qgTC.GetCurrentRow).Cells(qgTC.GetCurrentColumn).Style.BackColor = qgTC.AlternatingRowsDefaultCellStyle.BackColor
                         End If
-                        qgTC.Rows(qgTC.GetCurrentRow).Cells(9).Style.BackColor = qgTC.Rows(qgTC.GetCurrentRow).Cells(qgTC.GetCurrentColumn).Style.BackColor
+                        qgTC.Rows(qgTC.GetCurrentRow).Cells(C_COL_OVERDRAWNAMT).Style.BackColor = qgTC.Rows(qgTC.GetCurrentRow).Cells(qgTC.GetCurrentColumn).Style.BackColor
 
                 Case "BW"
-                        qgTC.Rows(qgTC.GetCurrentRow).Cells(9).Value = strTransAmount
+                        qgTC.Rows(qgTC.GetCurrentRow).Cells(C_COL_OVERDRAWNAMT).Value = strTransAmount
                         qgTC.Rows(qgTC.GetCurrentRow).Cells(C_COL_REMAINBAL).Value = strAmount
                         strFundErrorMsg = "Warning: insufficient funds, you are overdrawn by " &
-                                        qgTC.Rows(qgTC.GetCurrentRow).Cells(9).Value & ", your remaining balance is " &
+                                        qgTC.Rows(qgTC.GetCurrentRow).Cells(C_COL_OVERDRAWNAMT).Value & ", your remaining balance is " &
                                         qgTC.Rows(qgTC.GetCurrentRow).Cells(C_COL_REMAINBAL).Value
 
                         qgTC.Rows(qgTC.GetCurrentRow).Cells(qgTC.GetCurrentColumn).Style.BackColor = Color.Yellow
                         DisplayStatus(strFundErrorMsg)
 
                 Case "BE", "SE"
-                        qgTC.Rows(qgTC.GetCurrentRow).Cells(9).Value = strTransAmount
+                        qgTC.Rows(qgTC.GetCurrentRow).Cells(C_COL_OVERDRAWNAMT).Value = strTransAmount
                         qgTC.Rows(qgTC.GetCurrentRow).Cells(C_COL_REMAINBAL).Value = strAmount
                         strFundErrorMsg = "Error: insufficient funds, you are overdrawn by " &
-                                        qgTC.Rows(qgTC.GetCurrentRow).Cells(9).Value & ", your remaining balance is " &
+                                        qgTC.Rows(qgTC.GetCurrentRow).Cells(C_COL_OVERDRAWNAMT).Value & ", your remaining balance is " &
                                         qgTC.Rows(qgTC.GetCurrentRow).Cells(C_COL_REMAINBAL).Value
                         tsbSaveandReturn.Enabled = False
                         tsbSaveandStay.Enabled = False
@@ -359,13 +358,13 @@ Partial Public Class frmTCInfo
                 Case "LE"
                         strFundErrorMsg = "Lockout found for account class - cannot post"
                         ' "LE" and "NA" colour cell 9, not the current cell, and write no amounts.
-                        qgTC.Rows(qgTC.GetCurrentRow).Cells(9).Style.BackColor = Color.Red
+                        qgTC.Rows(qgTC.GetCurrentRow).Cells(C_COL_OVERDRAWNAMT).Style.BackColor = Color.Red
                         DisplayStatus(strFundErrorMsg)
 
                 Case "NA"
                         strFundErrorMsg = "Budget blocking not installed/active for this district " &
                         UserDiNo & ", and year " & UserYear
-                        qgTC.Rows(qgTC.GetCurrentRow).Cells(9).Style.BackColor = Color.Red
+                        qgTC.Rows(qgTC.GetCurrentRow).Cells(C_COL_OVERDRAWNAMT).Style.BackColor = Color.Red
                         DisplayStatus(strFundErrorMsg)
                     End Select
                     booFirstMsg = True
@@ -436,9 +435,9 @@ Partial Public Class frmTCInfo
                     Dim f As Font = .Columns.Item(iCol).InheritedStyle.Font
                     ' The account column is sized from its text width instead of auto-size,
                     ' overriding what AutoResizeColumns gave it.
-                    Dim iTC_DueDateColumnWidth As Integer = GetGridColumnHeaderTextWidth(qgTC, "", iCol, f, 3, "X"c)
-                    If .Columns.Item("colAcctNumber").Width <> iTC_DueDateColumnWidth Then
-                        .Columns.Item("colAcctNumber").Width = iTC_DueDateColumnWidth
+                    Dim accountColumnWidth As Integer = GetGridColumnHeaderTextWidth(qgTC, "", iCol, f, 3, "X"c)
+                    If .Columns.Item("colAcctNumber").Width <> accountColumnWidth Then
+                        .Columns.Item("colAcctNumber").Width = accountColumnWidth
                     End If
                 End If
                 .ColumnHeadersHeightSizeMode = DataGridViewColumnHeadersHeightSizeMode.AutoSize
@@ -459,9 +458,9 @@ Partial Public Class frmTCInfo
                 If .CurrentCell.OwningColumn.Name = "colAcctNumber" Then
                     Dim iCol As Integer = .Columns.Item("colAcctNumber").Index
                     Dim f As Font = .Columns.Item(iCol).InheritedStyle.Font
-                    Dim iTC_DueDateColumnWidth As Integer = GetGridColumnHeaderTextWidth(qgTC, "", iCol, f, 3, "X"c)
-                    If .Columns.Item(iCol).Width <> iTC_DueDateColumnWidth Then
-                        .Columns.Item(iCol).Width = iTC_DueDateColumnWidth
+                    Dim accountColumnWidth As Integer = GetGridColumnHeaderTextWidth(qgTC, "", iCol, f, 3, "X"c)
+                    If .Columns.Item(iCol).Width <> accountColumnWidth Then
+                        .Columns.Item(iCol).Width = accountColumnWidth
                     End If
                 Else
                     .AutoResizeColumn(.CurrentCell.ColumnIndex, DataGridViewAutoSizeColumnMode.AllCells)

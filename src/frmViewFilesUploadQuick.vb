@@ -303,13 +303,13 @@ Public Class frmViewFilesUploadQuick
 
             ' then validate all of the input fields in the UI
             If cboFileType.SelectedValue.ToString.Trim = "" Then
-                MsgBox("A file type must be selected.", 0, "Upload File")
+                MsgBox("A file type must be selected.", MsgBoxStyle.OkOnly, "Upload File")
 
                 Exit Sub
             End If
 
             If txtDesc.Text.Trim = "" Then
-                MsgBox("A description must be selected.", 0, "Upload File")
+                MsgBox("A description must be selected.", MsgBoxStyle.OkOnly, "Upload File")
 
                 Exit Sub
             End If
@@ -332,12 +332,12 @@ Public Class frmViewFilesUploadQuick
                 Me.Close()
             Else
                 Me.Enabled = True
-                MsgBox(_AttachmentProcessing.DBError, 0, "Upload Attachment")
+                MsgBox(_AttachmentProcessing.DBError, MsgBoxStyle.OkOnly, "Upload Attachment")
             End If
 
 
         Catch ex As Exception
-            MsgBox(ex.Message, 0, "Upload Attachment")
+            MsgBox(ex.Message, MsgBoxStyle.OkOnly, "Upload Attachment")
         Finally
             Me.Enabled = True
         End Try
@@ -376,7 +376,7 @@ Public Class frmViewFilesUploadQuick
                             Else
                                 If fileReader.Length > UserSecurityManager.USERSEC_ATTFS.RQFileSize Then
                                     'disallowed
-                                    MsgBox("The file length exceeds the maximum allowed size.", 0, "Upload Attachment")
+                                    MsgBox("The file length exceeds the maximum allowed size.", MsgBoxStyle.OkOnly, "Upload Attachment")
                                     ' Exit Try jumps to EnableDisableFields. FileString is still
                                     ' empty, so Upload stays disabled.
                                     Exit Try
@@ -388,7 +388,7 @@ Public Class frmViewFilesUploadQuick
                             Else
                                 If fileReader.Length > UserSecurityManager.USERSEC_ATTFS.PMFileSize Then
                                     'disallowed
-                                    MsgBox("The file length exceeds the maximum allowed size.", 0, "Upload Attachment")
+                                    MsgBox("The file length exceeds the maximum allowed size.", MsgBoxStyle.OkOnly, "Upload Attachment")
                                     Exit Try
                                 End If
                             End If
@@ -399,7 +399,7 @@ Public Class frmViewFilesUploadQuick
 
                                 If fileReader.Length > UserSecurityManager.USERSEC_ATTFS.POFileSize Then
                                     'disallowed
-                                    MsgBox("The file length exceeds the maximum allowed size.", 0, "Upload Attachment")
+                                    MsgBox("The file length exceeds the maximum allowed size.", MsgBoxStyle.OkOnly, "Upload Attachment")
                                     Exit Try
                                 End If
                             End If
@@ -417,17 +417,17 @@ Public Class frmViewFilesUploadQuick
                     _AttachmentProcessing.FileString = ByteArrayToString(b)
                     _holdFileName = .FileName
                     lblFile.Text = "File : " & .FileName
-                    ' holdI is the 1-based position of the last dot. For "C:\docs\a.pdf", holdI =
-                    ' 10, and Mid(s, 11, 3) gives "pdf". With no dot, holdI = 0 and the whole path
+                    ' extPos is the 1-based position of the last dot. For "C:\docs\a.pdf", extPos =
+                    ' 10, and Mid(s, 11, 3) gives "pdf". With no dot, extPos = 0 and the whole path
                     ' is taken.
-                    Dim holdI As Integer = _holdFileName.LastIndexOf(".") + 1
-                    Dim fileExt As String = Mid(_holdFileName, holdI + 1, Len(_holdFileName) - holdI).Trim
+                    Dim extPos As Integer = _holdFileName.LastIndexOf(".") + 1
+                    Dim fileExt As String = Mid(_holdFileName, extPos + 1, Len(_holdFileName) - extPos).Trim
                     ' Upper-cased to match the dropdown values, for example "pdf" becomes "PDF".
                     cboFileType.SelectedValue = fileExt.ToUpper
                     ' The description defaults to the file name with its extension. For
-                    ' "C:\docs\a.pdf", holdP = 8, and Mid(s, 9, 5) gives "a.pdf".
-                    Dim holdP As Integer = _holdFileName.LastIndexOf("\") + 1
-                    Dim fileDesc As String = Mid(_holdFileName, holdP + 1, Len(_holdFileName) - holdP).Trim
+                    ' "C:\docs\a.pdf", descPos = 8, and Mid(s, 9, 5) gives "a.pdf".
+                    Dim descPos As Integer = _holdFileName.LastIndexOf("\") + 1
+                    Dim fileDesc As String = Mid(_holdFileName, descPos + 1, Len(_holdFileName) - descPos).Trim
                     txtDesc.Text = fileDesc
                     End Using
 
