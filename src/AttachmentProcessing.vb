@@ -1205,7 +1205,11 @@ Public Class AttachmentProcessing
                             pdfReader.MaximizeWindow = True
                             pdfReader.ShowPDFFile(Me.FileName, TELTANORGlobal.TELTANORPathDataQCCUser & "\temp\", pUseTELTANORReader)
                         Case "URL"
-                            ShellExecuteA(pHandle, "open", Trim(Me.FileAsString), "", "", 1)
+                            ' Only a web address is opened: a stored path or program is not run.
+                            Dim webAddress As Uri = Nothing
+                            If Uri.TryCreate(Trim(Me.FileAsString), UriKind.Absolute, webAddress) AndAlso (webAddress.Scheme = Uri.UriSchemeHttp OrElse webAddress.Scheme = Uri.UriSchemeHttps) Then
+                                ShellExecuteA(pHandle, "open", Trim(Me.FileAsString), "", "", 1)
+                            End If
                         Case Else
                             ShellExecuteA(pHandle, "", strFile, "", "", 1)
                     End Select
