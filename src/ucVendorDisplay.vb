@@ -984,11 +984,12 @@ Partial Public Class ucVendorDisplay
     Private Sub btnVALookup_Click(sender As System.Object, e As System.EventArgs) Handles btnVALookup.Click
         Try
             btnVALookup.Enabled = False
-            ' With no vendor loaded, the exception is caught and no dialog opens.
+            ' With no vendor loaded, the exception is caught, no dialog opens and the button is enabled again.
             _VALookupForm = New frmVendorAddresses(CurrVendorRecord.Value.No, VendorAddress)
             _VALookupForm.ShowDialog()
             btnVALookup.Enabled = True
         Catch ex As Exception
+            btnVALookup.Enabled = True
         End Try
     End Sub
 
