@@ -178,4 +178,20 @@ Public Class AttachmentTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub AddressLookupClickedWithNoVendor_LeavesTheButtonEnabled()
+        AppHarness.MainForm()
+        Dim enabled As Boolean = AppHarness.Run(Function()
+                                                    Using f As New Form
+                                                        ' As frmChangePCL020 sets it up: the address lookup button beside the remit address.
+                                                        Dim vd As New CybeLia.ucVendorDisplay With {.ShowAddressLookupButton = True, .ShowRemitOnly = True}
+                                                        f.Controls.Add(vd)
+                                                        f.Show()
+                                                        vd.btnVALookup.PerformClick()
+                                                        Return vd.btnVALookup.Enabled
+                                                    End Using
+                                                End Function)
+        Assert.True(enabled)
+    End Sub
+
 End Class
