@@ -577,6 +577,8 @@ Partial Public Class frmCMInfo
             End While
 
         Catch ex As Exception
+            DisplayStatus("The record was not saved: " & ex.Message)
+            Exit Sub
         Finally
             ' This runs on every exit from the Try, including each validation Exit Sub, so the
             ' flag is always left cleared.
