@@ -234,6 +234,13 @@ Partial Public NotInheritable Class GlobalServerCalls
       bu.Append(FY)
       bu.Append(POFrom)
       bu.Append(POTo)
+      bu.Append(ReqFrom)
+      bu.Append(ReqTo)
+      bu.Append(Filler)
+      bu.Append(getCCYYMMDDStringFromDate(PaidDateFrom))
+      bu.Append(Filler2)
+      bu.Append(getCCYYMMDDStringFromDate(PaidDateTo))
+      bu.Append(Filler3)
       Return bu.ToString()
     End Function
 

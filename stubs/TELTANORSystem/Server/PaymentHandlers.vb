@@ -124,13 +124,14 @@ Namespace TELTANORSystem.Server
                                                    Return New List(Of ServerReply) From {Msg(r, "01", "", 0, 0), Msg(r, "02", info, info.Length, 1), Msg(r, "03", "", 0, 0)}
                                                End Function)
 
-            ' PO search: mode1 di2 fy2 poFrom6 poTo6; answer 130: po6 req6 dateEntered10 vendor6 vName30 amount15 remoteReq1 datePrinted10
-            ' siteNo4 siteDesc30 lines2 poDate10 (dates MM/DD/YYYY).
+            ' PO search: mode1 di2 fy2 poFrom6 poTo6 reqFrom6 reqTo6 filler52 paidFrom8 filler2 paidTo8 filler2 (CCYYMMDD); answer 130: po6 req6
+            ' dateEntered10 vendor6 vName30 amount15 remoteReq1 datePrinted10 siteNo4 siteDesc30 lines2 poDate10 (dates MM/DD/YYYY).
             Handle("GLD.GLPXCM.GENERAL.02.01", Function(r)
                                                    Dim dist As String = Di(r.Fld(2, 2)), yr2 As String = Yr(r.Fld(4, 2))
                                                    Dim mdy = Function(d As Date) If(d.Year < 1900, "00/00/0000", d.ToString("MM\/dd\/yyyy"))
                                                    Dim found As New List(Of String)
-                                                   For Each h As PO_HEADER In Rows("PO_HEADER", AddressOf PO_HEADER.Parse).Where(Function(x) x.PohxDist = dist AndAlso x.PohxYear = yr2 AndAlso InRange(x.PohxNo, r.Fld(6, 6), r.Fld(12, 6)))
+                                                   For Each h As PO_HEADER In Rows("PO_HEADER", AddressOf PO_HEADER.Parse).Where(Function(x) x.PohxDist = dist AndAlso x.PohxYear = yr2 AndAlso InRange(x.PohxNo, r.Fld(6, 6), r.Fld(12, 6)) AndAlso
+                                                                                                                                  InRange(x.PohxReqNo, r.Fld(18, 6), r.Fld(24, 6)) AndAlso InDates(x.PohxDatePaid, r.Fld(82, 8), r.Fld(92, 8)))
                                                        Dim dets As List(Of PO_DETAIL) = Lines("PO_DETAIL", dist & yr2 & h.PohxNo).Select(AddressOf PO_DETAIL.Parse).ToList
                                                        Dim rq As String = Lines("PO_REQ_HEADER", dist & yr2 & h.PohxNo).FirstOrDefault
                                                        Dim printed As Date = If(rq Is Nothing, Databases.RecordLayout.ZeroDate, PO_REQ_HEADER.Parse(rq).DatePrinted)
