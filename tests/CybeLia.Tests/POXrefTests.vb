@@ -59,6 +59,15 @@ Public Class POXrefTests
     End Sub
 
     <Fact>
+    Public Sub POSearchByRequisitionRangeFindsOnlyThePOOfThatRequisition()
+        Dim f = POQuickViewTests.MainFormWithTree()
+        Dim parms As New CybeLia.GlobalServerCalls.POSearchParms With {.Di = "05", .FY = "26", .ReqFrom = "000900", .ReqTo = "000900"}
+        Dim found = AppHarness.Run(Function() CybeLia.GlobalServerCalls.GetPOSearchLayouts(CybeLia.EntryPoint._MySocketProxy, parms).
+                                       Where(Function(l) l IsNot Nothing).Select(Function(l) CStr(l.PONumber) & " " & CStr(l.ReqNumber)).ToArray)
+        Assert.Equal({"000501 000900"}, found)
+    End Sub
+
+    <Fact>
     Public Sub NoteSavedOnAPOIsThereWhenReopened()
         Dim f = POQuickViewTests.MainFormWithTree()
         Dim typed As String = "Second delivery goes to the annex." & vbCrLf & "Call before noon."
