@@ -666,22 +666,23 @@ Partial Public NotInheritable Class GlobalServerCalls
     Private Shared _getGoPercentResult As Double = 0.0
 
     Public Shared Function GetGoPercent(progName As String) As Double
-        ' Static flag caches the first result for the life of the process, whatever progName later
-        ' callers pass. It is set before the request, so a re-entrant call made during the
-        ' DoEvents wait gets the current field value instead of sending a second 09.04.
-        Static alreadyRetrieved As Boolean = False
+        ' The result is kept with the progName that produced it, and a later call with the same
+        ' progName returns it without asking again. It is set before the request, so a re-entrant
+        ' call for the same progName made during the DoEvents wait gets the current field value
+        ' instead of sending a second 09.04.
+        Static retrievedFor As String = Nothing
 
-        If alreadyRetrieved Then
+        If retrievedFor IsNot Nothing AndAlso retrievedFor = progName Then
             Return _getGoPercentResult
         End If
-        alreadyRetrieved = True
+        retrievedFor = progName
 
         Dim ProcMsg As String = "GlobalServerCalls.GetGoPercent GLD.GLD.GENERAL.09.04.00"
         If __ServerCallInProgress Then
 
-            ' The static flag is cleared on this early return, so a later call asks the server.
+            ' The kept progName is cleared on this early return, so a later call asks the server.
             If DontWaitForServer OrElse _IsSearching OrElse _IsProcessing Then
-                alreadyRetrieved = False
+                retrievedFor = Nothing
                 Return 0.0
             End If
 
@@ -699,6 +700,7 @@ Partial Public NotInheritable Class GlobalServerCalls
         _SCB.ResetRecords()
         AddHandler _SCB.NotifyReceiveComplete, AddressOf ProcessGetGoPercent
         AddHandler _SCB.NotifyServerTimeout, AddressOf HandleTimeout
+        _getGoPercentResult = 0.0
 
         _IsProcessing = True
 
@@ -741,8 +743,7 @@ Partial Public NotInheritable Class GlobalServerCalls
             RemoveHandler _SCB.NotifyReceiveComplete, AddressOf ProcessGetGoPercent
 
             Dim Recs() As String = _SCB.Records
-            ' No records, or a first record of Nothing, leaves the previous percent in place and
-            ' ends the wait.
+            ' No records, or a first record of Nothing, leaves the percent at 0.0 and ends the wait.
             If Recs Is Nothing Then
                 _IsProcessing = False
                 Exit Sub
