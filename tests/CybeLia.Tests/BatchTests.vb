@@ -78,4 +78,12 @@ Public Class BatchTests
         End Try
     End Sub
 
+    ''' <summary>The over-encumbrance percent is each program's own: POPYMT's option says 10.00; a program with no option record gets 0.</summary>
+    <Fact>
+    Public Sub GoPercentIsReadForEachProgramAsked()
+        TCTests.Main()
+        Assert.Equal(10.0, AppHarness.Run(Function() GlobalServerCalls.GetGoPercent("POPYMT")))
+        Assert.Equal(0.0, AppHarness.Run(Function() GlobalServerCalls.GetGoPercent("NOOPTN")))
+    End Sub
+
 End Class
