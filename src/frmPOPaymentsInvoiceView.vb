@@ -539,7 +539,7 @@ Public Class frmPOPaymentsInvoiceView
 
     End Sub
 
-    Private Sub tsbGridOutput_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsbGridOutput.Click, tsmGridOutput.Click
+    Private Sub tsbGridOutput_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsbGridOutput.Click
         qgPOPaymentDetail.OutputGrid()
     End Sub
     Private Sub frmPOPaymentsX_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated
