@@ -337,11 +337,11 @@ Public Class frmPOPaymentsInvoiceView
 
                 qgPOPaymentDetail("colDiscountFlag", Idx).Value = .DiscountFlag
                 qgPOPaymentDetail("colDiscountPCT", Idx).Value = .DiscountPct
-                discountPct = CDec(.DiscountPct) / 100
                 Dim liveDiscountPct As Decimal = CDec(.DiscountPct)
                 Dim liveGrossAmount As Decimal = CDec(.Amount)
                 Dim liveDiscountAmount As Decimal
                 If HPYesNoToBoolean(.DiscountFlag) AndAlso (liveDiscountPct > 0) Then
+                    discountPct = liveDiscountPct / 100
                     ' Rounded to cents per line. For example, 1,234.56 at 2% gives 24.6912, which
                     ' rounds to 24.69, leaving a net of 1,209.87. The discount applies only when
                     ' the flag is yes and the percent is above zero; otherwise net equals gross.
