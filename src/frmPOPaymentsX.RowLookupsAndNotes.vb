@@ -422,9 +422,9 @@ Partial Public Class frmPOPaymentsX
         Dim intFirstVisibleIndex As Integer = -1
         intVisibleLineIndes = -1
         Try
-            ' Rows are scanned bottom up, and the lowest visible index is kept. Status values
-            ' other than "C" and "F" keep their current visibility. Rows with no status are never
-            ' counted as visible.
+            ' Rows are scanned bottom up, and the lowest visible index is kept. Each status with a
+            ' box (C, F, P, L, R, O, N) is hidden while its box is ticked; any other status keeps
+            ' its current visibility. Rows with no status are never counted as visible.
             For rws As Integer = qgPOPayments.RowCount - 1 To 0 Step -1
                 If qgPOPayments.Item("colStatus", rws).Value IsNot Nothing Then
                     Select Case qgPOPayments.Item("colStatus", rws).Value.ToString
@@ -440,6 +440,16 @@ Partial Public Class frmPOPaymentsX
                             Else
                                 qgPOPayments.Rows(rws).Visible = True
                             End If
+                        Case "P"
+                            qgPOPayments.Rows(rws).Visible = Not qchkHideP.Checked
+                        Case "L"
+                            qgPOPayments.Rows(rws).Visible = Not qchkHideL.Checked
+                        Case "R"
+                            qgPOPayments.Rows(rws).Visible = Not qchkHideR.Checked
+                        Case "O"
+                            qgPOPayments.Rows(rws).Visible = Not qchkHideO.Checked
+                        Case "N"
+                            qgPOPayments.Rows(rws).Visible = Not qchkHideN.Checked
                     End Select
                     If qgPOPayments.Rows(rws).Visible Then
                         If intFirstVisibleIndex = -1 OrElse intFirstVisibleIndex > rws Then
@@ -502,8 +512,7 @@ Partial Public Class frmPOPaymentsX
         Return ""
     End Function
     ''' <summary>
-    ''' Seven boxes are wired here, but ProcessHideCheckBoxes only reads qchkHideC and qchkHideF.
-    ''' The other boxes just rerun it.
+    ''' Any of the seven boxes reruns ProcessHideCheckBoxes, which reads them all.
     ''' </summary>
     Private Sub qchkHideC_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles qchkHideC.CheckedChanged, qchkHideF.CheckedChanged, qchkHideP.CheckedChanged, qchkHideL.CheckedChanged, qchkHideR.CheckedChanged, qchkHideO.CheckedChanged, qchkHideN.CheckedChanged
         ProcessHideCheckBoxes()
