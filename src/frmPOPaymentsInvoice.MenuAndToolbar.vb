@@ -230,10 +230,9 @@ Partial Public Class frmPOPaymentsInvoice
                     Else
                         .Amount = ExtractNumericAmountFromDollarAmount(qgPOPayments.Item("colPayment", ixRow).Value.ToString)
                     End If
-                    ' String.Contains is true for an empty status, because every string contains
-                    ' the empty string. Here that means "" and "M" both have positive amounts
-                    ' negated; already-negative values are left as they are.
-                    If .Status IsNot Nothing AndAlso "M".Contains(.Status) Then
+                    ' Only status "M" has its positive amounts negated; already-negative values are
+                    ' left as they are. A blank status (not yet worked out as F or P) keeps its sign.
+                    If .Status IsNot Nothing AndAlso .Status = "M" Then
                         If .Liq > 0 Then .Liq *= -1
                         If .Amount > 0 Then .Amount *= -1
                     End If
@@ -258,9 +257,9 @@ Partial Public Class frmPOPaymentsInvoice
                     If String.IsNullOrEmpty(Trim(.VeAddrNo)) Then
                         .VeAddrNo = "00"
                     End If
-                    ' The same Contains rule applies, so "", "F", "M", "P" and runs like "FM" all
-                    ' count as F/M/P. Any other status has its use tax zeroed, and its Flag forced
-                    ' to "N" over the qcbUseTax value set above.
+                    ' String.Contains is true for an empty status, so "", "F", "M", "P" and runs
+                    ' like "FM" all count as F/M/P. Any other status has its use tax zeroed, and its
+                    ' Flag forced to "N" over the qcbUseTax value set above.
                     If .Status IsNot Nothing AndAlso Not "FMP".Contains(.Status) Then
                         .Flag = "N"
                         .UAmount = 0
