@@ -78,8 +78,37 @@ Public Class POPaymentTests
         Return False
     End Function
 
+    ''' <summary>
+    ''' Opens PO <paramref name="po"/>'s invoice screen, lets <paramref name="fill"/> fill it as the user does, and
+    ''' clicks Show All Payments; the view of the payment records the invoice would create.
+    ''' </summary>
+    Private Shared Function ShowInvoiceRecords(ByVal f As frmMain, ByVal po As String, ByVal fill As Action(Of frmPOPaymentsInvoice)) As frmPOPaymentsInvoiceView
+        Dim frm = OpenPO(f, po)
+        AppHarness.Run(Sub() frm.tsbAddInvoice.PerformClick())
+        PayablesTests.Pump(800)
+        Dim inv = PayablesTests.OpenForm(Of frmPOPaymentsInvoice)()
+        AppHarness.Run(Sub() fill(inv))
+        PayablesTests.Pump(300)
+        AppHarness.Run(Sub() inv.tsbShowAllPayments.PerformClick())
+        PayablesTests.Pump(300)
+        Return PayablesTests.OpenForm(Of frmPOPaymentsInvoiceView)()
+    End Function
+
+    ''' <summary>Types an invoice's payment of 320.00 as a partial payment, split over the PO's lines.</summary>
+    Private Shared Sub Pay320(ByVal inv As frmPOPaymentsInvoice)
+        inv.qcbStatus.SelectItemByTag("P")
+        inv.qtbDescription.Text = "J59 INVOICE VIEW"
+        inv.qtbPayment.Focus()
+        inv.qtbPayment.Text = "320.00"
+        inv.qtbDescription.Focus()
+    End Sub
+
     Private Shared Sub CloseForms()
         AppHarness.Run(Sub()
+                           ' The invoice screens go first: closing one puts its PO payments form back in display mode.
+                           For Each frm As Form In Application.OpenForms.Cast(Of Form).Where(Function(x) TypeOf x Is frmPOPaymentsInvoiceView OrElse TypeOf x Is frmPOPaymentsInvoice).ToArray
+                               frm.Close()
+                           Next
                            For Each frm As Form In Application.OpenForms.Cast(Of Form).Where(Function(x) TypeOf x Is frmChangePOPaymentX OrElse TypeOf x Is frmPOPaymentsX).ToArray
                                frm.Close()
                            Next
@@ -424,6 +453,92 @@ Public Class POPaymentTests
             Assert.DoesNotContain(AppHarness.Messages, Function(m) m.Contains("exception"))
             AppHarness.Run(Sub() inv.Close())
         Finally
+            CloseForms()
+        End Try
+    End Sub
+
+    ''' <summary>Ticking the hide box of status P hides the account line whose status is P, and only that line.</summary>
+    <Fact>
+    Public Sub PO_HideBoxOfStatusP_HidesThatLine()
+        Dim f = AppHarness.MainForm()
+        AppHarness.ClearMessages()
+        AppHarness.DialogHandler = AddressOf AnswerYes
+        Dim frm As frmPOPaymentsX = Nothing
+        Try
+            frm = OpenPO(f, "779")
+            Dim chg = AddOnLine(frm, 0)
+            FillPayment(chg, "P", "J59 HIDE P", "10.00")
+            AppHarness.Run(Sub() chg.tsbSaveAllAndReturn.PerformClick())
+            PayablesTests.Pump(1000)
+            Assert.Equal("P", AppHarness.Run(Function() CStr(frm.qgPOPayments.Item("colStatus", 0).Value)))
+            AppHarness.Run(Sub() frm.qchkHideP.Checked = True)
+            Assert.Equal({False, True}, AppHarness.Run(Function() frm.qgPOPayments.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Visible).ToArray))
+        Finally
+            AppHarness.DialogHandler = Nothing
+            If frm IsNot Nothing Then AppHarness.Run(Sub() frm.qchkHideP.Checked = False)
+            CloseForms()
+            AppHarness.Run(Sub() TELTANORSystem.Server.AppServer.Current.Table("PO_PAYMENT").RemoveAll(Function(l) l.Contains("J59 HIDE P")))
+        End Try
+    End Sub
+
+    ''' <summary>A payment typed by hand on a line whose pay status is not worked out yet stays positive in the records shown.</summary>
+    <Fact>
+    Public Sub PO_InvoicePaymentWithBlankPayStatus_StaysPositive()
+        Dim f = AppHarness.MainForm()
+        AppHarness.ClearMessages()
+        Try
+            Dim view = ShowInvoiceRecords(f, "779", Sub(inv)
+                                                        inv.tsbOverrideValue.PerformClick()
+                                                        For Each cell As String In {"colPayment", "colLiquidate"}
+                                                            inv.qgPOPayments.Item(cell, 0).Value = "50.00"
+                                                            inv.qgPOPayments.Item(cell, 1).Value = "0.00"
+                                                        Next
+                                                    End Sub)
+            Assert.Equal(50D, AppHarness.Run(Function() CDec(view.qgPOPaymentDetail("colPayPayment", 0).Value)))
+        Finally
+            CloseForms()
+        End Try
+    End Sub
+
+    ''' <summary>A discount percent left with the discount box unticked takes nothing off: the nets and their total equal the payments.</summary>
+    <Fact>
+    Public Sub PO_InvoiceViewWithTheDiscountUnticked_NetsEqualThePayments()
+        Dim f = AppHarness.MainForm()
+        AppHarness.ClearMessages()
+        Try
+            Dim view = ShowInvoiceRecords(f, "779", Sub(inv)
+                                                        inv.qcbDiscountFlag.Checked = True
+                                                        inv.qtbDiscount.Text = "2"
+                                                        inv.qcbDiscountFlag.Checked = False
+                                                        Pay320(inv)
+                                                    End Sub)
+            Assert.Equal({200D, 120D, 320D}, AppHarness.Run(Function() {0, 1, view.qgPOPaymentDetail.RowCount - 1}.Select(Function(i) CDec(view.qgPOPaymentDetail("colNetAmount", i).Value)).ToArray))
+        Finally
+            CloseForms()
+        End Try
+    End Sub
+
+    ''' <summary>The Grid Output menu item of the records view outputs the grid once: one save dialog.</summary>
+    <Fact>
+    Public Sub PO_InvoiceViewGridOutputMenu_AsksForOneFile()
+        Dim f = AppHarness.MainForm()
+        AppHarness.ClearMessages()
+        Dim asked As Integer = 0
+        AppHarness.DialogHandler = Function(frm As Form)
+                                       Dim buttons = AppHarness.AllControls(frm).OfType(Of Button).ToList
+                                       Dim cancel = buttons.FirstOrDefault(Function(b) b.Text.Replace("&", "") = "Cancel")
+                                       If cancel Is Nothing OrElse Not buttons.Any(Function(b) b.Text.Replace("&", "") = "Save") Then Return False
+                                       asked += 1
+                                       cancel.PerformClick()
+                                       Return True
+                                   End Function
+        Try
+            Dim view = ShowInvoiceRecords(f, "779", AddressOf Pay320)
+            AppHarness.Run(Sub() view.tsmGridOutput.PerformClick())
+            PayablesTests.Pump(300)
+            Assert.Equal(1, asked)
+        Finally
+            AppHarness.DialogHandler = Nothing
             CloseForms()
         End Try
     End Sub
