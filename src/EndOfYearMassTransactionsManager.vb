@@ -68,9 +68,10 @@ Public Class EndOfYearMassTransactionsManager
         Dim specString = Spec.ToString()
         Dim callName = "GetYearEndMassTransactions GLD.AP.GENERAL.10.11.00"
         ' Only one server call runs at a time across the application. With DontWaitForServer set,
-        ' the caller gets Nothing instead of a result with ErrorOccurred, and must check for both.
+        ' or while this manager's own call is the one waiting, the caller gets Nothing instead of a
+        ' result with ErrorOccurred, and must check for both.
         If (EntryPoint.__ServerCallInProgress) Then
-            If (DontWaitForServer) Then
+            If (DontWaitForServer OrElse _IsProcessing) Then
                 Return Nothing
             End If
             ServerCallInProgressLogger(callName & " waiting for an in-progress server call to complete", False, True)
@@ -1280,8 +1281,13 @@ Public Class EndOfYearMassTransactionsManager
         Dim socket As TELTANORSocketProxy = EntryPoint._MySocketProxy
         Dim callName = "UpdateYearEndMassTransactions GLD.AP.GENERAL.10.12.00"
         If (EntryPoint.__ServerCallInProgress) Then
-            If (DontWaitForServer) Then
-                Return Nothing
+            ' As in GetYearEndMassTransactions, a call started while this manager's own call waits
+            ' gives up. Its one status marks the update as not done, so the caller does not take it
+            ' as saved.
+            If (DontWaitForServer OrElse _IsProcessing) Then
+                Dim busyResult = New PORecordsBatchUpdateResult()
+                busyResult.PORecordUpdateStatusList.Add(New PORecordUpdateStatus() With {.StatusMessage = "A server call is already in progress."})
+                Return busyResult
             End If
             ServerCallInProgressLogger(callName & " waiting for an in-progress server call to complete", False, True)
             Do While EntryPoint.__ServerCallInProgress
