@@ -25,8 +25,11 @@ Public Class EndOfYearTests
         CustomMessageBoxes.Remove()
     End Sub
 
-    ''' <summary>Node EM, PO range 880, Search; the results as "line balance" each.</summary>
-    Private Shared Function Search() As String
+    ''' <summary>
+    ''' Node EM, PO range 880, Search; the results as "line balance" each. With <paramref name="twice"/> the user
+    ''' clicks Search again before the first search has its answer.
+    ''' </summary>
+    Private Shared Function Search(Optional ByVal twice As Boolean = False) As String
         Dim f = AppHarness.MainForm()
         Dim until As Date = Date.Now.AddSeconds(60)
         Do While AppHarness.Run(Function() f.tvMain.Nodes.Find("EM", True).Length) = 0 AndAlso Date.Now < until
@@ -38,6 +41,7 @@ Public Class EndOfYearTests
                        End Sub)
         Return AppHarness.Run(Function()
                                   f.ucEndOfYearTransactions.txtPOFrom_1.Text = "880"
+                                  If twice Then f.BeginInvoke(New Action(Sub() UserClicks.Click(f.tsbSearch)))
                                   UserClicks.Click(f.tsbSearch)
                                   Return Lines(f.ucEndOfYearTransactionsResults.qgResults)
                               End Function)
@@ -107,6 +111,12 @@ Public Class EndOfYearTests
         Finally
             AppHarness.Run(Sub() If Not em.IsDisposed Then em.Close())
         End Try
+    End Sub
+
+    <Fact>
+    Public Sub ASecondSearchClickWhileTheFirstWaits_ListsTheLinesAndDoesNotHang()
+        Dim once As String = Search()
+        Assert.Equal(once, Search(twice:=True))
     End Sub
 
     <Fact>
