@@ -587,11 +587,11 @@ Public Class TCManager
 
         Dim calledBy As String = "TCManager.TravelClaims GLD.AP.GENERAL.04.05.00"
         ' All commands share one callback object, one pair of wait flags and shared result fields,
-        ' so only one server call may be open at a time. With DontWaitForServer set, the method
-        ' returns Nothing without sending. Otherwise it pumps the message loop until the other
-        ' call ends.
+        ' so only one server call may be open at a time. With DontWaitForServer set, or while this
+        ' manager's own call is the one waiting, the method returns Nothing without sending.
+        ' Otherwise it pumps the message loop until the other call ends.
         If __ServerCallInProgress Then
-            If DontWaitForServer Then
+            If DontWaitForServer OrElse _IsSearching OrElse _IsProcessing Then
                 Return Nothing
             Else
                 ServerCallInProgressLogger(calledBy & " waiting for an in-progress server call to complete", False, True)
@@ -1170,10 +1170,10 @@ Public Class TCManager
         Dim theString As String = Spec.ToString()
 
         Dim calledBy As String = "TCManager.GetTCHeader GLD.AP.GENERAL.04.01.00"
-        ' Same single-call gate as TravelClaims: returns Nothing at once with DontWaitForServer,
-        ' otherwise waits for the open call.
+        ' Same single-call gate as TravelClaims: returns Nothing at once with DontWaitForServer or
+        ' while this manager's own call waits, otherwise waits for the open call.
         If __ServerCallInProgress Then
-            If DontWaitForServer Then
+            If DontWaitForServer OrElse _IsSearching OrElse _IsProcessing Then
                 Return Nothing
             Else
                 ServerCallInProgressLogger(calledBy & " waiting for an in-progress server call to complete", False, True)
@@ -1490,7 +1490,7 @@ Public Class TCManager
         Dim calledBy As String = "TCManager.GetVendorRecord GLD.GLD.GENERAL.50.21.00"
         ' Same single-call gate as TravelClaims.
         If __ServerCallInProgress Then
-            If DontWaitForServer Then
+            If DontWaitForServer OrElse _IsSearching OrElse _IsProcessing Then
                 Return Nothing
             Else
                 ServerCallInProgressLogger(calledBy & " waiting for an in-progress server call to complete", False, True)
@@ -1543,7 +1543,7 @@ Public Class TCManager
         Dim calledBy As String = "TCManager.GetVendorAddtlAddressRecords GLD.GLD.GENERAL.50.04.00"
         ' Same single-call gate as TravelClaims.
         If __ServerCallInProgress Then
-            If DontWaitForServer Then
+            If DontWaitForServer OrElse _IsSearching OrElse _IsProcessing Then
                 Return Nothing
             Else
                 ServerCallInProgressLogger(calledBy & " waiting for an in-progress server call to complete", False, True)
@@ -1598,7 +1598,7 @@ Public Class TCManager
         Dim calledBy As String = "TCManager.AddPayablesRecord GLD.AP.GENERAL.09.02.00"
         ' Same single-call gate as TravelClaims.
         If __ServerCallInProgress Then
-            If DontWaitForServer Then
+            If DontWaitForServer OrElse _IsSearching OrElse _IsProcessing Then
                 ' Nothing here converts to the structure's default value, whose outcome is
                 ' UnInitialized (0).
                 Return Nothing
