@@ -222,9 +222,11 @@ Public Class PCL010Manager
     Protected Friend Shared Function AddPayablesRecord(ByRef SearchSocket As TELTANORSocketProxy, ByVal parms As AddPayablesRequestBuffer) As AddPayablesResultInfo
         Dim requestText As String = parms.ToString()
         Dim logTag As String = "PCL010Manager.AddPayablesRecord GLD.AP.GENERAL.09.02.00"
+        ' As in SearchPayables, a call started while this manager's own call waits gives up. It
+        ' returns a Failure, so the form does not take the record as saved.
         If EntryPoint.__ServerCallInProgress Then
-            If DontWaitForServer Then
-                Return Nothing
+            If DontWaitForServer OrElse _IsSearching OrElse _IsProcessing Then
+                Return New AddPayablesResultInfo(AddPayablesResultInfo.AddPayablesResultCodes.Failure, Nothing, Nothing, "A server call is already in progress.")
             End If
             ServerCallInProgressLogger(logTag & " waiting for an in-progress server call to complete", False, True)
             While EntryPoint.__ServerCallInProgress
@@ -313,9 +315,10 @@ Public Class PCL010Manager
     Protected Friend Shared Function ChangePayablesRecord(ByRef SearchSocket As TELTANORSocketProxy, ByVal parms As ChangePayablesRequestBuffer) As ChangePayablesResultInfo
         Dim requestText As String = parms.ToString()
         Dim logTag As String = "PCL010Manager.ChangePayablesRecord GLD.AP.GENERAL.09.03.00"
+        ' As in AddPayablesRecord, a call started while this manager's own call waits returns a Failure.
         If EntryPoint.__ServerCallInProgress Then
-            If DontWaitForServer Then
-                Return Nothing
+            If DontWaitForServer OrElse _IsSearching OrElse _IsProcessing Then
+                Return New ChangePayablesResultInfo(ChangePayablesResultInfo.ChangePayablesResultCodes.Failure, Nothing, Nothing, "A server call is already in progress.")
             End If
             ServerCallInProgressLogger(logTag & " waiting for an in-progress server call to complete", False, True)
             While EntryPoint.__ServerCallInProgress
@@ -429,9 +432,10 @@ Public Class PCL010Manager
     Protected Friend Shared Function DeletePayablesRecord(ByRef SearchSocket As TELTANORSocketProxy, ByVal parms As DeletePayablesRequestBuffer) As DeletePayablesResultInfo
         Dim requestText As String = parms.ToString()
         Dim logTag As String = "PCL010Manager.DeletePayablesRecord GLD.AP.GENERAL.09.04.00"
+        ' As in AddPayablesRecord, a call started while this manager's own call waits returns a Failure.
         If EntryPoint.__ServerCallInProgress Then
-            If DontWaitForServer Then
-                Return Nothing
+            If DontWaitForServer OrElse _IsSearching OrElse _IsProcessing Then
+                Return New DeletePayablesResultInfo(DeletePayablesResultInfo.DeletePayablesResultCodes.Failure, Nothing, Nothing, "A server call is already in progress.")
             End If
             ServerCallInProgressLogger(logTag & " waiting for an in-progress server call to complete", False, True)
             While EntryPoint.__ServerCallInProgress
