@@ -32,9 +32,10 @@ Public Class PVManager
     'exit if previous server call still in progress
     Dim sFuncName As String = "PVManager.IsSeparateCheckNeeded GLD.AP.GENERAL.03.06.00"
     ' __ServerCallInProgress lets only one server call run at a time across the application. With
-    ' DontWaitForServer set, the call gives up at once and returns False.
+    ' DontWaitForServer set, or while this manager's own call is the one running, the call gives up
+    ' at once and returns False. The add, change and delete calls below give up the same way.
     If __ServerCallInProgress Then
-      If DontWaitForServer Then
+      If DontWaitForServer OrElse _IsSearching OrElse _IsProcessing Then
         Return False
       Else
         ServerCallInProgressLogger(sFuncName & " waiting for an in-progress server call to complete", False, True)
@@ -266,7 +267,7 @@ Public Class PVManager
 
     Dim sFuncName As String = "PVManager.AddPVRecord GLD.AP.GENERAL.03.02.01"
     If __ServerCallInProgress Then
-      If DontWaitForServer Then
+      If DontWaitForServer OrElse _IsSearching OrElse _IsProcessing Then
         Return Nothing
       Else
         ServerCallInProgressLogger(sFuncName & " waiting for an in-progress server call to complete", False, True)
@@ -407,7 +408,7 @@ Public Class PVManager
 
     Dim sFuncName As String = "PVManager.ChangePVRecord GLD.AP.GENERAL.03.03.01"
     If __ServerCallInProgress Then
-      If DontWaitForServer Then
+      If DontWaitForServer OrElse _IsSearching OrElse _IsProcessing Then
         Return Nothing
       Else
         ServerCallInProgressLogger(sFuncName & " waiting for an in-progress server call to complete", False, True)
@@ -535,7 +536,7 @@ Public Class PVManager
     Dim sFuncName As String = "PVManager.DeletePVRecord GLD.AP.GENERAL.03.04.01"
 
     If __ServerCallInProgress Then
-      If DontWaitForServer Then
+      If DontWaitForServer OrElse _IsSearching OrElse _IsProcessing Then
         Return Nothing
       Else
         ServerCallInProgressLogger(sFuncName & " waiting for an in-progress server call to complete", False, True)
