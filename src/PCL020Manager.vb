@@ -63,10 +63,11 @@ Public Class PCL020Manager
 
         Dim str As String = "PCL020Manager.AddEMRecords GLD.AP.GENERAL.08.02.01"
         ' Server calls share one proxy and one callback, so only one runs at a time. When
-        ' DontWaitForServer is true the call gives up and returns Nothing without sending
-        ' anything. Otherwise it waits, pumping messages, for the running call to finish.
+        ' DontWaitForServer is true, or this manager's own call is the one waiting, the call gives
+        ' up and returns Nothing without sending anything. Otherwise it waits, pumping messages,
+        ' for the running call to finish.
         If __ServerCallInProgress Then
-            If DontWaitForServer Then Return Nothing
+            If DontWaitForServer OrElse _IsSearching OrElse _IsProcessing Then Return Nothing
             ServerCallInProgressLogger(str & " waiting for an in-progress server call to complete", False, True)
             While __ServerCallInProgress
                 Application.DoEvents()
@@ -201,6 +202,9 @@ Public Class PCL020Manager
         Dim str As String = "PCL020Manager.GetEMPaymentRecords GLD.AP.GENERAL.08.01.00"
         If __ServerCallInProgress Then
             If DontWaitForServer() Then Return Nothing
+            ' A call started while this manager's own call waits gets the failure result, with no
+            ' payments, at once; waiting for it would never end.
+            If _IsSearching OrElse _IsProcessing Then Return New EMPaymentRecords With {.EPNumber = Spec.EPNumber()}
             ServerCallInProgressLogger(str & " waiting for an in-progress server call to complete", False, True)
             While __ServerCallInProgress
                 Application.DoEvents()
@@ -300,7 +304,7 @@ Public Class PCL020Manager
 
         Dim str As String = "PCL020Manager.ChangeEMRecords GLD.AP.GENERAL.08.03.01"
         If __ServerCallInProgress Then
-            If DontWaitForServer Then Return Nothing
+            If DontWaitForServer OrElse _IsSearching OrElse _IsProcessing Then Return Nothing
             ServerCallInProgressLogger(str & " waiting for an in-progress server call to complete", False, True)
             While __ServerCallInProgress
                 Application.DoEvents()
@@ -409,7 +413,7 @@ Public Class PCL020Manager
 
         Dim str As String = "PCL020Manager.DeleteEMRecord GLD.AP.GENERAL.08.04.01"
         If __ServerCallInProgress Then
-            If DontWaitForServer() Then Return Nothing
+            If DontWaitForServer() OrElse _IsSearching OrElse _IsProcessing Then Return Nothing
             ServerCallInProgressLogger(str & " waiting for an in-progress server call to complete", False, True)
             While __ServerCallInProgress
                 Application.DoEvents()
@@ -514,7 +518,7 @@ Public Class PCL020Manager
     Public Shared Sub SetupBudgetCheckReqdCAFMACProgOption()
         Dim str As String = "PCL020Manager.SetupBudgetCheckReqdCAFMACProgOption GLD.GLD.GENERAL.09.04.00"
         If __ServerCallInProgress Then
-            If DontWaitForServer() Then Exit Sub
+            If DontWaitForServer() OrElse _IsSearching OrElse _IsProcessing Then Exit Sub
             ServerCallInProgressLogger(str & " waiting for an in-progress server call to complete", False, True)
             While __ServerCallInProgress
                 Application.DoEvents()
