@@ -713,6 +713,12 @@ Public Class POManager
       If DontWaitForServer = True Then
         Return Nothing
       End If
+      ' A call started while this manager's own call waits gets the failure result, with no
+      ' payments, at once; waiting for it would never end. The add, change, delete and
+      ' requisition calls below return Nothing then.
+      If _IsSearching OrElse _IsProcessing Then
+        Return New POManager.POPaymentRecords With {.PONumber = Spec.PONumber, .POLineNumber = Spec.LineNumber}
+      End If
       ServerCallInProgressLogger(ServerCallInProgressText & " waiting for an in-progress server call to complete", False, True)
       While __ServerCallInProgress = True
         Application.DoEvents()
@@ -879,7 +885,7 @@ Public Class POManager
 
     If __ServerCallInProgress = True Then
       'display msgbox
-      If DontWaitForServer = True Then
+      If DontWaitForServer = True OrElse _IsSearching OrElse _IsProcessing Then
         Return Nothing
       End If
       ServerCallInProgressLogger(ServerCallInProgressText & " waiting for an in-progress server call to complete", False, True)
@@ -1053,7 +1059,7 @@ Public Class POManager
 
     If __ServerCallInProgress = True Then
       'display msgbox
-      If DontWaitForServer = True Then
+      If DontWaitForServer = True OrElse _IsSearching OrElse _IsProcessing Then
         Return Nothing
       End If
       ServerCallInProgressLogger(ServerCallInProgressText & " waiting for an in-progress server call to complete", False, True)
@@ -1208,7 +1214,7 @@ Public Class POManager
 
     If __ServerCallInProgress = True Then
       'display msgbox
-      If DontWaitForServer = True Then
+      If DontWaitForServer = True OrElse _IsSearching OrElse _IsProcessing Then
         Return Nothing
       End If
       ServerCallInProgressLogger(ServerCallInProgressText & " waiting for an in-progress server call to complete", False, True)
@@ -1360,7 +1366,7 @@ Public Class POManager
 
     If __ServerCallInProgress = True Then
       'display msgbox
-      If DontWaitForServer = True Then
+      If DontWaitForServer = True OrElse _IsSearching OrElse _IsProcessing Then
         Return Nothing
       End If
       ServerCallInProgressLogger(ServerCallInProgressText & " waiting for an in-progress server call to complete", False, True)
