@@ -1722,7 +1722,9 @@ Public Class RCPYMTInfo
         Const FullCallText As String = "RevCashInfo.AddRCRecord GLD.AP.GENERAL." & C_CMD_RC & "." & C_OPTION_ADD & "." & C_OPTION_RECORD
         If __ServerCallInProgress Then
 
-            If DontWaitForServer Then
+            ' As in the searches above, an add started while this instance's own call waits is
+            ' dropped; waiting for it would never end.
+            If DontWaitForServer OrElse _IsSearching OrElse _IsProcessing OrElse _IsUpdating OrElse _IsDeleting Then
                 Return False
             End If
             ServerCallInProgressLogger(FullCallText & " waiting for an in-progress server call to complete", False, True)
@@ -1941,7 +1943,7 @@ Public Class RCPYMTInfo
         Dim strSearchString As String = " "
         Const FullCallText As String = "RevCashInfo.UpdateRCRecord GLD.AP.GENERAL." & C_CMD_RC & "." & C_OPTION_CHANGE & "." & C_OPTION_RECORD
         If __ServerCallInProgress Then
-            If DontWaitForServer Then
+            If DontWaitForServer OrElse _IsSearching OrElse _IsProcessing OrElse _IsUpdating OrElse _IsDeleting Then
                 Return False
             End If
             ServerCallInProgressLogger(FullCallText & " waiting for an in-progress server call to complete", False, True)
