@@ -246,8 +246,9 @@ Public Class PurchaseOrderInfo
             ByVal strPONumber As String, ByVal strLineNumber As String, ByVal strPaymentFlag As String) As String
 
         Dim strTemp As String = "PurchaseOrderInfo.GetPOPaymentBalances GLD.AP.GENERAL.10.10.00"
+        ' As in SearchPOPayment, a call started while this instance's own call waits is skipped.
         If __ServerCallInProgress Then
-            If DontWaitForServer Then
+            If DontWaitForServer OrElse _IsSearching OrElse _IsProcessing Then
                 Return ""
             Else
                 Call ServerCallInProgressLogger(strTemp & " waiting for an in-progress server call to complete", False, True)
