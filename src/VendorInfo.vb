@@ -513,8 +513,10 @@ Public Class VendorInfo
         strInfo = UserDiNo & UserYear
 
         Dim strCallType As String = "VendorInfo.GetVendorSecurity GLD.GLD.GENERAL." & C_CMD_VENDOR & "." & C_OPTION_SECURITY & ".00"
+        ' A call started while this object's own call waits returns at once too, before the Try,
+        ' whose Finally would clear that call's flags.
         If __ServerCallInProgress Then
-            If DontWaitForServer Then
+            If DontWaitForServer OrElse _IsSearching OrElse _IsProcessing Then
                 Exit Sub
             End If
             ServerCallInProgressLogger(strCallType & " waiting for an in-progress server call to complete", False, True)
