@@ -252,9 +252,10 @@ Partial Public Class frmLBInfo
         strSaveOption = SaveOption
 
         If __ServerCallInProgress Then
-            ' While another server call runs, the save either stops at once without a message or
-            ' pumps the UI message loop until that call ends.
-            If modGlobal.DontWaitForServer Then Exit Sub
+            ' While another server call runs, the save either stops at once without a message (also
+            ' when this form's own save is the one waiting) or pumps the UI message loop until that
+            ' call ends.
+            If modGlobal.DontWaitForServer OrElse _IsProcessing Then Exit Sub
             ServerCallInProgressLogger(strCurrentMethod & " waiting for an in-progress server call to complete", False, True)
             While __ServerCallInProgress
                 Application.DoEvents()
