@@ -364,11 +364,11 @@ Public Class ucCreditMemosResults
             ' it uses UserYear, not the FY column of the row.
             Dim str As String = UserDiNo & UserYear & "CM" & strDeletedPV
 
-            ' Only one server call may run at a time. With DontWaitForServer set, the delete is
-            ' dropped without a message; otherwise this pumps messages until the other call
-            ' finishes.
+            ' Only one server call may run at a time. With DontWaitForServer set, or while this
+            ' control's own delete waits, the delete is dropped without a message; otherwise this
+            ' pumps messages until the other call finishes.
             If __ServerCallInProgress Then
-                If DontWaitForServer Then
+                If DontWaitForServer OrElse _IsProcessing Then
                     Exit Sub
                 Else
                     ServerCallInProgressLogger(C_ProcedureName & " waiting for an in-progress server call to complete", False, True)
