@@ -339,10 +339,10 @@ Public Class ucLiabilitesResults
         Dim func As String = "ucLiabilitesResults.DeleteLB GLD.AP.GENERAL.05.04.01"
 
         ' Only one server call runs at a time across the application. With DontWaitForServer set,
-        ' the delete is dropped without a message. Otherwise messages are pumped until the other
-        ' call releases the flag.
+        ' or while this control's own delete waits, the delete is dropped without a message.
+        ' Otherwise messages are pumped until the other call releases the flag.
         If __ServerCallInProgress Then
-            If DontWaitForServer Then
+            If DontWaitForServer OrElse _IsProcessing Then
                 Exit Sub
             End If
             ServerCallInProgressLogger(func & " waiting for an in-progress server call to complete", False, True)
