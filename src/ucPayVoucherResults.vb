@@ -452,10 +452,11 @@ Partial Public Class ucPayVoucherResults
 
         Const ksProcedure As String = "ucPayVoucherResults.DeletePV GLD.AP.GENERAL.03.04.01"
 
-        ' Only one server call runs at a time. With DontWaitForServer set, the delete is dropped.
-        ' Otherwise messages keep pumping until the other call clears __ServerCallInProgress.
+        ' Only one server call runs at a time. With DontWaitForServer set, or while this control's
+        ' own delete waits, the delete is dropped. Otherwise messages keep pumping until the other
+        ' call clears __ServerCallInProgress.
         If __ServerCallInProgress Then
-            If DontWaitForServer Then
+            If DontWaitForServer OrElse _IsProcessing Then
                 Exit Sub
             End If
             ServerCallInProgressLogger(ksProcedure & " waiting for an in-progress server call to complete", False, True)
