@@ -497,10 +497,10 @@ Public Class ucTravelClaimResults
 
         Dim s_SrvrCall As String = "GLD.AP.GENERAL.04.04.01"
         ' Only one server call runs at a time. If another is in progress, this returns at once
-        ' when DontWaitForServer is set; otherwise it pumps messages until that call ends, then
-        ' claims the flag for this call.
+        ' when DontWaitForServer is set or this control's own delete waits; otherwise it pumps
+        ' messages until that call ends, then claims the flag for this call.
         If EntryPoint.__ServerCallInProgress Then
-            If DontWaitForServer Then Exit Sub
+            If DontWaitForServer OrElse _IsProcessing Then Exit Sub
             ServerCallInProgressLogger(s_LogMsgPrefix & s_SrvrCall & " waiting for an in-progress server call to complete", False, True)
 
             Do While EntryPoint.__ServerCallInProgress
