@@ -324,21 +324,27 @@ Public Class frmPOPaymentsInvoiceView
                 End If
 
                 qgPOPaymentDetail("colPayInvoiceDesc", Idx).Value = .InvNo
-                qgPOPaymentDetail("colPayPayment", Idx).Value = CDec(.Amount)
-                runningTotalAmount = runningTotalAmount + CDec(.Amount)
-                'Finds the largest Invoice amount and saves the value and its index in the grid.
-                If (maxAmount < CDec(.Amount)) Then
-                    maxAmount = CDec(.Amount)
-                    lastRowIndex = Idx
+                ' A payment or liquidate cell left blank on the invoice screen comes as Double.MinValue:
+                ' its cells here stay blank and it adds nothing to the totals.
+                If .Amount <> Double.MinValue Then
+                    qgPOPaymentDetail("colPayPayment", Idx).Value = CDec(.Amount)
+                    runningTotalAmount = runningTotalAmount + CDec(.Amount)
+                    'Finds the largest Invoice amount and saves the value and its index in the grid.
+                    If (maxAmount < CDec(.Amount)) Then
+                        maxAmount = CDec(.Amount)
+                        lastRowIndex = Idx
+                    End If
                 End If
 
-                qgPOPaymentDetail("colPayLiquidate", Idx).Value = CDec(.Liq)
-                runningLiquidate = runningLiquidate + CDec(.Liq)
+                If .Liq <> Double.MinValue Then
+                    qgPOPaymentDetail("colPayLiquidate", Idx).Value = CDec(.Liq)
+                    runningLiquidate = runningLiquidate + CDec(.Liq)
+                End If
 
                 qgPOPaymentDetail("colDiscountFlag", Idx).Value = .DiscountFlag
                 qgPOPaymentDetail("colDiscountPCT", Idx).Value = .DiscountPct
                 Dim liveDiscountPct As Decimal = CDec(.DiscountPct)
-                Dim liveGrossAmount As Decimal = CDec(.Amount)
+                Dim liveGrossAmount As Decimal = If(.Amount = Double.MinValue, 0D, CDec(.Amount))
                 Dim liveDiscountAmount As Decimal
                 If HPYesNoToBoolean(.DiscountFlag) AndAlso (liveDiscountPct > 0) Then
                     discountPct = liveDiscountPct / 100
@@ -349,7 +355,7 @@ Public Class frmPOPaymentsInvoiceView
                     liveGrossAmount -= liveDiscountAmount
                 End If
 
-                qgPOPaymentDetail("colNetAmount", Idx).Value = liveGrossAmount.ToString("N2")
+                If .Amount <> Double.MinValue Then qgPOPaymentDetail("colNetAmount", Idx).Value = liveGrossAmount.ToString("N2")
                 'Finding the Total Net Amount
                 runningTotalNetAmount = runningTotalNetAmount + liveGrossAmount
 
