@@ -543,4 +543,21 @@ Public Class POPaymentTests
         End Try
     End Sub
 
+    ''' <summary>A payment typed by hand with its liquidate left blank shows in the records: that liquidate and the line left blank show blank cells.</summary>
+    <Fact>
+    Public Sub PO_InvoicePaymentWithBlankLiquidate_ShowsBlankCells()
+        Dim f = AppHarness.MainForm()
+        AppHarness.ClearMessages()
+        Try
+            Dim view = ShowInvoiceRecords(f, "779", Sub(inv)
+                                                        inv.tsbOverrideValue.PerformClick()
+                                                        inv.qgPOPayments.Item("colPayment", 0).Value = "50.00"
+                                                    End Sub)
+            Assert.Equal("", AppHarness.LastMessage())
+            Assert.Equal({"50", "", "50", "", "", "0"}, AppHarness.Run(Function() {"colPayPayment", "colPayLiquidate"}.SelectMany(Function(c) {0, 1, view.qgPOPaymentDetail.RowCount - 1}.Select(Function(i) Convert.ToString(view.qgPOPaymentDetail(c, i).Value))).ToArray))
+        Finally
+            CloseForms()
+        End Try
+    End Sub
+
 End Class
