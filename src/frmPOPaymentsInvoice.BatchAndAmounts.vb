@@ -457,8 +457,9 @@ Partial Public Class frmPOPaymentsInvoice
         If CallingForm IsNot Nothing Then
             Dim parentForm As frmPOPaymentsX = TryCast(CallingForm, frmPOPaymentsX)
 
-            If parentForm IsNot Nothing Then
-                ' The calling form is put back into display mode only when it is a frmPOPaymentsX.
+            If parentForm IsNot Nothing AndAlso Not parentForm.IsDisposed Then
+                ' The calling form is put back into display mode only when it is a frmPOPaymentsX
+                ' that the user has not closed already.
                 parentForm.Mode = DATA_FORM_MODE.DISPLAY_MODE
                 parentForm.ReEnableDisableSaveButtons(True) 'added 1/11/2010
             End If
