@@ -560,4 +560,28 @@ Public Class POPaymentTests
         End Try
     End Sub
 
+    ''' <summary>The invoice screen closes without an error after the user closed its PO payments window first.</summary>
+    <Fact>
+    Public Sub PO_InvoiceScreenClosedAfterItsPOPaymentsWindow_ClosesWithoutError()
+        Dim f = AppHarness.MainForm()
+        AppHarness.ClearMessages()
+        Try
+            Dim frm = OpenPO(f, "779")
+            AppHarness.Run(Sub() frm.tsbAddInvoice.PerformClick())
+            PayablesTests.Pump(800)
+            Dim inv = PayablesTests.OpenForm(Of frmPOPaymentsInvoice)()
+            AppHarness.Run(Sub() frm.tsbExit.PerformClick())
+            PayablesTests.Pump(300)
+            ' Should the program's exception prompt show, it is answered No twice: no report, and keep the program open.
+            AppHarness.Answers.Enqueue(DialogResult.No) : AppHarness.Answers.Enqueue(DialogResult.No)
+            AppHarness.Run(Sub() inv.tsbExit.PerformClick())
+            PayablesTests.Pump(300)
+            Assert.Equal("", AppHarness.LastMessage())
+            Assert.True(AppHarness.Run(Function() inv.IsDisposed))
+        Finally
+            CloseForms()
+            AppHarness.ClearMessages()
+        End Try
+    End Sub
+
 End Class
