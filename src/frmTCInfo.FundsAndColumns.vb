@@ -214,7 +214,7 @@ Partial Public Class frmTCInfo
 
         Dim sProgressTitle As String = "frmTCInfo.CheckFundsAvailability GLD.GLD.GENERAL.32.03.00"
         If __ServerCallInProgress Then
-            If DontWaitForServer = False Then
+            If DontWaitForServer = False AndAlso Not _IsProcessing Then
                 ServerCallInProgressLogger(sProgressTitle & " waiting for an in-progress server call to complete", False, True)
                 Do While __ServerCallInProgress
                     Application.DoEvents()
@@ -225,8 +225,8 @@ Partial Public Class frmTCInfo
                 'do nothing
             End If
         End If
-        ' When another call is still running and DontWaitForServer is set, nothing is sent and the
-        ' row's fund status stays unchanged.
+        ' When another call is still running and DontWaitForServer is set, or this form's own call
+        ' is the one waiting, nothing is sent and the row's fund status stays unchanged.
         If Not __ServerCallInProgress Then
             __ServerCallInProgress = True
             ServerCallInProgressLogger(sProgressTitle, True, False)
