@@ -78,15 +78,20 @@ Public Class POPaymentTests
         Return False
     End Function
 
+    ''' <summary>Clicks Add Invoice on an open PO payments form and returns the invoice screen it opens.</summary>
+    Private Shared Function AddInvoice(ByVal frm As frmPOPaymentsX) As frmPOPaymentsInvoice
+        AppHarness.Run(Sub() frm.tsbAddInvoice.PerformClick())
+        PayablesTests.Pump(800)
+        Return PayablesTests.OpenForm(Of frmPOPaymentsInvoice)()
+    End Function
+
     ''' <summary>
     ''' Opens PO <paramref name="po"/>'s invoice screen, lets <paramref name="fill"/> fill it as the user does, and
     ''' clicks Show All Payments; the view of the payment records the invoice would create.
     ''' </summary>
     Private Shared Function ShowInvoiceRecords(ByVal f As frmMain, ByVal po As String, ByVal fill As Action(Of frmPOPaymentsInvoice)) As frmPOPaymentsInvoiceView
         Dim frm = OpenPO(f, po)
-        AppHarness.Run(Sub() frm.tsbAddInvoice.PerformClick())
-        PayablesTests.Pump(800)
-        Dim inv = PayablesTests.OpenForm(Of frmPOPaymentsInvoice)()
+        Dim inv = AddInvoice(frm)
         AppHarness.Run(Sub() fill(inv))
         PayablesTests.Pump(300)
         AppHarness.Run(Sub() inv.tsbShowAllPayments.PerformClick())
@@ -389,9 +394,7 @@ Public Class POPaymentTests
         Try
             Dim frm = OpenPO(f, "777")
             Dim before As Integer = ServerPayments("000777").Count
-            AppHarness.Run(Sub() frm.tsbAddInvoice.PerformClick())
-            PayablesTests.Pump(800)
-            Dim inv = PayablesTests.OpenForm(Of frmPOPaymentsInvoice)()
+            Dim inv = AddInvoice(frm)
             Assert.NotNull(inv)
             Assert.Equal(2, AppHarness.Run(Function() inv.qgPOPayments.RowCount))
             ' 320.00 split by balance over lines of 1,000.00 and 600.00 gives 200.00 and 120.00.
@@ -412,9 +415,7 @@ Public Class POPaymentTests
             Assert.Equal({Tuple.Create("0001", 200.0), Tuple.Create("0002", 120.0)}, added.ToArray)
 
             ' The payment history of line 1 lists the new payment.
-            AppHarness.Run(Sub() frm.tsbAddInvoice.PerformClick())
-            PayablesTests.Pump(800)
-            inv = PayablesTests.OpenForm(Of frmPOPaymentsInvoice)()
+            inv = AddInvoice(frm)
             AppHarness.Run(Sub() inv.mnuActionViewHist.PerformClick())
             PayablesTests.Pump(1000)
             Dim hist = PayablesTests.OpenForm(Of frmPODetailView)()
@@ -438,9 +439,7 @@ Public Class POPaymentTests
         AppHarness.ClearMessages()
         Try
             Dim frm = OpenPO(f, "779")
-            AppHarness.Run(Sub() frm.tsbAddInvoice.PerformClick())
-            PayablesTests.Pump(800)
-            Dim inv = PayablesTests.OpenForm(Of frmPOPaymentsInvoice)()
+            Dim inv = AddInvoice(frm)
             AppHarness.Run(Sub()
                                inv.qcbStatus.SelectItemByTag("P")
                                inv.qtbDescription.Text = "J55 TEXT"
@@ -567,9 +566,7 @@ Public Class POPaymentTests
         AppHarness.ClearMessages()
         Try
             Dim frm = OpenPO(f, "779")
-            AppHarness.Run(Sub() frm.tsbAddInvoice.PerformClick())
-            PayablesTests.Pump(800)
-            Dim inv = PayablesTests.OpenForm(Of frmPOPaymentsInvoice)()
+            Dim inv = AddInvoice(frm)
             AppHarness.Run(Sub() frm.tsbExit.PerformClick())
             PayablesTests.Pump(300)
             ' Should the program's exception prompt show, it is answered No twice: no report, and keep the program open.
